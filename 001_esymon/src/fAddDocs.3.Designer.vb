@@ -1,0 +1,4 @@
+Partial Class fAddDocs
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,44 @@
+Imports System.Drawing.Imaging
+Imports ZedGraph
+Imports System.ComponentModel
+Imports System.Data.OleDb
+
+Partial Public Class fDeformo
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' Returns a new list on every call, so adding or removing entries in the result leaves
+    ''' sAreasEdited unchanged; the inner lists are the same instances and are shared.
+    ''' </summary>
+    Public ReadOnly Property AreasEdited() As List(Of List(Of String))
+        Get
+            Dim sAreasEdited_unique As List(Of List(Of String))
+            ' Distinct compares the inner lists by reference, not by content, so two separate
+            ' lists holding the same strings both stay; only repeated additions of one list
+            ' instance collapse to one entry.
+            sAreasEdited_unique = sAreasEdited.Distinct.ToList
+            Return sAreasEdited_unique
+        End Get
+    End Property
+    Public sFileNamesUploaded As New List(Of String)
+    Public sSFTPstatus As String = "ok"
+    Public bUploading As Boolean = True
+    ''' <summary>
+    ''' Backing store for AreasEdited. It may hold the same inner list more than once, because
+    ''' duplicates are dropped only when read.
+    ''' </summary>
+    Private sAreasEdited As New List(Of List(Of String))
+    ''' <summary>
+    ''' When no OID is passed, -999 is stored in iOID. InitializeComponent runs first so the
+    ''' designer controls exist before any further setup.
+    ''' </summary>
+    Public Sub New(Optional ByVal OID As Integer = -999)
+        ' Dieser Aufruf ist für den Designer erforderlich.
+        InitializeComponent()
+        ' Fügen Sie Initialisierungen nach dem InitializeComponent()-Aufruf hinzu.
+        Me.iOID = OID
+
+
+    End Sub
+
+End Class

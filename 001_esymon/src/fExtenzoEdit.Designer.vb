@@ -1,0 +1,75 @@
+Partial Class fExtenzoEdit
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents StatusStrip1 As StatusStrip
+    Friend WithEvents myStatusLabel As ToolStripStatusLabel
+    Friend WithEvents SplitContainer1 As SplitContainer
+    Friend WithEvents TableLayoutPanel1 As TableLayoutPanel
+    Friend WithEvents TabControl1 As TabControl
+    Friend WithEvents tpEditBHs As TabPage
+    Friend WithEvents tpData As TabPage
+
+    Friend WithEvents TableLayoutPanel2 As TableLayoutPanel
+    Friend WithEvents Label1 As Label
+
+    Friend WithEvents TableLayoutPanel6 As TableLayoutPanel
+    Friend WithEvents Label2 As Label
+    Friend WithEvents cbMonit As ComboBox
+    Friend WithEvents cbArea As ComboBox
+    Friend WithEvents Label11 As Label
+    Friend WithEvents TabControl2 As TabControl
+    Friend WithEvents tpAddSingle As TabPage
+    Friend WithEvents btCreate As Button
+    Friend WithEvents tbDesc As TextBox
+    Friend WithEvents tbY As TextBox
+    Friend WithEvents tbX As TextBox
+    Friend WithEvents tbName As TextBox
+    Friend WithEvents tbDatRL As TextBox
+    Friend WithEvents tbRL As TextBox
+    Friend WithEvents Label8 As Label
+    Friend WithEvents Label7 As Label
+    Friend WithEvents Label6 As Label
+    Friend WithEvents Label5 As Label
+    Friend WithEvents Label4 As Label
+    Friend WithEvents Label12 As Label
+    Friend WithEvents tpAddBatch As TabPage
+    Friend WithEvents TableLayoutPanel3 As TableLayoutPanel
+    Friend WithEvents dgvBatchBHs As DataGridView
+    Friend WithEvents btClear As Button
+    Friend WithEvents btPaste As Button
+    Friend WithEvents btAddBHs As Button
+    Friend WithEvents tpDelete As TabPage
+    Friend WithEvents cbObject As ComboBox
+    Friend WithEvents dgvObject As DataGridView
+    Friend WithEvents btDelete As Button
+    Friend WithEvents Label18 As Label
+    Friend WithEvents TableLayoutPanel4 As TableLayoutPanel
+    Friend WithEvents TableLayoutPanel5 As TableLayoutPanel
+    Friend WithEvents TableLayoutPanel7 As TableLayoutPanel
+    Friend WithEvents TableLayoutPanel8 As TableLayoutPanel
+    Friend WithEvents TableLayoutPanel9 As TableLayoutPanel
+    Friend WithEvents TableLayoutPanel10 As TableLayoutPanel
+    Friend WithEvents TableLayoutPanel11 As TableLayoutPanel
+    Friend WithEvents TableLayoutPanel12 As TableLayoutPanel
+    Friend WithEvents TableLayoutPanel13 As TableLayoutPanel
+    Friend WithEvents ContextMenuStrip1 As ContextMenuStrip
+    Friend WithEvents tsmiDelete As ToolStripMenuItem
+    Friend WithEvents TableLayoutPanel18 As TableLayoutPanel
+    Friend WithEvents TableLayoutPanel14 As TableLayoutPanel
+    Friend WithEvents dgvNewData As DataGridView
+    Friend WithEvents TableLayoutPanel19 As TableLayoutPanel
+    Friend WithEvents cbAuthor As ComboBox
+    Friend WithEvents Label3 As Label
+    Friend WithEvents ProgressBar1 As ToolStripProgressBar
+    Friend WithEvents btEditAuthor As Button
+    Friend WithEvents TableLayoutPanel21 As TableLayoutPanel
+    Friend WithEvents Label10 As Label
+    Friend WithEvents tbDepth As TextBox
+    Friend WithEvents TableLayoutPanel22 As TableLayoutPanel
+    Friend WithEvents Label13 As Label
+    Friend WithEvents tbStationing As TextBox
+    Friend WithEvents TableLayoutPanel17 As TableLayoutPanel
+    Friend WithEvents btPasteNewData As Button
+    Friend WithEvents btClearNewData As Button
+    Friend WithEvents btSaveNewData As Button
+End Class

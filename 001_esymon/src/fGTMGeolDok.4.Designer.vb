@@ -1,0 +1,70 @@
+Partial Class fGTMGeolDok
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TabControl2 As TabControl
+    Friend WithEvents tpRMR As TabPage
+    Friend WithEvents TableLayoutPanel28 As TableLayoutPanel
+    Friend WithEvents dgvRMR As DataGridView
+    Friend WithEvents tpClass As TabPage
+    Friend WithEvents TableLayoutPanel27 As TableLayoutPanel
+    Friend WithEvents Label22 As Label
+    Friend WithEvents Label45 As Label
+    Friend WithEvents Label46 As Label
+    Friend WithEvents lblRMRsys As Label
+    Friend WithEvents lblRMRbas As Label
+    Friend WithEvents lblGSI As Label
+    Friend WithEvents TableLayoutPanel29 As TableLayoutPanel
+    Friend WithEvents lblClass As Label
+    Friend WithEvents DataGridView1 As DataGridView
+
+
+    Friend WithEvents tbAzimuth As TextBox
+    Friend WithEvents tbAvgDistance As TextBox
+    Friend WithEvents tbSurveyProfileID As TextBox
+    Friend WithEvents tbTunnelmeter As TextBox
+    Friend WithEvents Label50 As Label
+    Friend WithEvents Label49 As Label
+    Friend WithEvents Label48 As Label
+    Friend WithEvents Label47 As Label
+    Friend WithEvents pbAzimut As PictureBox
+    Friend WithEvents Label56 As Label
+    Friend WithEvents Label55 As Label
+    Friend WithEvents Label54 As Label
+    Friend WithEvents Label53 As Label
+    Friend WithEvents Label52 As Label
+    Friend WithEvents Label51 As Label
+    Friend WithEvents tpDiscont As TabPage
+    Friend WithEvents TableLayoutPanel30 As TableLayoutPanel
+    Friend WithEvents dgvDiskont As DataGridView
+    Friend WithEvents ContextMenuStrip2 As ContextMenuStrip
+    Friend WithEvents tsmiDeleteRow As ToolStripMenuItem
+    Friend WithEvents btAddSketch As ToolStripButton
+    Friend WithEvents btAddPhoto As ToolStripButton
+    Friend WithEvents dgvImages As DataGridView
+    Friend WithEvents Label57 As Label
+    Friend WithEvents btClose As ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+    Friend WithEvents TableLayoutPanel8 As TableLayoutPanel
+    Friend WithEvents Label19 As Label
+    Friend WithEvents Label58 As Label
+    Friend WithEvents Label60 As Label
+    Friend WithEvents Label61 As Label
+    Friend WithEvents tbSchmidt As TextBox
+    Friend WithEvents tbOverbreak As TextBox
+    Friend WithEvents tbFreeLen As TextBox
+    Friend WithEvents tbThickHangWall As TextBox
+    Friend WithEvents btReport As ToolStripButton
+    Friend WithEvents Label62 As Label
+    Friend WithEvents tsmiViewPDF As ToolStripMenuItem
+    Friend WithEvents btEditAuthor As Button
+    Friend WithEvents cbAuthor As ComboBox
+    Friend WithEvents tsmiInsertRow As ToolStripMenuItem
+    Friend WithEvents cbStability As ComboBox
+    Friend WithEvents Label63 As Label
+    Friend WithEvents btCalcThickness As Button
+    Friend WithEvents LinkLabel1 As LinkLabel
+    Friend WithEvents btOpenXML As ToolStripButton
+    Friend WithEvents btSaveXML As ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents Label64 As Label
+End Class

@@ -1,0 +1,56 @@
+Partial Class fMap
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents OpenFileDialog1 As OpenFileDialog
+    Friend WithEvents AxMap1 As AxMapWinGIS.AxMap
+    Friend WithEvents StatusStrip1 As StatusStrip
+    Friend WithEvents ToolStrip1 As ToolStrip
+    Friend WithEvents MenuStrip1 As MenuStrip
+    Friend WithEvents tsmiData As ToolStripMenuItem
+    Friend WithEvents tsmiImportData As ToolStripMenuItem
+    Friend WithEvents tsmiImportClipboard As ToolStripMenuItem
+    Friend WithEvents SplitContainer1 As SplitContainer
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+    Friend WithEvents tsmiEditObj As ToolStripMenuItem
+    Friend WithEvents tsmiRecalcGWL As ToolStripMenuItem
+    Friend WithEvents tsmiEditTyOfMon As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents ToolStripStatusLabel1 As ToolStripStatusLabel
+    Friend WithEvents tsComboArea As ToolStripComboBox
+    Friend WithEvents ToolTip1 As ToolTip
+    Friend WithEvents TableLayoutPanel1 As TableLayoutPanel
+    Friend WithEvents Label1 As Label
+    Friend WithEvents lvLegend As ListView
+    Friend WithEvents tsmiArea As ToolStripMenuItem
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents btDown As Button
+    Friend WithEvents btUp As Button
+    Friend WithEvents tbtIdentify As ToolStripButton
+    Friend WithEvents tbtSelect As ToolStripButton
+    Friend WithEvents tbtSelectPoly As ToolStripButton
+    Friend WithEvents tbtNone As ToolStripButton
+    Friend WithEvents tsSep1 As ToolStripSeparator
+    Friend WithEvents tbtPan As ToolStripButton
+    Friend WithEvents tbtZoomIn As ToolStripButton
+    Friend WithEvents tbtZoomOut As ToolStripButton
+    Friend WithEvents ContextMenuStrip1 As ContextMenuStrip
+    Friend WithEvents cmiZoom2Lyr As ToolStripMenuItem
+    Friend WithEvents cmiLyrProp As ToolStripMenuItem
+    Friend WithEvents cmiAttrTab As ToolStripMenuItem
+    Friend WithEvents cmiRemLyr As ToolStripMenuItem
+    Friend WithEvents tsSep2 As ToolStripSeparator
+    Friend WithEvents tbtAddLyr As ToolStripButton
+    Friend WithEvents tbtRemLyr As ToolStripButton
+    Friend WithEvents tsmiMap As ToolStripMenuItem
+    Friend WithEvents tsmiNone As ToolStripMenuItem
+    Friend WithEvents tsmiIdentify As ToolStripMenuItem
+    Friend WithEvents tsmiSelect As ToolStripMenuItem
+    Friend WithEvents tsmiPolySelect As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents tsmiPan As ToolStripMenuItem
+    Friend WithEvents tsmiZoomIn As ToolStripMenuItem
+    Friend WithEvents tsmiZoomOut As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As ToolStripSeparator
+    Friend WithEvents tsmiAddLyr As ToolStripMenuItem
+    Friend WithEvents tsmiRemLyr As ToolStripMenuItem
+End Class

@@ -1,0 +1,54 @@
+Partial Class fMap
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tbtMeasure As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsmiMeasure As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsComboMonitor As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents tsmiMonitor As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiAbout As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cbBackMap As System.Windows.Forms.ComboBox
+    Friend WithEvents tsmiAdmin As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiEditUser As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiAddArea As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiAdjSelect As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiImportDocs As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pbScale As System.Windows.Forms.PictureBox
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiGeolDok As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents chbBackMap As System.Windows.Forms.CheckBox
+    Friend WithEvents tsmiKonvergence As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiWeather As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiCheckMissingFiles As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiDocuments As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents cbWMS As System.Windows.Forms.ComboBox
+    Friend WithEvents tsmiExport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiDiskont As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiLastChanges As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiInclinometry As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiEditAuthor As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiEditRecipients As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiHGmonit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiCoordFaces As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiExportGeolDok As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiData4Grid As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiInterpolation As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiSnapShot As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiTest As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lvSelection As System.Windows.Forms.ListView
+    Friend WithEvents chbSelection As System.Windows.Forms.CheckBox
+    Friend WithEvents TableLayoutPanel2 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents btShowGraph As System.Windows.Forms.Button
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiPrecipTotals As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiGenSelObj As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiBlastings As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiSeismicMonitor As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiConvergProt As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiInclinoOut As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiDilatometry As System.Windows.Forms.ToolStripMenuItem
+End Class
