@@ -2,7 +2,6 @@ Imports System.Drawing
 Imports System.IO
 Imports System.Net
 Imports System.Resources
-Imports DocumentFormat.OpenXml
 Imports Microsoft.Office.Interop
 Imports MySql.Data.MySqlClient
 Imports Renci.SshNet

@@ -4,7 +4,6 @@ Imports System.Net
 Imports MySql.Data.MySqlClient
 Imports Renci.SshNet
 
-Namespace Global.bravatra
 Partial Public Class fBHinfo
     Inherits System.Windows.Forms.Form
 
@@ -616,4 +615,3 @@ Partial Public Class fBHinfo
         End If
     End Sub
 End Class
-End Namespace

@@ -1,5 +1,4 @@
 Imports esymon
-Namespace Global.bravatra
 Partial Public Class fBHinfo
     Inherits System.Windows.Forms.Form
 
@@ -223,4 +222,3 @@ Partial Public Class fBHinfo
     End Sub
 
 End Class
-End Namespace

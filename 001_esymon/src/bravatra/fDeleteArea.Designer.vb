@@ -1,5 +1,4 @@
 Imports esymon
-Namespace Global.bravatra
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class fDeleteArea
     Inherits System.Windows.Forms.Form
@@ -101,4 +100,3 @@ Partial Class fDeleteArea
     Friend WithEvents StatusStrip1 As StatusStrip
     Friend WithEvents StatusLabel1 As ToolStripStatusLabel
 End Class
-End Namespace

@@ -1,6 +1,5 @@
 Imports esymon
 Imports MySql.Data.MySqlClient
-Namespace Global.bravatra
 Public Class fDeleteArea
 
     ''' <summary>
@@ -319,4 +318,3 @@ Public Class fDeleteArea
     End Sub
 
 End Class
-End Namespace

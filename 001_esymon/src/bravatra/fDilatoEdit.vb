@@ -1,7 +1,6 @@
 Imports esymon
 Imports System.IO
 
-Namespace Global.bravatra
 Partial Public Class fDilatoEdit
     Inherits System.Windows.Forms.Form
 
@@ -401,4 +400,3 @@ Partial Public Class fDilatoEdit
 
 
 End Class
-End Namespace

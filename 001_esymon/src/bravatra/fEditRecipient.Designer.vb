@@ -1,5 +1,4 @@
 Imports esymon
-Namespace Global.bravatra
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Class fEditRecipient
     Inherits System.Windows.Forms.Form
@@ -516,4 +515,3 @@ Partial Class fEditRecipient
     Friend WithEvents Label8 As Label
     Friend WithEvents cbEmail As ComboBox
 End Class
-End Namespace

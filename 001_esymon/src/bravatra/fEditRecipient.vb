@@ -3,7 +3,6 @@ Imports System.Text.RegularExpressions
 Imports MySql.Data.MySqlClient
 Imports System.Net.Mail
 
-Namespace Global.bravatra
 Public Class fEditRecipient
 
     Private bEdited As Boolean = False
@@ -382,4 +381,3 @@ Public Class fEditRecipient
         Return Regex.IsMatch(s, "^([0-9a-zA-Z]([-\.\w]*[0-9a-zA-Z])*@([0-9a-zA-Z][-\w]*[0-9a-zA-Z]\.)+[a-zA-Z]{2,9})$")
     End Function
 End Class
-End Namespace

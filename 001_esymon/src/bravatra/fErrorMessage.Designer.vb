@@ -1,5 +1,4 @@
 Imports esymon
-Namespace Global.bravatra
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class fErrorMessage
     Inherits System.Windows.Forms.Form
@@ -113,4 +112,3 @@ Partial Class fErrorMessage
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents chbEnd As System.Windows.Forms.CheckBox
 End Class
-End Namespace

@@ -1,7 +1,6 @@
 Imports esymon
 Imports System.Net.Mail
 
-Namespace Global.bravatra
 Public Class fErrorMessage
 
     Dim sText As String
@@ -84,4 +83,3 @@ Public Class fErrorMessage
     End Sub
 
 End Class
-End Namespace

@@ -3,7 +3,6 @@ Imports DocumentFormat.OpenXml
 Imports DocumentFormat.OpenXml.Packaging
 Imports DocumentFormat.OpenXml.Spreadsheet
 
-Namespace Global.bravatra
 Partial Public Class fHGEdit
     Inherits System.Windows.Forms.Form
 
@@ -267,4 +266,3 @@ Partial Public Class fHGEdit
 #End Region
 
 End Class
-End Namespace

@@ -1,5 +1,4 @@
 Imports esymon
-Namespace Global.bravatra
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class fInklino
     Inherits System.Windows.Forms.Form
@@ -176,4 +175,3 @@ Partial Public Class fInklino
     Private bSentFromKrokByKrok As Boolean
 
 End Class
-End Namespace

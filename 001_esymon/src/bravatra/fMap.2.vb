@@ -2,12 +2,11 @@ Imports esymon
 Imports MapWinGIS
 Imports System.Data.SqlClient
 Imports System.Text
-Imports bravatra.PublicSubsFcs
+Imports esymon.PublicSubsFcsVars
 Imports System.IO
 Imports System.Threading
 Imports Microsoft.Reporting.WinForms
 
-Namespace Global.bravatra
 Partial Public Class fMap
     Inherits System.Windows.Forms.Form
 
@@ -453,4 +452,3 @@ Partial Public Class fMap
     End Sub
 
 End Class
-End Namespace

@@ -6,7 +6,6 @@ Imports System.Globalization.CultureInfo
 Imports System.Drawing.Drawing2D
 Imports System.Security.Cryptography
 
-Namespace Global.bravatra
 Partial Public Class fMap
     Inherits System.Windows.Forms.Form
 
@@ -607,4 +606,3 @@ Partial Public Class fMap
 
 #End Region
 End Class
-End Namespace

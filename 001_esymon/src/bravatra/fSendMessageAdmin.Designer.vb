@@ -1,5 +1,4 @@
 Imports esymon
-Namespace Global.bravatra
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class fSendMessageAdmin
     Inherits System.Windows.Forms.Form
@@ -189,4 +188,3 @@ Partial Class fSendMessageAdmin
     Friend WithEvents btCancel As Button
     Friend WithEvents btSend As Button
 End Class
-End Namespace

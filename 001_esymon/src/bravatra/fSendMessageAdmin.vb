@@ -2,7 +2,6 @@ Imports esymon
 Imports System.Net.Mail
 Imports MySql.Data.MySqlClient
 
-Namespace Global.bravatra
 Public Class fSendMessageAdmin
     Private sInfo As String
 
@@ -132,4 +131,3 @@ Public Class fSendMessageAdmin
     End Function
 
 End Class
-End Namespace

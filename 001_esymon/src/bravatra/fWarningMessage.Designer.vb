@@ -1,5 +1,4 @@
 Imports esymon
-Namespace Global.bravatra
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class fWarningMessage
     Inherits System.Windows.Forms.Form
@@ -247,4 +246,3 @@ End Sub
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents chbSelectAll As CheckBox
 End Class
-End Namespace

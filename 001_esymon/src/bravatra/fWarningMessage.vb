@@ -1,7 +1,6 @@
 Imports esymon
 Imports System.Net.Mail
 
-Namespace Global.bravatra
 Public Class fWarningMessage
     Private lRecip As List(Of String)
     Private sBody As String
@@ -136,4 +135,3 @@ Public Class fWarningMessage
 
     End Sub
 End Class
-End Namespace

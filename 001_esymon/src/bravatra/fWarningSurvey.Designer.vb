@@ -1,5 +1,4 @@
 Imports esymon
-Namespace Global.bravatra
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class fWarningSurvey
     Inherits System.Windows.Forms.Form
@@ -637,4 +636,3 @@ Partial Class fWarningSurvey
     Friend WithEvents Label37 As Label
     Friend WithEvents rtbSurveySQL As RichTextBox
 End Class
-End Namespace

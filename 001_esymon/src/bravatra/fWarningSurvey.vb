@@ -1,6 +1,5 @@
 Imports esymon
 Imports MySql.Data.MySqlClient
-Namespace Global.bravatra
 Public Class fWarningSurvey
     ''' <summary>
     ''' This is "OK" unless FillOverviewTable found no limits.
@@ -1006,4 +1005,3 @@ Public Class fWarningSurvey
         Next
     End Sub
 End Class
-End Namespace
