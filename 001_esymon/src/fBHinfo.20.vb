@@ -58,7 +58,7 @@ Partial Public Class fBHinfo
             newRow1 = dtOut.NewRow
             For iCol As Integer = 0 To dtInput.Columns.Count - 1
                 Dim iiCol As Integer = iCol
-                Dim itemToUpdate As List(Of myColMinMax) = listColMinMax.Where(Function(x) x.NumCol = iiCol).ToList
+                Dim itemToUpdate As List(Of myColMinMax) = listColMinMax.Where(Function(x) x.ColData = iiCol).ToList
                 If itemToUpdate.Count > 0 Then
                     'le colonne da normalizzare
                     If IsDBNull(dtInput.Rows(iRow).Item(iCol)) = False Then

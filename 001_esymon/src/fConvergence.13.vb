@@ -278,7 +278,7 @@ Partial Public Class fConvergence
             mycommand.Parameters.AddWithValue("@Area", sInsObjekts)
             mycommand.Parameters.AddWithValue("@Record", sObjekts)
             ' The time is stored as text with seconds and no fractional part.
-            mycommand.Parameters.AddWithValue("@myDate", Format(Now, "yyyy-MM-dd HH:mm:ss"))
+            mycommand.Parameters.AddWithValue("@myDate", Microsoft.VisualBasic.Format(Now, "yyyy-MM-dd HH:mm:ss"))
             conn.Open()
             mycommand.ExecuteNonQuery()
             conn.Close()
@@ -314,14 +314,6 @@ Partial Public Class fConvergence
         mytable.Clear()
         myAdapter.Fill(mytable)
         ReadData2EditDel = mytable
-    End Function
-
-    ''' <summary>
-    ''' Wraps a name in backticks and doubles any backtick inside it, so `a`b` becomes `` `a``b` ``.
-    ''' This keeps a user name inside the view name from ending the identifier.
-    ''' </summary>
-    Private Shared Function QuoteIdentifier(ByVal sName As String) As String
-        Return "`" & sName.Replace("`", "``") & "`"
     End Function
 
 End Class

@@ -479,6 +479,15 @@ Partial Public Class fConvergence
     Private Shared Function QuoteIdentifier(ByVal sName As String) As String
         Return "`" & sName.Replace("`", "``") & "`"
     End Function
+    Private Sub VycistitDGV(ByVal dgv As DataGridView)
+        For i As Integer = 0 To dgv.Columns.Count - 1
+            For j As Integer = 0 To dgv.Rows.Count - 1
+                dgv.Rows(j).Cells(i).Style.BackColor = Color.White
+                dgv.Rows(j).Cells(i).ToolTipText = ""
+            Next
+        Next
+        dgv.Refresh()
+    End Sub
     Private Sub NewPointActive(bActive As Boolean)
         If bActive = True Then
             Label7.Enabled = True

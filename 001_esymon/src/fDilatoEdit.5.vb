@@ -273,7 +273,7 @@ Partial Public Class fDilatoEdit
             com.Parameters.AddWithValue("@myUser", UserName)
             com.Parameters.AddWithValue("@sArea", sArea)
             com.Parameters.AddWithValue("@sObj", sObj)
-            com.Parameters.AddWithValue("@myDate", Format(Now, "yyyy-MM-dd HH:mm:ss"))
+            com.Parameters.AddWithValue("@myDate", Microsoft.VisualBasic.Format(Now, "yyyy-MM-dd HH:mm:ss"))
             conn.Open()
             com.ExecuteNonQuery()
             conn.Close()

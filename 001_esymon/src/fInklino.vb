@@ -30,6 +30,10 @@ Partial Public Class fInklino
     Friend WithEvents SaveFileDialog1 As SaveFileDialog
     Friend WithEvents cmsDelFile As ContextMenuStrip
     Friend WithEvents tsmiDelete As ToolStripMenuItem
+    ''' <summary>
+    ''' The DoWork handlers of both workers run off the UI thread. Controls on this form may be
+    ''' touched only from ProgressChanged or RunWorkerCompleted, or via Invoke.
+    ''' </summary>
     Friend WithEvents bWorker As System.ComponentModel.BackgroundWorker
     Friend WithEvents bWorkerSFTP As System.ComponentModel.BackgroundWorker
     Friend WithEvents ToolStrip1 As ToolStrip

@@ -4,8 +4,6 @@ Imports System.Runtime.InteropServices
 Partial Public Class fMap
     Inherits System.Windows.Forms.Form
 
-    ' WinApi
-    Private Declare Function ShowWindow Lib "user32.dll" (ByVal handle As IntPtr, ByVal nCmdShow As Integer) As Integer
 
 
 #Region "Declare variables"

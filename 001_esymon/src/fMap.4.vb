@@ -252,8 +252,8 @@ Partial Public Class fMap
 
                             ' Coordinates are compared as exact Doubles. Points only a rounding
                             ' step apart count as separate spots.
-                            Dim qX0 = From xO In iObjsXY Where xO.Lon = iLon And xO.Lat = iLat
-                            Dim qX = From xI In iObjsXY Where xI.Lon = iLon And xI.Lat = iLat And xI.Family = "Invert"
+                            Dim qX0 = From xO In iObjsXY Where xO.X = iLon And xO.Y = iLat
+                            Dim qX = From xI In iObjsXY Where xI.X = iLon And xI.Y = iLat And xI.Family = "Invert"
                             If qX.Count > 0 Then
                                 dTable1.Rows(ion).Item("Multi") = 2
                             Else

@@ -167,7 +167,7 @@ Partial Public Class fMap
                     cbWMS.SelectedItem = Nothing
                 End If
                 ' SingleOrDefault throws if more than one entry has this title.
-                Dim obj As WMS_used = lWMS_used.SingleOrDefault(Function(c) c.sTitle = sName)
+                Dim obj As WMS_used = lWMS_used.SingleOrDefault(Function(c) c.sName = sName.Substring(6, sName.Length - 6))
                 If obj.iWID <> Nothing Then
                     lWMS_used.Remove(obj)
                 End If

@@ -78,7 +78,8 @@ Partial Public Class fMap
     Dim dtTypMon As DataTable
     ''' <summary>
     ''' Both tables are Nothing until they are assigned, so code that reads rows from them must test
-    ''' for that.
+    ''' for that. dtWMS holds one row per WMS_name and Param_name pair, with WMS_address and WID
+    ''' repeated on each row.
     ''' </summary>
     Dim dtWMS As DataTable
     ''' <summary>

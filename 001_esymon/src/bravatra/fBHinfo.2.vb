@@ -7,24 +7,6 @@ Imports Renci.SshNet
 Partial Public Class fBHinfo
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
-    Friend WithEvents ToolStripStatusLabel1 As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents pbBHinfo As System.Windows.Forms.PictureBox
-    Friend WithEvents dgvImages As System.Windows.Forms.DataGridView
-    Friend WithEvents bWorker As System.ComponentModel.BackgroundWorker
-    Friend WithEvents ProgressBar1 As System.Windows.Forms.ProgressBar
-    Friend WithEvents tsmiOperating As System.Windows.Forms.ToolStripComboBox
-
-    Private strBHs() As String
-    Private strArea As String
-    Private lMonitor As List(Of String)
-    Private intOIDs As List(Of Integer)
-    Private bAssociatedFiles As Boolean
-    Private lColumns4Graf As List(Of ObjDepPar)
-    Private sFileNamesUploaded As List(Of String)
-
-    Private sSFTPstatus As String
-
     ''' <summary>
     ''' Returns {axis limit, tick step} from the absolute values of two columns. The step is always
     ''' a fifth of the limit. For example, a largest value of 37 gives 50 and 10. An empty table

@@ -2,12 +2,6 @@ Imports esymon
 Partial Public Class fBHinfo
     Inherits System.Windows.Forms.Form
 
-    Dim bEditMode As Boolean
-    Friend WithEvents dtpTo As DateTimePicker
-    Friend WithEvents dtpFrom As DateTimePicker
-    Friend WithEvents dtpToII As DateTimePicker
-    Friend WithEvents dtpFromII As DateTimePicker
-
     ''' <summary>
     ''' Each checked parameter is put on a chart axis: the first on axis 1, the second on axis 2,
     ''' and every further one on axis 3. The result replaces the whole per-user AxesNum table.

@@ -4,16 +4,6 @@ Imports System.IO
 Partial Public Class fDilatoEdit
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents cbArea As ComboBox
-    Friend WithEvents cbMonit As ComboBox
-    Friend WithEvents rtbProgress As RichTextBox
-    Friend WithEvents lvRecipients As ListView
-
-    Dim dtAreaEPSG As DataTable
-    Dim sDest As String
-
-    Dim lEmails As List(Of String)
-
 #Region "Dilatometry"
     Private Function ReadFileWriteSQL(sFile As String, sOutputFile As String) As String
 

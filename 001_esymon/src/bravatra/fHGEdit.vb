@@ -6,12 +6,6 @@ Imports DocumentFormat.OpenXml.Spreadsheet
 Partial Public Class fHGEdit
     Inherits System.Windows.Forms.Form
 
-#Region "form level variables"
-    'data tables used for import
-    Private dtImportTableChem As DataTable
-
-#End Region
-
 #Region "Main body"
     ''' <summary>
     ''' Each table of ds is written to its own sheet named after the table, with a header row of
@@ -72,7 +66,7 @@ Partial Public Class fHGEdit
                         ' dates are written as text "yyyy-MM-dd HH:mm", not as date serials.
                         If IsDate(dsrow(col).ToString()) And IsNumeric(dsrow(col).ToString) = False Then
                             cell.DataType = CellValues.String
-                            cell.CellValue = New CellValue(Format(CDate(dsrow(col).ToString()), "yyyy-MM-dd HH:mm"))
+                            cell.CellValue = New CellValue(Microsoft.VisualBasic.Format(CDate(dsrow(col).ToString()), "yyyy-MM-dd HH:mm"))
 
                         ElseIf IsNumeric(dsrow(col).ToString) Then
                             cell.DataType = CellValues.Number
@@ -147,8 +141,8 @@ Partial Public Class fHGEdit
         Dim cellReference As String = columnName & rowIndex
         ' If the worksheet does not contain a row with the specified row index, insert one.
         Dim row As Row
-        If sheetData.Elements(Of Row)().Where(Function(r) r.RowIndex = rowIndex).Count() <> 0 Then
-            row = sheetData.Elements(Of Row)().Where(Function(r) r.RowIndex = rowIndex).First()
+        If sheetData.Elements(Of Row)().Where(Function(r) r.RowIndex.Value = rowIndex).Count() <> 0 Then
+            row = sheetData.Elements(Of Row)().Where(Function(r) r.RowIndex.Value = rowIndex).First()
         Else
             row = New Row() With {
                     .RowIndex = rowIndex

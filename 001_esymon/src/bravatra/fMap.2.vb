@@ -10,18 +10,7 @@ Imports Microsoft.Reporting.WinForms
 Partial Public Class fMap
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents tsComboArea As ToolStripComboBox
-    Friend WithEvents tsComboMonitor As ToolStripComboBox
-    Private iShape As Integer
-
 #Region "DEFINICE PROMENNYCH A FUNKCI pro WMS"
-    Private sLastArea As String
-    Private sLastMonitoring As String
-    ''' <summary>
-    ''' One row per WMS_name and Param_name pair, with WMS_address and WID repeated on each row.
-    ''' </summary>
-    Private dtWMS As DataTable
-    Private lWMS_used As List(Of WMS_used)
     Private Sub GetWMSIntoMap(Optional sWMSName As String = "")
         'natahne do mapy vsechny podkladove mapy WMS, ktere jsou zadane v databazi
         Cursor.Current = Cursors.WaitCursor

@@ -9,10 +9,6 @@ Imports System.Security.Cryptography
 Partial Public Class fMap
     Inherits System.Windows.Forms.Form
 
-    Private pbScaleID As Integer
-    Friend WithEvents AxMap1 As AxMapWinGIS.AxMap
-    Friend WithEvents lvLegend As System.Windows.Forms.ListView
-
 #Region "Properties Table - Legend"
 
     ''' <summary>
