@@ -18,6 +18,15 @@ Public Class CoreRulesTests
     End Sub
 
     <Fact>
+    Public Sub RoundValidKeepsTheAskedSignificantDigits()
+        Assert.Equal(12.3, RoundValid(12.345, 3))
+        Assert.Equal(1200.0, RoundValid(1234.5, 2))
+        Assert.Equal(1230.0, RoundValid(1234.5, 3))
+        Assert.Equal(0.0012, RoundValid(0.0012345, 2))
+        Assert.Equal(0.0, RoundValid(0, 3))
+    End Sub
+
+    <Fact>
     Public Sub ListViewComparerRejectsNonNumbersInNumberColumn()
         Dim asc As New ListViewItemLongComparer(1, "number", SortOrder.Ascending)
         Assert.Throws(Of FormatException)(Function() asc.Compare(Item("1.5"), Item("2")))

@@ -9,10 +9,8 @@ USE isymon;
 CREATE TABLE Areas (AID INT AUTO_INCREMENT PRIMARY KEY, Area VARCHAR(100) NOT NULL, Lang VARCHAR(10),
   Proj INT, OptionalSTR VARCHAR(500), Proj2Conv INT);
 CREATE TABLE User_areas (UID INT AUTO_INCREMENT PRIMARY KEY, User_name VARCHAR(80), Area VARCHAR(100));
--- FTP* columns: the file server the user's program works with (see vMyDetails_<user>).
-CREATE TABLE Users (User_name VARCHAR(80) PRIMARY KEY, Email VARCHAR(255), Company VARCHAR(255),
-  Role VARCHAR(30), FTPLinq VARCHAR(255), FTPPort INT, FTPUserName VARCHAR(80), FTPPassword VARCHAR(255),
-  FTPSubDir VARCHAR(255), FTPType VARCHAR(10));
+-- Role: Master, Supervizor, Localadmin, Geologist, Geophysicist, Surveyor or Reader (vMyDetails_<user>)
+CREATE TABLE Users (User_name VARCHAR(80) PRIMARY KEY, Email VARCHAR(255), Company VARCHAR(255), Role VARCHAR(30));
 CREATE TABLE user_entries (UID INT AUTO_INCREMENT PRIMARY KEY, User_name VARCHAR(80), Type VARCHAR(50),
   Job VARCHAR(50), Value TEXT);
 CREATE TABLE AreaForms (FrID INT AUTO_INCREMENT PRIMARY KEY, Area VARCHAR(100), myCase VARCHAR(50),
