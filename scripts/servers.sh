@@ -119,7 +119,10 @@ if ! up 25; then
     > "$STATE/smtp.log" 2>&1 < /dev/null &
   wait_up 25
 fi
-if ! up 8443; then
+# the version file server always serves this checkout's scripts/update
+if ! pgrep -f "version_server.py $ROOT/scripts/update " >/dev/null; then
+  pkill -f version_server.py || true
+  while up 8443; do sleep 0.2; done
   setsid nohup python3 "$ROOT/scripts/version_server.py" "$ROOT/scripts/update" "$STATE/server.crt" "$STATE/server.key" 8443 \
     > "$STATE/version.log" 2>&1 < /dev/null &
   wait_up 8443

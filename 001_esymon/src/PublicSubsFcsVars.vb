@@ -1979,5 +1979,578 @@ Module PublicSubsFcsVars
         Return dt
     End Function
 
+    ''' <summary>
+    ''' Známé složky uživatele na tomto počítači (podsložky domovské složky, např. Downloads).
+    ''' </summary>
+    Public Class KnownFolders
+        ''' <summary>
+        ''' Cesta ke složce; chybějící složka se založí.
+        ''' </summary>
+        Public Shared Function GetPath(ByVal kf As KnownFolder) As String
+            Dim sName As String = If(kf = KnownFolder.SavedGames, "Saved Games", If(kf = KnownFolder.SavedSearches, "Searches", kf.ToString))
+            Dim sPath As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), sName)
+            Directory.CreateDirectory(sPath)
+            Return sPath
+        End Function
+    End Class
+
+    ''' <summary>
+    ''' Načte obrázek ze souboru jako kopii, takže soubor nezůstane otevřený.
+    ''' </summary>
+    Function myGetImage(ByVal path As String) As Image
+        Using bmpTemp = Image.FromFile(path)
+            Return New Bitmap(bmpTemp)
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' Ověří, zda soubor na FTP serveru existuje. Pro FTP je fileUri celé URI (odpověď 550 = neexistuje),
+    ''' pro SFTP cesta za "/" a sFTPSubDir.
+    ''' </summary>
+    Function CheckIfFtpFileExists(ByVal fileUri As String) As Boolean
+        If sFTPType.ToLower = "ftp" Then
+            Dim request As FtpWebRequest = DirectCast(WebRequest.Create(fileUri), FtpWebRequest)
+            request.Credentials = New NetworkCredential(sFTPUserName, sFTPPassword)
+            request.Method = WebRequestMethods.Ftp.GetFileSize
+            request.UsePassive = True
+            Try
+                request.GetResponse().Close()
+            Catch ex As WebException
+                Dim response As FtpWebResponse = TryCast(ex.Response, FtpWebResponse)
+                If response IsNot Nothing Then response.Close()
+                If response IsNot Nothing AndAlso response.StatusCode = FtpStatusCode.ActionNotTakenFileUnavailable Then Return False
+            End Try
+            Return True
+        End If
+        Using sftp As New SftpClient(sFTPLinq, iFTPPort, sFTPUserName, sFTPPassword)
+            sftp.Connect()
+            Return sftp.Exists("/" & sFTPSubDir & fileUri)
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' Smaže soubor z FTP serveru (cesta jako u CheckIfFtpFileExists). Vrací "ok" nebo "error".
+    ''' </summary>
+    Function DeleteFile(ByVal fileuri As String) As String
+        Try
+            If sFTPType.ToLower = "ftp" Then
+                Dim request As FtpWebRequest = DirectCast(WebRequest.Create(fileuri), FtpWebRequest)
+                request.Credentials = New NetworkCredential(sFTPUserName, sFTPPassword)
+                request.Method = WebRequestMethods.Ftp.DeleteFile
+                request.UsePassive = True
+                request.GetResponse().Close()
+            Else
+                Using sftp As New SftpClient(sFTPLinq, iFTPPort, sFTPUserName, sFTPPassword)
+                    sftp.Connect()
+                    sftp.DeleteFile("/" & sFTPSubDir & fileuri)
+                End Using
+            End If
+            Return "ok"
+        Catch ex As Exception
+            Dim asc As New VersionHelper
+            Using form5 As New fErrorMessage(ex.Message, ex.ToString, "Class: PublicSubsFcsVars; Sub: DeleteFile, FileUri: " & fileuri & ", Area: " & AreaName & ", User: " & UserName & getMacAddressHostName() & ", Version: " & asc.GetCurrentVersion)
+                form5.ShowDialog()
+            End Using
+            Return "error"
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Převede text na číslo; když text není číslo, zkusí se čárka i tečka jako desetinný oddělovač
+    ''' aktuální kultury ("2,5" i "2.5" dá 2.5). Jinak Nothing.
+    ''' </summary>
+    Function GetNumberFromString_NoTry(ByVal sInput As String) As Double?
+        If IsNumeric(sInput) Then Return CDbl(sInput)
+        If sInput Is Nothing Then Return Nothing
+        Dim sSep As String = Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
+        If sSep = "." Then
+            sInput = sInput.Replace(",", ".")
+        ElseIf sSep = "," Then
+            sInput = sInput.Replace(".", ",")
+        End If
+        If IsNumeric(sInput) Then Return CDbl(sInput)
+        Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' Text ze schránky (řádky, buňky oddělené tabulátorem) jako tabulka textových sloupců; první řádek
+    ''' (hlavička) je také řádkem dat a určuje počet sloupců, řádky s jiným počtem buněk se vynechají.
+    ''' Prázdná schránka vrací Nothing.
+    ''' </summary>
+    Function PasteClipboard() As DataTable
+        Dim sClipboard As String = Clipboard.GetText()
+        If sClipboard.Length = 0 Then
+            Beep()
+            Return Nothing
+        End If
+        Dim dt As New DataTable
+        For Each sRow As String In sClipboard.Split(ControlChars.Cr)
+            Dim sCells() As String = sRow.TrimStart(ControlChars.Lf).Split(ControlChars.Tab)
+            If dt.Columns.Count = 0 Then
+                For i As Integer = 0 To sCells.Length - 1
+                    dt.Columns.Add(LocRM.GetString("Column") & i, GetType(String))
+                Next
+            End If
+            If sCells.Length = dt.Columns.Count AndAlso Not (sCells.Length = 1 AndAlso sCells(0) = "") Then dt.Rows.Add(sCells)
+        Next
+        Return dt
+    End Function
+
+    ''' <summary>
+    ''' Vyčistí grid od značek kontroly: buňky bílé a bez tooltipu, řádky 1 až iHeadRows - 1 (hlavičky nad daty) šedé.
+    ''' </summary>
+    Sub VycistitDGV(ByVal dgv As DataGridView, Optional ByVal iHeadRows As Integer = 0)
+        For Each oRow As DataGridViewRow In dgv.Rows
+            For Each oCell As DataGridViewCell In oRow.Cells
+                oCell.Style.BackColor = If(oRow.Index > 0 AndAlso oRow.Index < iHeadRows, Color.LightGray, Color.White)
+                oCell.ToolTipText = ""
+            Next
+        Next
+        dgv.Refresh()
+    End Sub
+
+    ''' <summary>
+    ''' Naměřená data objektu v daném okamžiku: jeden řádek na hloubku, sloupec na parametr.
+    ''' </summary>
+    Function ReadData2Del(ByVal sArea As String, ByVal sTypMon As String, ByVal sObject As String, ByVal dDate As Date) As DataTable
+        Dim da As New MySqlDataAdapter("SELECT * FROM `vSampleValue_" & EscapeIdentifierPart(UserName) & "` WHERE Area = @Area AND myType = @myType AND Object = @Object AND myDate = @myDate;", conn)
+        da.SelectCommand.Parameters.AddWithValue("@Area", sArea)
+        da.SelectCommand.Parameters.AddWithValue("@myType", sTypMon)
+        da.SelectCommand.Parameters.AddWithValue("@Object", sObject)
+        da.SelectCommand.Parameters.AddWithValue("@myDate", dDate.ToString("yyyy-MM-dd HH:mm:ss"))
+        Dim dt As New DataTable
+        da.Fill(dt)
+        Return New Pivot(dt).PivotData("Depth", "ValPar", AggregateFunction.First, {"Parameter"})
+    End Function
+
+    ''' <summary>
+    ''' Jednořádková tabulka pro report geologické dokumentace čelby: údaje objektu (Objects_pnts, poslední RL),
+    ''' autor, datum a geologie a každý parametr z vSampleGeolDok jako sloupec (Param_name, u jiné entity než
+    ''' "general" Entity_Param_name). Jméno tabulky je "btx", při MP_face = "ZP" (blokové číslo) "block".
+    ''' </summary>
+    Function FillTable4Report(ByVal iOID As Integer) As DataTable
+        Dim dt As New DataTable("btx")
+        Dim da As New MySqlDataAdapter("SELECT OID, Short_name, Area, Type, Lat_dec, Lon_dec, Tube, Mouth, Stope, MetricPoint, Description, " &
+            "(SELECT RL FROM ObjectsRL WHERE ObjectsRL.OID = Objects_pnts.OID ORDER BY myDate DESC LIMIT 1) AS RL FROM Objects_pnts WHERE OID = @OID;", conn)
+        da.SelectCommand.Parameters.AddWithValue("@OID", iOID)
+        da.Fill(dt)
+        If dt.Rows.Count = 0 Then dt.Rows.Add(dt.NewRow)
+        Dim dtPar As New DataTable
+        da = New MySqlDataAdapter("SELECT Entity, Param_name, Value, Staff, myDate, Geology FROM `vSampleGeolDok_" & EscapeIdentifierPart(UserName) & "` WHERE OID = @OID;", conn)
+        da.SelectCommand.Parameters.AddWithValue("@OID", iOID)
+        da.Fill(dtPar)
+        For Each sCol As String In {"Staff", "myDate", "Geology"}
+            dt.Columns.Add(sCol, dtPar.Columns(sCol).DataType)
+            If dtPar.Rows.Count > 0 Then dt.Rows(0)(sCol) = dtPar.Rows(0)(sCol)
+        Next
+        For Each oRow As DataRow In dtPar.Rows
+            Dim sCol As String = If(oRow("Entity").ToString = "general", "", oRow("Entity").ToString & "_") & oRow("Param_name").ToString
+            If Not dt.Columns.Contains(sCol) Then dt.Columns.Add(sCol, GetType(String))
+            dt.Rows(0)(sCol) = oRow("Value")
+            If oRow("Param_name").ToString = "MP_face" AndAlso oRow("Value").ToString = "ZP" Then dt.TableName = "block"
+        Next
+        Return dt
+    End Function
+
+    ''' <summary>
+    ''' Naplní grid dávky nových objektů: řádek 0 = výběr významu sloupce z sItems (položka 0 = neimportovat),
+    ''' od řádku 1 data ze schránky jen ke čtení (řádek 1 = hlavička). Když hlavička sloupce přesně odpovídá
+    ''' některé položce, předvybere se, jinak položka 0.
+    ''' </summary>
+    Sub FillBatchGrid(ByVal dgv As DataGridView, ByVal dtInput As DataTable, ByVal sItems() As String)
+        dgv.DataSource = Nothing
+        dgv.Rows.Clear()
+        dgv.Columns.Clear()
+        dgv.EditMode = DataGridViewEditMode.EditOnEnter
+        For i As Integer = 0 To dtInput.Columns.Count - 1
+            dgv.Columns.Add("Col" & i + 1, "")
+            dgv.Columns(i).SortMode = DataGridViewColumnSortMode.NotSortable
+        Next
+        dgv.Rows.Add(1)
+        For r As Integer = 0 To dtInput.Rows.Count - 1
+            dgv.Rows.Add(dtInput.Rows(r).ItemArray)
+            dgv.Rows(r + 1).ReadOnly = True
+        Next
+        For i As Integer = 0 To dtInput.Columns.Count - 1
+            Dim cmbCell As New DataGridViewComboBoxCell
+            cmbCell.Items.AddRange(sItems)
+            dgv.Rows(0).Cells(i) = cmbCell
+            Dim sHead As String = If(dtInput.Rows.Count > 0, dtInput.Rows(0)(i).ToString, "")
+            cmbCell.Value = If(sItems.Contains(sHead), sHead, sItems(0))
+        Next
+        dgv.Rows(0).HeaderCell.Value = LocRM.GetString("Parameter")
+        If dgv.Rows.Count > 1 Then dgv.Rows(1).HeaderCell.Value = LocRM.GetString("Header")
+        dgv.RowHeadersWidth = 80
+        dgv.ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.DisableResizing
+        dgv.ColumnHeadersHeight = 12
+    End Sub
+
+    ''' <summary>
+    ''' Významy sloupců z řádku 0 gridu (prázdný text, když není vybrán).
+    ''' </summary>
+    Private Function GridMeanings(ByVal dgv As DataGridView) As List(Of String)
+        Dim lMeaning As New List(Of String)
+        For j As Integer = 0 To dgv.Columns.Count - 1
+            lMeaning.Add(Convert.ToString(dgv.Rows(0).Cells(j).Value))
+        Next
+        Return lMeaning
+    End Function
+
+    ''' <summary>
+    ''' True (se zprávou), když je některý význam sloupce kromě "neimportovat" vybrán dvakrát.
+    ''' </summary>
+    Private Function HasDuplicateMeaning(ByVal lMeaning As List(Of String), ByVal sTitle As String) As Boolean
+        Dim lUsed As List(Of String) = lMeaning.Where(Function(s) s <> LocRM.GetString("sLbl13_fASCIIDataImportOption")).ToList
+        If lUsed.Count = lUsed.Distinct.Count Then Return False
+        MsgBox(LocRM.GetString("sMsg2_fInklinoEdit"), MsgBoxStyle.Exclamation, sTitle)
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Kontrola dávky nových objektů z FillBatchGrid (data od řádku 2): oblast a typ monitoringu vybrány,
+    ''' žádný význam sloupce dvakrát, jméno, Longitude_X, Latitude_Y a sRequired přiřazeny a vyplněny;
+    ''' jméno bez zakázaných znaků, není klíčové slovo SQL, v dávce se neopakuje (bez ohledu na velikost písmen)
+    ''' a v oblasti ještě neexistuje; souřadnice a sNumeric jsou čísla, sDates data (prázdné nepovinné buňky
+    ''' projdou). Chybné buňky se obarví (Salmon) s tooltipem.
+    ''' </summary>
+    Function CheckBatchGrid(ByVal dgv As DataGridView, ByVal oArea As Object, ByVal oMonit As Object, ByVal sTitle As String,
+                            ByVal sRequired() As String, ByVal sNumeric() As String, ByVal sDates() As String) As Boolean
+        If IsNothing(oArea) Then
+            MsgBox(LocRM.GetString("sLbl2_fAdd_TypMon") & ".", MsgBoxStyle.Exclamation, sTitle)
+            Return False
+        End If
+        If IsNothing(oMonit) Then
+            MsgBox(LocRM.GetString("sMsg5_fAdd_Object") & ".", MsgBoxStyle.Exclamation, sTitle)
+            Return False
+        End If
+        Dim lMeaning As List(Of String) = GridMeanings(dgv)
+        If HasDuplicateMeaning(lMeaning, sTitle) Then Return False
+        Dim lRequired As New List(Of String) From {LocRM.GetString("myName"), "Longitude_X", "Latitude_Y"}
+        lRequired.AddRange(sRequired)
+        If lRequired.Any(Function(s) Not lMeaning.Contains(s)) Then
+            MsgBox(LocRM.GetString("sMsg3_fInklinoEdit"), MsgBoxStyle.Exclamation, sTitle)
+            Return False
+        End If
+        Dim cBad() As Char = {"+"c, "?"c, ":"c, "*"c, "/"c, "\"c, "|"c, "¨"c, "@"c, "#"c, "$"c, "%"c, "^"c, "&"c, "("c, ")"c, "!"c, "¤"c, "="c,
+                              "{"c, "}"c, "["c, "]"c, "°"c, "ˇ"c, "´"c, "'"c, ";"c, "."c, "<"c, ">"c, ","c}
+        Dim iName As Integer = lMeaning.IndexOf(LocRM.GetString("myName"))
+        Dim lNames As New List(Of String)
+        Dim bOK As Boolean = True
+        For i As Integer = 2 To dgv.Rows.Count - 1
+            For j As Integer = 0 To dgv.Columns.Count - 1
+                Dim oCell As DataGridViewCell = dgv.Rows(i).Cells(j)
+                Dim s As String = Convert.ToString(oCell.Value).Trim
+                Dim sErr As String = Nothing
+                If s = "" Then
+                    If lRequired.Contains(lMeaning(j)) Then sErr = "sMsg8_fAdd_Object"
+                ElseIf j = iName Then
+                    If s.IndexOfAny(cBad) >= 0 Then
+                        sErr = "sMsg6_fAdd_Object"
+                    ElseIf sKeyWords.Contains(s.ToUpper) Then
+                        sErr = "sMsg4_fAdd_Object"
+                    ElseIf lNames.Contains(s.ToLower) Then
+                        sErr = "sMsg12_fAdd_Object"
+                    Else
+                        Dim da As New MySqlDataAdapter("SELECT Short_name FROM Objects_pnts WHERE Area = @Area AND Short_name = @ShortName;", conn)
+                        da.SelectCommand.Parameters.AddWithValue("@Area", oArea.ToString)
+                        da.SelectCommand.Parameters.AddWithValue("@ShortName", s)
+                        Dim dt As New DataTable
+                        da.Fill(dt)
+                        If dt.Rows.Count > 0 Then sErr = "sMsg13_fAdd_Object"
+                    End If
+                    lNames.Add(s.ToLower)
+                ElseIf (lMeaning(j) = "Longitude_X" OrElse lMeaning(j) = "Latitude_Y" OrElse sNumeric.Contains(lMeaning(j))) AndAlso Not IsNumeric(s) Then
+                    sErr = "sMsg26_fInklinoEdit"
+                ElseIf sDates.Contains(lMeaning(j)) AndAlso Not IsDate(s) Then
+                    sErr = "sMsg8_fBHinfo"
+                End If
+                If sErr IsNot Nothing Then
+                    oCell.Style.BackColor = Color.Salmon
+                    oCell.ToolTipText = LocRM.GetString(sErr)
+                    bOK = False
+                End If
+            Next
+        Next
+        Return bOK
+    End Function
+
+    ''' <summary>
+    ''' Parametr z dtParameters, jehož text v řádku 0 importní tabulky je "Param_name (Unit_soil)" nebo "Param_name"; jinak Nothing.
+    ''' </summary>
+    Private Function ImportParamName(ByVal dtParameters As DataTable, ByVal sText As String) As String
+        For Each oRow As DataRow In dtParameters.Rows
+            If sText = oRow("Param_name").ToString OrElse sText = oRow("Param_name").ToString & " (" & oRow("Unit_soil").ToString & ")" Then Return oRow("Param_name").ToString
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' OID objektu dané oblasti a typu monitoringu podle jména, nebo -1.
+    ''' </summary>
+    Function GetObjectOID(ByVal sArea As String, ByVal sType As String, ByVal sName As String, Optional ByVal tr As MySqlTransaction = Nothing) As Integer
+        Dim cmd As New MySqlCommand("SELECT OID FROM Objects_pnts WHERE Area = @Area AND Type = @Type AND Short_name = @ShortName;", conn, tr)
+        cmd.Parameters.AddWithValue("@Area", sArea)
+        cmd.Parameters.AddWithValue("@Type", sType)
+        cmd.Parameters.AddWithValue("@ShortName", sName)
+        Dim dt As New DataTable
+        Call New MySqlDataAdapter(cmd).Fill(dt)
+        Return If(dt.Rows.Count > 0, CInt(dt.Rows(0)(0)), -1)
+    End Function
+
+    ''' <summary>
+    ''' Kontrola importní tabulky měření (řádek 0 = význam sloupce, řádek 1 = hlavička, data od řádku 2):
+    ''' oblast, typ monitoringu a autor vybrány; jméno, datum a čas a aspoň jeden parametr z dtParameters
+    ''' přiřazeny, žádný význam dvakrát. V řádku musí objekt v oblasti a typu existovat, datum a čas být platné,
+    ''' hodnoty čísla (prázdné projdou) a typ hodnoty z dtValueType. Chybné buňky zčervenají (Salmon); hodnoty,
+    ''' které už v databázi jsou, zežloutnou (LightYellow) a neuloží se. lOIDs se doplní o OID objektů.
+    ''' </summary>
+    Function CheckImportGrid(ByVal dgv As DataGridView, ByVal oArea As Object, ByVal oMonit As Object, ByVal oAuthor As Object, ByVal sTitle As String,
+                             ByVal dtParameters As DataTable, ByVal dtValueType As DataTable, Optional ByVal lOIDs As List(Of Integer) = Nothing) As Boolean
+        Dim sMissing As String = If(IsNothing(oArea), "sLbl2_fAdd_TypMon", If(IsNothing(oMonit), "sMsg5_fAdd_Object", If(IsNothing(oAuthor), "sMsg7_fMeteo", Nothing)))
+        If sMissing IsNot Nothing Then
+            MsgBox(LocRM.GetString(sMissing) & ".", MsgBoxStyle.Exclamation, sTitle)
+            Return False
+        End If
+        Dim lMeaning As List(Of String) = GridMeanings(dgv)
+        If HasDuplicateMeaning(lMeaning, sTitle) Then Return False
+        Dim iName As Integer = lMeaning.IndexOf(LocRM.GetString("myName"))
+        Dim iDate As Integer = lMeaning.IndexOf(LocRM.GetString("myDateTime"))
+        Dim iValType As Integer = lMeaning.IndexOf(LocRM.GetString("ValueType"))
+        If iName < 0 OrElse iDate < 0 OrElse Not lMeaning.Any(Function(s) ImportParamName(dtParameters, s) IsNot Nothing) Then
+            MsgBox(LocRM.GetString("sMsg3_fInklinoEdit"), MsgBoxStyle.Exclamation, sTitle)
+            Return False
+        End If
+        Dim bOK As Boolean = True
+        Dim oMark = Sub(oCell As DataGridViewCell, sMsg As String)
+                        oCell.Style.BackColor = Color.Salmon
+                        oCell.ToolTipText = LocRM.GetString(sMsg)
+                        bOK = False
+                    End Sub
+        For i As Integer = 2 To dgv.Rows.Count - 1
+            Dim oRow As DataGridViewRow = dgv.Rows(i)
+            Dim iOID As Integer = GetObjectOID(oArea.ToString, oMonit.ToString, Convert.ToString(oRow.Cells(iName).Value).Trim)
+            If iOID < 0 Then
+                oMark(oRow.Cells(iName), "sMsg31_fConvergence")
+            ElseIf lOIDs IsNot Nothing Then
+                lOIDs.Add(iOID)
+            End If
+            Dim bDate As Boolean = IsDate(oRow.Cells(iDate).Value)
+            If Not bDate Then oMark(oRow.Cells(iDate), "sMsg8_fBHinfo")
+            Dim sValType As String = If(iValType < 0, "", Convert.ToString(oRow.Cells(iValType).Value).Trim)
+            If sValType <> "" AndAlso (dtValueType Is Nothing OrElse dtValueType.Select("ValueType = '" & sValType.Replace("'", "''") & "'").Length = 0) Then oMark(oRow.Cells(iValType), "sMsg26_fInklinoEdit")
+            For j As Integer = 0 To dgv.Columns.Count - 1
+                Dim s As String = Convert.ToString(oRow.Cells(j).Value).Trim
+                If s <> "" AndAlso ImportParamName(dtParameters, lMeaning(j)) IsNot Nothing AndAlso Not GetNumberFromString_NoTry(s).HasValue Then oMark(oRow.Cells(j), "sMsg26_fInklinoEdit")
+            Next
+            If iOID < 0 OrElse Not bDate Then Continue For
+            Dim da As New MySqlDataAdapter("SELECT Parameter FROM `vSampleValue_" & EscapeIdentifierPart(UserName) & "` WHERE OID = @OID AND myType = @myType AND myDate = @myDate;", conn)
+            da.SelectCommand.Parameters.AddWithValue("@OID", iOID)
+            da.SelectCommand.Parameters.AddWithValue("@myType", oMonit.ToString)
+            da.SelectCommand.Parameters.AddWithValue("@myDate", CDate(oRow.Cells(iDate).Value).ToString("yyyy-MM-dd HH:mm:ss"))
+            Dim dt As New DataTable
+            da.Fill(dt)
+            For j As Integer = 0 To dgv.Columns.Count - 1
+                Dim sPar As String = ImportParamName(dtParameters, lMeaning(j))
+                If sPar IsNot Nothing AndAlso oRow.Cells(j).Style.BackColor <> Color.Salmon AndAlso dt.Select("Parameter = '" & sPar.Replace("'", "''") & "'").Length > 0 Then oRow.Cells(j).Style.BackColor = Color.LightYellow
+            Next
+        Next
+        Return bOK
+    End Function
+
+    ''' <summary>
+    ''' Vloží v transakci tr vzorek (SampleTab) a jeho hodnoty (ValueTab, parametr -> hodnota, desetinná čárka jako tečka).
+    ''' </summary>
+    Sub InsertSample(ByVal tr As MySqlTransaction, ByVal sObject As String, ByVal iOID As Integer, ByVal dDate As Date, ByVal sType As String, ByVal sArea As String,
+                     ByVal sStaff As String, ByVal sMethod As String, ByVal sMaterial As String, ByVal oComment As Object, ByVal oValueType As Object,
+                     ByVal oGeology As Object, ByVal oDepth As Object, ByVal dValues As Dictionary(Of String, String))
+        Dim sEdited As String = UserName & ", " & Now.ToString
+        Dim cmd As New MySqlCommand("INSERT INTO SampleTab (SID, Short_name, myDate, myType, Area, Staff, Method, Lab, LabNum, Material, myComment, Edited, OID, EditedDate, Depth, ValueType, Geology) " &
+            "VALUES (null, @Short_name, @myDate, @myType, @Area, @Staff, @Method, 'n/a', 'n/a', @Material, @myComment, @Edited, @OID, @EditedDate, @Depth, @ValueType, @Geology);", conn, tr)
+        Dim oPars() As Object = {"@Short_name", sObject, "@myDate", dDate.ToString("yyyy-MM-dd HH:mm:ss"), "@myType", sType, "@Area", sArea, "@Staff", sStaff,
+                                 "@Method", sMethod, "@Material", sMaterial, "@myComment", oComment, "@Edited", sEdited, "@OID", iOID,
+                                 "@EditedDate", Now.ToString("yyyy-MM-dd HH:mm:ss"), "@Depth", oDepth, "@ValueType", oValueType, "@Geology", oGeology}
+        For p As Integer = 0 To oPars.Length - 1 Step 2
+            cmd.Parameters.AddWithValue(oPars(p), oPars(p + 1))
+        Next
+        cmd.ExecuteNonQuery()
+        Dim lSID As Long = cmd.LastInsertedId
+        For Each kv As KeyValuePair(Of String, String) In dValues
+            cmd = New MySqlCommand("INSERT INTO ValueTab (SID, Parameter, Operator, ValPar, Edited) VALUES (@SID, @Parameter, '=', @ValPar, @Edited);", conn, tr)
+            cmd.Parameters.AddWithValue("@SID", lSID)
+            cmd.Parameters.AddWithValue("@Parameter", kv.Key)
+            cmd.Parameters.AddWithValue("@ValPar", kv.Value.Replace(",", "."))
+            cmd.Parameters.AddWithValue("@Edited", sEdited)
+            cmd.ExecuteNonQuery()
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Hodnota buňky pro SQL: prázdná buňka nebo chybějící sloupec (iCol &lt; 0) je DBNull, jinak text.
+    ''' </summary>
+    Function CellOrNull(ByVal oRow As DataGridViewRow, ByVal iCol As Integer) As Object
+        If iCol < 0 Then Return DBNull.Value
+        Dim s As String = Convert.ToString(oRow.Cells(iCol).Value).Trim
+        Return If(s = "", CObj(DBNull.Value), s)
+    End Function
+
+    ''' <summary>
+    ''' Otevře spojení a transakci, provede akci a potvrdí ji; při chybě vše vrátí, ukáže chybu (sWhere) a vrací False.
+    ''' </summary>
+    Function RunInTransaction(ByVal oAction As Action(Of MySqlTransaction), ByVal sWhere As String) As Boolean
+        Dim tr As MySqlTransaction = Nothing
+        Try
+            conn.Open()
+            tr = conn.BeginTransaction
+            oAction(tr)
+            tr.Commit()
+            Return True
+        Catch ex As Exception
+            If tr IsNot Nothing Then tr.Rollback()
+            Dim asc As New VersionHelper
+            Using form5 As New fErrorMessage(ex.Message, ex.ToString, sWhere & ", User: " & UserName & getMacAddressHostName() & ", Version: " & asc.GetCurrentVersion)
+                form5.ShowDialog()
+            End Using
+            Return False
+        Finally
+            If conn.State = ConnectionState.Open Then conn.Close()
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Uloží zkontrolovanou importní tabulku (viz CheckImportGrid) v jedné transakci: za každý řádek s aspoň
+    ''' jednou bílou neprázdnou hodnotou parametru jeden vzorek s těmito hodnotami. Metoda, typ hodnoty, geologie
+    ''' a popis se berou ze sloupců, když jsou přiřazeny. Při chybě se nic neuloží a vrací False.
+    ''' </summary>
+    Function SaveImportGrid(ByVal dgv As DataGridView, ByVal sArea As String, ByVal sType As String, ByVal sAuthor As String, ByVal sClass As String,
+                            ByVal dtParameters As DataTable, ByVal sMaterial As String) As Boolean
+        Dim lMeaning As List(Of String) = GridMeanings(dgv)
+        Dim iName As Integer = lMeaning.IndexOf(LocRM.GetString("myName")), iDate As Integer = lMeaning.IndexOf(LocRM.GetString("myDateTime"))
+        Dim iMethod As Integer = lMeaning.IndexOf(LocRM.GetString("Method")), iValType As Integer = lMeaning.IndexOf(LocRM.GetString("ValueType"))
+        Dim iGeol As Integer = lMeaning.IndexOf(LocRM.GetString("Geology")), iDesc As Integer = lMeaning.IndexOf(LocRM.GetString("Description"))
+        Return RunInTransaction(
+            Sub(tr)
+                For i As Integer = 2 To dgv.Rows.Count - 1
+                    Dim oRow As DataGridViewRow = dgv.Rows(i)
+                    Dim dValues As New Dictionary(Of String, String)
+                    For j As Integer = 0 To dgv.Columns.Count - 1
+                        Dim sPar As String = ImportParamName(dtParameters, lMeaning(j))
+                        Dim s As String = Convert.ToString(oRow.Cells(j).Value).Trim
+                        If sPar IsNot Nothing AndAlso s <> "" AndAlso oRow.Cells(j).Style.BackColor = Color.White Then dValues(sPar) = s
+                    Next
+                    If dValues.Count = 0 Then Continue For
+                    Dim sName As String = Convert.ToString(oRow.Cells(iName).Value).Trim
+                    Dim oMethod As Object = CellOrNull(oRow, iMethod)
+                    InsertSample(tr, sName, GetObjectOID(sArea, sType, sName, tr), CDate(oRow.Cells(iDate).Value), sType, sArea, sAuthor,
+                                 If(IsDBNull(oMethod), LocRM.GetString("sMsg13_fInklinoEdit"), oMethod), sMaterial, CellOrNull(oRow, iDesc),
+                                 CellOrNull(oRow, iValType), CellOrNull(oRow, iGeol), DBNull.Value, dValues)
+                Next
+            End Sub, "Class: " & sClass & "; Sub: UlozDataIntoDB, INSERT INTO SampleTab, ValueTab tabs, Area: " & sArea)
+    End Function
+
+    ''' <summary>
+    ''' Smaže objekty (OID) i s pořadím, kótami, daty objektu, limity a záznamy dokumentů; vzorky jen po souhlasu
+    ''' (Cancel ukončí mazání dalších objektů), soubory dokumentů ze serveru po souhlasu, pokud na ně neukazuje
+    ''' jiný objekt. Smazání se zapíše do Deleted_data. Vrací dvojice (oblast, typ monitoringu) smazaných objektů.
+    ''' </summary>
+    Function DeleteObjects(ByVal iOIDs As List(Of Integer), ByVal sTitle As String) As List(Of List(Of String))
+        Dim lEdited As New List(Of List(Of String))
+        Dim fSelect = Function(sSQL As String, iOID As Integer) As DataTable
+                          Dim da As New MySqlDataAdapter(sSQL, conn)
+                          da.SelectCommand.Parameters.AddWithValue("@OID", iOID)
+                          Dim dt As New DataTable
+                          da.Fill(dt)
+                          Return dt
+                      End Function
+        For Each iOID As Integer In iOIDs
+            Dim dtObj As DataTable = fSelect("SELECT Short_name, Area, Type FROM Objects_pnts WHERE OID = @OID;", iOID)
+            If dtObj.Rows.Count = 0 Then Continue For
+            Dim bSamples As Boolean = False
+            If fSelect("SELECT SID FROM SampleTab WHERE OID = @OID;", iOID).Rows.Count > 0 Then
+                Select Case MsgBox(LocRM.GetString("sMsg4_fInklinoEdit"), MsgBoxStyle.YesNoCancel, sTitle)
+                    Case MsgBoxResult.Yes
+                        bSamples = True
+                    Case MsgBoxResult.Cancel
+                        MsgBox(LocRM.GetString("sMsg37_fAdd_Object"), MsgBoxStyle.Information, sTitle)
+                        Exit For
+                End Select
+            End If
+            Dim dtDoc As DataTable = fSelect("SELECT Doc_link, (SELECT COUNT(*) FROM Documents d2 WHERE d2.Doc_link = Documents.Doc_link AND d2.OID <> @OID) AS Others FROM Documents WHERE OID = @OID;", iOID)
+            If dtDoc.Rows.Count > 0 AndAlso MsgBox(LocRM.GetString("sMsg2_fDocuLorralinEdit"), MsgBoxStyle.YesNo, sTitle) = MsgBoxResult.Yes Then
+                For Each oDoc As DataRow In dtDoc.Rows
+                    If CInt(oDoc("Others")) = 0 AndAlso CheckIfFtpFileExists(oDoc("Doc_link").ToString) Then DeleteFile(oDoc("Doc_link").ToString)
+                Next
+            End If
+            Dim lSQL As New List(Of String) From {"DELETE FROM Objects_pnts WHERE OID = @OID;", "DELETE FROM OrderObjects WHERE OID = @OID;", "DELETE FROM ObjectsRL WHERE OID = @OID;",
+                "DELETE FROM Objects_data WHERE OID = @OID;", "DELETE FROM ParamObjectLimit WHERE OID = @OID;", "DELETE FROM Documents WHERE OID = @OID;",
+                "INSERT INTO Deleted_data ( myUser, Area, myTable, myColumn, Record, myDate ) VALUES ( @User, @Area, 'Objects_pnts,OrderObjects,ObjectsRL,(SampleTab,ValueTab),Documents', '<all>', @Record, @myDate );"}
+            If bSamples Then lSQL.InsertRange(0, {"DELETE FROM ValueTab WHERE SID IN (SELECT SID FROM SampleTab WHERE OID = @OID);", "DELETE FROM SampleTab WHERE OID = @OID;"})
+            If RunInTransaction(Sub(tr)
+                                    For Each sSQL As String In lSQL
+                                        Dim cmd As New MySqlCommand(sSQL, conn, tr)
+                                        cmd.Parameters.AddWithValue("@OID", iOID)
+                                        cmd.Parameters.AddWithValue("@User", UserName)
+                                        cmd.Parameters.AddWithValue("@Area", dtObj.Rows(0)("Area"))
+                                        cmd.Parameters.AddWithValue("@Record", dtObj.Rows(0)("Short_name"))
+                                        cmd.Parameters.AddWithValue("@myDate", Format(Now, "yyyy-MM-dd HH:mm:ss"))
+                                        cmd.ExecuteNonQuery()
+                                    Next
+                                End Sub, "Class: PublicSubsFcsVars; Sub: DeleteObjects, OID: " & iOID) Then
+                lEdited.Add(New List(Of String) From {dtObj.Rows(0)("Area").ToString, dtObj.Rows(0)("Type").ToString})
+            End If
+        Next
+        Return lEdited
+    End Function
+
+    ''' <summary>
+    ''' Naplní combo oblastmi uživatele; vrací tabulku oblastí s projekcí (epsgE, epsgD, esriE, esriD) a jazykem (Lang).
+    ''' </summary>
+    Function ReadAreas(ByVal cb As ComboBox) As DataTable
+        Dim sView As String = "`vUser_areas_" & EscapeIdentifierPart(UserName) & "`"
+        Dim da As New MySqlDataAdapter("SELECT Area, epsg.EPSG AS epsgE, epsg.Descript AS epsgD, esri.EPSG AS esriE, esri.Descript AS esriD, Lang FROM " & sView &
+                                       " LEFT JOIN epsg ON " & sView & ".Proj = epsg.EPSG LEFT JOIN esri ON " & sView & ".Proj = esri.EPSG GROUP BY Area, epsgE, epsgD, esriE, esriD, Lang;", conn)
+        Dim dt As New DataTable
+        da.Fill(dt)
+        cb.Items.Clear()
+        For Each oRow As DataRow In dt.Rows
+            cb.Items.Add(oRow("Area").ToString)
+        Next
+        Return dt
+    End Function
+
+    ''' <summary>
+    ''' Naplní combo typy monitoringu oblasti, které zapisuje formulář sForm; jediný typ se vybere a combo se zamkne.
+    ''' Vrací počet typů.
+    ''' </summary>
+    Function ReadTypMonits(ByVal cb As ComboBox, ByVal sArea As String, ByVal sForm As String) As Integer
+        Dim da As New MySqlDataAdapter("SELECT myType FROM `vTypMon_" & EscapeIdentifierPart(UserName) & "` WHERE Area = @Area AND FormWrite = @Form;", conn)
+        da.SelectCommand.Parameters.AddWithValue("@Area", sArea)
+        da.SelectCommand.Parameters.AddWithValue("@Form", sForm)
+        Dim dt As New DataTable
+        da.Fill(dt)
+        cb.SelectedItem = Nothing
+        cb.Items.Clear()
+        For Each oRow As DataRow In dt.Rows
+            cb.Items.Add(oRow("myType"))
+        Next
+        cb.Enabled = dt.Rows.Count <> 1
+        If dt.Rows.Count = 1 Then cb.SelectedIndex = 0
+        Return dt.Rows.Count
+    End Function
+
+    ''' <summary>
+    ''' Naplní combo autory vybrané oblasti (bez oblasti nic nedělá).
+    ''' </summary>
+    Sub ReadAuthors(ByVal cb As ComboBox, ByVal oArea As Object)
+        If IsNothing(oArea) Then Exit Sub
+        Dim da As New MySqlDataAdapter("SELECT Author FROM Authors WHERE Area = @Area;", conn)
+        da.SelectCommand.Parameters.AddWithValue("@Area", oArea.ToString)
+        Dim dt As New DataTable
+        da.Fill(dt)
+        cb.SelectedItem = Nothing
+        cb.Items.Clear()
+        For Each oRow As DataRow In dt.Rows
+            cb.Items.Add(oRow("Author"))
+        Next
+    End Sub
 
 End Module

@@ -389,7 +389,7 @@ Partial Public Class fInklino
                 Next
                 Dim lFileMBSize As Long = iFileSize / 1048576
                 Dim bgWork1 As New BGWorkerObject
-                bgWork1.sDownUp = "download"
+                bgWork1.sDownUp = "upload"
 
                 bWorkerSFTP.WorkerReportsProgress = True
                 bWorkerSFTP.RunWorkerAsync(bgWork1)

@@ -95,16 +95,16 @@ Partial Public Class fInklino
                     LocColor = myColor(Ic - 105)
                     LocSymbol = ZedGraph.SymbolType.Plus
                 Case Ic > 125 And Ic <= 146 '7th col with different color
-                    LocColor = myColor(Ic - 42)
+                    LocColor = myColor(Ic - 126)
                     LocSymbol = ZedGraph.SymbolType.Star
                 Case Ic > 146 And Ic <= 167 '8th col with different color
-                    LocColor = myColor(Ic - 42)
+                    LocColor = myColor(Ic - 147)
                     LocSymbol = ZedGraph.SymbolType.TriangleDown
                 Case Ic > 167 And Ic <= 188 '9th col with different color
-                    LocColor = myColor(Ic - 42)
+                    LocColor = myColor(Ic - 168)
                     LocSymbol = ZedGraph.SymbolType.HDash
                 Case Ic > 188 And Ic <= 209 '10th col with different color
-                    LocColor = myColor(Ic - 42)
+                    LocColor = myColor(Ic - 189)
                     LocSymbol = ZedGraph.SymbolType.VDash
                 Case Else
                     LocColor = Red

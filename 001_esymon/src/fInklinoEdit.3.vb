@@ -342,15 +342,15 @@ Partial Public Class fInklinoEdit
         Else
             VycistitDGV(dgvNewData, nudRow.Value)                                       ' Z DGV se vyčistí odstraní sloupce bez hlavičky nebo s ID=0.
 
-            ' Only the results 0 and 1 are handled. Any other value ends the check with no message
-            ' and no status change.
+            ' 0 blocks the data. 1 (depth warnings only) and 2 (all checks passed) go on to the
+            ' limit check.
             Select Case CheckNewData()    'Kontrola vstupních dat - DGV musí obsahovat hodnoty.
                 Case 0
                     MsgBox(LocRM.GetString("sMsg9_fAdd_Object") & ".", vbExclamation, LocRM.GetString("sLbl1_fInklinoEdit"))
                     myStatusLabel.Text = LocRM.GetString("sMsg15_fAdd_Object")
                     StatusStrip1.Refresh()
 
-                Case 1
+                Case 1, 2
                     dtAboveLimit = New DataTable
                     ' dtAboveLimit keeps the result of the last check. A table with no rows means
                     ' no limit was exceeded.

@@ -6,11 +6,11 @@ Partial Public Class fInklinoEdit
     Private components As System.ComponentModel.IContainer
 
     ''' <summary>
-    ''' None of these fields is set by the declarations here, so the tables and the list stay
-    ''' Nothing until code assigns them. Reading one before that throws NullReferenceException.
+    ''' The tables stay Nothing until code assigns them. Reading one before that throws
+    ''' NullReferenceException. The list of edited areas is created here, empty.
     ''' </summary>
     Private dtAreaEPSG As Data.DataTable
-    Private sAreasEdited As List(Of List(Of String))
+    Private sAreasEdited As New List(Of List(Of String))
     Private dtImportTable As Data.DataTable                             'informačný
     Private dtParameters As Data.DataTable                              'premenná kde budú parametre k editácií
     Private dtLimits As Data.DataTable
