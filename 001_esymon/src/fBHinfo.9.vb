@@ -510,7 +510,7 @@ Partial Public Class fBHinfo
         Label13.Text = PublicSubsFcsVars.LocRM.GetString("sLbl34_fBHinfo") & ": " & dSH
     End Sub
 
-    Private Function zg1_PointEditEvent(sender As ZedGraph.ZedGraphControl, pane As GraphPane, curve As CurveItem, iPt As Integer) As Object
+    Private Function zg1_PointEditEvent(sender As ZedGraph.ZedGraphControl, pane As GraphPane, curve As CurveItem, iPt As Integer) As Object Handles zg1.PointEditEvent
         ' The context menu is turned off while the edit dialog is open. Selection and vertical
         ' editing are switched back on after the dialog closes.
         zg1.IsShowContextMenu = False

@@ -292,7 +292,7 @@ Partial Public Class fDynamoEdit
 
             'Update the table Deleted_Data
             strSQL = "INSERT INTO Deleted_data ( myUser, Area, myTable, myColumn, Record, myDate ) " &
-                     "VALUES ( @User, @Area, 'Objects_pnts,OrderObjects,ObjectsRL,(SampleTab,ValueTab),Documents', '<all>', @Record, '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "' );"
+                     "VALUES ( @User, @Area, 'Objects_pnts,OrderObjects,ObjectsRL,(SampleTab,ValueTab),Documents', '<all>', @Record, '" & Microsoft.VisualBasic.Format(Now, "yyyy-MM-dd HH:mm:ss") & "' );"
             com = New MySqlCommand(strSQL, conn)
             com.Parameters.AddWithValue("@User", UserName)
             com.Parameters.AddWithValue("@Area", strArea)

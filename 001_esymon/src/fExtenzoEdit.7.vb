@@ -266,7 +266,7 @@ Partial Public Class fExtenzoEdit
             ' the short name as the record. The time is the local clock formatted as text.
             sSQL = "INSERT INTO Deleted_data ( myUser, Area, myTable, myColumn, Record, myDate ) " _
                                 & "VALUES ( @myUser, @Area, '" & "Objects_pnts,OrderObjects,ObjectsRL,(SampleTab,ValueTab),Documents" & "', '" _
-                                & "<all>" & "', @Record, '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "' );"
+                                & "<all>" & "', @Record, '" & Microsoft.VisualBasic.Format(Now, "yyyy-MM-dd HH:mm:ss") & "' );"
             cmd = New MySqlCommand(sSQL, conn)
             cmd.Parameters.AddWithValue("@myUser", UserName)
             cmd.Parameters.AddWithValue("@Area", sArea)

@@ -1,6 +1,146 @@
 Partial Class fExtenzoEdit
     Inherits System.Windows.Forms.Form
 
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then components.Dispose()
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Plain layout: area, monitoring type, author and value types on the left; the edit tabs on the right.
+    <System.Diagnostics.DebuggerStepThrough()>
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        StatusStrip1 = New StatusStrip : myStatusLabel = New ToolStripStatusLabel : ProgressBar1 = New ToolStripProgressBar
+        SplitContainer1 = New SplitContainer : TabControl1 = New TabControl : TabControl2 = New TabControl : TabControl3 = New TabControl
+        tpEditBHs = New TabPage : tpData = New TabPage : tpAddSingle = New TabPage : tpAddBatch = New TabPage : tpDelete = New TabPage
+        tpLimits = New TabPage : tpAddNewInclino = New TabPage : tpDelInclino = New TabPage
+        TableLayoutPanel1 = New TableLayoutPanel : TableLayoutPanel3 = New TableLayoutPanel : TableLayoutPanel4 = New TableLayoutPanel
+        TableLayoutPanel12 = New TableLayoutPanel : TableLayoutPanel13 = New TableLayoutPanel : TableLayoutPanel14 = New TableLayoutPanel
+        TableLayoutPanel17 = New TableLayoutPanel : TableLayoutPanel18 = New TableLayoutPanel : TableLayoutPanel19 = New TableLayoutPanel
+        TableLayoutPanel20 = New TableLayoutPanel : TableLayoutPanel34 = New TableLayoutPanel : TableLayoutPanel25 = New TableLayoutPanel
+        TableLayoutPanel26 = New TableLayoutPanel
+        Label1 = New Label : Label2 = New Label : Label3 = New Label : Label4 = New Label : Label5 = New Label : Label6 = New Label
+        Label7 = New Label : Label8 = New Label : Label10 = New Label : Label11 = New Label : Label12 = New Label
+        Label13 = New Label : Label15 = New Label : Label16 = New Label : Label18 = New Label : Label31 = New Label
+        cbArea = New ComboBox : cbMonit = New ComboBox : cbAuthor = New ComboBox : cbObject = New ComboBox
+        cbObj2Del = New ComboBox : cbDate2Del = New ComboBox
+        tbName = New TextBox : tbX = New TextBox : tbY = New TextBox : tbRL = New TextBox : tbDatRL = New TextBox : tbDepth = New TextBox
+        tbStationing = New TextBox : tbDesc = New TextBox
+        btEditAuthor = New Button : btCreate = New Button : btPaste = New Button : btClear = New Button : btAddBHs = New Button
+        btDelete = New Button : btSaveDatalog = New Button : btPasteNewData = New Button : btClearNewData = New Button
+        btCheckNewData = New Button : btSaveNewData = New Button : btDeleteData = New Button : btViewWarn = New Button
+        chbWarnEditObjs = New CheckBox
+        dgvValueTypes = New DataGridView : dgvBatchBHs = New DataGridView : dgvObject = New DataGridView : dgvNewData = New DataGridView
+        dgvData2Del = New DataGridView : dgvLimits = New DataGridView
+        ContextMenuStrip1 = New ContextMenuStrip(Me.components) : tsmiDelete = New ToolStripMenuItem
+        bWorker = New System.ComponentModel.BackgroundWorker : bWorkerLimits = New System.ComponentModel.BackgroundWorker
+        Me.SuspendLayout()
+
+        ' Table of iCols columns filled row by row from oControls (Nothing = empty cell); column iFillCol and
+        ' row iFillRow take the rest of the space (-1 = none). With a fill row the table fills its parent,
+        ' otherwise it sizes to its content at the top.
+        Dim PlaceControls = Sub(tlp As TableLayoutPanel, iCols As Integer, iFillCol As Integer, iFillRow As Integer, oControls() As Control)
+                                tlp.ColumnCount = iCols
+                                tlp.RowCount = (oControls.Length + iCols - 1) \ iCols
+                                For c As Integer = 0 To iCols - 1
+                                    tlp.ColumnStyles.Add(New ColumnStyle(If(c = iFillCol, SizeType.Percent, SizeType.AutoSize), 100.0!))
+                                Next
+                                For r As Integer = 0 To tlp.RowCount - 1
+                                    tlp.RowStyles.Add(New RowStyle(If(r = iFillRow, SizeType.Percent, SizeType.AutoSize), 100.0!))
+                                Next
+                                For i As Integer = 0 To oControls.Length - 1
+                                    If oControls(i) IsNot Nothing Then tlp.Controls.Add(oControls(i), i Mod iCols, i \ iCols)
+                                Next
+                                tlp.AutoSize = iFillRow < 0
+                                tlp.Dock = If(iFillRow < 0, DockStyle.Top, DockStyle.Fill)
+                            End Sub
+        For Each oLabel As Label In {Label1, Label2, Label3, Label4, Label5, Label6, Label7, Label8, Label10, Label11, Label12,
+                                     Label13, Label15, Label16, Label18, Label31}
+            oLabel.AutoSize = True
+            oLabel.Anchor = AnchorStyles.Left
+        Next
+        For Each oCombo As ComboBox In {cbArea, cbMonit, cbAuthor, cbObject, cbObj2Del, cbDate2Del}
+            oCombo.DropDownStyle = ComboBoxStyle.DropDownList
+            oCombo.Dock = DockStyle.Fill
+        Next
+        cbObj2Del.Width = 200
+        cbDate2Del.Width = 200
+        For Each oText As TextBox In {tbName, tbX, tbY, tbRL, tbDatRL, tbDepth, tbStationing, tbDesc}
+            oText.Dock = DockStyle.Fill
+        Next
+        For Each oButton As Button In {btEditAuthor, btCreate, btPaste, btClear, btAddBHs, btDelete, btSaveDatalog, btPasteNewData,
+                                       btClearNewData, btCheckNewData, btSaveNewData, btDeleteData, btViewWarn}
+            oButton.AutoSize = True
+        Next
+        btEditAuthor.Text = "..."
+        ' Pasted batches and the limits are checked and saved up to the last row, so the grids get no empty new row.
+        For Each oGrid As DataGridView In {dgvValueTypes, dgvBatchBHs, dgvObject, dgvNewData, dgvData2Del, dgvLimits}
+            oGrid.Dock = DockStyle.Fill
+            oGrid.AllowUserToAddRows = False
+        Next
+        dgvValueTypes.ReadOnly = True
+        dgvObject.ReadOnly = True
+        dgvData2Del.ReadOnly = True
+
+        StatusStrip1.Items.AddRange(New ToolStripItem() {myStatusLabel, ProgressBar1})
+        SplitContainer1.Dock = DockStyle.Fill
+        SplitContainer1.Size = New Size(1000, 678)
+        SplitContainer1.SplitterDistance = 300
+        SplitContainer1.Panel1.Controls.Add(TableLayoutPanel1)
+        SplitContainer1.Panel2.Controls.Add(TabControl1)
+        PlaceControls(TableLayoutPanel1, 2, 1, 5, {Label1, cbArea, Label2, cbMonit, Label11, Nothing, Label3, TableLayoutPanel19, Label31, Nothing, dgvValueTypes, Nothing})
+        TableLayoutPanel1.SetColumnSpan(Label11, 2)
+        TableLayoutPanel1.SetColumnSpan(Label31, 2)
+        TableLayoutPanel1.SetColumnSpan(dgvValueTypes, 2)
+        PlaceControls(TableLayoutPanel19, 2, 0, -1, {cbAuthor, btEditAuthor})
+
+        TabControl1.Dock = DockStyle.Fill
+        TabControl1.TabPages.AddRange({tpEditBHs, tpData})
+        tpEditBHs.Controls.Add(TabControl2)
+        TabControl2.Dock = DockStyle.Fill
+        TabControl2.TabPages.AddRange({tpAddSingle, tpAddBatch, tpDelete, tpLimits})
+        tpAddSingle.Controls.Add(TableLayoutPanel4)
+        PlaceControls(TableLayoutPanel4, 2, 1, -1, {Label12, tbName, Label4, tbX, Label5, tbY, Label7, tbRL, Label8, tbDatRL, Label10, tbDepth,
+                      Label13, tbStationing, Label6, tbDesc, Nothing, btCreate})
+        tpAddBatch.Controls.Add(TableLayoutPanel3)
+        PlaceControls(TableLayoutPanel3, 1, 0, 1, {TableLayoutPanel18, dgvBatchBHs})
+        PlaceControls(TableLayoutPanel18, 3, -1, -1, {btPaste, btClear, btAddBHs})
+        tpDelete.Controls.Add(TableLayoutPanel12)
+        PlaceControls(TableLayoutPanel12, 1, 0, 1, {TableLayoutPanel13, dgvObject, btDelete})
+        PlaceControls(TableLayoutPanel13, 2, 1, -1, {Label18, cbObject})
+        tpLimits.Controls.Add(TableLayoutPanel20)
+        PlaceControls(TableLayoutPanel20, 1, 0, 0, {dgvLimits, TableLayoutPanel34})
+        PlaceControls(TableLayoutPanel34, 3, -1, -1, {btSaveDatalog, btViewWarn, chbWarnEditObjs})
+        chbWarnEditObjs.AutoSize = True
+
+        tpData.Controls.Add(TabControl3)
+        TabControl3.Dock = DockStyle.Fill
+        TabControl3.TabPages.AddRange({tpAddNewInclino, tpDelInclino})
+        tpAddNewInclino.Controls.Add(TableLayoutPanel14)
+        PlaceControls(TableLayoutPanel14, 1, 0, 1, {TableLayoutPanel17, dgvNewData})
+        PlaceControls(TableLayoutPanel17, 4, -1, -1, {btPasteNewData, btClearNewData, btCheckNewData, btSaveNewData})
+        tpDelInclino.Controls.Add(TableLayoutPanel25)
+        PlaceControls(TableLayoutPanel25, 1, 0, 1, {TableLayoutPanel26, dgvData2Del})
+        PlaceControls(TableLayoutPanel26, 5, -1, -1, {Label15, cbObj2Del, Label16, cbDate2Del, btDeleteData})
+
+        ContextMenuStrip1.Items.Add(tsmiDelete)
+
+        Me.AutoScaleDimensions = New SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = AutoScaleMode.Font
+        Me.ClientSize = New Size(1000, 700)
+        Me.Controls.Add(SplitContainer1)
+        Me.Controls.Add(StatusStrip1)
+        Me.StartPosition = FormStartPosition.CenterScreen
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+    End Sub
+
+
     Friend WithEvents StatusStrip1 As StatusStrip
     Friend WithEvents myStatusLabel As ToolStripStatusLabel
     Friend WithEvents SplitContainer1 As SplitContainer

@@ -537,7 +537,7 @@ Partial Public Class fHGEdit
                 ' marked. Without a depth column every record carries -999, so depth never
                 ' separates records. The inner Count makes this quadratic in the number of filled
                 ' cells per column.
-                slDuplicity = sVzorky.Where(Function(x) sVzorky.Count(Function(y) y.sObjekt = x.sObjekt AndAlso y.dDate = x.dDate AndAlso y.sParam = x.sParam AndAlso y.dHloubka = x.dHloubka) > 1).Distinct.ToList
+                slDuplicity = sVzorky.Where(Function(x) sVzorky.Where(Function(y) y.sObjekt = x.sObjekt AndAlso y.dDate = x.dDate AndAlso y.sParam = x.sParam AndAlso y.dHloubka = x.dHloubka).Count > 1).Distinct.ToList
 
                 If slDuplicity.Count > 0 Then
                     For xRow As Integer = 0 To slDuplicity.Count - 1

@@ -360,6 +360,7 @@ Partial Public Class fHGEdit
             ReadValueTypes()
             ReadLimitTypes(cbArea.SelectedItem)
             ReadParameters()
+            ReadParamTable()
             ReadTypMonit(cbArea.SelectedItem)
         End If
     End Sub

@@ -364,6 +364,7 @@ Partial Public Class fHGEdit
 
         ReadLimitTypes(cbArea.SelectedItem)
         ReadParameters()
+        ReadParamTable()
 
         dgvLimits.DataSource = Nothing
         dgvLimits.Rows.Clear()

@@ -43,7 +43,8 @@ Partial Public Class fHGEdit
                     }
                 sheet.State = SheetStateValues.Visible
                 sheets.Append(sheet)
-                Dim headerRow = New Row()
+                ' Row 1 is numbered, so WriteWeirFormulas finds it by RowIndex.
+                Dim headerRow = New Row() With {.RowIndex = 1UI}
                 Dim columns = New List(Of String)()
 
                 For Each column As DataColumn In table.Columns

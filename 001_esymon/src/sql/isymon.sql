@@ -74,6 +74,9 @@ CREATE TABLE esri (EPSG INT PRIMARY KEY, Descript VARCHAR(255), Proj4 VARCHAR(50
 CREATE TABLE Material (MID INT PRIMARY KEY, Material VARCHAR(50));
 CREATE TABLE ValueType (VTID INT AUTO_INCREMENT PRIMARY KEY, ValueType INT, Description VARCHAR(100),
   LangName VARCHAR(10));
+CREATE TABLE Weir (myTypeID TINYINT UNSIGNED PRIMARY KEY, myType VARCHAR(50), ListOfParams VARCHAR(255));
+INSERT INTO Weir VALUES (0,'Direct','FlowType,min,max,ConnSlave'),(1,'Thompson','FlowType,min,max,ConnSlave'),
+ (2,'Poncelet','FlowType,ChannelWidth,WeirWidth,S,min,max,ConnSlave');
 CREATE TABLE Param_rel_abs (RAID INT AUTO_INCREMENT PRIMARY KEY, Relative VARCHAR(100), Absolute VARCHAR(100));
 CREATE TABLE ParamTranslat (PTID INT PRIMARY KEY, Kod VARCHAR(20), Lang VARCHAR(10), Parameter VARCHAR(255));
 -- One parameter table and one order table per language (the Lang of Areas)
