@@ -1,4 +1,4 @@
-Imports MySql.Data.MySqlClient
+﻿Imports MySql.Data.MySqlClient
 
 Partial Public Class fAdd_Object
     Inherits System.Windows.Forms.Form
@@ -7,7 +7,7 @@ Partial Public Class fAdd_Object
 
 #End Region
 #Region "EDIT OBJECT"
-    Private Sub cbObjectEdit_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cbObjectEdit_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbObjectEdit.SelectedIndexChanged
         If Not IsNothing(cbObjectEdit.SelectedItem) Then
             'Reads points belonging to a particular object
             Dim myQuery = "SELECT OID, Short_name, Area, Type, Lon_dec, Lat_dec, Tube, Mouth, Stope, MetricPoint, Azimuth, Depth, Description FROM Objects_pnts WHERE Area = @Area AND Short_name = @ShortName;"
@@ -222,7 +222,7 @@ Partial Public Class fAdd_Object
             If lstOIDref.Count > 0 Then
                 'only points without OID
                 strIn = "In ("
-                For Each val In lstOIDref
+                For Each val As Integer In lstOIDref
                     strIn += val & ", "
                 Next
                 strIn = Strings.Left(strIn, Len(strIn) - 2) & ")"
@@ -231,7 +231,7 @@ Partial Public Class fAdd_Object
                 Dim dtOIDtmp As New DataTable ' prepare data table
                 dtOIDtmp.Clear() ' fill the table
                 dblocalAdapter.Fill(dtOIDtmp)
-                For Each val In lstOIDref
+                For Each val As Integer In lstOIDref
                     Dim dtRLT As New DataTable
                     dc = New DataColumn
                     dc.ColumnName = "OID"
@@ -319,7 +319,7 @@ Partial Public Class fAdd_Object
         Next
     End Sub
 
-    Private Sub btSaveEdits_Click(sender As Object, e As EventArgs)
+    Private Sub btSaveEdits_Click(sender As Object, e As EventArgs) Handles btSaveEdits.Click
         ' Pending cell edits are committed to the bound tables before CheckEdits reads them.
         dgvObjectEdit.EndEdit()
         For Each tp As TabPage In tcRL.TabPages
@@ -351,7 +351,7 @@ Partial Public Class fAdd_Object
         End If
     End Sub
 
-    Private Sub cbMonitDel_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cbMonitDel_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbMonitDel.SelectedIndexChanged
         If Not IsNothing(cbMonitDel.SelectedItem) Then
             ' The "del" mode loads objects for the delete controls.
             ReadObject(cbAreaDel.SelectedItem.ToString, "del", cbMonitDel.SelectedItem)

@@ -44,10 +44,9 @@ Partial Public Class fDynamoEdit
     '----------dati per popolare cbExtractArea
     Private dtAreaEPSG As DataTable
     ''' <summary>
-    ''' Dim at class level is Private in VB. No list is created here, so the field is Nothing until
-    ''' one is assigned.
+    ''' Dim at class level is Private in VB. The list is created here, empty.
     ''' </summary>
-    Dim sAreasEdited As List(Of List(Of String))    'lista aree (id, nome, can, gpo, DocRoot, EPSG) distinte di stazioni presenti in fDynamoAnalysis; viene usato per popolare anche cbAreaExtract
+    Dim sAreasEdited As New List(Of List(Of String))    'lista aree (id, nome, can, gpo, DocRoot, EPSG) distinte di stazioni presenti in fDynamoAnalysis; viene usato per popolare anche cbAreaExtract
     ''' <summary>
     ''' None of these tables has an initializer, so each is Nothing until filled and must be checked
     ''' before rows are read.

@@ -43,11 +43,12 @@ Partial Public Class fExtenzoEdit
     Friend WithEvents bWorkerLimits As System.ComponentModel.BackgroundWorker
 
     ''' <summary>
-    ''' Dim at class level makes these fields Private. The reference-type fields here start as
-    ''' Nothing and must be assigned before use, or access throws NullReferenceException.
+    ''' Dim at class level makes these fields Private. The reference-type fields here, except the
+    ''' list of edited areas created empty, start as Nothing and must be assigned before use, or
+    ''' access throws NullReferenceException.
     ''' </summary>
     Dim dtAreaEPSG As DataTable
-    Dim sAreasEdited As List(Of List(Of String))
+    Dim sAreasEdited As New List(Of List(Of String))
     Dim dtImportTable, dtParameters, dtValueType As DataTable
     ''' <summary>
     ''' Starts as False, and the Integer fields below start at 0, until a handler sets them.

@@ -1,4 +1,4 @@
-Imports System.Data.SqlClient
+﻿Imports System.Data.SqlClient
 Imports System.Data.OleDb
 Imports System.IO
 Imports System.Text
@@ -179,7 +179,7 @@ Partial Public Class fMeteo
         Dim DataGridViewTrimValue As String
         ' Trimming starts at the second kept row, so the row read at iRow keeps its spacing.
         For y = 1 To ds.Rows.Count - 1
-            For x = 0 To ds.Columns.Count - 1
+            For x As Integer = 0 To ds.Columns.Count - 1
                 ' Column 2 gets only TrimStart, so its trailing spaces are kept.
                 If x = 2 Then
                     'This is to keep the spaces in the timestamp column to avoid confusion

@@ -492,7 +492,7 @@ Partial Public Class fSurveyEdit
         End If
     End Sub
 
-    Private Sub btDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btDelete.Click
+    Private Sub btDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btDelete.Click, tsmiDelete.Click
 
         myStatusLabel.Text = LocRM.GetString("sMsg16_fAdd_Object")
         Me.Refresh()

@@ -494,7 +494,7 @@ Partial Public Class fSurveyEdit
                     ' still absent, such as a new name whose rows were never flagged 1 and so
                     ' never inserted above, leaves this query empty, and the line throws. That
                     ' ends the whole save with False.
-                    Dim myQVID As Long = (From qv As myObjektOID In QVObjsID Where qv.NameData = myQVName)(0).OIDData
+                    Dim myQVID As Long = (From qv As myObjektOID In QVObjsID Where qv.ObjData = myQVName)(0).OIDData
                     Dim myQVStav As String = LocRM.GetString("sMsg34_fConvergence")
                     Dim myQVTyp As String = "Soil"
                     ' This text uses the current culture's date format, unlike EditedDate in the

@@ -47,10 +47,9 @@ Partial Public Class fSurveyEdit
     Dim dtAreaEPSG As DataTable
 
     ''' <summary>
-    ''' Class-level Dim is Private, so only parts of this class see it. It stays Nothing until
-    ''' assigned, and reading it earlier throws NullReferenceException.
+    ''' Class-level Dim is Private, so only parts of this class see it. It is created here, empty.
     ''' </summary>
-    Dim sAreasEdited As List(Of List(Of String)) 'List of string both witch can be edited and scope - zpracuje to funkce CheckEditingAreas
+    Dim sAreasEdited As New List(Of List(Of String)) 'List of string both witch can be edited and scope - zpracuje to funkce CheckEditingAreas
     Dim dtParameters As DataTable
     Dim dtValueType As DataTable
 
@@ -67,9 +66,9 @@ Partial Public Class fSurveyEdit
     Dim bKontrolaPocatecniDatumProbehla As Boolean
 
     ''' <summary>
-    ''' The list starts as Nothing, so it must be created with New before the first Add.
+    ''' The list is created here, empty.
     ''' </summary>
-    Dim lOIDs As List(Of Integer) 'list of created objects
+    Dim lOIDs As New List(Of Integer) 'list of created objects
 
     ''' <summary>
     ''' Starts at 0 until assigned.

@@ -53,11 +53,11 @@ Partial Public Class fTiltEdit
     Friend WithEvents dgvValueTypes As DataGridView
 
     ''' <summary>
-    ''' These reference fields have no initializer and stay Nothing until assigned, so any member
-    ''' access before that throws NullReferenceException.
+    ''' The tables have no initializer and stay Nothing until assigned, so any member access before
+    ''' that throws NullReferenceException. The list of edited areas is created here, empty.
     ''' </summary>
     Private dtAreaEPSG As DataTable
-    Private sAreasEdited As List(Of List(Of String))
+    Private sAreasEdited As New List(Of List(Of String))
     Private dtImportTable As DataTable
     Private dtParameters As DataTable
     Private dtValueType As DataTable

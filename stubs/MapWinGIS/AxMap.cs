@@ -299,7 +299,9 @@ namespace AxMapWinGIS
                     list.Items.AddRange(HitsAt(e.X, e.Y));
                     double px = 0, py = 0;
                     PixelToProj(e.X, e.Y, ref px, ref py);
-                    if (list.Count > 0) ShapesIdentified?.Invoke(list, px, py);
+                    if (list.Count == 0) break;
+                    ShapeHighlighted?.Invoke(this, new _DMapEvents_ShapeHighlightedEvent(list.LayerHandle(0), list.ShapeIndex(0)));
+                    ShapesIdentified?.Invoke(list, px, py);
                     break;
             }
             if (SendMouseUp) MouseUpEvent?.Invoke(this, new _DMapEvents_MouseUpEvent(Button(e), Shift(), e.X, e.Y));

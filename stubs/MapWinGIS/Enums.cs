@@ -1,6 +1,7 @@
 // Stand-in for the map control's types (the real control is an ActiveX map renderer that can't be had here).
 namespace MapWinGIS
 {
+    // tkDashStyle and tkGDIPlusHatchStyle keep the order of GDI+ DashStyle and HatchStyle, so they convert by value.
     public enum ShpfileType { SHP_NULLSHAPE = 0, SHP_POINT = 1, SHP_POLYLINE = 3, SHP_POLYGON = 5, SHP_MULTIPOINT = 8, SHP_POINTZ = 11, SHP_POLYLINEZ = 13, SHP_POLYGONZ = 15, SHP_MULTIPOINTZ = 18, SHP_POINTM = 21, SHP_POLYLINEM = 23, SHP_POLYGONM = 25, SHP_MULTIPOINTM = 28 }
     public enum FieldType { STRING_FIELD, INTEGER_FIELD, DOUBLE_FIELD, BOOLEAN_FIELD, DATE_FIELD }
     public enum GridDataType { ShortDataType, LongDataType, FloatDataType, DoubleDataType, InvalidDataType, UnknownDataType, ByteDataType }
@@ -9,7 +10,7 @@ namespace MapWinGIS
     public enum PredefinedColorScheme { FallLeaves, SummerMountains, Desert, Glaciers, Meadow, ValleyFires, DeadSea, Highway1, Rainbow, ReversedRainbow }
     public enum ImageType { BITMAP_FILE, GIF_FILE, USE_FILE_EXTENSION, TIFF_FILE, JPEG_FILE, PNG_FILE }
     public enum SelectMode { INTERSECTION, INCLUSION }
-    public enum tkMapColor : uint { Black = 0x000000, Red = 0x0000FF, Yellow = 0x00FFFF, GreenYellow = 0x2FFFAD, Aqua = 0xFFFF00, LightBlue = 0xE6D8AD, Indigo = 0x82004B, White = 0xFFFFFF }
+    public enum tkMapColor { Black, White, Red, Yellow, GreenYellow, Aqua, LightBlue, Indigo }
     public enum tkCursorMode { cmZoomIn, cmZoomOut, cmPan, cmSelection, cmNone, cmMeasure, cmAddShape, cmIdentify, cmSelectByPolygon, cmEraseByPolygon }
     public enum tkLockMode { lmUnlock, lmLock }
     public enum tkDefaultPointSymbol { dpsSquare, dpsCircle, dpsDiamond, dpsTriangleUp, dpsTriangleDown, dpsTriangleLeft, dpsTriangleRight, dpsCross, dpsXCross, dpsStar, dpsPentagon }
@@ -34,5 +35,5 @@ namespace MapWinGIS
     public enum tkSpatialRelation { srContains, srCrosses, srDisjoint, srEquals, srIntersects, srOverlaps, srTouches, srWithin }
     public enum tkFillType { ftStandard, ftHatch, ftGradient, ftPicture }
     public enum tkDashStyle { dsSolid, dsDash, dsDot, dsDashDot, dsDashDotDot, dsCustom }
-    public enum tkGDIPlusHatchStyle { hsHorizontal, hsVertical, hsForwardDiagonal, hsBackwardDiagonal, hsCross, hsDiagonalCross, hsPercent05, hsPercent10, hsPercent25, hsPercent50 }
+    public enum tkGDIPlusHatchStyle { hsHorizontal, hsVertical, hsForwardDiagonal, hsBackwardDiagonal, hsCross, hsDiagonalCross, hsPercent05, hsPercent10, hsPercent20, hsPercent25, hsPercent30, hsPercent40, hsPercent50 }
 }
