@@ -2060,7 +2060,6 @@ Module PublicSubsFcsVars
     ''' aktuální kultury ("2,5" i "2.5" dá 2.5). Jinak Nothing.
     ''' </summary>
     Function GetNumberFromString_NoTry(ByVal sInput As String) As Double?
-        If IsNumeric(sInput) Then Return CDbl(sInput)
         If sInput Is Nothing Then Return Nothing
         Dim sSep As String = Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
         If sSep = "." Then

@@ -1,4 +1,4 @@
-﻿Imports MySql.Data.MySqlClient
+Imports MySql.Data.MySqlClient
 
 Partial Public Class fAdd_Object
     Inherits System.Windows.Forms.Form

@@ -134,6 +134,9 @@ Partial Public Class fAdd_Object
             ' Shown only when neither a point field nor any reading history was written.
             If Not iAnyRecordChanges Then
                 MsgBox(LocRM.GetString("sMsg46_fAdd_Object"), MsgBoxStyle.Information, LocRM.GetString("sLbl1_fAdd_Object"))
+            Else
+                ' Each edited point's area and type are reported to the caller through AreasEdited.
+                sAreasEdited.AddRange(From r As DataRow In dtEditObjPnts.Rows Select New List(Of String) From {r("Area").ToString, r("Type").ToString})
             End If
 
             conn.Close()

@@ -418,6 +418,9 @@ Partial Public Class fConvergence
     Private Function UploadFileAsync(source As String, destination As String, client As SftpClient) As Task
         Return Task.Run(
             Sub()
+                Using fs As IO.Stream = IO.File.OpenRead(source)
+                    client.UploadFile(fs, destination, True)
+                End Using
             End Sub)
     End Function
 

@@ -28,6 +28,7 @@ Partial Public Class fConvergence
     ''' Holds an object name with a date and a separate time string.
     ''' </summary>
     Public Structure myObjDateTime
+        Implements IComparable(Of myObjDateTime)
         Property ObjData() As String
         Property DateData() As DateTime
         Property TimeData() As String
@@ -37,6 +38,14 @@ Partial Public Class fConvergence
             DateData = datValue
             TimeData = timValue
         End Sub
+
+        ' List.Sort in KontrolaMultiObjektDateTime needs an order: object, then date, then time.
+        Public Function CompareTo(ByVal other As myObjDateTime) As Integer Implements IComparable(Of myObjDateTime).CompareTo
+            Dim i As Integer = String.Compare(ObjData, other.ObjData)
+            If i = 0 Then i = DateData.CompareTo(other.DateData)
+            If i = 0 Then i = String.Compare(TimeData, other.TimeData)
+            Return i
+        End Function
     End Structure
 
     ''' <summary>

@@ -430,7 +430,7 @@ Partial Public Class fDeformo
             Dim myStars As New PointPair
             Dim bVisible As Boolean
 
-            ' For the first 126 curves, each block of 21 reuses myColor(0) to myColor(20) with its
+            ' For the first 210 curves, each block of 21 reuses myColor(0) to myColor(20) with its
             ' own symbol. For example, the curve with i = 21 gets myColor(0) and a diamond. Curves
             ' past i = 209 are all red diamonds.
             Select Case True
@@ -453,16 +453,16 @@ Partial Public Class fDeformo
                     colx = myColor(i - 105)
                     zz = SymbolType.Plus
                 Case i > 125 And i <= 146
-                    colx = myColor(i - 42)
+                    colx = myColor(i - 126)
                     zz = SymbolType.Star
                 Case i > 146 And i <= 167
-                    colx = myColor(i - 42)
+                    colx = myColor(i - 147)
                     zz = SymbolType.TriangleDown
                 Case i > 167 And i <= 188
-                    colx = myColor(i - 42)
+                    colx = myColor(i - 168)
                     zz = SymbolType.HDash
                 Case i > 188 And i <= 209
-                    colx = myColor(i - 42)
+                    colx = myColor(i - 189)
                     zz = SymbolType.VDash
                 Case Else
                     colx = System.Drawing.Color.Red

@@ -56,8 +56,8 @@ Partial Public Class fDeformo
 
         For i = 1 To dt.Columns.Count - 1 'first column is X axis
             Select Case True
-                ' Each block of 21 curves gets its own symbol shape. In the first six blocks the
-                ' colour index restarts at 0, so a colour repeats only with a different symbol.
+                ' Each block of 21 curves gets its own symbol shape. In every block the colour
+                ' index restarts at 0, so a colour repeats only with a different symbol.
                 ' Past the listed blocks every curve is a red diamond.
                 Case LineCounter <= 20
                     myColor = PublicSubsFcsVars.myColor(LineCounter)
@@ -84,19 +84,19 @@ Partial Public Class fDeformo
                     xSymbol = SymbolType.Plus
                     Exit Select
                 Case LineCounter > 125 And LineCounter <= 146
-                    myColor = PublicSubsFcsVars.myColor(LineCounter - 42)
+                    myColor = PublicSubsFcsVars.myColor(LineCounter - 126)
                     xSymbol = SymbolType.Star
                     Exit Select
                 Case LineCounter > 146 And LineCounter <= 167
-                    myColor = PublicSubsFcsVars.myColor(LineCounter - 42)
+                    myColor = PublicSubsFcsVars.myColor(LineCounter - 147)
                     xSymbol = SymbolType.TriangleDown
                     Exit Select
                 Case LineCounter > 167 And LineCounter <= 188
-                    myColor = PublicSubsFcsVars.myColor(LineCounter - 42)
+                    myColor = PublicSubsFcsVars.myColor(LineCounter - 168)
                     xSymbol = SymbolType.HDash
                     Exit Select
                 Case LineCounter > 188 And LineCounter <= 209
-                    myColor = PublicSubsFcsVars.myColor(LineCounter - 42)
+                    myColor = PublicSubsFcsVars.myColor(LineCounter - 189)
                     xSymbol = SymbolType.VDash
                     Exit Select
                 Case Else
@@ -367,7 +367,7 @@ Partial Public Class fDeformo
             AddHandler bt.Click, AddressOf ClickHandler
             fColor.Controls.Add(bt)
 
-            Dim lab As New Label
+            Dim lab As New System.Windows.Forms.Label
             lab.Text = zgcTOP.GraphPane.CurveList(i).Label.Text
             ' Label rows sit 4 pixels lower than their buttons (9 against 5) so the text lines up
             ' with the button face.

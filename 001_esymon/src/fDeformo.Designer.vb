@@ -335,6 +335,7 @@ Partial Class fDeformo
         Me.dgvProfile.Location = New System.Drawing.Point(8, 7)
         Me.dgvProfile.Margin = New System.Windows.Forms.Padding(8, 7, 8, 7)
         Me.dgvProfile.Name = "dgvProfile"
+        Me.dgvProfile.ContextMenuStrip = Me.ContextMenuStrip1
         Me.dgvProfile.RowHeadersWidth = 82
         Me.dgvProfile.Size = New System.Drawing.Size(1385, 1312)
         Me.dgvProfile.TabIndex = 1

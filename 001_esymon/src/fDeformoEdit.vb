@@ -47,12 +47,11 @@ Partial Public Class fDeformoEdit
     Friend WithEvents tbGeology As TextBox
 
     ''' <summary>
-    ''' Dim at class level declares private fields shared by every handler of this form. None is
-    ''' initialized here, so these tables and lists stay Nothing until assigned and must be set
-    ''' before use.
+    ''' Dim at class level declares private fields shared by every handler of this form. Only
+    ''' sAreasEdited starts as an empty list; the tables stay Nothing until assigned.
     ''' </summary>
     Dim dtAreaEPSG As DataTable
-    Dim sAreasEdited As List(Of List(Of String))
+    Dim sAreasEdited As New List(Of List(Of String))
     Dim dtImportTable As DataTable
     Dim dtParameters As DataTable
     ''' <summary>

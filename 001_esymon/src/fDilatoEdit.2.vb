@@ -493,10 +493,12 @@ Partial Public Class fDilatoEdit
                     Dim myDate_str As Date = dgvBatchBHs.Rows(i).Cells(myDate).Value.ToString
 
 
-                    Dim myTube_str As String = dgvBatchBHs.Rows(i).Cells(myTube).Value.ToString.Replace(",", ".")
-                    Dim myMouth_str As String = dgvBatchBHs.Rows(i).Cells(myMouth).Value.ToString.Replace(",", ".")
-                    Dim myStope_str As String = dgvBatchBHs.Rows(i).Cells(myStope).Value.ToString.Replace(",", ".")
-                    Dim myMetricPoint_str As String = dgvBatchBHs.Rows(i).Cells(myMetricPoint).Value.ToString.Replace(",", ".")
+                    ' Optional columns that are not chosen (index -1) or empty cells give DBNull.
+                    Dim myTube_str As Object = CellOrNull(dgvBatchBHs.Rows(i), myTube)
+                    Dim myMouth_str As Object = CellOrNull(dgvBatchBHs.Rows(i), myMouth)
+                    Dim myStope_str As Object = CellOrNull(dgvBatchBHs.Rows(i), myStope)
+                    Dim myMetricPoint_str As Object = CellOrNull(dgvBatchBHs.Rows(i), myMetricPoint)
+                    If Not IsDBNull(myMetricPoint_str) Then myMetricPoint_str = myMetricPoint_str.Replace(",", ".")
                     ' Description is optional: it stays DBNull when its column is absent or the
                     ' cell is null, DBNull or empty.
                     Dim myDesc_str As Object = DBNull.Value

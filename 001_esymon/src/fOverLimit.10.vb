@@ -418,10 +418,7 @@ Partial Public Class fOverLimit
         If ctrl.InvokeRequired Then
             ' Pokud se k tomuto prvku pristupuje z jineho vlakna.....
             Dim d As New ExtensoChangeTextTSS(AddressOf ExtensoChaTeTSS)
-            ' The helper takes its target ByRef. Visual Basic passes a property ByRef by copying
-            ' it in and writing it back after the call, so this lambda really does set the status
-            ' label text on the UI thread.
-            ctrl.Invoke(New MethodInvoker(Function() ExtensoInlineAssignHelper(ctrl.Items("myStatusLabel").Text, text)), New Object() {ctrl, text})
+            ctrl.Invoke(d, New Object() {ctrl, text})
         Else
             ' Tady se na delegujici prvky pise opravdu ..
             ctrl.Items("myStatusLabel").Text = text
@@ -433,12 +430,12 @@ Partial Public Class fOverLimit
     ' a vsechny metody pro zapis
     '.... jsou zakonceny metodou Invoke
     Public Shared Sub ExtensodgvRead(ByVal ctrl As DataGridView, ByVal dTable As DataTable)
-        ' From another thread, the DataSource is assigned on the grid's own thread through the
-        ' write-back lambda.
+        ' From another thread, this method runs again on the grid's own thread with the same
+        ' arguments.
         If ctrl.InvokeRequired Then
             ' Pokud se k tomuto prvku pristupuje z jineho vlakna.....
             Dim d As New ExtensoDgvWarnTblRead(AddressOf ExtensodgvRead)
-            ctrl.Invoke(New MethodInvoker(Function() ExtensoInlineAssignHelper(ctrl.DataSource, dTable)), New Object() {ctrl, dTable})
+            ctrl.Invoke(d, New Object() {ctrl, dTable})
         Else
             ' Tady se na delegujici prvky pise opravdu ..
             ctrl.DataSource = dTable

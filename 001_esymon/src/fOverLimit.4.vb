@@ -437,7 +437,7 @@ Partial Public Class fOverLimit
                 ' Rows are chosen by colour, so ColorAvalues must have run on the grid. The test
                 ' holds only if the cell colour is Color.Red itself; a Color made from the same
                 ' ARGB value is not equal to it.
-                If dgvWarning.Rows(iRow).Cells(11).Style.BackColor = Color.Red Then
+                If dgvWarning.Rows(iRow).Cells(12).Style.BackColor = Color.Red Then
                     Dim drNew As DataRow = dtAlert.NewRow()
                     drNew(0) = dgvWarning.Rows(iRow).Cells(0).Value
                     drNew(1) = dgvWarning.Rows(iRow).Cells(1).Value
@@ -445,14 +445,14 @@ Partial Public Class fOverLimit
                     drNew(3) = dgvWarning.Rows(iRow).Cells(3).Value
                     drNew(4) = dgvWarning.Rows(iRow).Cells(4).Value
                     drNew(5) = dgvWarning.Rows(iRow).Cells(5).Value
-                    drNew(6) = dgvWarning.Rows(iRow).Cells(6).Value
-                    drNew(7) = dgvWarning.Rows(iRow).Cells(7).Value
-                    ' Grid column 8 is skipped, so grid columns 9 to 12 fill alert columns 8 to
-                    ' 11.
-                    drNew(8) = dgvWarning.Rows(iRow).Cells(9).Value
-                    drNew(9) = dgvWarning.Rows(iRow).Cells(10).Value
-                    drNew(10) = dgvWarning.Rows(iRow).Cells(11).Value
-                    drNew(11) = dgvWarning.Rows(iRow).Cells(12).Value
+                    ' Grid columns 6 (last measurement) and 9 (last distance) are skipped, so
+                    ' grid columns 7, 8 and 10 to 13 fill alert columns 6 to 11.
+                    drNew(6) = dgvWarning.Rows(iRow).Cells(7).Value
+                    drNew(7) = dgvWarning.Rows(iRow).Cells(8).Value
+                    drNew(8) = dgvWarning.Rows(iRow).Cells(10).Value
+                    drNew(9) = dgvWarning.Rows(iRow).Cells(11).Value
+                    drNew(10) = dgvWarning.Rows(iRow).Cells(12).Value
+                    drNew(11) = dgvWarning.Rows(iRow).Cells(13).Value
                     dtAlert.Rows.Add(drNew)
                 End If
             Next
@@ -471,11 +471,11 @@ Partial Public Class fOverLimit
         If Not IsNothing(cbConvergMonit.SelectedItem) Then sMonit = CStr(cbConvergMonit.SelectedItem)
         Dim frmEdit As New fEditRecipient(sArea, sMonit)
         frmEdit.ShowDialog()
-        If frmEdit.RecipientsEdited Then ReadRecipients(CStr(cbConvergArea.SelectedItem), CStr(cbConvergMonit.SelectedItem))
+        If frmEdit.RecipientsEdited Then ConvergReadRecipients(CStr(cbConvergArea.SelectedItem), CStr(cbConvergMonit.SelectedItem))
     End Sub
 
     Private Sub chbConvergSelectAll_CheckedChanged(sender As Object, e As EventArgs) Handles chbConvergSelectAll.CheckedChanged
-        For Each lvItem As ListViewItem In lvRecipients.Items
+        For Each lvItem As ListViewItem In lvConvergRecipients.Items
             If chbConvergSelectAll.Checked Then
                 lvItem.Checked = True
             Else

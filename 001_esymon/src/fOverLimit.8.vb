@@ -258,8 +258,8 @@ Partial Public Class fOverLimit
             sortedWarnings.DefaultView.Sort = "myLimit ASC"
 
             For j As Integer = 0 To foundRows.Count - 1
-                If checkSituation(dgv.Rows(i).Cells(11).Value, foundRows(j)("Operator"), foundRows(j)("myLimit")) Then
-                    dgv.Rows(i).Cells(11).Style.BackColor = cColors(j)
+                If checkSituation(dgv.Rows(i).Cells(12).Value, foundRows(j)("Operator"), foundRows(j)("myLimit")) Then
+                    dgv.Rows(i).Cells(12).Style.BackColor = cColors(j)
                     Exit For
                 End If
             Next
@@ -292,7 +292,7 @@ Partial Public Class fOverLimit
     Public Shared Sub ChaTeTSS(ByVal ctrl As StatusStrip, ByVal text As String)
         If ctrl.InvokeRequired Then
             Dim d As New ChangeTextTSS(AddressOf ChaTeTSS)
-            ctrl.Invoke(New MethodInvoker(Sub() ChaTeTSS(ctrl, text)), New Object() {ctrl, text})
+            ctrl.Invoke(d, New Object() {ctrl, text})
         Else
             ' Needs a strip item whose Name is myStatusLabel.
             ctrl.Items("myStatusLabel").Text = text
@@ -309,7 +309,7 @@ Partial Public Class fOverLimit
     Public Shared Sub dgvRead(ByVal ctrl As DataGridView, ByVal dTable As DataTable)
         If ctrl.InvokeRequired Then
             Dim d As New DgvWarnTblRead(AddressOf dgvRead)
-            ctrl.Invoke(New MethodInvoker(Sub() dgvRead(ctrl, dTable)), New Object() {ctrl, dTable})
+            ctrl.Invoke(d, New Object() {ctrl, dTable})
         Else
             ctrl.DataSource = dTable
         End If

@@ -365,6 +365,10 @@ Partial Public Class fOverLimit
     ''' Marshals through Invoke when called off the UI thread. Invoke waits until the UI thread has
     ''' set the value. ctrl must be a ToolStripProgressBar, or DirectCast throws.
     ''' </summary>
+    Public Delegate Sub SurveyIncreaseProgressBar(ByVal ctrl As Object, ByVal value As Integer)
+    Public Delegate Sub SurveyChangeTextTSS(ByVal ctrl As StatusStrip, ByVal text As String)
+    Public Delegate Sub SurveyDgvWarnTblRead(ByVal ctrl As DataGridView, ByVal dTable As DataTable)
+
     Public Shared Sub SurveyIncProgBar(ByVal ctrl As Object, ByVal value As Integer)
         Dim sTS As ToolStripProgressBar = DirectCast(ctrl, ToolStripProgressBar)
         If sTS.ProgressBar.InvokeRequired = True Then
@@ -378,7 +382,7 @@ Partial Public Class fOverLimit
     Public Shared Sub SurveyChaTeTSS(ByVal ctrl As StatusStrip, ByVal text As String)
         If ctrl.InvokeRequired = True Then
             Dim d As New SurveyChangeTextTSS(AddressOf SurveyChaTeTSS)
-            ctrl.Invoke(New MethodInvoker(Sub() SurveyChaTeTSS(ctrl, text)), New Object() {ctrl, text})
+            ctrl.Invoke(d, New Object() {ctrl, text})
         Else
             ' The label is found by its Name, so it must stay "myStatusLabel".
             ctrl.Items("myStatusLabel").Text = text
@@ -388,7 +392,7 @@ Partial Public Class fOverLimit
     Public Shared Sub SurveydgvRead(ByVal ctrl As DataGridView, ByVal dTable As DataTable)
         If ctrl.InvokeRequired = True Then
             Dim d As New SurveyDgvWarnTblRead(AddressOf SurveydgvRead)
-            ctrl.Invoke(New MethodInvoker(Sub() SurveydgvRead(ctrl, dTable)), New Object() {ctrl, dTable})
+            ctrl.Invoke(d, New Object() {ctrl, dTable})
         Else
             ctrl.DataSource = dTable
         End If
@@ -397,7 +401,7 @@ Partial Public Class fOverLimit
     Public Shared Sub SurveydgvMissingRead(ByVal ctrl As DataGridView, ByVal dTable As DataTable)
         If ctrl.InvokeRequired = True Then
             Dim d As New SurveyDgvWarnTblRead(AddressOf SurveydgvMissingRead)
-            ctrl.Invoke(New MethodInvoker(Sub() SurveydgvMissingRead(ctrl, dTable)), New Object() {ctrl, dTable})
+            ctrl.Invoke(d, New Object() {ctrl, dTable})
         Else
             ctrl.DataSource = dTable
         End If

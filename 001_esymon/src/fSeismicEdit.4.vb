@@ -244,7 +244,7 @@ Partial Public Class fSeismicEdit
             command.Parameters.AddWithValue("@myUser", PublicSubsFcsVars.UserName)
             command.Parameters.AddWithValue("@Area", sArea)
             command.Parameters.AddWithValue("@Record", sObj)
-            command.Parameters.AddWithValue("@myDate", Format(Now, "yyyy-MM-dd HH:mm:ss"))
+            command.Parameters.AddWithValue("@myDate", Microsoft.VisualBasic.Format(Now, "yyyy-MM-dd HH:mm:ss"))
             PublicSubsFcsVars.conn.Open()
             command.ExecuteNonQuery()
             PublicSubsFcsVars.conn.Close()

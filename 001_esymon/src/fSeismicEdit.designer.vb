@@ -69,4 +69,166 @@ Partial Class fSeismicEdit
     Friend WithEvents btPasSeisData As Button
     Friend WithEvents btCleSeisData As Button
     Friend WithEvents dgvSeisData As DataGridView
+    'Required by the Windows Form Designer. Plain layout: split container (left selection, right tabs), status strip below.
+    <System.Diagnostics.DebuggerStepThrough()>
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.StatusStrip1 = New StatusStrip()
+        Me.SplitContainer1 = New SplitContainer()
+        Me.TableLayoutPanel1 = New TableLayoutPanel()
+        Me.TableLayoutPanel6 = New TableLayoutPanel()
+        Me.Label2 = New Label()
+        Me.cbMonit = New ComboBox()
+        Me.TableLayoutPanel2 = New TableLayoutPanel()
+        Me.cbArea = New ComboBox()
+        Me.Label1 = New Label()
+        Me.Label11 = New Label()
+        Me.TableLayoutPanel19 = New TableLayoutPanel()
+        Me.cbAuthor = New ComboBox()
+        Me.Label3 = New Label()
+        Me.btEditAuthor = New Button()
+        Me.TableLayoutPanel43 = New TableLayoutPanel()
+        Me.Label31 = New Label()
+        Me.dgvValueTypes = New DataGridView()
+        Me.TabControl1 = New TabControl()
+        Me.tpEditBHs = New TabPage()
+        Me.tpSeismicData = New TabPage()
+        Me.TabControl2 = New TabControl()
+        Me.tpAddSingle = New TabPage()
+        Me.TableLayoutPanel4 = New TableLayoutPanel()
+        Me.btCreate = New Button()
+        Me.TableLayoutPanel5 = New TableLayoutPanel()
+        Me.Label12 = New Label()
+        Me.tbName = New TextBox()
+        Me.TableLayoutPanel7 = New TableLayoutPanel()
+        Me.Label4 = New Label()
+        Me.tbX = New TextBox()
+        Me.TableLayoutPanel8 = New TableLayoutPanel()
+        Me.Label5 = New Label()
+        Me.tbY = New TextBox()
+        Me.TableLayoutPanel9 = New TableLayoutPanel()
+        Me.Label7 = New Label()
+        Me.tbRL = New TextBox()
+        Me.TableLayoutPanel10 = New TableLayoutPanel()
+        Me.tbDatRL = New TextBox()
+        Me.Label8 = New Label()
+        Me.TableLayoutPanel11 = New TableLayoutPanel()
+        Me.tbDesc = New TextBox()
+        Me.Label6 = New Label()
+        Me.tpAddBatch = New TabPage()
+        Me.TableLayoutPanel3 = New TableLayoutPanel()
+        Me.dgvBatchBHs = New DataGridView()
+        Me.TableLayoutPanel18 = New TableLayoutPanel()
+        Me.btPaste = New Button()
+        Me.btAddBHs = New Button()
+        Me.btClear = New Button()
+        Me.tpDelete = New TabPage()
+        Me.TableLayoutPanel12 = New TableLayoutPanel()
+        Me.dgvObject = New DataGridView()
+        Me.btDelete = New Button()
+        Me.TableLayoutPanel13 = New TableLayoutPanel()
+        Me.Label18 = New Label()
+        Me.cbObject = New ComboBox()
+        Me.myStatusLabel = New ToolStripStatusLabel()
+        Me.ContextMenuStrip1 = New ContextMenuStrip(Me.components)
+        Me.tsmiDelete = New ToolStripMenuItem()
+        Me.TabControl4 = New TabControl()
+        Me.tpAddSeisdata = New TabPage()
+        Me.TableLayoutPanel36 = New TableLayoutPanel()
+        Me.TableLayoutPanel37 = New TableLayoutPanel()
+        Me.btCheckSeisData = New Button()
+        Me.btSaveSeisData = New Button()
+        Me.btPasSeisData = New Button()
+        Me.btCleSeisData = New Button()
+        Me.dgvSeisData = New DataGridView()
+        Me.ProgressBar1 = New ToolStripProgressBar()
+        Me.Label9 = New Label()
+        Me.bWorker = New System.ComponentModel.BackgroundWorker()
+        Me.SuspendLayout()
+        ' Rozvržení: fRow klade prvky vedle sebe (šířky v %), fCol pod sebe (výšky v px, 0 = zbytek, Nothing = prázdný řádek).
+        Dim fRow = Sub(tlp As TableLayoutPanel, c() As Control, w() As Single)
+                       tlp.Dock = DockStyle.Fill : tlp.ColumnCount = c.Length : tlp.RowCount = 1
+                       tlp.RowStyles.Add(New RowStyle(SizeType.Percent, 100))
+                       For i As Integer = 0 To c.Length - 1
+                           tlp.ColumnStyles.Add(New ColumnStyle(SizeType.Percent, w(i)))
+                           c(i).Dock = DockStyle.Fill
+                           If TypeOf c(i) Is Label Then CType(c(i), Label).TextAlign = ContentAlignment.MiddleLeft
+                           tlp.Controls.Add(c(i), i, 0)
+                       Next
+                   End Sub
+        Dim fCol = Sub(tlp As TableLayoutPanel, c() As Control, h() As Single)
+                       tlp.Dock = DockStyle.Fill : tlp.ColumnCount = 1 : tlp.RowCount = c.Length
+                       tlp.ColumnStyles.Add(New ColumnStyle(SizeType.Percent, 100))
+                       For i As Integer = 0 To c.Length - 1
+                           tlp.RowStyles.Add(If(h(i) = 0, New RowStyle(SizeType.Percent, 100), New RowStyle(SizeType.Absolute, h(i))))
+                           If c(i) Is Nothing Then Continue For
+                           c(i).Dock = DockStyle.Fill
+                           If TypeOf c(i) Is Label Then CType(c(i), Label).TextAlign = ContentAlignment.MiddleLeft
+                           tlp.Controls.Add(c(i), 0, i)
+                       Next
+                   End Sub
+        Me.StatusStrip1.Items.AddRange(New ToolStripItem() {Me.myStatusLabel, Me.ProgressBar1})
+        Me.myStatusLabel.Spring = True
+        Me.myStatusLabel.TextAlign = ContentAlignment.MiddleLeft
+        Me.ContextMenuStrip1.Items.Add(Me.tsmiDelete)
+        For Each cb As ComboBox In {Me.cbArea, Me.cbMonit, Me.cbAuthor, Me.cbObject}
+            cb.DropDownStyle = ComboBoxStyle.DropDownList
+        Next
+        For Each dgv As DataGridView In {Me.dgvValueTypes, Me.dgvBatchBHs, Me.dgvObject, Me.dgvSeisData}
+            dgv.AllowUserToAddRows = False
+        Next
+        Me.dgvValueTypes.ReadOnly = True
+        Me.dgvValueTypes.RowHeadersVisible = False
+        Me.dgvValueTypes.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill
+        Me.dgvObject.ReadOnly = True
+        Me.dgvObject.AllowUserToDeleteRows = False
+        Me.btEditAuthor.Text = "..."
+        'left: area, monitoring type, author, CRS, value types
+        fRow(Me.TableLayoutPanel2, {Me.Label1, Me.cbArea}, {35, 65})
+        fRow(Me.TableLayoutPanel6, {Me.Label2, Me.cbMonit}, {35, 65})
+        fRow(Me.TableLayoutPanel19, {Me.Label3, Me.cbAuthor, Me.btEditAuthor}, {35, 50, 15})
+        fCol(Me.TableLayoutPanel43, {Me.Label31, Me.dgvValueTypes}, {25, 0})
+        fCol(Me.TableLayoutPanel1, {Me.TableLayoutPanel2, Me.TableLayoutPanel6, Me.TableLayoutPanel19, Me.Label11, Me.TableLayoutPanel43, Me.Label9}, {32, 32, 32, 45, 0, 25})
+        'objects: single point, batch, delete
+        fRow(Me.TableLayoutPanel5, {Me.Label12, Me.tbName}, {35, 65})
+        fRow(Me.TableLayoutPanel7, {Me.Label4, Me.tbX}, {35, 65})
+        fRow(Me.TableLayoutPanel8, {Me.Label5, Me.tbY}, {35, 65})
+        fRow(Me.TableLayoutPanel9, {Me.Label7, Me.tbRL}, {35, 65})
+        fRow(Me.TableLayoutPanel10, {Me.Label8, Me.tbDatRL}, {35, 65})
+        fRow(Me.TableLayoutPanel11, {Me.Label6, Me.tbDesc}, {35, 65})
+        fCol(Me.TableLayoutPanel4, {Me.TableLayoutPanel5, Me.TableLayoutPanel7, Me.TableLayoutPanel8, Me.TableLayoutPanel9, Me.TableLayoutPanel10, Me.TableLayoutPanel11, Me.btCreate, Nothing}, {32, 32, 32, 32, 32, 32, 35, 0})
+        fRow(Me.TableLayoutPanel18, {Me.btPaste, Me.btClear, Me.btAddBHs}, {33, 33, 34})
+        fCol(Me.TableLayoutPanel3, {Me.dgvBatchBHs, Me.TableLayoutPanel18}, {0, 35})
+        fRow(Me.TableLayoutPanel13, {Me.Label18, Me.cbObject}, {35, 65})
+        fCol(Me.TableLayoutPanel12, {Me.TableLayoutPanel13, Me.dgvObject, Me.btDelete}, {32, 0, 35})
+        Me.tpAddSingle.Controls.Add(Me.TableLayoutPanel4)
+        Me.tpAddBatch.Controls.Add(Me.TableLayoutPanel3)
+        Me.tpDelete.Controls.Add(Me.TableLayoutPanel12)
+        Me.TabControl2.TabPages.AddRange({Me.tpAddSingle, Me.tpAddBatch, Me.tpDelete})
+        Me.TabControl2.Dock = DockStyle.Fill
+        Me.tpEditBHs.Controls.Add(Me.TabControl2)
+        'seismic data
+        fRow(Me.TableLayoutPanel37, {Me.btPasSeisData, Me.btCleSeisData, Me.btCheckSeisData, Me.btSaveSeisData}, {25, 25, 25, 25})
+        fCol(Me.TableLayoutPanel36, {Me.dgvSeisData, Me.TableLayoutPanel37}, {0, 35})
+        Me.tpAddSeisdata.Controls.Add(Me.TableLayoutPanel36)
+        Me.TabControl4.TabPages.Add(Me.tpAddSeisdata)
+        Me.TabControl4.Dock = DockStyle.Fill
+        Me.tpSeismicData.Controls.Add(Me.TabControl4)
+        Me.TabControl1.TabPages.AddRange({Me.tpEditBHs, Me.tpSeismicData})
+        Me.TabControl1.Dock = DockStyle.Fill
+        'form
+        Me.SplitContainer1.Panel1.Controls.Add(Me.TableLayoutPanel1)
+        Me.SplitContainer1.Panel2.Controls.Add(Me.TabControl1)
+        Me.SplitContainer1.Dock = DockStyle.Fill
+        Me.SplitContainer1.FixedPanel = FixedPanel.Panel1
+        Me.SplitContainer1.Size = New Size(1000, 628)
+        Me.SplitContainer1.SplitterDistance = 300
+        Me.ClientSize = New Size(1000, 650)
+        Me.Controls.Add(Me.SplitContainer1)
+        Me.Controls.Add(Me.StatusStrip1)
+        Me.Name = "fSeismicEdit"
+        Me.StartPosition = FormStartPosition.CenterScreen
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+    End Sub
 End Class

@@ -1,0 +1,35 @@
+''' <summary>
+''' Inclinometry (issue 11): a pasted measurement set is checked, saved once and read back.
+''' </summary>
+<Collection("database")>
+Public Class InklinoEditTests
+    <Fact>
+    Public Sub PastedSetDropsTheMalformedLineIsSavedOnceAndReadsBack()
+        Using a As New TestArea("T_inklino", "fInklinoEdit"), d As New Dialogs
+            a.AddObject("INK1", 1.0)
+            ' Header, units line, two readings and a malformed line (too few cells) between them.
+            Clipboard.SetText(String.Join(vbCrLf, {LocRM.GetString("myName") & vbTab & LocRM.GetString("myDate") & vbTab & "Depth" & vbTab & "Cum. A" & vbTab & "Cum. B" & vbTab & "Inc. A" & vbTab & "Inc. B",
+                "-" & vbTab & "-" & vbTab & "m" & vbTab & "mm" & vbTab & "mm" & vbTab & "mm" & vbTab & "mm",
+                "INK1" & vbTab & "2024-03-01" & vbTab & "0.5" & vbTab & "1.1" & vbTab & "2.1" & vbTab & "0.1" & vbTab & "0.2",
+                "INK1" & vbTab & "2024-03-01" & vbTab & "1.5",
+                "INK1" & vbTab & "2024-03-01" & vbTab & "1.0" & vbTab & "1.3" & vbTab & "2.3" & vbTab & "0.3" & vbTab & "0.4"}))
+            Using f As New fInklinoEdit
+                f.Show()
+                f.TabControl1.SelectedTab = f.tpData
+                f.cbAuthor.SelectedItem = "Tester"
+                f.btPasteNewData.PerformClick()
+                Assert.Equal(5, f.dgvNewData.Rows.Count)
+                f.btCheckNewData.PerformClick()
+                Assert.Equal(LocRM.GetString("sMsg14_fInklinoEdit"), f.myStatusLabel.Text)
+                f.btSaveNewData.PerformClick()
+                Assert.Equal(LocRM.GetString("sMsg2_fMeteo"), f.myStatusLabel.Text)
+                ' The same readings again are marked as stored and not saved twice.
+                f.btSaveNewData.PerformClick()
+                Assert.Equal(Color.LightYellow, f.dgvNewData.Rows(3).Cells(3).Style.BackColor)
+            End Using
+            Assert.Equal({LocRM.GetString("sMsg35_fInklinoEdit"), LocRM.GetString("sMsg9_fAdd_Object") & "."}, d.Texts)
+            Assert.Equal({"0.5 CumA 1.1", "0.5 CumB 2.1", "0.5 IncA 0.1", "0.5 IncB 0.2", "1 CumA 1.3", "1 CumB 2.3", "1 IncA 0.3", "1 IncB 0.4"},
+                         Lines(Table("SELECT Depth, Parameter, ValPar FROM vSampleValue_esadmin WHERE Area = @A AND Object = 'INK1' AND myDate = '2024-03-01' AND Staff = 'Tester' ORDER BY Depth, Parameter;", "@A", a.Name)))
+        End Using
+    End Sub
+End Class

@@ -1,0 +1,124 @@
+Imports System.Reflection
+Imports System.Resources
+
+' Mono's Windows Forms crash when two threads drive forms at once, so the tests run one by one.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Shared setup of the tests: the program's strings, a login as esadmin through fLogIn, SQL on a
+''' connection of the tests' own, a test area that the esadmin views show, and a closer of the
+''' modal dialogs that a test opens.
+''' </summary>
+Friend Module TestSupport
+    Sub UseStrings()
+        If LocRM Is Nothing Then LocRM = New ResourceManager("esymon.WinFormStrings", GetType(fLogIn).Assembly)
+    End Sub
+
+    ''' <summary>Logs in as fMap_Load does: fLogIn with user, password and language, then OK.</summary>
+    Sub LogIn()
+        UseStrings()
+        Using f As New fLogIn
+            f.Show()
+            f.tbUserName.Text = "esadmin" : f.tbPassword.Text = "Admin.123" : f.cbLanguage.SelectedItem = "EN"
+            f.btOK.PerformClick()
+            Assert.Equal(DialogResult.OK, f.DialogResult)
+        End Using
+    End Sub
+
+    Private Function Command(c As MySqlConnection, sSql As String, nv() As Object) As MySqlCommand
+        Dim cmd As New MySqlCommand(sSql, c)
+        For k As Integer = 0 To nv.Length - 2 Step 2
+            cmd.Parameters.AddWithValue(nv(k), nv(k + 1))
+        Next
+        Return cmd
+    End Function
+
+    ''' <summary>Runs SQL with name/value parameter pairs; returns the id of the row inserted last.</summary>
+    Function Exec(sSql As String, ParamArray nv() As Object) As Integer
+        Using c As New MySqlConnection("Server=127.0.0.1;Port=3306;Database=isymon;Uid=esadmin;Pwd=Admin.123;CharSet=utf8mb4")
+            c.Open()
+            Dim cmd = Command(c, sSql, nv)
+            cmd.ExecuteNonQuery()
+            Return CInt(cmd.LastInsertedId)
+        End Using
+    End Function
+
+    Function Table(sSql As String, ParamArray nv() As Object) As DataTable
+        Dim dt As New DataTable
+        Using c As New MySqlConnection("Server=127.0.0.1;Port=3306;Database=isymon;Uid=esadmin;Pwd=Admin.123;CharSet=utf8mb4")
+            Call New MySqlDataAdapter(Command(c, sSql, nv)).Fill(dt)
+        End Using
+        Return dt
+    End Function
+
+    ''' <summary>The rows of a table as "value value ..." lines, to compare with Assert.Equal.</summary>
+    Function Lines(dt As DataTable) As String()
+        Return dt.Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray.Select(Function(o) Convert.ToString(o, Globalization.CultureInfo.InvariantCulture)))).ToArray
+    End Function
+End Module
+
+''' <summary>
+''' An area listed for esadmin (the current AreaName, after a login) with one monitoring type
+''' written by sForm and the author "Tester"; Dispose removes every row of the area.
+''' </summary>
+Friend Class TestArea
+    Implements IDisposable
+    Public ReadOnly Name, Type As String
+
+    Sub New(sName As String, Optional sForm As String = "fASCIIDataImportFin")
+        Name = sName : Type = sName & "_type"
+        Dispose()
+        LogIn()
+        Exec("INSERT INTO Areas (Area, Lang, Proj) VALUES (@A, 'EN', 5514);", "@A", Name)
+        Exec("INSERT INTO User_areas (User_name, Area) VALUES ('esadmin', @A);", "@A", Name)
+        Exec("INSERT INTO TypMon (Area, myType, FormWrite, FormRead) VALUES (@A, @T, @F, @F);", "@A", Name, "@T", Type, "@F", sForm)
+        Exec("INSERT INTO Authors (Area, Author) VALUES (@A, 'Tester');", "@A", Name)
+        AreaName = Name
+    End Sub
+
+    Function AddObject(sName As String, Optional dDepth As Double = 0) As Integer
+        Dim iOID = Exec("INSERT INTO Objects_pnts (Short_name, Area, Type, Depth) VALUES (@N, @A, @T, @D);", "@N", sName, "@A", Name, "@T", Type, "@D", dDepth)
+        Exec("INSERT INTO OrderObjects (OID, Ord, Short_name, Area) VALUES (@O, @O, @N, @A);", "@O", iOID, "@N", sName, "@A", Name)
+        Return iOID
+    End Function
+
+    ''' <summary>A sample of the object at sDate, with one value when sParam is given; returns its SID.</summary>
+    Function Sample(iOID As Integer, sDate As String, Optional sParam As String = Nothing, Optional sOp As String = "=", Optional dVal As Double = 0) As Integer
+        Dim iSID = Exec("INSERT INTO SampleTab (Short_name, myDate, myType, Area, Staff, OID) SELECT Short_name, @D, Type, Area, 'Tester', OID FROM Objects_pnts WHERE OID = @O;", "@D", sDate, "@O", iOID)
+        If sParam IsNot Nothing Then Exec("INSERT INTO ValueTab (SID, Parameter, Operator, ValPar) VALUES (@S, @P, @Op, @V);", "@S", iSID, "@P", sParam, "@Op", sOp, "@V", dVal)
+        Return iSID
+    End Function
+
+    Sub Dispose() Implements IDisposable.Dispose
+        For Each s In {"ValueTab", "GeolDokTab"}
+            Exec("DELETE FROM " & s & " WHERE SID IN (SELECT SID FROM SampleTab WHERE Area = @A);", "@A", Name)
+        Next
+        Exec("DELETE FROM ObjectsRL WHERE OID IN (SELECT OID FROM Objects_pnts WHERE Area = @A);", "@A", Name)
+        For Each s In {"SampleTab", "Objects_pnts", "OrderObjects", "Documents", "TypDoc", "TypMon", "Authors", "AreaForms", "User_areas", "Areas"}
+            Exec("DELETE FROM " & s & " WHERE Area = @A;", "@A", Name)
+        Next
+    End Sub
+End Class
+
+''' <summary>
+''' Closes every modal dialog (message box, fErrorMessage...) that the test's thread opens while
+''' this lives, and keeps its text: the message of a message box, else the form's name and the
+''' text of its rich text boxes.
+''' </summary>
+Friend Class Dialogs
+    Implements IDisposable
+    Public ReadOnly Texts As New List(Of String)
+    Private WithEvents Tmr As New Timer With {.Interval = 50, .Enabled = True}
+
+    Private Sub Tmr_Tick(sender As Object, e As EventArgs) Handles Tmr.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso Not x.InvokeRequired).ToList
+            Dim fi = f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+            Texts.Add(If(fi IsNot Nothing, CStr(fi.GetValue(f)), f.Name & ": " & String.Join(" ", f.Controls.OfType(Of RichTextBox).Select(Function(r) r.Text))))
+            f.Close()
+        Next
+    End Sub
+
+    Sub Dispose() Implements IDisposable.Dispose
+        Tmr.Dispose()
+    End Sub
+End Class
