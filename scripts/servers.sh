@@ -61,6 +61,8 @@ CREATE OR REPLACE USER 'esadmin'@'localhost' IDENTIFIED BY 'Admin.123';
 CREATE OR REPLACE USER 'espower'@'localhost' IDENTIFIED BY 'Power.123';
 CREATE OR REPLACE USER 'esreader'@'localhost' IDENTIFIED BY 'Reader.123';
 GRANT ALL PRIVILEGES ON isymon.* TO 'esadmin'@'localhost' WITH GRANT OPTION;
+GRANT CREATE USER ON *.* TO 'esadmin'@'localhost';
+GRANT SELECT ON mysql.* TO 'esadmin'@'localhost';
 GRANT SELECT, INSERT, UPDATE, DELETE, CREATE, CREATE TEMPORARY TABLES, EXECUTE ON isymon.* TO 'espower'@'localhost';
 GRANT SELECT ON isymon.* TO 'esreader'@'localhost';
 INSERT INTO Users (User_name, Email, Company, Role) VALUES ('esadmin', 'esadmin@mailhost.example', 'eSymon', 'Master'),

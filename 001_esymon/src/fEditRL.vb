@@ -392,27 +392,6 @@ Public Class fEditRL
                 End If
             Next
         Next
-
-        For Each dr As DataGridViewRow In DataGridView1.Rows
-            If Not (IsEmpty(dr)) Then
-                If Not IsDate(dr.Cells(2).Value) Then
-                    DataGridView1.Rows(dr.Index).Cells(2).Style.BackColor = Color.OrangeRed
-                    DataGridView1.Rows(dr.Index).Cells(2).ToolTipText = LocRM.GetString("sMsg8_fASCIIDataImportOption")
-                    CheckInput = False
-                Else
-                    DataGridView1.Rows(dr.Index).Cells(2).Style.BackColor = Color.White
-                    DataGridView1.Rows(dr.Index).Cells(2).ToolTipText = ""
-                End If
-                If Not (IsNumeric(dr.Cells(3).Value)) Then
-                    DataGridView1.Rows(dr.Index).Cells(3).Style.BackColor = Color.OrangeRed
-                    DataGridView1.Rows(dr.Index).Cells(3).ToolTipText = LocRM.GetString("sMsg9_fASCIIDataImportOption")
-                    CheckInput = False
-                Else
-                    DataGridView1.Rows(dr.Index).Cells(3).Style.BackColor = Color.White
-                    DataGridView1.Rows(dr.Index).Cells(3).ToolTipText = ""
-                End If
-            End If
-        Next
     End Function
 
     Private Function IsEmpty(dr As DataGridViewRow) As Boolean

@@ -329,8 +329,8 @@ Public Class fLastChanges
             If cbTypMon.SelectedItem Is Nothing OrElse drRowsHydr(0)("FormWrite") = "fGTMGeolDok" Then
                 dgvMonitor.Columns("Object").HeaderText = "BTX"
                 dgvMonitor.Columns("Tube").HeaderText = LocRM.GetString("Tube")
-                dgvMonitor.Columns("Mouth").HeaderText = LocRM.GetString("Stope")
-                dgvMonitor.Columns("Stope").HeaderText = LocRM.GetString("Mouth")
+                dgvMonitor.Columns("Mouth").HeaderText = LocRM.GetString("Mouth")
+                dgvMonitor.Columns("Stope").HeaderText = LocRM.GetString("Stope")
                 dgvMonitor.Columns("MetricPoint").HeaderText = LocRM.GetString("MetPoint")
 
                 ' Param_name, EditedGeolDok and Link come only from the Final_pdf query above.

@@ -361,14 +361,14 @@ Partial Public Class fOverLimit
         End Select
     End Function
 
-    ''' <summary>
-    ''' Marshals through Invoke when called off the UI thread. Invoke waits until the UI thread has
-    ''' set the value. ctrl must be a ToolStripProgressBar, or DirectCast throws.
-    ''' </summary>
     Public Delegate Sub SurveyIncreaseProgressBar(ByVal ctrl As Object, ByVal value As Integer)
     Public Delegate Sub SurveyChangeTextTSS(ByVal ctrl As StatusStrip, ByVal text As String)
     Public Delegate Sub SurveyDgvWarnTblRead(ByVal ctrl As DataGridView, ByVal dTable As DataTable)
 
+    ''' <summary>
+    ''' Marshals through Invoke when called off the UI thread. Invoke waits until the UI thread has
+    ''' set the value. ctrl must be a ToolStripProgressBar, or DirectCast throws.
+    ''' </summary>
     Public Shared Sub SurveyIncProgBar(ByVal ctrl As Object, ByVal value As Integer)
         Dim sTS As ToolStripProgressBar = DirectCast(ctrl, ToolStripProgressBar)
         If sTS.ProgressBar.InvokeRequired = True Then

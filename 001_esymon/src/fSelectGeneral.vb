@@ -102,10 +102,10 @@ Public Class fSelectGeneral
     End Sub
 
     Private Sub GenerateOutput()
-        ' Clone copies only the columns, so the result always has the source's schema. With no row
-        ' selected it stays empty, and the callers below still close with OK.
-        dtSelectedItems = dtItems2Select.Clone()
+        ' With no row selected SelectedItems stays Nothing, which the caller checks; the callers below
+        ' still close with OK. Clone copies only the columns, so the result has the source's schema.
         If lvItems.SelectedItems.Count = 0 Then MsgBox(LocRM.GetString("sMsg2_fSelect"), vbExclamation Or vbOKOnly, LocRM.GetString("sLbl1_fSelect")) : Exit Sub
+        dtSelectedItems = dtItems2Select.Clone()
         ' Only the first selected row is returned, even with MultiSelect on; check boxes are never
         ' read.
         Dim li As ListViewItem = lvItems.SelectedItems(0)

@@ -671,7 +671,7 @@ Public Class fWarningExtenzo
     Public Shared Sub ChaTeTSS(ctrl As StatusStrip, text As String)
         ' When called from thCalc, the label text is set on the UI thread.
         If ctrl.InvokeRequired Then
-            ctrl.Invoke(New MethodInvoker(Function() InlineAssignHelper(ctrl.Items("myStatusLabel").Text, text)), New Object() {ctrl, text})
+            ctrl.Invoke(New MethodInvoker(Function() InlineAssignHelper(ctrl.Items("myStatusLabel").Text, text)))
         Else
             ctrl.Items("myStatusLabel").Text = text
         End If
@@ -683,7 +683,7 @@ Public Class fWarningExtenzo
 
     Public Shared Sub dgvRead(ctrl As DataGridView, dTable As DataTable)
         If ctrl.InvokeRequired Then
-            ctrl.Invoke(New MethodInvoker(Function() InlineAssignHelper(ctrl.DataSource, dTable)), New Object() {ctrl, dTable})
+            ctrl.Invoke(New MethodInvoker(Function() InlineAssignHelper(ctrl.DataSource, dTable)))
         Else
             ctrl.DataSource = dTable
         End If

@@ -332,12 +332,12 @@ Public Class fEditRecipient
     ''' </summary>
     Private Function CheckInput(ByVal bDelete As Boolean) As Boolean
 
-        If IsNothing(cbArea.SelectedItem) Then
+        If IsNothing(If(bDelete, cbAreaDel, cbArea).SelectedItem) Then
             MsgBox(LocRM.GetString("sLbl2_fAdd_TypMon") + ".", MsgBoxStyle.Exclamation, LocRM.GetString("sLbl1_fEditRecipient"))
             Return False
         End If
 
-        If IsNothing(cbMonit.SelectedItem) Then
+        If IsNothing(If(bDelete, cbMonitDel, cbMonit).SelectedItem) Then
             MsgBox(LocRM.GetString("sMsg5_fAdd_Object") + ".", MsgBoxStyle.Exclamation, LocRM.GetString("sLbl1_fEditRecipient"))
             Return False
         End If

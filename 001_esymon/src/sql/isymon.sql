@@ -1,6 +1,8 @@
 -- eSymon database isymon (MariaDB/MySQL): tables, lookup rows, per-user views, procedures.
 -- Load as root: mariadb < isymon.sql. Program users are MariaDB accounts 'name'@'localhost';
 -- after creating one, run CALL make_user_views('name') to create the views the program reads.
+-- fEditUser creates, changes and drops such accounts: the account using it needs the global CREATE USER
+-- privilege and SELECT on mysql.* (SHOW GRANTS of other accounts in GetUserRights).
 
 CREATE DATABASE isymon CHARACTER SET utf8mb4;
 USE isymon;
@@ -207,6 +209,15 @@ BEGIN
     's.EditedDate, g.GDID, g.Entity, g.Param_name, g.Value, g.Unit, g.Old AS OldGeolDok, g.Edited AS EditedGeolDok ',
     'FROM SampleTab s JOIN GeolDokTab g ON g.SID = s.SID', REPLACE(w, 'WHERE Area', 'WHERE s.Area')));
   CALL run_sql(CONCAT('CREATE TABLE IF NOT EXISTS `AxesNum_', n, '` (PID INT, Param_name VARCHAR(100), Axis INT)'));
+END//
+
+-- The views and the axis table of a program user that fEditUser deletes
+CREATE PROCEDURE drop_user_views(IN u VARCHAR(80))
+BEGIN
+  DECLARE n VARCHAR(170) DEFAULT REPLACE(u, '`', '``');
+  CALL run_sql(CONCAT('DROP VIEW IF EXISTS `vUser_areas_', n, '`, `vTypMon_', n, '`, `vTypTube_', n, '`, `vTypMouth_', n,
+    '`, `vTypStope_', n, '`, `vMyDetails_', n, '`, `vSampleValue_', n, '`, `vSampleGeolDok_', n, '`'));
+  CALL run_sql(CONCAT('DROP TABLE IF EXISTS `AxesNum_', n, '`'));
 END//
 
 -- fGeneralSelect: the samples of an area (with the extra condition p_where, e.g. " AND Depth > 5")
