@@ -475,7 +475,7 @@ Partial Public Class fDeformoEdit
         ' Run the Script
         Dim MySQL_Script As New MySqlScript(conn)
         ' The script runs on the worker thread against the form's shared connection.
-        MySQL_Script.Query = sSQL
+        MySQL_Script.Query = sSQL.TrimEnd()
         MySQL_Script.Delimiter = "$$"
         MySQL_Script.Execute()
     End Sub

@@ -490,7 +490,7 @@ Partial Public Class fDocuLorralinEdit
             conn.Close()
 
             ' !!! add RL values for BH into ObjectsRL
-            If iColRLIndex > 0 Then
+            If iColRLIndex > 0 AndAlso Convert.ToString(dgvBatchBHs.Rows(i).Cells(iColRLIndex).Value).Trim <> "" Then
                 ' newOID, Short_name, myDate, RL
                 Dim newRl As String = dgvBatchBHs.Rows(i).Cells(iColRLIndex).Value.ToString.Replace(",", ".")
                 ' The RL date is taken from the column captioned myDate. It is parsed under the

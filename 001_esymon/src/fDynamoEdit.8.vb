@@ -7,7 +7,7 @@ Partial Public Class fDynamoEdit
     ''' Provede dávku SampleValueTab.sql (příkazy oddělené $$) z dočasné složky; běží mimo UI vlákno, na formulář nesahá.
     ''' </summary>
     Private Sub bWorker_DoWork(sender As Object, e As DoWorkEventArgs) Handles bWorker.DoWork
-        Dim script As New MySqlScript(conn, IO.File.ReadAllText(sAppLocalTemp & "\SampleValueTab.sql")) With {.Delimiter = "$$"}
+        Dim script As New MySqlScript(conn, IO.File.ReadAllText(sAppLocalTemp & "\SampleValueTab.sql").TrimEnd()) With {.Delimiter = "$$"}
         script.Execute()
     End Sub
 

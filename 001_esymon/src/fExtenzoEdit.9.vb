@@ -7,7 +7,7 @@ Partial Public Class fExtenzoEdit
     ''' Provede dávku SampleValueTab.sql (příkazy oddělené $$) z dočasné složky; běží mimo UI vlákno, na formulář nesahá.
     ''' </summary>
     Private Sub bWorker_DoWork(sender As Object, e As DoWorkEventArgs) Handles bWorker.DoWork
-        Dim script As New MySqlScript(conn, IO.File.ReadAllText(sAppLocalTemp & "\SampleValueTab.sql")) With {.Delimiter = "$$"}
+        Dim script As New MySqlScript(conn, IO.File.ReadAllText(sAppLocalTemp & "\SampleValueTab.sql").TrimEnd()) With {.Delimiter = "$$"}
         script.Execute()
     End Sub
 
@@ -21,7 +21,7 @@ Partial Public Class fExtenzoEdit
     ''' Provede limity zapsané v btSaveDatalog_Click do SurveyLimits.sql (příkazy oddělené $$).
     ''' </summary>
     Private Sub bWorkerLimits_DoWork(sender As Object, e As DoWorkEventArgs) Handles bWorkerLimits.DoWork
-        Dim script As New MySqlScript(conn, IO.File.ReadAllText(sAppLocalTemp & "\SurveyLimits.sql")) With {.Delimiter = "$$"}
+        Dim script As New MySqlScript(conn, IO.File.ReadAllText(sAppLocalTemp & "\SurveyLimits.sql").TrimEnd()) With {.Delimiter = "$$"}
         script.Execute()
     End Sub
 

@@ -2724,7 +2724,7 @@ Partial Public Class fGTMGeolDok
             'commit pokud vse probehne v poradku, jinak se vse vrati zpatky takjak to bylo
             SQLScript += "COMMIT$$"
             Dim Script As New MySqlScript(conn)
-            Script.Query = SQLScript
+            Script.Query = SQLScript.TrimEnd()
             Script.Delimiter = ("$$")
             ' Execute runs the statements one after another on conn and stops at the first one
             ' that fails, so the COMMIT at the end is reached only when every earlier statement

@@ -25,7 +25,7 @@ Partial Public Class fHGEdit
         ' note: the script can contain DELIMITER statements, but the default
         ' delimiter (semicolon) must not be used (or at least registered first)
         Dim script As New MySqlScript(conn)
-        script.Query = sSQLFileText
+        script.Query = sSQLFileText.TrimEnd()
         script.Delimiter = "$$"
         ' This runs on the worker thread over the shared conn, so no other command should use that
         ' connection until RunWorkerCompleted has run.
@@ -126,7 +126,7 @@ Partial Public Class fHGEdit
         ' note: the script can contain DELIMITER statements, but the default
         ' delimiter (semicolon) must not be used (or at least registered first)
         Dim script As New MySqlScript(conn)
-        script.Query = sSQLFileText
+        script.Query = sSQLFileText.TrimEnd()
         script.Delimiter = "$$"
         script.Execute()
 

@@ -47,7 +47,7 @@ Partial Public Class fInklinoEdit
         ' reset in RunWorkerCompleted.
         Dim script As String = File.ReadAllText(sAppLocalTemp & "\SampleValueTab.sql")
         Dim createScript As New MySqlScript(conn)
-        createScript.Query = script
+        createScript.Query = script.TrimEnd()
         ' With "$$" as the delimiter, semicolons inside the script's statements do not split it,
         ' so the script must separate its statements with "$$".
         createScript.Delimiter = "$$"
@@ -65,7 +65,7 @@ Partial Public Class fInklinoEdit
     Private Sub bWorkerLimits_DoWork(sender As Object, e As DoWorkEventArgs) Handles bWorkerLimits.DoWork
         Dim script As String = File.ReadAllText(sAppLocalTemp & "\ParamObjectLimit.sql")
         Dim createScript As New MySqlScript(conn)
-        createScript.Query = script
+        createScript.Query = script.TrimEnd()
         createScript.Delimiter = "$$"
         createScript.Execute()
     End Sub

@@ -354,7 +354,7 @@ Partial Public Class fMap
         Dim sqlf As String = System.IO.File.ReadAllText("scriptfilename.sql")
         Dim script As New MySql.Data.MySqlClient.MySqlScript(conn)
 
-        script.Query = sqlf
+        script.Query = sqlf.TrimEnd()
         ' Statements in the script are split at "$$", so bodies containing semicolons stay whole.
         script.Delimiter = "$$"
         script.Execute()

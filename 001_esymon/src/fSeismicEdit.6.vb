@@ -28,7 +28,7 @@ Partial Public Class fSeismicEdit
     Private Sub bWorker_DoWork(sender As Object, e As DoWorkEventArgs) Handles bWorker.DoWork
         Dim sData = System.IO.File.ReadAllText(sAppLocalTemp & "\SampleValueTab.sql")
         Dim oScript As New MySqlScript(conn)
-        oScript.Query = sData
+        oScript.Query = sData.TrimEnd()
         ' The script marks statement ends with $$ so that bodies containing semicolons are run as
         ' one statement.
         oScript.Delimiter = "$$"

@@ -172,7 +172,7 @@ Partial Public Class fSurveyEdit
 
     Private Sub bWorkerLimits_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles bWorkerLimits.DoWork
         Dim sSQLLimits As String = File.ReadAllText(sAppLocalTemp & "\SurveyLimits.sql")
-        Dim script As MySqlScript = New MySqlScript(conn) With {.Query = sSQLLimits, .Delimiter = "$$"}
+        Dim script As MySqlScript = New MySqlScript(conn) With {.Query = sSQLLimits.TrimEnd(), .Delimiter = "$$"}
         script.Execute()
     End Sub
 

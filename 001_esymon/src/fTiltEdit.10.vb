@@ -91,7 +91,7 @@ Partial Public Class fTiltEdit
         Dim sQuery As String = System.IO.File.ReadAllText(sAppLocalTemp & "\SampleValueTab.sql")
 
         Dim sqlCmd As New MySqlScript(conn)
-        sqlCmd.Query = sQuery
+        sqlCmd.Query = sQuery.TrimEnd()
         ' Statements in the file must end with $$, not with a semicolon, so semicolons inside
         ' routine bodies stay within one statement.
         sqlCmd.Delimiter = "$$"

@@ -338,7 +338,7 @@ Partial Public Class fDilatoEdit
         Dim myData As String = System.IO.File.ReadAllText(sFile)
 
         Dim script As New MySql.Data.MySqlClient.MySqlScript(conn)
-        script.Query = myData
+        script.Query = myData.TrimEnd()
         script.Delimiter = "$$"
         script.Execute()
     End Sub

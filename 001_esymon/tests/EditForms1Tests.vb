@@ -1,0 +1,162 @@
+''' <summary>
+''' Data menu forms of issue 13 (fMap.13.vb): seismic monitoring, dilatometry, documentation points and
+''' deformometry, with the deformometry results form that the map opens (fMap.6.vb).
+''' </summary>
+<Collection("database")>
+Public Class EditForms1Tests
+    Private Shared Function Rows(ParamArray sLines() As String) As String
+        Return String.Join(vbCrLf, sLines.Select(Function(s) s.Replace("|", vbTab)))
+    End Function
+
+    Private Shared Function BatchHead() As String
+        Return String.Join("|", {LocRM.GetString("myName"), "Longitude_X", "Latitude_Y", LocRM.GetString("sLbl6_fAdd_Object"), LocRM.GetString("myDate")})
+    End Function
+
+    <Fact>
+    Public Sub SeismicMeasurementsAreCheckedAndSavedSkippingStoredValues()
+        Using a As New TestArea("T_ef1_seis", "fSeismicEdit"), d As New Dialogs
+            a.AddObject("S1") : a.Sample(a.AddObject("S2"), "2024-05-01 10:00", "Vz_seis", "=", 9)
+            Dim sGood = Rows("Name|Date and time|Vz_seis|Vn_seis", "S1|2024-05-01 10:00|1.5|2,5", "S2|2024-05-01 10:00|3.5|4.5")
+            Using f As New fSeismicEdit
+                f.Show()
+                f.TabControl1.SelectedTab = f.tpSeismicData
+                f.cbAuthor.SelectedItem = "Tester"
+                Clipboard.SetText(sGood & vbCrLf & Rows("S3|2024-05-01 10:00|abc|1"))
+                f.btPasSeisData.PerformClick()
+                f.btCheckSeisData.PerformClick()
+                Assert.Equal(LocRM.GetString("sMsg15_fAdd_Object"), f.myStatusLabel.Text)
+                Assert.Equal({Color.Salmon, Color.Salmon, Color.White}, {0, 2, 3}.Select(Function(j) f.dgvSeisData.Rows(4).Cells(j).Style.BackColor))
+                Clipboard.SetText(sGood)
+                f.dgvSeisData.CurrentCell = Nothing   ' Mono's grid fails to clear its rows while a cell is current
+                f.btPasSeisData.PerformClick()
+                f.btSaveSeisData.PerformClick()
+                Assert.Equal(LocRM.GetString("sMsg4_fSeismicEdit"), f.myStatusLabel.Text)
+                Assert.Equal(Color.LightYellow, f.dgvSeisData.Rows(3).Cells(2).Style.BackColor)
+            End Using
+            Assert.Empty(d.Texts)
+            Assert.Equal({"S1 Vn_seis 2.5 Tester", "S1 Vz_seis 1.5 Tester", "S2 Vn_seis 4.5 Tester", "S2 Vz_seis 9 Tester"},
+                         Lines(Table("SELECT Object, Parameter, ValPar, Staff FROM vSampleValue_esadmin WHERE Area = @A AND myDate = '2024-05-01 10:00' ORDER BY Object, Parameter;", "@A", a.Name)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SeismicMeasurementsWithSeparateDateAndTimeColumnsAreSaved()
+        Using a As New TestArea("T_ef1_seisdt", "fSeismicEdit"), d As New Dialogs
+            a.AddObject("S1")
+            Clipboard.SetText(Rows("Name|Day|Hour|Vz_seis", "S1|2024-05-02|08:30|1.5"))
+            Using f As New fSeismicEdit
+                f.Show()
+                f.TabControl1.SelectedTab = f.tpSeismicData
+                f.cbAuthor.SelectedItem = "Tester"
+                f.btPasSeisData.PerformClick()
+                f.dgvSeisData.Rows(0).Cells(1).Value = LocRM.GetString("myDate")
+                f.dgvSeisData.Rows(0).Cells(2).Value = LocRM.GetString("myTime")
+                f.btSaveSeisData.PerformClick()
+                Assert.Equal(LocRM.GetString("sMsg4_fSeismicEdit"), f.myStatusLabel.Text)
+            End Using
+            Assert.Empty(d.Texts)
+            Assert.Equal({"S1 2024-05-02 08:30:00 1.5"}, Lines(Table("SELECT Object, DATE_FORMAT(myDate, '%Y-%m-%d %T'), ValPar FROM vSampleValue_esadmin WHERE Area = @A;", "@A", a.Name)))
+        End Using
+    End Sub
+
+    ''' <summary>Both forms add a pasted batch through CheckBatchGrid and their own btAddBHs.</summary>
+    <Theory>
+    <InlineData("fDilatoEdit")>
+    <InlineData("fDocuLorralinEdit")>
+    Public Sub PastedBatchRejectsExistingAndBadNamesThenCreatesThePoints(sForm As String)
+        Using a As New TestArea("T_ef1_" & sForm, sForm), d As New Dialogs
+            a.AddObject("D0")
+            Dim f As Form, dgv As DataGridView, btPaste As Button, btAdd As Button
+            If sForm = "fDilatoEdit" Then
+                Dim x As New fDilatoEdit With {.Visible = True} : x.TabControl2.SelectedTab = x.tpAddBatch : f = x : dgv = x.dgvBatchBHs : btPaste = x.btPaste : btAdd = x.btAddBHs
+            Else
+                Dim x As New fDocuLorralinEdit("", "", -1.0E+20, -1.0E+20) With {.Visible = True} : x.TabControl2.SelectedTab = x.tpAddBatch : f = x : dgv = x.dgvBatchBHs : btPaste = x.btPaste : btAdd = x.btAddBHs
+            End If
+            Dim sGood = Rows(BatchHead(),
+                             "D1|10|20|300,5|2024-01-05", "D2|11|21|301|2024-01-05")
+            Using f
+                Clipboard.SetText(sGood & vbCrLf & Rows("D0|1|2|3|2024-01-05", "D/3|1|2|3|2024-01-05"))
+                btPaste.PerformClick()
+                btAdd.PerformClick()
+                Assert.Equal({Color.White, Color.White, Color.Salmon, Color.Salmon}, {2, 3, 4, 5}.Select(Function(i) dgv.Rows(i).Cells(0).Style.BackColor))
+                Assert.Single(Table("SELECT OID FROM Objects_pnts WHERE Area = @A;", "@A", a.Name).Rows)
+                Clipboard.SetText(sGood)
+                dgv.CurrentCell = Nothing   ' Mono's grid fails to clear its rows while a cell is current
+                btPaste.PerformClick()
+                btAdd.PerformClick()
+            End Using
+            Assert.Equal({LocRM.GetString("sMsg9_fAdd_Object") & "."}, d.Texts)
+            Assert.Equal({"D1 10 20 300.5 2024-01-05 1", "D2 11 21 301 2024-01-05 1"},
+                         Lines(Table("SELECT p.Short_name, p.Lon_dec, p.Lat_dec, r.RL, DATE_FORMAT(r.myDate, '%Y-%m-%d'), COUNT(o.OID) FROM Objects_pnts p JOIN ObjectsRL r ON r.OID = p.OID " &
+                                     "JOIN OrderObjects o ON o.OID = p.OID AND o.Short_name = p.Short_name AND o.Area = p.Area WHERE p.Area = @A AND p.Type = @T GROUP BY p.OID ORDER BY p.Short_name;", "@A", a.Name, "@T", a.Type)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DocuBatchPointWithoutReferenceLevelGetsNoLevelRow()
+        Using a As New TestArea("T_ef1_docurl", "fDocuLorralinEdit"), d As New Dialogs
+            a.AddObject("E0")
+            Clipboard.SetText(Rows(BatchHead(),
+                                   "E1|1|2|300|2024-01-05", "E2|3|4||"))
+            Using f As New fDocuLorralinEdit("", "", -1.0E+20, -1.0E+20)
+                f.Show()
+                f.TabControl2.SelectedTab = f.tpAddBatch
+                f.btPaste.PerformClick()
+                f.btAddBHs.PerformClick()
+            End Using
+            Assert.Empty(d.Texts)
+            Assert.Equal({"E0 ", "E1 300", "E2 "}, Lines(Table("SELECT p.Short_name, r.RL FROM Objects_pnts p LEFT JOIN ObjectsRL r ON r.OID = p.OID WHERE p.Area = @A ORDER BY p.Short_name;", "@A", a.Name)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeformoDepthsAreSavedThenOneSamplePerDepth()
+        Using a As New TestArea("T_ef1_defo", "fDeformoEdit"), d As New Dialogs
+            Exec("DELETE FROM Objects_data WHERE Area = @A;", "@A", a.Name)
+            Dim iOID = a.AddObject("DF1")
+            Using f As New fDeformoEdit
+                f.Show()
+                f.cbAuthor.SelectedItem = "Tester"
+                f.TabControl2.SelectedTab = f.tpProfile
+                f.cbObjectDatalog.SelectedItem = "DF1"
+                For Each s In {"1", "0.5", "1", "x"}
+                    CType(f.dgvObjectDatalog.DataSource, DataTable).Rows.Add(s)
+                Next
+                f.btSaveDatalog.PerformClick()
+                f.TabControl1.SelectedTab = f.tpData
+                f.cbObjectNewData.SelectedItem = "DF1"
+                f.dtpNewData.Value = #2024-06-01#
+                For Each sValues In {"0.7" & vbCrLf & "abc", "0.7" & vbCrLf & "0.2"}
+                    Clipboard.SetText(sValues)
+                    f.btPasteNewData.PerformClick()
+                    f.btSaveNewData.PerformClick()
+                    If sValues.EndsWith("abc") Then Assert.Equal(Color.Salmon, f.dgvNewData.Rows(1).Cells(1).Style.BackColor)
+                Next
+                Assert.Equal(LocRM.GetString("sMsg2_fMeteo"), f.myStatusLabel.Text)
+            End Using
+            Assert.Equal({LocRM.GetString("sMsg9_fAdd_Object") & "."}, d.Texts)
+            Assert.Equal({"0.5,1 1"}, Lines(Table("SELECT GROUP_CONCAT(d.ValPar ORDER BY d.ODID), p.Depth FROM Objects_data d JOIN Objects_pnts p ON p.OID = d.OID WHERE d.OID = @O AND d.Parameter = 'deformo_depth' GROUP BY p.OID;", "@O", iOID)))
+            Assert.Equal({"0.5 0.7 Tester", "1 0.2 Tester"},
+                         Lines(Table("SELECT s.Depth, v.ValPar, s.Staff FROM SampleTab s JOIN ValueTab v ON v.SID = s.SID WHERE s.OID = @O AND s.myDate = '2024-06-01' ORDER BY s.Depth;", "@O", iOID)))
+            Exec("DELETE FROM Objects_data WHERE Area = @A;", "@A", a.Name)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeformoResultsShowTheDepthAndOneColumnPerDate()
+        Using a As New TestArea("T_ef1_deforesult", "fDeformoEdit"), d As New Dialogs
+            Dim iOID = a.AddObject("DF1", 1)
+            Exec("INSERT INTO ObjectsRL (OID, Short_name, myDate, RL) VALUES (@O, 'DF1', '2024-01-01', 250);", "@O", iOID)
+            For Each r In {({"2024-06-01", 0.5, 0.7}), ({"2024-06-01", 1, 0.2}), ({"2024-06-02", 0.5, 0.1}), ({"2024-06-02", 1, 0.3})}
+                Dim iSID = Exec("INSERT INTO SampleTab (Short_name, myDate, myType, Area, Staff, OID, Depth) VALUES ('DF1', @D, @T, @A, 'Tester', @O, @Z);", "@D", r(0), "@T", a.Type, "@A", a.Name, "@O", iOID, "@Z", r(1))
+                Exec("INSERT INTO ValueTab (SID, Parameter, Operator, ValPar) VALUES (@S, 'displacement', '=', @V);", "@S", iSID, "@V", r(2))
+            Next
+            Using v As New fDeformo(iOID)
+                v.Show()
+                Assert.Equal({LocRM.GetString("Depth"), "2024-06-01_00-00-00", "2024-06-02_00-00-00"}, v.dgvProfile.Columns.Cast(Of DataGridViewColumn).Select(Function(c) If(c.Index = 0, c.HeaderText, c.Name)))
+                Assert.Equal({"0.5 0.7 0.1", "1 0.2 0.3"}, Lines(CType(v.dgvProfile.DataSource, DataTable)))
+            End Using
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+End Class
