@@ -14,9 +14,10 @@ Friend Module TestSupport
         If LocRM Is Nothing Then LocRM = New ResourceManager("esymon.WinFormStrings", GetType(fLogIn).Assembly)
     End Sub
 
-    ''' <summary>Logs in as fMap_Load does: fLogIn with user, password and language, then OK.</summary>
+    ''' <summary>Logs in as fMap_Load does: its temporary folder, then fLogIn with user, password and language, then OK.</summary>
     Sub LogIn()
         UseStrings()
+        IO.Directory.CreateDirectory(sAppLocalTemp)
         Using f As New fLogIn
             f.Show()
             f.tbUserName.Text = "esadmin" : f.tbPassword.Text = "Admin.123" : f.cbLanguage.SelectedItem = "EN"
