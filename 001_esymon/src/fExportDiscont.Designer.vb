@@ -15,7 +15,7 @@ Partial Class fExportDiscont
         '
         Me.gbTable.Controls.Add(Me.rbDiscont)
         Me.gbTable.Controls.Add(Me.rbRMR)
-        Me.gbTable.Location = New System.Drawing.Point(5, 325)
+        Me.gbTable.Location = New System.Drawing.Point(5, 350)
         Me.gbTable.Name = "gbTable"
         Me.gbTable.Size = New System.Drawing.Size(240, 70)
         '

@@ -112,8 +112,8 @@ Partial Class fExportGeolDok
         'cbArea
         '
         Me.cbArea.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cbArea.Location = New System.Drawing.Point(95, 19)
-        Me.cbArea.Size = New System.Drawing.Size(135, 21)
+        Me.cbArea.Location = New System.Drawing.Point(112, 19)
+        Me.cbArea.Size = New System.Drawing.Size(120, 21)
         Me.cbArea.Name = "cbArea"
         Me.gbAreaMonit.Controls.Add(Me.cbArea)
         '
@@ -128,8 +128,8 @@ Partial Class fExportGeolDok
         'cbMonit
         '
         Me.cbMonit.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cbMonit.Location = New System.Drawing.Point(95, 46)
-        Me.cbMonit.Size = New System.Drawing.Size(135, 21)
+        Me.cbMonit.Location = New System.Drawing.Point(112, 46)
+        Me.cbMonit.Size = New System.Drawing.Size(120, 21)
         Me.cbMonit.Name = "cbMonit"
         Me.gbAreaMonit.Controls.Add(Me.cbMonit)
         '
@@ -152,8 +152,8 @@ Partial Class fExportGeolDok
         'cbTunnelTube
         '
         Me.cbTunnelTube.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cbTunnelTube.Location = New System.Drawing.Point(95, 19)
-        Me.cbTunnelTube.Size = New System.Drawing.Size(135, 21)
+        Me.cbTunnelTube.Location = New System.Drawing.Point(112, 19)
+        Me.cbTunnelTube.Size = New System.Drawing.Size(120, 21)
         Me.cbTunnelTube.Name = "cbTunnelTube"
         Me.gbGTM.Controls.Add(Me.cbTunnelTube)
         '
@@ -168,8 +168,8 @@ Partial Class fExportGeolDok
         'cbTunnelMouth
         '
         Me.cbTunnelMouth.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cbTunnelMouth.Location = New System.Drawing.Point(95, 46)
-        Me.cbTunnelMouth.Size = New System.Drawing.Size(135, 21)
+        Me.cbTunnelMouth.Location = New System.Drawing.Point(112, 46)
+        Me.cbTunnelMouth.Size = New System.Drawing.Size(120, 21)
         Me.cbTunnelMouth.Name = "cbTunnelMouth"
         Me.gbGTM.Controls.Add(Me.cbTunnelMouth)
         '
@@ -184,8 +184,8 @@ Partial Class fExportGeolDok
         'cbStope
         '
         Me.cbStope.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cbStope.Location = New System.Drawing.Point(95, 73)
-        Me.cbStope.Size = New System.Drawing.Size(135, 21)
+        Me.cbStope.Location = New System.Drawing.Point(112, 73)
+        Me.cbStope.Size = New System.Drawing.Size(120, 21)
         Me.cbStope.Name = "cbStope"
         Me.gbGTM.Controls.Add(Me.cbStope)
         '
@@ -215,8 +215,8 @@ Partial Class fExportGeolDok
         'dtpFrom
         '
         Me.dtpFrom.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
-        Me.dtpFrom.Location = New System.Drawing.Point(95, 24)
-        Me.dtpFrom.Size = New System.Drawing.Size(135, 20)
+        Me.dtpFrom.Location = New System.Drawing.Point(112, 24)
+        Me.dtpFrom.Size = New System.Drawing.Size(120, 20)
         Me.dtpFrom.Name = "dtpFrom"
         Me.gbDate.Controls.Add(Me.dtpFrom)
         '
@@ -231,8 +231,8 @@ Partial Class fExportGeolDok
         'dtpTo
         '
         Me.dtpTo.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
-        Me.dtpTo.Location = New System.Drawing.Point(95, 50)
-        Me.dtpTo.Size = New System.Drawing.Size(135, 20)
+        Me.dtpTo.Location = New System.Drawing.Point(112, 50)
+        Me.dtpTo.Size = New System.Drawing.Size(120, 20)
         Me.dtpTo.Name = "dtpTo"
         Me.gbDate.Controls.Add(Me.dtpTo)
         '

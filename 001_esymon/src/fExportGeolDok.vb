@@ -39,7 +39,7 @@ Public Class fExportGeolDok
         chbDate.Text = LocRM.GetString("sLbl4_fExportDiscont")
         Label7.Text = LocRM.GetString("From") & ":"
         Label6.Text = LocRM.GetString("myTo") & ":"
-        btView.Text = LocRM.GetString("sLbl8_fExportDiscont") & " ->>"
+        btView.Text = LocRM.GetString("sLbl8_fExportDiscont")
         btExport.Text = LocRM.GetString("sLbl9_fExportDiscont")
         tsmiSelectAll.Text = LocRM.GetString("sLbl10_fExportDiscont")
         tsmiCopyHead.Text = LocRM.GetString("sLbl11_fExportDiscont")
