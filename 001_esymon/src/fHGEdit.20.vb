@@ -309,7 +309,7 @@ Partial Public Class fHGEdit
     ''' </summary>
     Private Sub cbDate2EditDel_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbDate2EditDel.SelectedIndexChanged
         If IsNothing(cbDate2EditDel.SelectedItem) OrElse IsNothing(cbObj2EditDel.SelectedItem) Then Exit Sub
-        Dim da As New MySqlDataAdapter("SELECT SID, VID, Depth, Parameter, Operator, CAST(ValPar AS CHAR) AS ValPar FROM `vSampleValue_" & UserName &
+        Dim da As New MySqlDataAdapter("SELECT SID, Depth, Parameter, Operator, CAST(ValPar AS CHAR) AS ValPar FROM `vSampleValue_" & UserName &
                                        "` WHERE Area = @Area AND myType = @Type AND Object = @Object AND myDate = @Date ORDER BY Depth, Parameter;", conn)
         da.SelectCommand.Parameters.AddWithValue("@Area", CStr(cbArea.SelectedItem))
         da.SelectCommand.Parameters.AddWithValue("@Type", CStr(cbMonit.SelectedItem))
@@ -366,12 +366,13 @@ Partial Public Class fHGEdit
             Sub(tr)
                 For Each oRow As DataRow In dtEditDelData.Rows
                     If oRow.RowState <> DataRowState.Modified Then Continue For
-                    Dim cmd As New MySqlCommand("UPDATE ValueTab SET Operator = @Operator, ValPar = @ValPar, Old = @Old, Edited = @Edited WHERE VID = @VID;", conn, tr)
+                    Dim cmd As New MySqlCommand("UPDATE ValueTab SET Operator = @Operator, ValPar = @ValPar, Old = @Old, Edited = @Edited WHERE SID = @SID AND Parameter = @Parameter;", conn, tr)
                     cmd.Parameters.AddWithValue("@Operator", oRow("Operator").ToString)
                     cmd.Parameters.AddWithValue("@ValPar", GetNumberFromString_NoTry(oRow("ValPar").ToString).Value)
                     cmd.Parameters.AddWithValue("@Old", oRow("Operator", DataRowVersion.Original).ToString & " " & oRow("ValPar", DataRowVersion.Original).ToString)
                     cmd.Parameters.AddWithValue("@Edited", sEdited)
-                    cmd.Parameters.AddWithValue("@VID", oRow("VID"))
+                    cmd.Parameters.AddWithValue("@SID", oRow("SID"))
+                    cmd.Parameters.AddWithValue("@Parameter", oRow("Parameter"))
                     cmd.ExecuteNonQuery()
                 Next
             End Sub, "Class: fHGEdit; Sub: btSaveEditData_Click, Area: " & CStr(cbArea.SelectedItem)) Then

@@ -346,7 +346,7 @@ Public Class fInterpolation
         If ctrl.InvokeRequired Then
             Dim d As New ChangeTextTSS(AddressOf ChaTeTSS)
             ' This runs the label assignment on the UI thread through an inline lambda.
-            ctrl.Invoke(New MethodInvoker(Function() InlineAssignHelper(ctrl.Items("tsslabel").Text, text)))
+            ctrl.Invoke(New MethodInvoker(Function() InlineAssignHelper(ctrl.Items("tssLabel").Text, text)))
         Else
             ctrl.Items("tssLabel").Text = text
         End If

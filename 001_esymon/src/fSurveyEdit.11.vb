@@ -177,7 +177,7 @@ Partial Public Class fSurveyEdit
                                      If(iDate >= 0 AndAlso iTime >= 0, Convert.ToString(oRow.Cells(iDate).Value) & " " & Convert.ToString(oRow.Cells(iTime).Value), ""))
             If iName < 0 OrElse Not IsDate(sDate) Then Continue For
             Dim sObject As String = Convert.ToString(oRow.Cells(iName).Value)
-            Dim da As New MySqlDataAdapter("SELECT VID, Parameter, ValPar FROM `vSampleValue_" & UserName & "` WHERE Area = @Area AND myType = @Type AND Object = @Object AND myDate = @myDate;", conn)
+            Dim da As New MySqlDataAdapter("SELECT SID, Parameter, ValPar FROM `vSampleValue_" & UserName & "` WHERE Area = @Area AND myType = @Type AND Object = @Object AND myDate = @myDate;", conn)
             da.SelectCommand.Parameters.AddWithValue("@Area", Convert.ToString(cbArea.SelectedItem))
             da.SelectCommand.Parameters.AddWithValue("@Type", Convert.ToString(cbMonit.SelectedItem))
             da.SelectCommand.Parameters.AddWithValue("@Object", sObject)
@@ -192,7 +192,7 @@ Partial Public Class fSurveyEdit
                 Dim dImport As Double? = GetNumberFromString_NoTry(Convert.ToString(oRow.Cells(c).Value).Trim)
                 If Nullable.Equals(dImport, GetNumberFromString_NoTry(drDB(0)("ValPar").ToString)) Then Continue For
                 dtChyby.Rows.Add(r + 1, "Nesoulad parametru " & sPar & " u " & sObject & " (" & sDate & "): DB " & drDB(0)("ValPar").ToString & ", import " & oRow.Cells(c).Value & ".",
-                                 If(dImport.HasValue, "UPDATE ValueTab SET ValPar = " & dImport.Value.ToString(Globalization.CultureInfo.InvariantCulture) & " WHERE VID = " & drDB(0)("VID") & ";", ""))
+                                 If(dImport.HasValue, "UPDATE ValueTab SET ValPar = " & dImport.Value.ToString(Globalization.CultureInfo.InvariantCulture) & " WHERE SID = " & drDB(0)("SID") & " AND Parameter = '" & sPar.Replace("'", "''") & "';", ""))
             Next
         Next
         Cursor.Current = Cursors.Default

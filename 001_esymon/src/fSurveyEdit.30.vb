@@ -23,7 +23,8 @@ Partial Public Class fSurveyEdit
     ''' Načte geodetické parametry (souřadnice, jejich přesnosti a nulovací příznak) jazyka programu do dtParameters.
     ''' </summary>
     Private Sub ReadParameters()
-        Dim da As New MySqlDataAdapter("SELECT PID, Param_orig, Param_name, Uni_name, Unit_soil, Negative FROM Parameter_" & LangName &
+        Dim da As New MySqlDataAdapter("SELECT PID, Param_orig, Param_name, Uni_name, Unit_soil, Negative, CONCAT(Param_name, ' (', IFNULL(Unit_soil, ''), ')') AS `" &
+                                       LocRM.GetString("sLbl4_fSurveyEdit") & "` FROM Parameter_" & LangName &
                                        " WHERE Uni_name In ('X_survey', 'Y_survey', 'Z_survey', 'mx_survey', 'my_survey', 'mz_survey', 'Zero_flag');", conn)
         dtParameters = New DataTable
         da.Fill(dtParameters)

@@ -841,7 +841,7 @@ Public Class fWarningSurvey
             ' the lambda captures them instead. VB passes the Text property ByRef by
             ' copy-in/copy-out, so the assignment inside InlineAssignHelper is written back to the
             ' label.
-            ctrl.Invoke(New MethodInvoker(Function() InlineAssignHelper(ctrl.Items.Item("myStatusLabel").Text, text)), ctrl, text)
+            ctrl.Invoke(New MethodInvoker(Function() InlineAssignHelper(ctrl.Items.Item("myStatusLabel").Text, text)))
         Else
             ctrl.Items.Item("myStatusLabel").Text = text
         End If
@@ -852,7 +852,7 @@ Public Class fWarningSurvey
         If ctrl.InvokeRequired Then
             ' This follows the same pattern as ChaTeTSS: DataSource is written back after
             ' InlineAssignHelper returns, on the UI thread.
-            ctrl.Invoke(New MethodInvoker(Function() InlineAssignHelper(ctrl.DataSource, dTable)), ctrl, dTable)
+            ctrl.Invoke(New MethodInvoker(Function() InlineAssignHelper(ctrl.DataSource, dTable)))
         Else
             ctrl.DataSource = dTable
         End If
@@ -861,7 +861,7 @@ Public Class fWarningSurvey
 
     Public Shared Sub dgvMissingRead(ctrl As System.Windows.Forms.DataGridView, dTable As System.Data.DataTable)
         If ctrl.InvokeRequired Then
-            ctrl.Invoke(New MethodInvoker(Function() InlineAssignHelper(ctrl.DataSource, dTable)), ctrl, dTable)
+            ctrl.Invoke(New MethodInvoker(Function() InlineAssignHelper(ctrl.DataSource, dTable)))
         Else
             ctrl.DataSource = dTable
         End If

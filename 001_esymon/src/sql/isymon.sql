@@ -59,8 +59,9 @@ CREATE TABLE SampleTab (SID INT AUTO_INCREMENT PRIMARY KEY, Short_name VARCHAR(1
   myType VARCHAR(100), Area VARCHAR(100), Staff VARCHAR(255), Method VARCHAR(255), Lab VARCHAR(255),
   LabNum VARCHAR(100), Material VARCHAR(50), myComment TEXT, Old TEXT, Edited VARCHAR(255), OID INT,
   EditedDate DATETIME, Depth DOUBLE, ValueType INT, Geology VARCHAR(255));
-CREATE TABLE ValueTab (VID INT AUTO_INCREMENT PRIMARY KEY, SID INT, Parameter VARCHAR(100), Operator VARCHAR(5),
-  ValPar DOUBLE, Old TEXT, Edited VARCHAR(255));
+-- No auto-increment column: the value rows of a script take their SID from LAST_INSERT_ID() of the sample.
+CREATE TABLE ValueTab (SID INT, Parameter VARCHAR(100), Operator VARCHAR(5),
+  ValPar DOUBLE, Old TEXT, Edited VARCHAR(255), KEY (SID));
 CREATE TABLE GeolDokTab (GDID INT AUTO_INCREMENT PRIMARY KEY, SID INT, OID INT, Short_name VARCHAR(100),
   Entity VARCHAR(100), Param_name VARCHAR(100), Value TEXT, Unit VARCHAR(20), Old TEXT, Edited VARCHAR(255));
 
@@ -202,7 +203,7 @@ BEGIN
   CALL run_sql(CONCAT('CREATE OR REPLACE VIEW `vMyDetails_', n, '` AS SELECT * FROM Users WHERE User_name = ', QUOTE(u)));
   CALL run_sql(CONCAT('CREATE OR REPLACE VIEW `vSampleValue_', n, '` AS SELECT s.SID, s.OID, s.Short_name AS Object, ',
     's.myDate, s.myType, s.Area, s.Staff, s.Method, s.Lab, s.LabNum, s.Material, s.myComment, s.Depth, s.ValueType, ',
-    's.Geology, s.EditedDate, v.VID, v.Parameter, v.Operator, v.ValPar FROM SampleTab s JOIN ValueTab v ON v.SID = s.SID',
+    's.Geology, s.EditedDate, v.Parameter, v.Operator, v.ValPar FROM SampleTab s JOIN ValueTab v ON v.SID = s.SID',
     REPLACE(w, 'WHERE Area', 'WHERE s.Area')));
   CALL run_sql(CONCAT('CREATE OR REPLACE VIEW `vSampleGeolDok_', n, '` AS SELECT s.SID, s.OID, s.Short_name AS Object, ',
     's.myDate, s.myType, s.Area, s.Staff, s.Method, s.Material, s.Geology, s.Old AS OldSample, s.Edited AS EditedSample, ',

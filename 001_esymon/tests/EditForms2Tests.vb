@@ -1,0 +1,176 @@
+''' <summary>
+''' Tilt, dynamometry, extensometry and survey forms (issue 14): measurement import (the shared
+''' CheckImportGrid/SaveImportGrid and the survey's own checks), survey limits and warnings, objects added.
+''' </summary>
+<Collection("database")>
+Public Class EditForms2Tests
+    ''' <summary>A test area whose object data and limits are removed too.</summary>
+    Private Class Area
+        Inherits TestArea
+        Implements IDisposable
+        Sub New(sName As String, sForm As String)
+            MyBase.New(sName, sForm)
+            Extras()
+        End Sub
+        Private Sub Extras()
+            Exec("DELETE FROM Objects_data WHERE Area = @A;", "@A", Name)
+            Exec("DELETE FROM ParamObjectLimit WHERE Area = @A;", "@A", Name)
+        End Sub
+        Private Sub DisposeAll() Implements IDisposable.Dispose
+            Extras()
+            MyBase.Dispose()
+        End Sub
+    End Class
+
+    ''' <summary>Brings the tab pages that hold c to the front, so that its buttons can be clicked.</summary>
+    Private Shared Sub Reveal(c As Control)
+        Do While c IsNot Nothing
+            If TypeOf c Is TabPage Then DirectCast(c.Parent, TabControl).SelectedTab = DirectCast(c, TabPage)
+            c = c.Parent
+        Loop
+    End Sub
+
+    Private Shared Function Tsv(ParamArray sRows() As String) As String
+        Return String.Join(vbCrLf, sRows.Select(Function(s) s.Replace("|", vbTab)))
+    End Function
+
+    ''' <summary>The cells of the data rows that the check coloured, as "row,column colour".</summary>
+    Private Shared Function Marks(dgv As DataGridView) As String()
+        Return (From r As DataGridViewRow In dgv.Rows Where r.Index > 1 From c As DataGridViewCell In r.Cells
+                Where c.Style.BackColor <> Color.White AndAlso Not c.Style.BackColor.IsEmpty Select r.Index & "," & c.ColumnIndex & " " & c.Style.BackColor.Name).ToArray
+    End Function
+
+    Private Shared Function Values(a As TestArea, Optional sWhere As String = "") As String()
+        Return Lines(Table("SELECT Object, DATE_FORMAT(myDate, '%m-%d %H:%i'), Parameter, ValPar FROM vSampleValue_esadmin WHERE Area = @A " & sWhere & " ORDER BY Object, myDate, Parameter;", "@A", a.Name))
+    End Function
+
+    <Fact>
+    Public Sub TiltImportRejectsTheBadRowAndSavesBothObjectsAfterTheFix()
+        Using a As New Area("T_tilt", "fTiltEdit"), d As New Dialogs
+            a.AddObject("T1") : a.AddObject("T2")
+            Clipboard.SetText(Tsv(LocRM.GetString("myName") & "|" & LocRM.GetString("myDateTime") & "|tilt_change_13|subsidence_irregular_13",
+                                  "T1|2024-08-01 08:00|0.12|1.5", "T2|2024-08-01 08:00|x|2,5", "T2|2024-08-02 08:00|0.3|-0.7"))
+            Using f As New fTiltEdit
+                f.Show()
+                Reveal(f.btSaveNewData)
+                f.cbAuthor.SelectedItem = "Tester"
+                f.btPasteNewData.PerformClick()
+                f.btSaveNewData.PerformClick()
+                Assert.Equal({"3,2 Salmon"}, Marks(f.dgvNewData))
+                Assert.Empty(Values(a))
+                f.dgvNewData.Rows(3).Cells(2).Value = "0.2"
+                f.btSaveNewData.PerformClick()
+                Assert.Equal(LocRM.GetString("sMsg5_fTiltEdit"), f.myStatusLabel.Text)
+            End Using
+            Assert.Empty(d.Texts)
+            Assert.Equal({"T1 08-01 08:00 subsidence_irregular_13 1.5", "T1 08-01 08:00 tilt_change_13 0.12", "T2 08-01 08:00 subsidence_irregular_13 2.5",
+                          "T2 08-01 08:00 tilt_change_13 0.2", "T2 08-02 08:00 subsidence_irregular_13 -0.7", "T2 08-02 08:00 tilt_change_13 0.3"}, Values(a))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ImportCheckMarksUnknownObjectBadDateAndValueTypeAndSkipsStoredValues()
+        Using a As New Area("T_extenzo", "fExtenzoEdit"), d As New Dialogs
+            a.Sample(a.AddObject("E1"), "2024-09-01 08:00", "displacement", "=", 1) : a.AddObject("E2")
+            Clipboard.SetText(Tsv(LocRM.GetString("myName") & "|" & LocRM.GetString("myDateTime") & "|displacement|Zero_flag|" & LocRM.GetString("ValueType"),
+                                  "E1|2024-09-01 08:00|1.5|1|2", "EX|2024-09-01 08:00|2|0|", "E2|2024-13-45|2|0|", "E2|2024-09-02 08:00|3|0|7"))
+            Using f As New fExtenzoEdit
+                f.Show()
+                Reveal(f.btSaveNewData)
+                f.cbAuthor.SelectedItem = "Tester"
+                f.btPasteNewData.PerformClick()
+                f.btSaveNewData.PerformClick()
+                Assert.Equal({"2,2 LightYellow", "3,0 Salmon", "4,1 Salmon", "5,4 Salmon"}, Marks(f.dgvNewData))
+                f.dgvNewData.Rows(3).Cells(0).Value = "E2"
+                f.dgvNewData.Rows(4).Cells(1).Value = "2024-09-03 08:00"
+                f.dgvNewData.Rows(5).Cells(4).Value = "1"
+                f.btSaveNewData.PerformClick()
+                Assert.Equal({"2,2 LightYellow"}, Marks(f.dgvNewData))
+            End Using
+            Assert.Empty(d.Texts)
+            Assert.Equal({"E1 09-01 08:00 displacement 1", "E1 09-01 08:00 Zero_flag 1", "E2 09-01 08:00 displacement 2", "E2 09-01 08:00 Zero_flag 0",
+                          "E2 09-02 08:00 displacement 3", "E2 09-02 08:00 Zero_flag 0", "E2 09-03 08:00 displacement 2", "E2 09-03 08:00 Zero_flag 0"}, Values(a))
+            Assert.Equal({"E1 ", "E1 2", "E2 ", "E2 1", "E2 "}, Lines(Table("SELECT Short_name, ValueType FROM SampleTab WHERE Area = @A ORDER BY Short_name, myDate, ValueType;", "@A", a.Name)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AddedObjectsGiveTheEditedAreaOnceAfterClosing()
+        Using a As New Area("T_dynamo", "fDynamoEdit"), d As New Dialogs
+            Dim f As New fDynamoEdit
+            f.Show()
+            Reveal(f.btCreate)
+            For Each s In {"A1", "A2"}
+                f.tbName.Text = s : f.tbX.Text = "10,5" : f.tbY.Text = "20" : f.tbLimitValueAnFor.Text = "150,5"
+                f.btCreate.PerformClick()
+            Next
+            f.Close()
+            Assert.Equal({a.Name & " " & a.Type}, f.AreasEdited.Select(Function(l) String.Join(" ", l)))
+            Assert.Empty(d.Texts)
+            Assert.Equal({"A1 10.5 20 limit_anfor 150.5", "A2 10.5 20 limit_anfor 150.5"},
+                         Lines(Table("SELECT o.Short_name, Lon_dec, Lat_dec, Parameter, ValPar FROM Objects_pnts o JOIN OrderObjects USING (OID) JOIN Objects_data USING (OID) WHERE o.Area = @A ORDER BY o.Short_name;", "@A", a.Name)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SurveyImportRejectsTheBadRowAndSavesUnderTheParameterNames()
+        Using a As New Area("T_survey", "fSurveyEdit"), d As New Dialogs
+            a.AddObject("S1") : a.AddObject("S2")
+            Dim sHead = LocRM.GetString("myName") & "|" & LocRM.GetString("myDateTime") & "|X_survey|Y_survey|Z_survey|mx_survey|my_survey|mz_survey|Zero_flag"
+            Clipboard.SetText(Tsv(sHead, "S1|2024-10-01 08:00|100|200|50|1|1|1|1", "S2|2024-10-01 08:00|300|400|60|1|1|1|1", "S2|2024-10-02 08:00|300,004|abc|60|1|1|1|0"))
+            Using f As New fSurveyEdit
+                f.Show()
+                Reveal(f.btSaveNewData)
+                f.cbAuthor.SelectedItem = "Tester"
+                f.btPasteNewData.PerformClick()
+                f.btSaveNewData.PerformClick()
+                Assert.Equal({"4,3 Yellow"}, Marks(f.dgvNewData))
+                Assert.Empty(Values(a))
+                f.dgvNewData.Rows(4).Cells(3).Value = "400"
+                f.btSaveNewData.PerformClick()
+                f.btSaveNewData.PerformClick()   ' the stored values are marked and not saved twice
+                Assert.Equal({a.Name & " " & a.Type}, f.AreasEdited.Select(Function(l) String.Join(" ", l)).Distinct)
+            End Using
+            Assert.Equal({LocRM.GetString("sMsg26_fConvergence")}, d.Texts)
+            Assert.Equal({"S1 10-01 08:00 X_survey 100", "S1 10-01 08:00 Zero_flag 1", "S2 10-01 08:00 X_survey 300", "S2 10-01 08:00 Zero_flag 1",
+                          "S2 10-02 08:00 X_survey 300.004", "S2 10-02 08:00 Zero_flag 0"}, Values(a, "AND Parameter IN ('X_survey', 'Zero_flag')"))
+            Assert.Equal(21, Values(a).Length)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SurveyLimitsAreInsertedAndDeletedAndTheWarningShowsTheDisplacementOverTheLimit()
+        Using a As New Area("T_svlimit", "fSurveyEdit"), d As New Dialogs
+            Dim o1 = a.AddObject("S1"), o2 = a.AddObject("S2")
+            Exec("INSERT INTO ParamObjectLimit (PID, Param_name, OID, Short_name, Area, Limit_type, Max) VALUES (29, 'displacement', @O, 'S1', @A, @T, 5);", "@O", o1, "@A", a.Name, "@T", a.Type)
+            ' Zero measurements (Zero_flag 1) and a later one: S2 moved 3 mm in X and 4 mm in Y, 5 mm in all.
+            For Each m In {({o1, "2024-10-01", 100, 200, 50, 1}), ({o1, "2024-10-05", 100.01, 200, 50, 0}), ({o2, "2024-10-01", 300, 400, 60, 1}), ({o2, "2024-10-05", 300.003, 400.004, 60, 0})}
+                Dim iSID = a.Sample(CInt(m(0)), CStr(m(1)))
+                For Each p In {({"X_survey", m(2)}), ({"Y_survey", m(3)}), ({"Z_survey", m(4)}), ({"Zero_flag", m(5)})}
+                    Exec("INSERT INTO ValueTab (SID, Parameter, Operator, ValPar) VALUES (@S, @P, '=', @V);", "@S", iSID, "@P", p(0), "@V", p(1))
+                Next
+            Next
+            Using f As New fSurveyEdit
+                f.Show()
+                Reveal(f.btSaveDatalog)
+                For Each r As DataGridViewRow In f.dgvLimits.Rows
+                    r.Cells("Max").Value = If(CStr(r.Cells("Short_name").Value) = "S1", CObj(DBNull.Value), 4)
+                Next
+                f.btSaveDatalog.PerformClick()
+            End Using
+            Assert.Equal({"S2 displacement " & a.Type & " 4"}, Lines(Table("SELECT Short_name, Param_name, Limit_type, Max FROM ParamObjectLimit WHERE Area = @A;", "@A", a.Name)))
+            Using w As New fWarningSurvey(a.Name, a.Type)
+                w.Show()
+                Dim t = Now.AddSeconds(20)
+                Do Until (w.dgvWarning.Rows.Count > 0 AndAlso w.dgvWarning.Columns(3).HeaderText <> "Delta_p") OrElse Now > t
+                    Application.DoEvents() : Threading.Thread.Sleep(10)
+                Loop
+                Dim r = w.dgvWarning.Rows(0)
+                Assert.Equal({"S2", "5", "4"}, {r.Cells(0).Value, r.Cells(3).Value, r.Cells(7).Value}.Select(Function(o) CStr(o)))
+                Assert.Equal(Color.Red, r.Cells(3).Style.BackColor)
+                Assert.Equal("S1", w.dgvSurveyMissing.Rows(0).Cells(1).Value)
+            End Using
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+End Class

@@ -1,0 +1,169 @@
+''' <summary>
+''' HG monitoring (issue 10): single HG entries, chemical import, datalogger import and limits of fHGEdit.
+''' </summary>
+<Collection("database")>
+Public Class HGEditTests
+    ''' <summary>A test area of fHGEdit whose object data (weirs, datalogger setups) and limits are removed too.</summary>
+    Private Class HGArea
+        Inherits TestArea
+        Implements IDisposable
+        Sub New(sName As String)
+            MyBase.New(sName, "fHGEdit")
+            Extras()
+        End Sub
+        Private Sub Extras()
+            Exec("DELETE FROM Objects_data WHERE Area = @A;", "@A", Name)
+            Exec("DELETE FROM ParamObjectLimit WHERE Area = @A;", "@A", Name)
+        End Sub
+        Private Sub DisposeAll() Implements IDisposable.Dispose
+            Extras()
+            MyBase.Dispose()
+        End Sub
+    End Class
+
+    ''' <summary>Opens fHGEdit as fMap does and waits until bWorker2 has loaded the objects.</summary>
+    Private Shared Function Open() As fHGEdit
+        Dim f As New fHGEdit
+        f.Show()
+        Dim t = Now.AddSeconds(20)
+        Do Until f.cbObjectNewData.Enabled OrElse Now > t
+            Application.DoEvents() : Threading.Thread.Sleep(10)
+        Loop
+        f.cbAuthor.SelectedItem = "Tester"
+        Return f
+    End Function
+
+    ''' <summary>Brings the tab pages that hold c to the front, so that its buttons can be clicked.</summary>
+    Private Shared Sub Reveal(c As Control)
+        Do While c IsNot Nothing
+            If TypeOf c Is TabPage Then DirectCast(c.Parent, TabControl).SelectedTab = DirectCast(c, TabPage)
+            c = c.Parent
+        Loop
+    End Sub
+
+    ''' <summary>Clicks bt and answers the file dialog dlg it opens with sFile, as a user picking the file.</summary>
+    Private Shared Sub PickFile(dlg As FileDialog, sFile As String, bt As Button)
+        Dim bf = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Using t As New Timer With {.Interval = 50}
+            AddHandler t.Tick, Sub()
+                                   t.Stop()
+                                   CType(GetType(FileDialog).GetField("fileNameComboBox", bf).GetValue(dlg), ComboBox).Text = sFile
+                                   CType(GetType(FileDialog).GetField("openSaveButton", bf).GetValue(dlg), Button).PerformClick()
+                               End Sub
+            t.Start()
+            bt.PerformClick()
+        End Using
+    End Sub
+
+    Private Shared Function Values(a As TestArea) As String()
+        Return Lines(Table("SELECT Object, DATE_FORMAT(myDate, '%Y-%m-%d %H:%i'), Parameter, Operator, ValPar FROM vSampleValue_esadmin WHERE Area = @A ORDER BY Object, myDate, Parameter;", "@A", a.Name))
+    End Function
+
+    <Fact>
+    Public Sub NewEntriesStoreTheEnteredFlowAndTheFlowOverTheThompsonWeir()
+        Using a As New HGArea("T_hgnew"), d As New Dialogs
+            Dim oQ = a.AddObject("Q1"), oH = a.AddObject("H1")
+            For Each r In {({oQ, "FlowType", "Direct"}), ({oH, "FlowType", "Thompson"}), ({oQ, "min", "<0"}), ({oQ, "max", ">50"}), ({oH, "min", "<1"}), ({oH, "max", ">50"})}
+                Exec("INSERT INTO Objects_data (OID, Area, Parameter, ValPar) VALUES (@O, @A, @P, @V);", "@O", r(0), "@A", a.Name, "@P", r(1), "@V", r(2))
+            Next
+            Using f = Open()
+                Reveal(f.btSaveNewData)
+                f.dtpNewData.Value = #2024-05-01 10:00#
+                f.cbObjectNewData.SelectedItem = "Q1" : f.tbQ.Text = "12.5" : f.tbTemp.Text = "8.1"
+                f.btSaveNewData.PerformClick()
+                ' Q = 1.4 * H^2.5 * 1000 l/s; above the weir's maximum the maximum is stored with ">".
+                f.cbObjectNewData.SelectedItem = "H1" : f.tbTemp.Text = "" : f.tbH.Text = "0.2"
+                f.btSaveNewData.PerformClick()
+                f.dtpNewData.Value = #2024-05-02 10:00# : f.tbH.Text = "2"
+                f.btSaveNewData.PerformClick()
+                Assert.Equal({a.Name & " " & a.Type}, f.AreasEdited.Select(Function(l) String.Join(" ", l)).Distinct)
+            End Using
+            Assert.Empty(d.Texts)
+            Assert.Equal({"H1 2024-05-01 10:00 Flow_rate = 25.044", "H1 2024-05-02 10:00 Flow_rate > 50", "Q1 2024-05-01 10:00 Flow_rate = 12.5", "Q1 2024-05-01 10:00 Temp_field = 8.1"}, Values(a))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ChemicalImportRejectsTheBadValueAndSavesAfterTheFix()
+        Using a As New HGArea("T_hgchem"), d As New Dialogs
+            a.AddObject("C1") : a.AddObject("C2")
+            Using f = Open()
+                Reveal(f.btSavChemData)
+                f.cbMaterial.SelectedItem = LocRM.GetString("Water")
+                Clipboard.SetText(String.Join(vbCrLf, {
+                    String.Join(vbTab, {LocRM.GetString("myName"), LocRM.GetString("myDateTime"), LocRM.GetString("Staff"), LocRM.GetString("Method"),
+                                        LocRM.GetString("Lab"), LocRM.GetString("LabNum"), LocRM.GetString("ValueType"), "Cl (mg/l)", "NO3 (mg/l)"}),
+                    String.Join(vbTab, {"C1", "2024-06-01 09:00", "Tester", "ICP", "LabX", "17", "1", "12.5", "<0.5"}),
+                    String.Join(vbTab, {"C2", "2024-06-01 09:00", "Tester", "ICP", "LabX", "18", "1", "abc", "3.1"})}))
+                f.btPasChemData.PerformClick()
+                f.btSavChemData.PerformClick()
+                Assert.Equal(Color.Salmon, f.dgvChemData.Rows(3).Cells(7).Style.BackColor)
+                Assert.Empty(Values(a))
+                f.dgvChemData.Rows(3).Cells(7).Value = "4.2"
+                f.btSavChemData.PerformClick()
+                Assert.Equal(LocRM.GetString("sMsg5_fExtenzoEdit"), f.myStatusLabel.Text)
+            End Using
+            Assert.Empty(d.Texts)
+            Assert.Equal({"C1 2024-06-01 09:00 Cl = 12.5", "C1 2024-06-01 09:00 NO3 < 0.5", "C2 2024-06-01 09:00 Cl = 4.2", "C2 2024-06-01 09:00 NO3 = 3.1"}, Values(a))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DataloggerFileIsOrganizedByTheSetupAndImportsOnlyNewLevels()
+        Using a As New HGArea("T_hglog")
+            Dim o = a.AddObject("D1")
+            a.Sample(o, "2024-07-01 10:00", "Waterlevel", "=", 1)
+            Exec("INSERT INTO ObjectsRL (OID, myDate, RL) VALUES (@O, '2024-01-01', 300);", "@O", o)
+            Dim sFile = IO.Path.GetTempFileName()
+            IO.File.WriteAllLines(sFile, {"Date;Time;Level", "2024-07-01;10:00;2.5", "2024-07-01;11:00;3.25", "2024-07-01;12:00;4"})
+            Using f = Open()
+                Using d As New Dialogs
+                    Reveal(f.btSaveDatalogger)
+                    f.cbObjectDatalogger.SelectedItem = "D1"
+                    f.tbEquation.Text = "c1-v1"
+                    f.dgvConstants.Rows(f.dgvConstants.Rows.Add()).Cells(1).Value = "10"
+                    f.dgvVariables.Rows(f.dgvVariables.Rows.Add()).Cells(1).Value = "3"
+                    f.btSaveDatalogger.PerformClick()
+                    Reveal(f.btOpenDataloggerFile)
+                    f.cbObjectDataloggerData.SelectedItem = "D1"
+                    Assert.Empty(d.Texts)
+                End Using
+                PickFile(f.OpenFileDialog1, sFile, f.btOpenDataloggerFile)
+                Using d As New Dialogs
+                    f.btOrganizeData.PerformClick()
+                    Reveal(f.btDatalogDataImport)
+                    f.btDatalogDataImport.PerformClick()
+                    ' The level stored at 10:00 already is marked and kept.
+                    Assert.Equal(Color.LightYellow, f.dgvOrganizedData.Rows(0).Cells(3).Style.BackColor)
+                    Assert.Empty(d.Texts)
+                End Using
+            End Using
+            Assert.Equal({"DL_c1 10", "DL_Equation c1-v1", "DL_v1 3"}, Lines(Table("SELECT Parameter, ValPar FROM Objects_data WHERE OID = @O ORDER BY Parameter;", "@O", o)))
+            Assert.Equal({"D1 2024-07-01 10:00 Waterlevel = 1", "D1 2024-07-01 11:00 Waterlevel = 6.75", "D1 2024-07-01 11:00 Waterlevel_abs = 293.25",
+                          "D1 2024-07-01 12:00 Waterlevel = 6", "D1 2024-07-01 12:00 Waterlevel_abs = 294"}, Values(a))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LimitsOfANewTypeAreSavedForTheCheckedObjectsAndTheNameIsNotTakenTwice()
+        Using a As New HGArea("T_hglim"), d As New Dialogs
+            a.AddObject("L1") : a.AddObject("L2") : a.AddObject("L3")
+            Using f = Open()
+                Reveal(f.btSaveLimits)
+                f.rbCreateNewLimitType.Checked = True
+                f.tbNewLimitType.Text = "Alarm"
+                For Each it As ListViewItem In f.lvObjectsLimitType.Items
+                    it.Checked = it.SubItems(1).Text <> "L2"
+                Next
+                f.lvParamsLimitType.Items.Cast(Of ListViewItem).Single(Function(it) it.SubItems(2).Text = "Waterlevel").Selected = True
+                f.tbMinimumLimit.Text = "0,5" : f.tbMaximumLimit.Text = "12"
+                f.btSaveLimits.PerformClick()
+                f.tbMaximumLimit.Text = "13"
+                f.btSaveLimits.PerformClick()
+            End Using
+            Assert.Equal({LocRM.GetString("sMsg97_fHGEdit") & vbCrLf & LocRM.GetString("sMsg106_fHGEdit")}, d.Texts)
+            Assert.Equal({"L1 Alarm 1 Waterlevel 0.5 12", "L3 Alarm 1 Waterlevel 0.5 12"},
+                         Lines(Table("SELECT Short_name, Limit_type, PID, Param_name, Min, Max FROM ParamObjectLimit WHERE Area = @A ORDER BY Short_name;", "@A", a.Name)))
+        End Using
+    End Sub
+End Class
