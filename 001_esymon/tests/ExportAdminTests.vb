@@ -1,0 +1,211 @@
+Imports System.Reflection
+Imports Renci.SshNet
+
+''' <summary>
+''' The export and administration menu items of issue 18 (fMap.15.vb): blastings, precipitation
+''' totals, values over their limits, users, documents missing on the file server, unsafe edits.
+''' </summary>
+<Collection("database")>
+Public Class ExportAdminTests
+    Private Const User As String = "t_exadm1"
+
+    ''' <summary>The rows of a grid's table, only the named columns.</summary>
+    Private Shared Function Grid(dgv As DataGridView, ParamArray sCols() As String) As String()
+        Return Lines(CType(dgv.DataSource, DataTable).DefaultView.ToTable(False, sCols))
+    End Function
+
+    ''' <summary>A documentation record of the object as fGTMGeolDok saves it: GeolDokTab rows of one sample.</summary>
+    Private Shared Sub GeolDok(a As TestArea, iOID As Integer, sEntity As String, ParamArray sPars() As String)
+        Dim iSID = a.Sample(iOID, "2024-01-01")
+        For k As Integer = 0 To sPars.Length - 2 Step 2
+            Exec("INSERT INTO GeolDokTab (SID, OID, Short_name, Entity, Param_name, Value, Unit, Edited) SELECT @S, OID, Short_name, @E, @P, @V, 'm', 'esadmin' FROM Objects_pnts WHERE OID = @O;",
+                 "@S", iSID, "@O", iOID, "@E", sEntity, "@P", sPars(k), "@V", sPars(k + 1))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub BlastingsAreListedAndTheDateFilterKeepsTheBlastingsOfItsDays()
+        Using a As New TestArea("T_ex_blast", "fGTMGeolDok"), d As New Dialogs
+            GeolDok(a, a.AddObject("B1"), "blasting", "Blasting_number", "7", "Blasting_datetime", "2024-03-05 08:00:00", "Max_weight_explosives", "12.5")
+            GeolDok(a, a.AddObject("B2"), "blasting", "Blasting_number", "8", "Blasting_datetime", "2024-04-10 22:30:00", "Max_weight_explosives", "9")
+            GeolDok(a, a.AddObject("B3"), "general", "Sheet_num", "1")
+            Using f As New fBlasting(a.Name)
+                f.Show()
+                f.chbDate.Checked = False
+                f.btShow.PerformClick()
+                Assert.Equal({"B1 7 2024-03-05 08:00:00 12.5", "B2 8 2024-04-10 22:30:00 9"}, Grid(f.dgvBlasting, "Object", "Blasting_number", "Blasting_datetime", "Max_weight_explosives"))
+                f.chbDate.Checked = True
+                f.dtpFrom.Value = #2024-04-10# : f.dtpTo.Value = #2024-04-10#
+                f.btShow.PerformClick()
+                Assert.Equal({"B2"}, Grid(f.dgvBlasting, "Object"))
+            End Using
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PrecipitationOfTheCheckedStationsIsSummedPerStationAndMonthUpToTheEndOfTheToDay()
+        Using a As New TestArea("T_ex_precip", "fMeteo"), d As New Dialogs
+            Dim o1 = a.AddObject("ST1"), o2 = a.AddObject("ST2"), o3 = a.AddObject("ST3")
+            For Each s In {({o1, "2024-01-05 10:00", 2.5}), ({o1, "2024-01-20 10:00", 1.5}), ({o1, "2024-02-03 10:00", 4}), ({o2, "2024-01-10 10:00", 3}),
+                           ({o2, "2024-02-29 23:00", 1}), ({o2, "2024-03-01 00:00", 50}), ({o3, "2024-01-10 10:00", 7})}
+                a.Sample(s(0), s(1), "Precipitation", "=", s(2))
+            Next
+            a.Sample(o1, "2024-01-05 11:00", "Temperature", "=", 20)
+            Using f As New fPrecipTotal()
+                f.Show()
+                f.cbArea.SelectedItem = a.Name
+                Assert.Equal("Precipitation", f.cbParam.SelectedItem)
+                f.lvStations.Items(2).Checked = False
+                f.dtpFrom.Value = #2024-01-01# : f.dtpTo.Value = #2024-02-29#
+                f.btShow.PerformClick()
+                Assert.Equal({"ST1 2024-01 4", "ST1 2024-02 4", "ST2 2024-01 3", "ST2 2024-02 1"}, Grid(f.dgvTotals, "Object", "Period", "Total"))
+            End Using
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ValuesAtOrBeyondTheirObjectLimitsAreListed()
+        Using a As New TestArea("T_ex_limit", "fHGEdit"), d As New Dialogs
+            Dim iOID = a.AddObject("P1")
+            Exec("INSERT INTO ParamObjectLimit (Param_name, OID, Short_name, Area, Limit_type, Min, Max) VALUES ('Cl', @O, 'P1', @A, 'Drinking', 1, 10);", "@O", iOID, "@A", a.Name)
+            a.Sample(iOID, "2024-01-01", "Cl", "=", 12) : a.Sample(iOID, "2024-01-02", "Cl", "=", 5) : a.Sample(iOID, "2024-01-03", "Cl", "<", 0.5)
+            a.Sample(iOID, "2024-01-04", "Cl", "=", 10) : a.Sample(iOID, "2024-01-05", "NO3", "=", 99)
+            Try
+                Using f As New fOverLimit(a.Name)
+                    f.Show()
+                    Assert.Equal("Drinking", f.cbLimitType.SelectedItem)
+                    f.btView.PerformClick()
+                    Assert.Equal({"P1 Cl 12 " & LocRM.GetString("Maximum"), "P1 Cl <0.5 " & LocRM.GetString("Minimum"), "P1 Cl 10 " & LocRM.GetString("Maximum")},
+                                 Grid(f.dgvMinMax, "Object", "Parameter", "Value", "Min_max"))
+                    Assert.Equal({"P1"}, f.lvObjekty.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+                End Using
+            Finally
+                Exec("DELETE FROM ParamObjectLimit WHERE Area = @A;", "@A", a.Name)
+            End Try
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
+    ''' <summary>Removes the test account with its rows and views, as fEditUser's delete does.</summary>
+    Private Shared Sub DropUser()
+        For Each s In {"DROP USER IF EXISTS '" & User & "'@'localhost';", "DELETE FROM Users WHERE User_name = @U;", "DELETE FROM User_areas WHERE User_name = @U;", "CALL drop_user_views(@U);"}
+            Exec(s, "@U", User)
+        Next
+    End Sub
+
+    Private Shared Function UserState() As String
+        Return String.Join("|", {Table("SELECT COUNT(*) FROM mysql.user WHERE User = @U;", "@U", User), Table("SELECT Role FROM Users WHERE User_name = @U;", "@U", User),
+                                 Table("SELECT Area FROM User_areas WHERE User_name = @U;", "@U", User),
+                                 Table("SELECT COUNT(*) FROM information_schema.views WHERE table_schema = 'isymon' AND table_name LIKE @V;", "@V", "%\_" & User)}.Select(Function(t) String.Join(",", Lines(t))))
+    End Function
+
+    <Fact>
+    Public Sub UserIsCreatedAsReaderMadePowerUserAndDeletedWithItsAccount()
+        DropUser()
+        Using yes As New Timer With {.Interval = 20, .Enabled = True}, a As New TestArea("T_ex_user"), d As New Dialogs   ' yes is made first, so it ticks before d
+            ' Answers Yes to the question before the deletion.
+            AddHandler yes.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso Equals(x.GetType.GetField("msgbox_buttons", BindingFlags.NonPublic Or BindingFlags.Instance)?.GetValue(x), MessageBoxButtons.YesNo)).
+                                     ToList.ForEach(Sub(x) x.DialogResult = DialogResult.Yes)
+            Try
+                Using f As New fEditUser
+                    f.Show()
+                    f.tbName.Text = User : f.tbPassword.Text = "Pw.12345" : f.cbRole.SelectedItem = "Reader" : f.cbRights.SelectedIndex = 2
+                    f.clbAreas.SetItemChecked(f.clbAreas.Items.IndexOf(a.Name), True)
+                    f.btSave.PerformClick()
+                    Assert.Equal("select only", GetUserRights(User))
+                    Assert.Equal("1|Reader|T_ex_user|8", UserState())
+                    ' The new account signs in and sees its area through its own view.
+                    Using c As New MySqlConnection("Server=127.0.0.1;Port=3306;Database=isymon;Uid=" & User & ";Pwd=Pw.12345")
+                        c.Open()
+                        Assert.Equal(a.Name, New MySqlCommand("SELECT Area FROM vUser_areas_" & User & ";", c).ExecuteScalar)
+                    End Using
+                    Assert.Equal(User, f.lbUsers.SelectedItem)
+                    f.cbRights.SelectedIndex = 1 : f.cbRole.SelectedItem = "Surveyor"
+                    f.btSave.PerformClick()
+                    Assert.Equal("power user", GetUserRights(User))
+                    ' The reader's grants on its own tables and procedure were revoked first.
+                    Assert.Single(Lines(Table("SHOW GRANTS FOR '" & User & "'@'localhost';")).Where(Function(s) s.Contains("isymon")))
+                    Assert.Equal("1|Surveyor|T_ex_user|8", UserState())
+                    f.lbUsers.SelectedItem = User
+                    f.btDelete.PerformClick()
+                    Assert.DoesNotContain(User, f.lbUsers.Items.Cast(Of String))
+                End Using
+                Assert.Equal("0|||0", UserState())
+            Finally
+                DropUser()
+            End Try
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UserSaveRejectsBadInputAndTheSignedInUserCannotBeDeleted()
+        LogIn()
+        Using d As New Dialogs
+            Using f As New fEditUser
+                f.Show()
+                For Each s In {({"bad name", "x", "Reader"}), ({User, "", "Reader"}), ({"esadmin", "x", "Reader"}), ({User, "x", Nothing})}
+                    f.btNew.PerformClick()
+                    f.tbName.Text = s(0) : f.tbPassword.Text = s(1) : f.cbRole.SelectedItem = s(2) : f.cbRights.SelectedIndex = 2
+                    f.btSave.PerformClick()
+                Next
+                f.lbUsers.SelectedItem = "esadmin"
+                f.btDelete.PerformClick()
+            End Using
+            Assert.Equal({1, 2, 3, 4, 9}.Select(Function(i) LocRM.GetString("sMsg" & i & "_fEditUser")), d.Texts)
+            Assert.Equal("0|||0", UserState())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DocumentsWhoseFileIsMissingOnTheServerAreListed()
+        Using a As New TestArea("T_ex_ftp"), d As New Dialogs
+            For Each s In {"T_ex_ftp_here.txt", "T_ex_ftp_gone.txt", "T_ex_ftp_gone.txt"}
+                Exec("INSERT INTO Documents (Doc_link, Doc_name, Area, Type, Short_name, EditedDate) VALUES (@L, @L, @A, 'Plan', 'Sub', NOW());", "@L", "/Documents/" & s, "@A", a.Name)
+            Next
+            Using sftp As New SftpClient(sFTPLinq, iFTPPort, sFTPUserName, sFTPPassword)
+                sftp.Connect()
+                sftp.WriteAllText("/" & sFTPSubDir & "/Documents/T_ex_ftp_here.txt", "here")
+                Try
+                    Using f As New fCheckMissingFilesOnFTP
+                        f.Show()
+                        f.cbArea.SelectedItem = a.Name
+                        f.btCheck.PerformClick()
+                        Assert.Equal({"/Documents/T_ex_ftp_gone.txt", "/Documents/T_ex_ftp_gone.txt"}, Grid(f.dgvMissing, "Doc_link"))
+                        Assert.Equal(LocRM.GetString("sLbl4_fCheckMissingFilesOnFTP") & ": 2, " & LocRM.GetString("sLbl3_fCheckMissingFilesOnFTP") & ": 1", f.myStatusLabel.Text)
+                    End Using
+                Finally
+                    sftp.DeleteFile("/" & sFTPSubDir & "/Documents/T_ex_ftp_here.txt")
+                End Try
+            End Using
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OverwrittenValuesAndDeletionsSinceTheDateAreListed()
+        Using a As New TestArea("T_ex_unsafe"), d As New Dialogs
+            Dim iOID = a.AddObject("U1")
+            For Each s In {({"2024-01-01", "Orig User: x, Orig Cl: 3"}), ({"2024-01-02", ""})}
+                Dim iSID = a.Sample(iOID, s(0), "Cl", "=", 4)
+                Exec("UPDATE SampleTab SET EditedDate = NOW() WHERE SID = @S;", "@S", iSID)
+                Exec("UPDATE ValueTab SET Old = @Old, Edited = 'esadmin' WHERE SID = @S;", "@S", iSID, "@Old", s(1))
+            Next
+            Try
+                Exec("INSERT INTO Deleted_data (myUser, Area, myTable, myColumn, Record, myDate) VALUES ('esadmin', @A, 'SampleTab,ValueTab', 'x', 'U1 new', NOW()), ('esadmin', @A, 'SampleTab,ValueTab', 'x', 'U1 old', '2020-01-01');", "@A", a.Name)
+                Using f As New fUnsafeEdits
+                    f.Show()
+                    f.cbArea.SelectedItem = a.Name
+                    f.btShow.PerformClick()
+                    Assert.Equal({"U1 Cl 4 Orig User: x, Orig Cl: 3"}, Grid(f.dgvEdited, "Object", "Parameter", "Value", "Old"))
+                    Assert.Equal({"U1 new"}, Grid(f.dgvDeleted, "Record"))
+                End Using
+            Finally
+                Exec("DELETE FROM Deleted_data WHERE Area = @A;", "@A", a.Name)
+            End Try
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+End Class
