@@ -131,8 +131,9 @@ Public Class fAddArea
         Dim dt As New DataTable
         dt.Clear()
         adapter.Fill(dt)
-        ' The new AID is one above the current maximum. For example, a maximum of 41 gives 42.
-        Dim iLaz As Integer = dt.Rows(0).Item(0) + 1
+        ' The new AID is one above the current maximum. For example, a maximum of 41 gives 42; an
+        ' empty table (max is NULL) gives 1.
+        Dim iLaz As Integer = If(IsDBNull(dt.Rows(0).Item(0)), 0, dt.Rows(0).Item(0)) + 1
 
         ' The connection is opened here so that every insert below runs on it. The max(UID) fill
         ' below finds it open and leaves it open.
@@ -156,7 +157,7 @@ Public Class fAddArea
             adapter.Fill(dt)
             ' User_areas ids continue from the current maximum, one per checked user. For example,
             ' a maximum of 10 with three users checked writes 11, 12 and 13.
-            Dim iLaz2 As Integer = CInt(dt.Rows(0).Item(0))
+            Dim iLaz2 As Integer = CInt(If(IsDBNull(dt.Rows(0).Item(0)), 0, dt.Rows(0).Item(0)))
 
             Dim li As ListViewItem
             For Each li In lvUsers.CheckedItems

@@ -194,6 +194,8 @@ Partial Public Class fBHinfo
                 End If
                 DateFirst = CDate(rowt.Item("myDate"))
             Next
+            ' The last date has no later row to close its group, so it is written here.
+            dtTmpFinal.Rows.Add(DateFirst, Nothing, String.Join(";", lParAvail.Distinct), lObjAvail.Distinct.Count, String.Join(",", lObjAvail.Distinct), 1)
 
         ElseIf drRowsCanBeUsed.Count = 1 Then
             dtTmpFinal = dtTmp.Copy

@@ -655,6 +655,8 @@ Partial Public Class fBHinfo
                                 tcParameter.TabPages.Remove(tpWater)
                         End Select
                     Next
+                    ' Mono leaves the page moved into the removed selected slot hidden; reselecting shows it.
+                    tcParameter.SelectedIndex = -1 : tcParameter.SelectedIndex = 0
                 End If
 
                 dtParametry = New DataTable
