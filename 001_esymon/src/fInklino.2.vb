@@ -321,9 +321,9 @@ Partial Public Class fInklino
         Else
 
             Me.Text = LocRM.GetString("sLbl35_fMap") + ": " + LocRM.GetString("sLbl9_fExportDiscont")
+            tcCelek.SelectTab(tpExport)
             tcCelek.TabPages.Remove(tpInklino)
             tcCelek.TabPages.Remove(tpDoku)
-            tcCelek.SelectTab(tpExport)
 
         End If
 
