@@ -97,7 +97,7 @@ Module PublicSubsFcsVars
     ''' resolving with GetFullPath gives its parent with a trailing separator. That path stays the
     ''' same across versions, and "Temp" can be appended without a separator.
     ''' </summary>
-    Public sAppLocal As String = IO.Path.GetFullPath(IO.Path.Combine(Application.LocalUserAppDataPath, "..\"))  'Cesta k local FSO
+    Public sAppLocal As String = IO.Path.GetFullPath(IO.Path.Combine(Application.LocalUserAppDataPath, "..")) & IO.Path.DirectorySeparatorChar  'Cesta k local FSO
     Public sAppLocalTemp As String = sAppLocal + "Temp"
     Public sTemporaryPath As String = ""                        'Cesta k dočasnému Temp adresáři
     Public blnAdjSelect As Boolean = True

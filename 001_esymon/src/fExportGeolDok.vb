@@ -209,7 +209,7 @@ Public Class fExportGeolDok
             If Not dRows.ContainsKey(iSID) Then
                 dRows(iSID) = dt.NewRow
                 For Each col As DataColumn In dt.Columns
-                    dRows(iSID)(col.ColumnName) = oRow(col.ColumnName)
+                    If dtRaw.Columns.Contains(col.ColumnName) Then dRows(iSID)(col.ColumnName) = oRow(col.ColumnName)
                 Next
                 dt.Rows.Add(dRows(iSID))
             End If

@@ -19,6 +19,7 @@ Partial Public Class fGTMGeolDok
         ' the columns lets a repeated call avoid duplicating them.
         dgvDiskont.DataSource = Nothing
         dgvDiskont.Rows.Clear()
+        dgvDiskont.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None
         dgvDiskont.Columns.Clear()
         ' Makes a combo cell editable on the first click instead of needing a second one.
         dgvDiskont.EditMode = DataGridViewEditMode.EditOnEnter

@@ -959,7 +959,7 @@ Partial Public Class fGTMGeolDok
                 ' The database stores the server path: the FTP root, the current Geol_dok folder
                 ' and the local file name. Two local files with the same name from different
                 ' folders therefore end up with the same server path.
-                Dim sFileName As String = sFTPLinq & GetActualFTPFolderName("Geol_dok") & "/" & sFileNameOnly
+                Dim sFileName As String = If(sFTPType.ToLower = "ftp", sFTPLinq, "/") & GetActualFTPFolderName("Geol_dok") & "/" & sFileNameOnly
                 Dim sReturn As String = sFileName
                 Select Case sReturn
                     Case "error"

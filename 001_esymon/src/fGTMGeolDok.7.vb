@@ -495,7 +495,7 @@ Partial Public Class fGTMGeolDok
                 ' This rewrites the number in its shortest form. For example, 12.50 parses to
                 ' 12.5, whose ToString "12.5" has 4 characters, so the format becomes "G3" and the
                 ' box shows "12.5".
-                tbMPBTX.Text = Format(sMPBTX, "G" & (sMPBTX.ToString.Length - 1))
+                tbMPBTX.Text = Format(sMPBTX, "G" & (sMPBTX.ToString.Length))
             End If
         End If
 

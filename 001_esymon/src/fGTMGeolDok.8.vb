@@ -130,10 +130,10 @@ Partial Public Class fGTMGeolDok
                 ' view. iOID is an Integer and goes into the text as plain digits.
                 Strc = "SELECT * FROM vSampleGeolDok_" + UserName + " WHERE Value = @Value AND NOT OID = " & iOID & ";"
                 Dim adap As New MySql.Data.MySqlClient.MySqlDataAdapter(Strc, conn)
-                ' The stored Value is the full path: sFTPLinq, the folder from
+                ' The stored Value is the full path: sFTPLinq (FTP) or "/" (SFTP), the folder from
                 ' GetActualFTPFolderName, "/" and the name. The lookup only finds a record when
                 ' the path is built in exactly the same way.
-                adap.SelectCommand.Parameters.AddWithValue("@Value", sFTPLinq + sFtp + "/" + item)
+                adap.SelectCommand.Parameters.AddWithValue("@Value", If(sFTPType.ToLower = "ftp", sFTPLinq, "/") + sFtp + "/" + item)
                 Dim table As New DataTable
 
                 table.Clear()
@@ -152,10 +152,10 @@ Partial Public Class fGTMGeolDok
             ' column 0 is True only for rows whose file is on FTP, has no record, and was either
             ' already checked or confirmed by the user.
             For q = 0 To dgvImages.Rows.Count - 1
-                If CheckIfFtpFileExists(sFTPLinq + sFtp + "/" & dgvImages.Rows(q).Cells(1).Value) Then
+                If CheckIfFtpFileExists(If(sFTPType.ToLower = "ftp", sFTPLinq, "/") + sFtp + "/" & dgvImages.Rows(q).Cells(1).Value) Then
                     Dim Str As String = "SELECT * FROM vSampleGeolDok_" + UserName + " WHERE Value = @Value;"
                     Dim adap As New MySql.Data.MySqlClient.MySqlDataAdapter(Str, conn)
-                    adap.SelectCommand.Parameters.AddWithValue("@Value", sFTPLinq + sFtp + "/" & dgvImages.Rows(q).Cells(1).Value)
+                    adap.SelectCommand.Parameters.AddWithValue("@Value", If(sFTPType.ToLower = "ftp", sFTPLinq, "/") + sFtp + "/" & dgvImages.Rows(q).Cells(1).Value)
                     Dim table As New DataTable
 
                     table.Clear()
@@ -218,7 +218,7 @@ Partial Public Class fGTMGeolDok
                     ' digit. Example: 12.5 is "12.5", length 4, so "G3" gives "12.5". Every
                     ' numeric box below is rewritten with the same pattern, and the rewritten text
                     ' is what stays in the box.
-                    tbMPFace.Text = Format(pMF, "G" + (pMF.ToString.Length - 1).ToString)
+                    tbMPFace.Text = Format(pMF, "G" + (pMF.ToString.Length).ToString)
                 End If
             End If
         End If
@@ -242,7 +242,7 @@ Partial Public Class fGTMGeolDok
             Else
                 Dim pSL As Double = 0.0
                 Double.TryParse(tbStrokeLen.Text, pSL)
-                tbStrokeLen.Text = Format(pSL, "G" + (pSL.ToString.Length - 1).ToString)
+                tbStrokeLen.Text = Format(pSL, "G" + (pSL.ToString.Length).ToString)
 
                 ' Everything from here to the end runs only after tbStrokeLen has passed, and
                 ' tbMPFace too when bBTXNumber is set.
@@ -387,7 +387,7 @@ Partial Public Class fGTMGeolDok
                         Else
                             Dim pSHFR As Double = 0.0
                             Double.TryParse(tbSchmidt.Text, pSHFR)
-                            tbSchmidt.Text = Format(pSHFR, "G" + (pSHFR.ToString.Length - 1).ToString)
+                            tbSchmidt.Text = Format(pSHFR, "G" + (pSHFR.ToString.Length).ToString)
                         End If
                     End If
 
@@ -404,7 +404,7 @@ Partial Public Class fGTMGeolDok
                         Else
                             Dim pUBFR As Double = 0.0
                             Double.TryParse(tbOverbreak.Text, pUBFR)
-                            tbOverbreak.Text = Format(pUBFR, "G" + (pUBFR.ToString.Length - 1).ToString)
+                            tbOverbreak.Text = Format(pUBFR, "G" + (pUBFR.ToString.Length).ToString)
                         End If
                     End If
 
@@ -421,7 +421,7 @@ Partial Public Class fGTMGeolDok
                         Else
                             Dim pTHFR As Double = 0.0
                             Double.TryParse(tbThickHangWall.Text, pTHFR)
-                            tbThickHangWall.Text = Format(pTHFR, "G" + (pTHFR.ToString.Length - 1).ToString)
+                            tbThickHangWall.Text = Format(pTHFR, "G" + (pTHFR.ToString.Length).ToString)
                         End If
                     End If
 
@@ -438,7 +438,7 @@ Partial Public Class fGTMGeolDok
                         Else
                             Dim pFLFR As Double = 0.0
                             Double.TryParse(tbFreeLen.Text, pFLFR)
-                            tbFreeLen.Text = Format(pFLFR, "G" + (pFLFR.ToString.Length - 1).ToString)
+                            tbFreeLen.Text = Format(pFLFR, "G" + (pFLFR.ToString.Length).ToString)
                         End If
                     End If
 
@@ -461,7 +461,7 @@ Partial Public Class fGTMGeolDok
                         Else
                             Dim pX As Double = 0.0
                             Double.TryParse(tbX.Text, pX)
-                            tbX.Text = Format(pX, "G" + (pX.ToString.Length - 1).ToString)
+                            tbX.Text = Format(pX, "G" + (pX.ToString.Length).ToString)
                         End If
                     End If
 
@@ -484,7 +484,7 @@ Partial Public Class fGTMGeolDok
                         Else
                             Dim pY As Double = 0.0
                             Double.TryParse(tbY.Text, pY)
-                            tbY.Text = Format(pY, "G" + (pY.ToString.Length - 1).ToString)
+                            tbY.Text = Format(pY, "G" + (pY.ToString.Length).ToString)
                         End If
                     End If
 
@@ -507,7 +507,7 @@ Partial Public Class fGTMGeolDok
                         Else
                             Dim pZ As Double = 0.0
                             Double.TryParse(tbZ.Text, pZ)
-                            tbZ.Text = Format(pZ, "G" + (pZ.ToString.Length - 1).ToString)
+                            tbZ.Text = Format(pZ, "G" + (pZ.ToString.Length).ToString)
                         End If
                     End If
 
@@ -530,7 +530,7 @@ Partial Public Class fGTMGeolDok
                         Else
                             Dim pTun As Double = 0.0
                             Double.TryParse(tbTunnelmeter.Text, pTun)
-                            tbTunnelmeter.Text = Format(pTun, "G" + (pTun.ToString.Length - 1).ToString)
+                            tbTunnelmeter.Text = Format(pTun, "G" + (pTun.ToString.Length).ToString)
                         End If
                     End If
 
@@ -562,7 +562,7 @@ Partial Public Class fGTMGeolDok
                         Else
                             Dim pOLU As Double = 0.0
                             Double.TryParse(tbAvgDistance.Text, pOLU)
-                            tbAvgDistance.Text = Format(pOLU, "G" + (pOLU.ToString.Length - 1).ToString)
+                            tbAvgDistance.Text = Format(pOLU, "G" + (pOLU.ToString.Length).ToString)
                         End If
                     End If
 
@@ -585,7 +585,7 @@ Partial Public Class fGTMGeolDok
                         Else
                             Dim pA As Double = 0.0
                             Double.TryParse(tbAzimuth.Text, pA)
-                            tbAzimuth.Text = Format(pA, "G" + (pA.ToString.Length - 1).ToString)
+                            tbAzimuth.Text = Format(pA, "G" + (pA.ToString.Length).ToString)
                         End If
                     End If
 
@@ -617,7 +617,7 @@ Partial Public Class fGTMGeolDok
                             Else
                                 Dim pMWE As Double = 0.0
                                 Double.TryParse(tbMaxWeightExpl.Text, pMWE)
-                                tbMaxWeightExpl.Text = Format(pMWE, "G" + (pMWE.ToString.Length - 1).ToString)
+                                tbMaxWeightExpl.Text = Format(pMWE, "G" + (pMWE.ToString.Length).ToString)
                             End If
                         End If
                     End If
@@ -659,7 +659,7 @@ Partial Public Class fGTMGeolDok
                                         ' The prefix is kept and only the number after it is
                                         ' reformatted. Example: ">2.5" takes "G2" for "2.5" and
                                         ' stays ">2.5".
-                                        tbOutflow.Text = tbOutflow.Text.Substring(0, 1) + Format(pOF, "G" + (pOF.ToString.Length - 1).ToString)
+                                        tbOutflow.Text = tbOutflow.Text.Substring(0, 1) + Format(pOF, "G" + (pOF.ToString.Length).ToString)
                                     End If
                                 Else
                                     MsgBox(LocRM.GetString("sMsg90_fGTMGeolDok"), vbExclamation, LocRM.GetString("sLbl1_fGTMGeolDok"))
@@ -686,7 +686,7 @@ Partial Public Class fGTMGeolDok
                             Else
                                 Dim pPCQ As Double = 0.0
                                 Double.TryParse(tbOutflow.Text, pPCQ)
-                                tbOutflow.Text = Format(pPCQ, "G" + (pPCQ.ToString.Length - 1).ToString)
+                                tbOutflow.Text = Format(pPCQ, "G" + (pPCQ.ToString.Length).ToString)
                             End If
                         End If
                     End If
@@ -714,7 +714,7 @@ Partial Public Class fGTMGeolDok
                         Else
                             Dim pF1R As Double = 0.0
                             Double.TryParse(tbR1_rating.Text, pF1R)
-                            tbR1_rating.Text = Format(pF1R, "G" + (pF1R.ToString.Length - 1).ToString)
+                            tbR1_rating.Text = Format(pF1R, "G" + (pF1R.ToString.Length).ToString)
 
 
                             Dim b As Object
@@ -872,7 +872,7 @@ Partial Public Class fGTMGeolDok
                         Else
                             Dim pF1R As Double = 0.0
                             Double.TryParse(tbR2_rating.Text, pF1R)
-                            tbR2_rating.Text = Format(pF1R, "G" + (pF1R.ToString.Length - 1).ToString)
+                            tbR2_rating.Text = Format(pF1R, "G" + (pF1R.ToString.Length).ToString)
 
                             Dim b As Object
                             Dim lB As New List(Of Byte)
@@ -997,7 +997,7 @@ Partial Public Class fGTMGeolDok
                         Else
                             Dim pF1R As Double = 0.0
                             Double.TryParse(tbR3_rating.Text, pF1R)
-                            tbR3_rating.Text = Format(pF1R, "G" + (pF1R.ToString.Length - 1).ToString)
+                            tbR3_rating.Text = Format(pF1R, "G" + (pF1R.ToString.Length).ToString)
 
                             Dim b As Object
                             Dim lB As New List(Of Byte)
@@ -1125,7 +1125,7 @@ Partial Public Class fGTMGeolDok
                         Else
                             Dim pSD As Double = 0.0
                             Double.TryParse(tbR4_rating_disc.Text, pSD)
-                            tbR4_rating_disc.Text = Format(pSD, "G" + (pSD.ToString.Length - 1).ToString)
+                            tbR4_rating_disc.Text = Format(pSD, "G" + (pSD.ToString.Length).ToString)
 
                             Dim b As Object
                             Dim lB As New List(Of Byte)
@@ -1250,7 +1250,7 @@ Partial Public Class fGTMGeolDok
                         Else
                             Dim pSS As Double = 0.0
                             Double.TryParse(tbR4_rating_sep.Text, pSS)
-                            tbR4_rating_sep.Text = Format(pSS, "G" + (pSS.ToString.Length - 1).ToString)
+                            tbR4_rating_sep.Text = Format(pSS, "G" + (pSS.ToString.Length).ToString)
 
                             Dim b As Object
                             Dim lB As New List(Of Byte)
@@ -1372,7 +1372,7 @@ Partial Public Class fGTMGeolDok
                         Else
                             Dim pSR As Double = 0.0
                             Double.TryParse(tbR4_rating_roug.Text, pSR)
-                            tbR4_rating_roug.Text = Format(pSR, "G" + (pSR.ToString.Length - 1).ToString)
+                            tbR4_rating_roug.Text = Format(pSR, "G" + (pSR.ToString.Length).ToString)
 
                             Dim b As Object
                             Dim lB As New List(Of Byte)
@@ -1494,7 +1494,7 @@ Partial Public Class fGTMGeolDok
                         Else
                             Dim pSR As Double = 0.0
                             Double.TryParse(tbR4_rating_inf.Text, pSR)
-                            tbR4_rating_inf.Text = Format(pSR, "G" + (pSR.ToString.Length - 1).ToString)
+                            tbR4_rating_inf.Text = Format(pSR, "G" + (pSR.ToString.Length).ToString)
 
                             Dim b As Object
                             Dim lB As New List(Of Byte)
@@ -1616,7 +1616,7 @@ Partial Public Class fGTMGeolDok
                         Else
                             Dim pSR As Double = 0.0
                             Double.TryParse(tbR4_rating_wea.Text, pSR)
-                            tbR4_rating_wea.Text = Format(pSR, "G" + (pSR.ToString.Length - 1).ToString)
+                            tbR4_rating_wea.Text = Format(pSR, "G" + (pSR.ToString.Length).ToString)
 
                             Dim b As Object
                             Dim lB As New List(Of Byte)
@@ -1789,7 +1789,7 @@ Partial Public Class fGTMGeolDok
                         Else
                             Dim pDR0 As Double = 0.0
                             Double.TryParse(tbR6_rating.Text, pDR0)
-                            tbR6_rating.Text = Format(pDR0, "G" + (pDR0.ToString.Length - 1).ToString)
+                            tbR6_rating.Text = Format(pDR0, "G" + (pDR0.ToString.Length).ToString)
 
                             Dim b As Object
                             Dim lB As New List(Of Byte)

@@ -93,14 +93,14 @@ Partial Public Class fMap
             Dim da As New MySqlDataAdapter(skommand, conn)
             da.Fill(dt)
 
-            If System.IO.File.Exists(sAppLocal & "\dtParamTranslat.xml") Then
-                System.IO.File.Delete(sAppLocal & "\dtParamTranslat.xml")
+            If System.IO.File.Exists(sAppLocal & "dtParamTranslat.xml") Then
+                System.IO.File.Delete(sAppLocal & "dtParamTranslat.xml")
             End If
 
             ' The table needs a name here, because DataTable.WriteXml throws when TableName is
             ' empty.
             dt.TableName = "ParamTranslat"
-            dt.WriteXml(sAppLocal & "\dtParamTranslat.xml")
+            dt.WriteXml(sAppLocal & "dtParamTranslat.xml")
 
             'FILL THE AREA COMBOBOX ON THE TOOLBAR
             sKommand = "SELECT Area FROM `vUser_areas_" & Replace(UserName, "`", "``") & "`;"
@@ -126,12 +126,12 @@ Partial Public Class fMap
         Else
             'if the local file of paramtranslat does not exist, it must be filled
             'If not, it exists at the local folder of user
-            If Not System.IO.File.Exists(sAppLocal & "\dtParamTranslat.xml") Then
+            If Not System.IO.File.Exists(sAppLocal & "dtParamTranslat.xml") Then
                 ' The offline copy is built only when no cached file exists. An existing file from
                 ' an earlier online session is kept as it is.
                 dt = FillParamTranslat()
                 dt.TableName = "ParamTranslat"
-                dt.WriteXml(sAppLocal & "\dtParamTranslat.xml")
+                dt.WriteXml(sAppLocal & "dtParamTranslat.xml")
             End If
         End If
 
