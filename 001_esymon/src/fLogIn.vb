@@ -61,9 +61,11 @@ Public Class fLogIn
         End If
 
         ' The same server, port and database as CheckAndUpdateMySQLConnection; the account is
-        ' the user's own MariaDB account.
+        ' the user's own MariaDB account. A pooled session is reset when it is taken again, so a
+        ' SET SQL_SAFE_UPDATES = 1 that a form leaves behind does not reach the next statements.
         Dim csb As New MySqlConnectionStringBuilder With {.Server = "127.0.0.1", .Port = 3306, .Database = "isymon",
-            .UserID = tbUserName.Text, .Password = tbPassword.Text, .ConnectionTimeout = CUInt(iConnectionTimeout), .CharacterSet = "utf8mb4"}
+            .UserID = tbUserName.Text, .Password = tbPassword.Text, .ConnectionTimeout = CUInt(iConnectionTimeout), .CharacterSet = "utf8mb4",
+            .ConnectionReset = True}
         Dim myConn As New MySqlConnection(csb.ConnectionString)
         Cursor.Current = Cursors.WaitCursor
         Try

@@ -50,6 +50,7 @@ Public Class HGEditTests
                                    CType(GetType(FileDialog).GetField("fileNameComboBox", bf).GetValue(dlg), ComboBox).Text = sFile
                                    CType(GetType(FileDialog).GetField("openSaveButton", bf).GetValue(dlg), Button).PerformClick()
                                End Sub
+            dlg.InitialDirectory = IO.Path.GetDirectoryName(sFile)
             t.Start()
             bt.PerformClick()
         End Using
@@ -114,7 +115,8 @@ Public Class HGEditTests
             Dim o = a.AddObject("D1")
             a.Sample(o, "2024-07-01 10:00", "Waterlevel", "=", 1)
             Exec("INSERT INTO ObjectsRL (OID, myDate, RL) VALUES (@O, '2024-01-01', 300);", "@O", o)
-            Dim sFile = IO.Path.GetTempFileName()
+            ' A folder of its own: Mono's file dialog hangs in a folder with pictures (/tmp).
+            Dim sFile = IO.Path.Combine(IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())).FullName, "log.txt")
             IO.File.WriteAllLines(sFile, {"Date;Time;Level", "2024-07-01;10:00;2.5", "2024-07-01;11:00;3.25", "2024-07-01;12:00;4"})
             Using f = Open()
                 Using d As New Dialogs

@@ -501,9 +501,6 @@ Partial Public Class fBHinfo
             ' Disconnect comes only after every task has finished, because all tasks share the one
             ' client.
             client.Disconnect()
-            If dgvImages.RowCount > 0 Then
-                pbBHinfo.Image = myGetImage(dgvImages.Rows(0).Cells(3).Value)
-            End If
 
         Catch ex As Exception
             Dim VerHelper As New VersionHelper

@@ -1,0 +1,185 @@
+Imports Renci.SshNet
+Imports ZedGraph
+
+''' <summary>
+''' Identify on the map (issue 9): fBHinfo for the chosen objects, opened as fMap's btShowGraph_Click
+''' opens it — time series, geochemical diagrams, editing of values and the objects' documents.
+''' </summary>
+<Collection("database")>
+Public Class BHinfoTests
+    ''' <summary>An area whose type is read by fBHinfo, with water objects W1 and W2.</summary>
+    Private Shared Function NewArea(sName As String, ByRef iOIDs As List(Of Integer)) As TestArea
+        Dim a As New TestArea(sName)
+        Exec("UPDATE TypMon SET FormRead = 'fBHinfo' WHERE Area = @A;", "@A", a.Name)
+        iOIDs = New List(Of Integer) From {a.AddObject("W1"), a.AddObject("W2")}
+        Return a
+    End Function
+
+    ''' <summary>A water sample of the object at sDate with the values given as parameter/value pairs, all with '='.</summary>
+    Private Shared Sub WaterSample(a As TestArea, iOID As Integer, sDate As String, ParamArray pv() As Object)
+        Dim iSID = a.Sample(iOID, sDate)
+        Exec("UPDATE SampleTab SET Material = 'Water' WHERE SID = @S;", "@S", iSID)
+        For k As Integer = 0 To pv.Length - 2 Step 2
+            Exec("INSERT INTO ValueTab (SID, Parameter, Operator, ValPar) VALUES (@S, @P, '=', @V);", "@S", iSID, "@P", pv(k), "@V", pv(k + 1))
+        Next
+    End Sub
+
+    ''' <summary>fBHinfo as fMap's btShowGraph_Click constructs it, shown, with the whole of 2024 as the date range.</summary>
+    Private Shared Function Open(a As TestArea, sObjects() As String, iOIDs As List(Of Integer)) As fBHinfo
+        Dim f As New fBHinfo(sObjects, a.Name, New List(Of String) From {a.Type}, Nothing, Nothing, Nothing, "", iOIDs)
+        f.Show()
+        f.dtpFrom.Value = #2024-01-01# : f.dtpTo.Value = #2024-12-31#
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub TimeSeriesOfTwoObjectsDrawsACurvePerObjectAndTabulatesTheValues()
+        Dim iOIDs As List(Of Integer) = Nothing
+        Using a = NewArea("T_bhts", iOIDs), d As New Dialogs
+            WaterSample(a, iOIDs(0), "2024-03-01", "Waterlevel", 2.5)
+            WaterSample(a, iOIDs(0), "2024-03-02", "Waterlevel", 0.5)
+            Exec("UPDATE ValueTab v JOIN SampleTab s ON v.SID = s.SID SET v.Operator = '<' WHERE s.Area = @A AND s.myDate = '2024-03-02';", "@A", a.Name)
+            WaterSample(a, iOIDs(1), "2024-03-01", "Waterlevel", 3)
+            Using f = Open(a, {"W1", "W2"}, iOIDs)
+                Assert.Equal({"Waterlevel"}, f.lvParametr_water.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
+                Assert.False(f.tsbEdit.Enabled)   ' values are edited for one object only
+                f.lvParametr_water.Items(0).Checked = True
+                f.tsbShowTabGra.PerformClick()
+                Dim W1 = Function() f.zg1.MasterPane.PaneList(0).CurveList(0).Points
+                Assert.Equal({"W1_Waterlevel [m]", "W2_Waterlevel [m]"}, f.zg1.MasterPane.PaneList.SelectMany(Function(p) p.CurveList).Select(Function(c) c.Label.Text))
+                Assert.Equal({"2024-03-01 2.5 3", "2024-03-02 <0.5 "}, f.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(
+                             Function(r) CDate(r.Cells("myDate").Value).ToString("yyyy-MM-dd") & " " & r.Cells("W1_Waterlevel").Value & " " & r.Cells("W2_Waterlevel").Value))
+                ' The limit value "<0.5" plots halved, as 0.5, or not at all (the line joins over the gap).
+                For Each m In {(0, {2.5, 0.25}), (1, {2.5, 0.5}), (2, {2.5})}
+                    f.cbLimitValues.SelectedIndex = m.Item1
+                    f.tsbShowTabGra.PerformClick()
+                    Assert.Equal(m.Item2, Enumerable.Range(0, W1().Count).Select(Function(i) W1()(i).Y))
+                Next
+            End Using
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OneObjectSeriesShowsItsLimitAsADashedLine()
+        Dim iOIDs As List(Of Integer) = Nothing
+        Using a = NewArea("T_bhlimit", iOIDs), d As New Dialogs
+            WaterSample(a, iOIDs(0), "2024-03-01", "Waterlevel", 2.5)
+            WaterSample(a, iOIDs(0), "2024-03-05", "Waterlevel", 3.5)
+            Exec("INSERT INTO ParamObjectLimit (PID, Param_name, OID, Short_name, Area, Limit_type, Max) VALUES (1, 'Waterlevel', @O, 'W1', @A, 'Alarm', 3);", "@O", iOIDs(0), "@A", a.Name)
+            Try
+                Using f = Open(a, {"W1"}, iOIDs.Take(1).ToList)
+                    f.lvParametr_water.Items(0).Checked = True
+                    f.tsbShowTabGra.PerformClick()
+                    Dim curves = f.zg1.MasterPane.PaneList.SelectMany(Function(p) p.CurveList).Cast(Of LineItem).ToList
+                    Assert.Equal({"Waterlevel [m] 2.5 3.5 Solid", "Alarm_" & LocRM.GetString("Max").ToLower & "_Waterlevel [m] 3 3 Dash"}, curves.Select(
+                                 Function(c) c.Label.Text & " " & c.Points(0).Y & " " & c.Points(1).Y & " " & c.Line.Style.ToString))
+                    Assert.Equal({"2.5", "3.5"}, f.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Waterlevel").Value)))
+                End Using
+            Finally
+                Exec("DELETE FROM ParamObjectLimit WHERE Area = @A;", "@A", a.Name)
+            End Try
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PiperOfTwoSamplesOnOneDatePlacesPureSamplesAtTheirCorners()
+        Dim iOIDs As List(Of Integer) = Nothing
+        Using a = NewArea("T_bhpiper", iOIDs), d As New Dialogs
+            ' W1 is pure Ca-HCO3, W2 pure Na-Cl; the other ions of the full set are 0.
+            WaterSample(a, iOIDs(0), "2024-04-01", "Ca", 40, "Mg", 0, "Na", 0, "K", 0, "HCO3", 61, "Cl", 0, "SO4", 0, "NO3", 0)
+            WaterSample(a, iOIDs(1), "2024-04-01", "Ca", 0, "Mg", 0, "Na", 23, "K", 0, "HCO3", 0, "Cl", 35.5, "SO4", 0, "NO3", 0)
+            WaterSample(a, iOIDs(1), "2024-04-02", "Ca", 40, "Mg", 0, "Na", 0, "K", 0, "HCO3", 61, "Cl", 0, "NO3", 0)   ' no SO4: not listed
+            Using f = Open(a, {"W1", "W2"}, iOIDs)
+                f.tcBHinfo.SelectedTab = f.tpGeochem
+                f.tcDiagrams.SelectedTab = f.tpPiper
+                Assert.Equal({"2024-04-01 00:00:00 | W1,W2"}, f.lvDates.Items.Cast(Of ListViewItem).Select(Function(i) i.Text & " | " & i.SubItems(1).Text))
+                f.lvDates.Items(0).Checked = True
+                f.btCreateGeochem.PerformClick()
+                ' DrawPiperPnts puts the cation point at pVBcat + shares of Na+K and Mg, the anion point at pVBani + shares of Cl and SO4.
+                For Each w In {("W1", "Ca 100 Mg 0 Na+K 0 HCO3 100 Cl 0 SO4 0"), ("W2", "Ca 0 Mg 0 Na+K 100 HCO3 0 Cl 100 SO4 0")}
+                    Dim dt = f.CreateTab4GeochemVrt(w.Item1, "", #2024-04-01#)
+                    Assert.Equal(w.Item2, String.Join(" ", {"Ca", "Mg", "Na+K", "HCO3", "Cl", "SO4"}.Select(Function(s) s & " " & Math.Round(CDbl(dt.Select("Parameter = '" & s & "'")(0)("ProConc")), 6))))
+                Next
+            End Using
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EditedValueIsSavedWithItsOldValueAndEditor()
+        Dim iOIDs As List(Of Integer) = Nothing
+        Using a = NewArea("T_bhedit", iOIDs), d As New Dialogs
+            WaterSample(a, iOIDs(0), "2024-03-01", "Waterlevel", 0.5)
+            Exec("UPDATE ValueTab v JOIN SampleTab s ON v.SID = s.SID SET v.Operator = '<' WHERE s.Area = @A;", "@A", a.Name)
+            Using f = Open(a, {"W1"}, iOIDs.Take(1).ToList)
+                f.lvParametr_water.Items(0).Checked = True
+                f.tsbEdit.PerformClick()
+                f.DataGridView1.CurrentCell = f.DataGridView1.Rows(0).Cells("Waterlevel")
+                f.DataGridView1.BeginEdit(True)
+                f.DataGridView1.EditingControl.Text = "4.5"
+                f.DataGridView1.EndEdit()
+                f.tsbSave.PerformClick()
+            End Using
+            Assert.Empty(d.Texts)
+            Dim r = Table("SELECT v.Operator, v.ValPar, v.Edited, v.Old FROM ValueTab v JOIN SampleTab s ON v.SID = s.SID WHERE s.Area = @A;", "@A", a.Name).Rows.Cast(Of DataRow).Single
+            Assert.Equal("= 4.5 esadmin", r(0) & " " & r(1) & " " & r(2))
+            Assert.StartsWith("|" & LocRM.GetString("sMsg18_fBHinfo") & "<0.5" & LocRM.GetString("sMsg20_fBHinfo") & "4.5" & LocRM.GetString("sMsg21_fBHinfo"), CStr(r(3)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DocumentOfTheObjectOnTheServerIsListedAndDownloaded()
+        Dim iOIDs As List(Of Integer) = Nothing
+        Using a = NewArea("T_bhdoc", iOIDs), d As New Dialogs, sftp As New SftpClient(sFTPLinq, iFTPPort, sFTPUserName, sFTPPassword), ms As New IO.MemoryStream
+            ' W2 has neither values nor documents.
+            Open(a, {"W2"}, iOIDs.Skip(1).ToList).Dispose()
+            Assert.Equal({LocRM.GetString("sMsg2_fBHinfo")}, d.Texts)
+            d.Texts.Clear()
+            For Each s In {"T_bhdoc.png", "T_bhdoc_missing.png"}
+                Exec("INSERT INTO Documents (Doc_link, Doc_name, OID, Short_name, Area, Type) VALUES (@L, 'Photo', @O, 'W1', @A, 'Photo');", "@L", "/Documents/" & s, "@O", iOIDs(0), "@A", a.Name)
+            Next
+            Call New Bitmap(2, 2).Save(ms, Imaging.ImageFormat.Png)
+            sftp.Connect()
+            ' Only the file that Documents links to is listed, not the other file in the folder.
+            For Each s In {"T_bhdoc.png", "T_bhdoc_other.png"}
+                sftp.WriteAllBytes("/" & sFTPSubDir & "/Documents/" & s, ms.ToArray)
+            Next
+            Dim sLocal = IO.Path.Combine(KnownFolders.GetPath(KnownFolder.Downloads), "T_bhdoc.png")
+            Try
+                Using f = Open(a, {"W1"}, iOIDs.Take(1).ToList)
+                    Assert.Equal({"T_bhdoc.png " & sLocal}, f.dgvImages.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & " " & r.Cells(3).Value))
+                    Assert.Equal(ms.ToArray, IO.File.ReadAllBytes(sLocal))
+                    Assert.NotNull(f.pbBHinfo.Image)
+                End Using
+                Assert.Equal({LocRM.GetString("myFile") & " T_bhdoc_missing.png " & LocRM.GetString("sMsg43_fBHinfo")}, d.Texts)
+                Assert.False(IO.File.Exists(IO.Path.Combine(KnownFolders.GetPath(KnownFolder.Downloads), "T_bhdoc_missing.png")))
+            Finally
+                For Each s In {"T_bhdoc.png", "T_bhdoc_other.png"}
+                    sftp.DeleteFile("/" & sFTPSubDir & "/Documents/" & s)
+                Next
+                IO.File.Delete(sLocal)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DocumentThatIsNoPictureIsDownloadedWithoutAnError()
+        Dim iOIDs As List(Of Integer) = Nothing
+        Using a = NewArea("T_bhpdf", iOIDs), d As New Dialogs, sftp As New SftpClient(sFTPLinq, iFTPPort, sFTPUserName, sFTPPassword)
+            Exec("INSERT INTO Documents (Doc_link, Doc_name, OID, Short_name, Area, Type) VALUES ('/Documents/T_bhpdf.pdf', 'Plan', @O, 'W1', @A, 'Plan');", "@O", iOIDs(0), "@A", a.Name)
+            sftp.Connect()
+            sftp.WriteAllText("/" & sFTPSubDir & "/Documents/T_bhpdf.pdf", "%PDF-1.4 plan")
+            Dim sLocal = IO.Path.Combine(KnownFolders.GetPath(KnownFolder.Downloads), "T_bhpdf.pdf")
+            Try
+                Open(a, {"W1"}, iOIDs.Take(1).ToList).Dispose()
+                Assert.Equal("%PDF-1.4 plan", IO.File.ReadAllText(sLocal))
+            Finally
+                sftp.DeleteFile("/" & sFTPSubDir & "/Documents/T_bhpdf.pdf")
+                IO.File.Delete(sLocal)
+            End Try
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+End Class

@@ -1,0 +1,186 @@
+Imports System.Globalization
+Imports System.Reflection
+Imports DocumentFormat.OpenXml
+Imports DocumentFormat.OpenXml.Packaging
+Imports DocumentFormat.OpenXml.Spreadsheet
+Imports Renci.SshNet
+
+''' <summary>
+''' Issue 15: weather data (fMeteo), documents linked to objects (fAddDocs) and objects (fAdd_Object).
+''' </summary>
+<Collection("database")>
+Public Class MeteoDocsObjectsTests
+    ''' <summary>
+    ''' A ZENTRA ZL6 export as fMeteo reads it from row 3 on: row 3 headings in shared strings, then one
+    ''' row an hour from 2 June 10:00, the time in a custom date format, 15 numbers (air temperature in
+    ''' column I, pressure in K) with column C left out.
+    ''' </summary>
+    Private Shared Function Workbook() As String
+        Dim sFile = IO.Path.Combine(NewDir(), "T_meteo.xlsx"), sCols = "ABCDEFGHIJKLMNOP"
+        Using oDoc = SpreadsheetDocument.Create(sFile, SpreadsheetDocumentType.Workbook)
+            Dim wb = oDoc.AddWorkbookPart(), ws = wb.AddNewPart(Of WorksheetPart)(), oData As New SheetData
+            ws.Worksheet = New Worksheet(oData)
+            wb.Workbook = New Workbook(New Sheets(New Sheet With {.Id = wb.GetIdOfPart(ws), .SheetId = 1UI, .Name = "Data"}))
+            wb.AddNewPart(Of SharedStringTablePart)().SharedStringTable = New SharedStringTable(sCols.Select(Function(c) New SharedStringItem(New Text(If(c = "A"c, "Timestamp", "P" & c)))))
+            wb.AddNewPart(Of WorkbookStylesPart)().Stylesheet = New Stylesheet(New NumberingFormats(New NumberingFormat With {.NumberFormatId = 164UI, .FormatCode = "dd.mm.yyyy hh:mm"}),
+                                                                              New CellFormats(New CellFormat, New CellFormat With {.NumberFormatId = 164UI}))
+            oData.Append(New Row(Enumerable.Range(0, 16).Select(Function(k) New Cell With {.CellReference = sCols(k) & "3", .DataType = CellValues.SharedString, .CellValue = New CellValue(k.ToString)})) With {.RowIndex = 3UI})
+            For h As Integer = 0 To 1
+                Dim r As New Row With {.RowIndex = CUInt(4 + h)}
+                r.Append(New Cell With {.CellReference = "A" & 4 + h, .StyleIndex = 1UI, .CellValue = New CellValue(New Date(2024, 6, 2, 10 + h, 0, 0).ToOADate.ToString(CultureInfo.InvariantCulture))})
+                For k As Integer = 1 To 15
+                    Dim dVal As Double = If(k = 8, 21.5 + h, If(k = 10, 98.7 - h / 10, k))
+                    If k <> 2 Then r.Append(New Cell With {.CellReference = sCols(k) & 4 + h, .CellValue = New CellValue(dVal.ToString(CultureInfo.InvariantCulture))})
+                Next
+                oData.Append(r)
+            Next
+        End Using
+        Return sFile
+    End Function
+
+    ''' <summary>
+    ''' A new empty folder for the files a test picks in a file dialog: Mono's dialog deadlocks making
+    ''' thumbnails when it opens in a folder with pictures, such as the shared temporary folder.
+    ''' </summary>
+    Private Shared Function NewDir() As String
+        Return IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath, Guid.NewGuid.ToString("N"))).FullName
+    End Function
+
+    <Fact>
+    Public Sub WeatherOfTwoStationsIsSavedWithoutTheBadRowAndNotTwice()
+        Using a As New TestArea("T_meteo", "fMeteo"), d As New Answers
+            a.AddObject("MS1") : a.AddObject("MS2")
+            d.File = Workbook()
+            Using f As New fMeteo
+                f.Show()
+                f.cbAuthor.SelectedItem = "Tester"
+                ' MS1 from the clipboard; the row with a bad date stays out after the user agreed.
+                Clipboard.SetText(String.Join(vbCrLf, {"Date/Time" & vbTab & "Temp" & vbTab & "Pressure", "2024-06-01 10:00" & vbTab & "12.5" & vbTab & "101.2",
+                                                       "2024-13-01 10:30" & vbTab & "13" & vbTab & "101", "2024-06-01 11:00" & vbTab & "13,5" & vbTab & "101.3"}))
+                f.ListView1.Items(0).Selected = True
+                f.btPaste.PerformClick()
+                f.btAddData.PerformClick()
+                f.btAddData.PerformClick()   ' the same data again: all of it is stored already
+                Assert.Equal(System.Drawing.Color.LightYellow, f.dgvImportData.Rows(3).Cells(1).Style.BackColor)
+            End Using
+            ' MS2 from the ZL6 workbook, where the 7th and 8th columns are air temperature and pressure.
+            Using f As New fMeteo
+                f.Show()
+                f.cbAuthor.SelectedItem = "Tester"
+                f.ListView1.Items(1).Selected = True
+                f.OpenFileDialog1.InitialDirectory = IO.Path.GetDirectoryName(d.File)
+                f.cbDataSource.SelectedItem = "ZentraCloud - ZL6"
+                f.btImportData.PerformClick()
+                Assert.Equal({"Timestamp PB PC PF", "2024-06-02 10:00:00 1  5"}, {2, 3}.Select(Function(i) String.Join(" ", f.dgvImportData.Rows(i).Cells.Cast(Of DataGridViewCell).Take(4).Select(Function(c) c.Value))))
+                f.dgvImportData.Rows(0).Cells(6).Value = "Temp" : f.dgvImportData.Rows(0).Cells(7).Value = "Pressure"
+                f.btAddData.PerformClick()
+            End Using
+            Assert.Equal({LocRM.GetString("sMsg26_fConvergence"), LocRM.GetString("sMsg26_fConvergence")}, d.Texts)
+            Assert.Equal({"MS1 2024-06-01 10:00 Pressure 101.2", "MS1 2024-06-01 10:00 Temp 12.5", "MS1 2024-06-01 11:00 Pressure 101.3", "MS1 2024-06-01 11:00 Temp 13.5",
+                          "MS2 2024-06-02 10:00 Pressure 98.7", "MS2 2024-06-02 10:00 Temp 21.5", "MS2 2024-06-02 11:00 Pressure 98.6", "MS2 2024-06-02 11:00 Temp 22.5"},
+                         Lines(Table("SELECT Object, DATE_FORMAT(myDate, '%Y-%m-%d %H:%i'), Parameter, ValPar FROM vSampleValue_esadmin WHERE Area = @A ORDER BY Object, myDate, Parameter;", "@A", a.Name)))
+            IO.Directory.Delete(IO.Path.GetDirectoryName(d.File), True)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TwoDocumentsAreUploadedAndLinkedAndDeleteLinkRemovesOnlyThatRow()
+        Using a As New TestArea("T_adddocs"), d As New Answers, sftp As New SftpClient(sFTPLinq, iFTPPort, sFTPUserName, sFTPPassword)
+            sftp.Connect()
+            Dim sPaths = {"plan", "photo"}.Select(Function(s) "/" & sFTPSubDir & "/Documents/T_adddocs_" & s & ".txt").ToArray
+            For Each s In sPaths.Where(AddressOf sftp.Exists) : sftp.DeleteFile(s) : Next
+            For Each s In {"D1", "D2"} : Exec("UPDATE Objects_pnts SET Lat_dec = 1, Lon_dec = 2 WHERE OID = @O;", "@O", a.AddObject(s)) : Next
+            Dim sDir = NewDir()
+            Using f As New fAddDocs("", "", Nothing)
+                f.Show()
+                f.OpenFileDialog1.InitialDirectory = sDir
+                f.cbArea.SelectedItem = a.Name : f.cbMonitor.SelectedItem = a.Type
+                ' The plan goes to D1 and D2, the photo to D1.
+                For Each s In {"plan", "photo"}
+                    d.File = IO.Path.Combine(sDir, "T_adddocs_" & s & ".txt")
+                    IO.File.WriteAllText(d.File, s & " v1")
+                    f.btOpen.PerformClick()
+                    f.chlbObjects.SetItemChecked(0, True) : f.chlbObjects.SetItemChecked(1, s = "plan")
+                    f.btOk.PerformClick()
+                Next
+                f.TabControl1.SelectedTab = f.tpDel
+                f.cbAreaDel.SelectedItem = a.Name : f.cbMonitorDel.SelectedItem = a.Type : f.lbObjects.SelectedItem = "D1"
+                f.lvDoc2Del.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "T_adddocs_plan").Selected = True
+                f.btDelLink.PerformClick()
+                Assert.Equal({"T_adddocs_photo"}, f.lvDoc2Del.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+                Assert.True(f.DocumentsEdited)
+            End Using
+            Assert.Equal({LocRM.GetString("Delete") & ": T_adddocs_plan" & vbCrLf & LocRM.GetString("GoOn")}, d.Texts)
+            Assert.Equal({"D1 T_adddocs_photo /Documents/T_adddocs_photo.txt", "D2 T_adddocs_plan /Documents/T_adddocs_plan.txt"},
+                         Lines(Table("SELECT Short_name, Doc_name, Doc_link FROM Documents WHERE Area = @A ORDER BY Short_name;", "@A", a.Name)))
+            Assert.Equal({"plan v1", "photo v1"}, sPaths.Select(Function(s) sftp.ReadAllText(s)))
+            For Each s In sPaths : sftp.DeleteFile(s) : Next
+            IO.Directory.Delete(sDir, True)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ObjectIsCreatedOnceEditedAndDeleted()
+        Using a As New TestArea("T_addobj"), d As New Answers
+            Using f As New fAdd_Object()
+                f.Show()
+                f.cbArea.SelectedItem = a.Name : f.cbMonitor.SelectedItem = a.Type
+                f.tbName.Text = "OB1" : f.tbX.Text = "10" : f.tbY.Text = "20,5"
+                f.btCreate.PerformClick()
+                f.btCreate.PerformClick()   ' the name is taken now
+            End Using
+            Dim iOID = CInt(Table("SELECT OID FROM Objects_pnts p JOIN OrderObjects USING (OID) WHERE p.Area = @A;", "@A", a.Name).Rows.Cast(Of DataRow).Single()(0))
+            ' Opened for the object as the geological documentation opens it: X is changed.
+            Using f As New fAdd_Object(iOID)
+                f.Show()
+                f.dgvObjectEdit.Rows(4).Cells(1).Value = "11,5"
+                f.btSaveEdits.PerformClick()
+                Assert.Equal({a.Name & " " & a.Type}, f.AreasEdited.Select(Function(l) String.Join(" ", l)))
+            End Using
+            Assert.Equal({"OB1 11.5 20.5"}, Lines(Table("SELECT Short_name, Lon_dec, Lat_dec FROM Objects_pnts WHERE Area = @A;", "@A", a.Name)))
+            Using f As New fAdd_Object()
+                f.Show()
+                f.TabControl1.SelectedTab = f.tpDelete
+                f.cbAreaDel.SelectedItem = a.Name : f.cbObject.SelectedItem = "OB1"
+                f.btDelete.PerformClick()
+                Assert.Equal(1, f.AreasEdited.Count)
+            End Using
+            Exec("DELETE FROM Deleted_data WHERE Area = @A;", "@A", a.Name)
+            Assert.Equal({LocRM.GetString("sMsg13_fAdd_Object"), LocRM.GetString("sMsg39_fAdd_Object") & " " & iOID & "." & vbCrLf & LocRM.GetString("GoOn")}, d.Texts)
+            Assert.Empty(Table("SELECT OID FROM Objects_pnts WHERE Area = @A UNION SELECT OID FROM OrderObjects WHERE Area = @A;", "@A", a.Name).Rows)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Answers the modal dialogs of the test's thread: a file dialog gets File and OK, any other dialog
+    ''' Yes; keeps the message box texts (else the form's name).
+    ''' </summary>
+    Private Class Answers
+        Implements IDisposable
+        Public ReadOnly Texts As New List(Of String)
+        Public File As String
+        Private WithEvents Tmr As New Timer With {.Interval = 50, .Enabled = True}
+
+        Private Shared Function Field(o As Object, sName As String, Optional t As Type = Nothing) As Object
+            Dim fi = If(t, o.GetType).GetField(sName, BindingFlags.NonPublic Or BindingFlags.Instance)
+            Return If(fi Is Nothing, Nothing, fi.GetValue(o))
+        End Function
+
+        Private Sub Tmr_Tick(sender As Object, e As EventArgs) Handles Tmr.Tick
+            For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso Not x.InvokeRequired).ToList
+                Dim fd = TryCast(Field(f, "owner"), FileDialog)
+                If fd IsNot Nothing Then
+                    CType(Field(fd, "fileNameComboBox", GetType(FileDialog)), ComboBox).Text = File
+                    CType(Field(fd, "openSaveButton", GetType(FileDialog)), Button).PerformClick()
+                Else
+                    Texts.Add(If(CStr(Field(f, "msgbox_text")), f.Name))
+                    f.DialogResult = DialogResult.Yes
+                End If
+            Next
+        End Sub
+
+        Sub Dispose() Implements IDisposable.Dispose
+            Tmr.Dispose()
+        End Sub
+    End Class
+End Class
