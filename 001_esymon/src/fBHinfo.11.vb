@@ -99,7 +99,7 @@ Partial Public Class fBHinfo
             Dim iVseckuSize As Long = CType(dFileSize / 1024 ^ 2, Long)
 
             Dim myInfo1 As New BGWorkerObject
-            myInfo1.sDownUp = "download"
+            myInfo1.sDownUp = "upload"
 
             bWorkerSFTP.WorkerReportsProgress = True
             bWorkerSFTP.RunWorkerAsync(myInfo1)
