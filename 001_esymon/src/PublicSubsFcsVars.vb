@@ -2031,6 +2031,26 @@ Module PublicSubsFcsVars
     ''' <summary>
     ''' Smaže soubor z FTP serveru (cesta jako u CheckIfFtpFileExists). Vrací "ok" nebo "error".
     ''' </summary>
+    ''' <summary>
+    ''' FTP upload of the files into the server folder of the documents, one after another, for a
+    ''' worker's DoWork; the worker reports the share of files sent.
+    ''' </summary>
+    Sub UploadFilesFtp(ByVal lFiles As List(Of String), ByVal bw As ComponentModel.BackgroundWorker)
+        Dim sFolder As String = GetActualFTPFolderName("Dokumenty")
+        For i As Integer = 0 To lFiles.Count - 1
+            Dim req As FtpWebRequest = CType(WebRequest.Create(sFTPLinq & sFolder & "/" & Path.GetFileName(lFiles(i))), FtpWebRequest)
+            req.Method = WebRequestMethods.Ftp.UploadFile
+            req.Credentials = New NetworkCredential(sFTPUserName, sFTPPassword)
+            req.UsePassive = True
+            Dim bFile() As Byte = File.ReadAllBytes(lFiles(i))
+            Using st As Stream = req.GetRequestStream()
+                st.Write(bFile, 0, bFile.Length)
+            End Using
+            req.GetResponse().Close()
+            bw.ReportProgress(CInt(100 * (i + 1) / lFiles.Count))
+        Next
+    End Sub
+
     Function DeleteFile(ByVal fileuri As String) As String
         Try
             If sFTPType.ToLower = "ftp" Then

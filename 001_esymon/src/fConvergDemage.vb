@@ -68,6 +68,7 @@ Public Class fConvergDemage
         Dim dt As DataTable = TryCast(dgvDemage.DataSource, DataTable)
         If dt Is Nothing Then Exit Sub
         dgvDemage.EndEdit()
+        dgvDemage.BindingContext(dt).EndCurrentEdit()
         Dim bOK As Boolean = RunInTransaction(
             Sub(tr)
                 For Each r As DataRow In dt.Rows

@@ -294,19 +294,7 @@ Partial Public Class fDeformo
     ''' FTP upload of sFileNamesUploaded off the UI thread; progress is the share of files sent.
     ''' </summary>
     Private Sub bWorker_DoWork(sender As Object, e As DoWorkEventArgs) Handles bWorker.DoWork
-        Dim sFolder As String = GetActualFTPFolderName("Dokumenty")
-        For i As Integer = 0 To sFileNamesUploaded.Count - 1
-            Dim req As FtpWebRequest = CType(WebRequest.Create(sFTPLinq & sFolder & "/" & Path.GetFileName(sFileNamesUploaded(i))), FtpWebRequest)
-            req.Method = WebRequestMethods.Ftp.UploadFile
-            req.Credentials = New NetworkCredential(sFTPUserName, sFTPPassword)
-            req.UsePassive = True
-            Dim bFile() As Byte = File.ReadAllBytes(sFileNamesUploaded(i))
-            Using st As Stream = req.GetRequestStream()
-                st.Write(bFile, 0, bFile.Length)
-            End Using
-            req.GetResponse().Close()
-            bWorker.ReportProgress(CInt(100 * (i + 1) / sFileNamesUploaded.Count))
-        Next
+        UploadFilesFtp(sFileNamesUploaded, bWorker)
     End Sub
 
     Private Sub bWorker_ProgressChanged(sender As Object, e As ProgressChangedEventArgs) Handles bWorker.ProgressChanged

@@ -281,19 +281,7 @@ Partial Public Class fInklino
     ''' the UI thread and touches no control; progress is the share of files sent.
     ''' </summary>
     Private Sub bWorker_DoWork(sender As Object, e As DoWorkEventArgs) Handles bWorker.DoWork
-        Dim sSubDir As String = GetActualFTPFolderName("Dokumenty")
-        For i As Integer = 0 To sFileNamesUploaded.Count - 1
-            Dim req As FtpWebRequest = CType(WebRequest.Create(sFTPLinq & sSubDir & "/" & Path.GetFileName(sFileNamesUploaded(i))), FtpWebRequest)
-            req.Method = WebRequestMethods.Ftp.UploadFile
-            req.Credentials = New NetworkCredential(sFTPUserName, sFTPPassword)
-            req.UsePassive = True
-            Dim bFile() As Byte = File.ReadAllBytes(sFileNamesUploaded(i))
-            Using st As Stream = req.GetRequestStream()
-                st.Write(bFile, 0, bFile.Length)
-            End Using
-            req.GetResponse().Close()
-            bWorker.ReportProgress(CInt(100 * (i + 1) / sFileNamesUploaded.Count))
-        Next
+        UploadFilesFtp(sFileNamesUploaded, bWorker)
     End Sub
 
     Private Sub bWorker_ProgressChanged(sender As Object, e As ProgressChangedEventArgs) Handles bWorker.ProgressChanged

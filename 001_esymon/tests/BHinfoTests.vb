@@ -67,18 +67,14 @@ Public Class BHinfoTests
             WaterSample(a, iOIDs(0), "2024-03-01", "Waterlevel", 2.5)
             WaterSample(a, iOIDs(0), "2024-03-05", "Waterlevel", 3.5)
             Exec("INSERT INTO ParamObjectLimit (PID, Param_name, OID, Short_name, Area, Limit_type, Max) VALUES (1, 'Waterlevel', @O, 'W1', @A, 'Alarm', 3);", "@O", iOIDs(0), "@A", a.Name)
-            Try
-                Using f = Open(a, {"W1"}, iOIDs.Take(1).ToList)
-                    f.lvParametr_water.Items(0).Checked = True
-                    f.tsbShowTabGra.PerformClick()
-                    Dim curves = f.zg1.MasterPane.PaneList.SelectMany(Function(p) p.CurveList).Cast(Of LineItem).ToList
-                    Assert.Equal({"Waterlevel [m] 2.5 3.5 Solid", "Alarm_" & LocRM.GetString("Max").ToLower & "_Waterlevel [m] 3 3 Dash"}, curves.Select(
-                                 Function(c) c.Label.Text & " " & c.Points(0).Y & " " & c.Points(1).Y & " " & c.Line.Style.ToString))
-                    Assert.Equal({"2.5", "3.5"}, f.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Waterlevel").Value)))
-                End Using
-            Finally
-                Exec("DELETE FROM ParamObjectLimit WHERE Area = @A;", "@A", a.Name)
-            End Try
+            Using f = Open(a, {"W1"}, iOIDs.Take(1).ToList)
+                f.lvParametr_water.Items(0).Checked = True
+                f.tsbShowTabGra.PerformClick()
+                Dim curves = f.zg1.MasterPane.PaneList.SelectMany(Function(p) p.CurveList).Cast(Of LineItem).ToList
+                Assert.Equal({"Waterlevel [m] 2.5 3.5 Solid", "Alarm_" & LocRM.GetString("Max").ToLower & "_Waterlevel [m] 3 3 Dash"}, curves.Select(
+                             Function(c) c.Label.Text & " " & c.Points(0).Y & " " & c.Points(1).Y & " " & c.Line.Style.ToString))
+                Assert.Equal({"2.5", "3.5"}, f.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Waterlevel").Value)))
+            End Using
             Assert.Empty(d.Texts)
         End Using
     End Sub

@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' Convergence (issue 12): the warning computed from the measured chords of the profiles and the
 ''' protocol export. fConvergence and fConvergDemage are not in the build yet (both use fMap), so the
@@ -13,7 +11,6 @@ Public Class ConvergenceTests
     ''' (a 'mail' row is no warning limit). K1.1 has the comment "crack". Returns the OIDs by name.
     ''' </summary>
     Private Shared Function Profiles(a As TestArea) As Dictionary(Of String, Integer)
-        Clean(a)
         Dim oData As New Dictionary(Of String, String()) From {{"K1.1", {"0 0 0", "0 0 0", "0 0 0"}}, {"K1.2", {"3 4 0", "3.03 4.04 0", "3.06 4.08 0"}},
             {"K1.3", {"0 0 10", Nothing, "0 0 10"}}, {"K2.1", {"0 0 0", Nothing, "0 0 0"}}, {"K2.2", {"0 10 0", Nothing, "0 9.9 0"}}}
         Dim dOID As New Dictionary(Of String, Integer)
@@ -30,11 +27,6 @@ Public Class ConvergenceTests
         Exec("INSERT INTO ConvergComment (Area, OID, myComment) VALUES (@A, @O, 'crack');", "@A", a.Name, "@O", dOID("K1.1"))
         Return dOID
     End Function
-
-    Private Shared Sub Clean(a As TestArea)
-        Exec("DELETE FROM Warning WHERE Area = @A;", "@A", a.Name)
-        Exec("DELETE FROM ConvergComment WHERE Area = @A;", "@A", a.Name)
-    End Sub
 
     <Fact>
     Public Sub WarningGivesEachChordOfTheProfilesWithDifferencesAndStatus()
@@ -55,16 +47,14 @@ Public Class ConvergenceTests
             ' Points chosen on the map (fBHinfo) keep only the chords touching them.
             Assert.Equal({"K2.1 - K2.2"}, fWarningConverg.SestavInput(a.Name, a.Type, New List(Of Integer) From {dOID("K2.2")}).Rows.Cast(Of DataRow).Select(Function(r) r("Point")))
             Assert.Empty(d.Texts)
-            Clean(a)
         End Using
     End Sub
 
     <Fact>
     Public Sub ExportWritesTheProtocolAndTheChordLayerAndRefusesAnAreaWithoutMeasurements()
-        Using a As New TestArea("T_convexp", "fConvergence"), d As New Answers
-            ' A new folder: Mono's file dialog deadlocks making thumbnails in a folder with pictures.
-            Dim sDir = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath, Guid.NewGuid.ToString("N"))).FullName, sFile = IO.Path.Combine(sDir, "T_convexp.csv")
-            d.File = sFile
+        Using a As New TestArea("T_convexp", "fConvergence"), d As New Dialogs With {.Yes = True}
+            Dim sDir = NewDir(), sFile = IO.Path.Combine(sDir, "T_convexp.csv")
+            d.Files.Enqueue(sFile) : d.Files.Enqueue(sFile)
             Using f As New fExportKonverg(AreaName)
                 f.Show()
                 f.SaveFileDialog1.InitialDirectory = sDir
@@ -81,40 +71,6 @@ Public Class ConvergenceTests
             Assert.Equal(5, sLines.Length)
             Assert.True(IO.File.Exists(IO.Path.ChangeExtension(sFile, ".shp")))
             IO.Directory.Delete(sDir, True)
-            Clean(a)
         End Using
     End Sub
-
-    ''' <summary>
-    ''' Answers the modal dialogs of the test's thread: a file dialog gets File and OK, any other dialog
-    ''' Yes; keeps the message box texts.
-    ''' </summary>
-    Private Class Answers
-        Implements IDisposable
-        Public ReadOnly Texts As New List(Of String)
-        Public File As String
-        Private WithEvents Tmr As New Timer With {.Interval = 50, .Enabled = True}
-
-        Private Shared Function Field(o As Object, sName As String, Optional t As Type = Nothing) As Object
-            Dim fi = If(t, o.GetType).GetField(sName, BindingFlags.NonPublic Or BindingFlags.Instance)
-            Return If(fi Is Nothing, Nothing, fi.GetValue(o))
-        End Function
-
-        Private Sub Tmr_Tick(sender As Object, e As EventArgs) Handles Tmr.Tick
-            For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso Not x.InvokeRequired).ToList
-                Dim fd = TryCast(Field(f, "owner"), FileDialog)
-                If fd IsNot Nothing Then
-                    CType(Field(fd, "fileNameComboBox", GetType(FileDialog)), ComboBox).Text = File
-                    CType(Field(fd, "openSaveButton", GetType(FileDialog)), Button).PerformClick()
-                Else
-                    Texts.Add(If(CStr(Field(f, "msgbox_text")), f.Name))
-                    f.DialogResult = DialogResult.Yes
-                End If
-            Next
-        End Sub
-
-        Sub Dispose() Implements IDisposable.Dispose
-            Tmr.Dispose()
-        End Sub
-    End Class
 End Class

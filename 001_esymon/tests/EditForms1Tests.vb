@@ -4,10 +4,6 @@
 ''' </summary>
 <Collection("database")>
 Public Class EditForms1Tests
-    Private Shared Function Rows(ParamArray sLines() As String) As String
-        Return String.Join(vbCrLf, sLines.Select(Function(s) s.Replace("|", vbTab)))
-    End Function
-
     Private Shared Function BatchHead() As String
         Return String.Join("|", {LocRM.GetString("myName"), "Longitude_X", "Latitude_Y", LocRM.GetString("sLbl6_fAdd_Object"), LocRM.GetString("myDate")})
     End Function
@@ -112,7 +108,6 @@ Public Class EditForms1Tests
     <Fact>
     Public Sub DeformoDepthsAreSavedThenOneSamplePerDepth()
         Using a As New TestArea("T_ef1_defo", "fDeformoEdit"), d As New Dialogs
-            Exec("DELETE FROM Objects_data WHERE Area = @A;", "@A", a.Name)
             Dim iOID = a.AddObject("DF1")
             Using f As New fDeformoEdit
                 f.Show()
@@ -138,7 +133,6 @@ Public Class EditForms1Tests
             Assert.Equal({"0.5,1 1"}, Lines(Table("SELECT GROUP_CONCAT(d.ValPar ORDER BY d.ODID), p.Depth FROM Objects_data d JOIN Objects_pnts p ON p.OID = d.OID WHERE d.OID = @O AND d.Parameter = 'deformo_depth' GROUP BY p.OID;", "@O", iOID)))
             Assert.Equal({"0.5 0.7 Tester", "1 0.2 Tester"},
                          Lines(Table("SELECT s.Depth, v.ValPar, s.Staff FROM SampleTab s JOIN ValueTab v ON v.SID = s.SID WHERE s.OID = @O AND s.myDate = '2024-06-01' ORDER BY s.Depth;", "@O", iOID)))
-            Exec("DELETE FROM Objects_data WHERE Area = @A;", "@A", a.Name)
         End Using
     End Sub
 

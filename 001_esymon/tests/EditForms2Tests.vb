@@ -4,36 +4,6 @@
 ''' </summary>
 <Collection("database")>
 Public Class EditForms2Tests
-    ''' <summary>A test area whose object data and limits are removed too.</summary>
-    Private Class Area
-        Inherits TestArea
-        Implements IDisposable
-        Sub New(sName As String, sForm As String)
-            MyBase.New(sName, sForm)
-            Extras()
-        End Sub
-        Private Sub Extras()
-            Exec("DELETE FROM Objects_data WHERE Area = @A;", "@A", Name)
-            Exec("DELETE FROM ParamObjectLimit WHERE Area = @A;", "@A", Name)
-        End Sub
-        Private Sub DisposeAll() Implements IDisposable.Dispose
-            Extras()
-            MyBase.Dispose()
-        End Sub
-    End Class
-
-    ''' <summary>Brings the tab pages that hold c to the front, so that its buttons can be clicked.</summary>
-    Private Shared Sub Reveal(c As Control)
-        Do While c IsNot Nothing
-            If TypeOf c Is TabPage Then DirectCast(c.Parent, TabControl).SelectedTab = DirectCast(c, TabPage)
-            c = c.Parent
-        Loop
-    End Sub
-
-    Private Shared Function Tsv(ParamArray sRows() As String) As String
-        Return String.Join(vbCrLf, sRows.Select(Function(s) s.Replace("|", vbTab)))
-    End Function
-
     ''' <summary>The cells of the data rows that the check coloured, as "row,column colour".</summary>
     Private Shared Function Marks(dgv As DataGridView) As String()
         Return (From r As DataGridViewRow In dgv.Rows Where r.Index > 1 From c As DataGridViewCell In r.Cells
@@ -46,10 +16,10 @@ Public Class EditForms2Tests
 
     <Fact>
     Public Sub TiltImportRejectsTheBadRowAndSavesBothObjectsAfterTheFix()
-        Using a As New Area("T_tilt", "fTiltEdit"), d As New Dialogs
+        Using a As New TestArea("T_tilt", "fTiltEdit"), d As New Dialogs
             a.AddObject("T1") : a.AddObject("T2")
-            Clipboard.SetText(Tsv(LocRM.GetString("myName") & "|" & LocRM.GetString("myDateTime") & "|tilt_change_13|subsidence_irregular_13",
-                                  "T1|2024-08-01 08:00|0.12|1.5", "T2|2024-08-01 08:00|x|2,5", "T2|2024-08-02 08:00|0.3|-0.7"))
+            Clipboard.SetText(Rows(LocRM.GetString("myName") & "|" & LocRM.GetString("myDateTime") & "|tilt_change_13|subsidence_irregular_13",
+                                   "T1|2024-08-01 08:00|0.12|1.5", "T2|2024-08-01 08:00|x|2,5", "T2|2024-08-02 08:00|0.3|-0.7"))
             Using f As New fTiltEdit
                 f.Show()
                 Reveal(f.btSaveNewData)
@@ -70,10 +40,10 @@ Public Class EditForms2Tests
 
     <Fact>
     Public Sub ImportCheckMarksUnknownObjectBadDateAndValueTypeAndSkipsStoredValues()
-        Using a As New Area("T_extenzo", "fExtenzoEdit"), d As New Dialogs
+        Using a As New TestArea("T_extenzo", "fExtenzoEdit"), d As New Dialogs
             a.Sample(a.AddObject("E1"), "2024-09-01 08:00", "displacement", "=", 1) : a.AddObject("E2")
-            Clipboard.SetText(Tsv(LocRM.GetString("myName") & "|" & LocRM.GetString("myDateTime") & "|displacement|Zero_flag|" & LocRM.GetString("ValueType"),
-                                  "E1|2024-09-01 08:00|1.5|1|2", "EX|2024-09-01 08:00|2|0|", "E2|2024-13-45|2|0|", "E2|2024-09-02 08:00|3|0|7"))
+            Clipboard.SetText(Rows(LocRM.GetString("myName") & "|" & LocRM.GetString("myDateTime") & "|displacement|Zero_flag|" & LocRM.GetString("ValueType"),
+                                   "E1|2024-09-01 08:00|1.5|1|2", "EX|2024-09-01 08:00|2|0|", "E2|2024-13-45|2|0|", "E2|2024-09-02 08:00|3|0|7"))
             Using f As New fExtenzoEdit
                 f.Show()
                 Reveal(f.btSaveNewData)
@@ -96,7 +66,7 @@ Public Class EditForms2Tests
 
     <Fact>
     Public Sub AddedObjectsGiveTheEditedAreaOnceAfterClosing()
-        Using a As New Area("T_dynamo", "fDynamoEdit"), d As New Dialogs
+        Using a As New TestArea("T_dynamo", "fDynamoEdit"), d As New Dialogs
             Dim f As New fDynamoEdit
             f.Show()
             Reveal(f.btCreate)
@@ -114,10 +84,10 @@ Public Class EditForms2Tests
 
     <Fact>
     Public Sub SurveyImportRejectsTheBadRowAndSavesUnderTheParameterNames()
-        Using a As New Area("T_survey", "fSurveyEdit"), d As New Dialogs
+        Using a As New TestArea("T_survey", "fSurveyEdit"), d As New Dialogs
             a.AddObject("S1") : a.AddObject("S2")
             Dim sHead = LocRM.GetString("myName") & "|" & LocRM.GetString("myDateTime") & "|X_survey|Y_survey|Z_survey|mx_survey|my_survey|mz_survey|Zero_flag"
-            Clipboard.SetText(Tsv(sHead, "S1|2024-10-01 08:00|100|200|50|1|1|1|1", "S2|2024-10-01 08:00|300|400|60|1|1|1|1", "S2|2024-10-02 08:00|300,004|abc|60|1|1|1|0"))
+            Clipboard.SetText(Rows(sHead, "S1|2024-10-01 08:00|100|200|50|1|1|1|1", "S2|2024-10-01 08:00|300|400|60|1|1|1|1", "S2|2024-10-02 08:00|300,004|abc|60|1|1|1|0"))
             Using f As New fSurveyEdit
                 f.Show()
                 Reveal(f.btSaveNewData)
@@ -140,7 +110,7 @@ Public Class EditForms2Tests
 
     <Fact>
     Public Sub SurveyLimitsAreInsertedAndDeletedAndTheWarningShowsTheDisplacementOverTheLimit()
-        Using a As New Area("T_svlimit", "fSurveyEdit"), d As New Dialogs
+        Using a As New TestArea("T_svlimit", "fSurveyEdit"), d As New Dialogs
             Dim o1 = a.AddObject("S1"), o2 = a.AddObject("S2")
             Exec("INSERT INTO ParamObjectLimit (PID, Param_name, OID, Short_name, Area, Limit_type, Max) VALUES (29, 'displacement', @O, 'S1', @A, @T, 5);", "@O", o1, "@A", a.Name, "@T", a.Type)
             ' Zero measurements (Zero_flag 1) and a later one: S2 moved 3 mm in X and 4 mm in Y, 5 mm in all.
@@ -161,10 +131,7 @@ Public Class EditForms2Tests
             Assert.Equal({"S2 displacement " & a.Type & " 4"}, Lines(Table("SELECT Short_name, Param_name, Limit_type, Max FROM ParamObjectLimit WHERE Area = @A;", "@A", a.Name)))
             Using w As New fWarningSurvey(a.Name, a.Type)
                 w.Show()
-                Dim t = Now.AddSeconds(20)
-                Do Until (w.dgvWarning.Rows.Count > 0 AndAlso w.dgvWarning.Columns(3).HeaderText <> "Delta_p") OrElse Now > t
-                    Application.DoEvents() : Threading.Thread.Sleep(10)
-                Loop
+                WaitFor(Function() w.dgvWarning.Rows.Count > 0 AndAlso w.dgvWarning.Columns(3).HeaderText <> "Delta_p")
                 Dim r = w.dgvWarning.Rows(0)
                 Assert.Equal({"S2", "5", "4"}, {r.Cells(0).Value, r.Cells(3).Value, r.Cells(7).Value}.Select(Function(o) CStr(o)))
                 Assert.Equal(Color.Red, r.Cells(3).Style.BackColor)

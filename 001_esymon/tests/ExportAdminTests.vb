@@ -72,18 +72,14 @@ Public Class ExportAdminTests
             Exec("INSERT INTO ParamObjectLimit (Param_name, OID, Short_name, Area, Limit_type, Min, Max) VALUES ('Cl', @O, 'P1', @A, 'Drinking', 1, 10);", "@O", iOID, "@A", a.Name)
             a.Sample(iOID, "2024-01-01", "Cl", "=", 12) : a.Sample(iOID, "2024-01-02", "Cl", "=", 5) : a.Sample(iOID, "2024-01-03", "Cl", "<", 0.5)
             a.Sample(iOID, "2024-01-04", "Cl", "=", 10) : a.Sample(iOID, "2024-01-05", "NO3", "=", 99)
-            Try
-                Using f As New fOverLimit(a.Name)
-                    f.Show()
-                    Assert.Equal("Drinking", f.cbLimitType.SelectedItem)
-                    f.btView.PerformClick()
-                    Assert.Equal({"P1 Cl 12 " & LocRM.GetString("Maximum"), "P1 Cl <0.5 " & LocRM.GetString("Minimum"), "P1 Cl 10 " & LocRM.GetString("Maximum")},
-                                 Grid(f.dgvMinMax, "Object", "Parameter", "Value", "Min_max"))
-                    Assert.Equal({"P1"}, f.lvObjekty.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
-                End Using
-            Finally
-                Exec("DELETE FROM ParamObjectLimit WHERE Area = @A;", "@A", a.Name)
-            End Try
+            Using f As New fOverLimit(a.Name)
+                f.Show()
+                Assert.Equal("Drinking", f.cbLimitType.SelectedItem)
+                f.btView.PerformClick()
+                Assert.Equal({"P1 Cl 12 " & LocRM.GetString("Maximum"), "P1 Cl <0.5 " & LocRM.GetString("Minimum"), "P1 Cl 10 " & LocRM.GetString("Maximum")},
+                             Grid(f.dgvMinMax, "Object", "Parameter", "Value", "Min_max"))
+                Assert.Equal({"P1"}, f.lvObjekty.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+            End Using
             Assert.Empty(d.Texts)
         End Using
     End Sub
@@ -193,18 +189,14 @@ Public Class ExportAdminTests
                 Exec("UPDATE SampleTab SET EditedDate = NOW() WHERE SID = @S;", "@S", iSID)
                 Exec("UPDATE ValueTab SET Old = @Old, Edited = 'esadmin' WHERE SID = @S;", "@S", iSID, "@Old", s(1))
             Next
-            Try
-                Exec("INSERT INTO Deleted_data (myUser, Area, myTable, myColumn, Record, myDate) VALUES ('esadmin', @A, 'SampleTab,ValueTab', 'x', 'U1 new', NOW()), ('esadmin', @A, 'SampleTab,ValueTab', 'x', 'U1 old', '2020-01-01');", "@A", a.Name)
-                Using f As New fUnsafeEdits
-                    f.Show()
-                    f.cbArea.SelectedItem = a.Name
-                    f.btShow.PerformClick()
-                    Assert.Equal({"U1 Cl 4 Orig User: x, Orig Cl: 3"}, Grid(f.dgvEdited, "Object", "Parameter", "Value", "Old"))
-                    Assert.Equal({"U1 new"}, Grid(f.dgvDeleted, "Record"))
-                End Using
-            Finally
-                Exec("DELETE FROM Deleted_data WHERE Area = @A;", "@A", a.Name)
-            End Try
+            Exec("INSERT INTO Deleted_data (myUser, Area, myTable, myColumn, Record, myDate) VALUES ('esadmin', @A, 'SampleTab,ValueTab', 'x', 'U1 new', NOW()), ('esadmin', @A, 'SampleTab,ValueTab', 'x', 'U1 old', '2020-01-01');", "@A", a.Name)
+            Using f As New fUnsafeEdits
+                f.Show()
+                f.cbArea.SelectedItem = a.Name
+                f.btShow.PerformClick()
+                Assert.Equal({"U1 Cl 4 Orig User: x, Orig Cl: 3"}, Grid(f.dgvEdited, "Object", "Parameter", "Value", "Old"))
+                Assert.Equal({"U1 new"}, Grid(f.dgvDeleted, "Record"))
+            End Using
             Assert.Empty(d.Texts)
         End Using
     End Sub

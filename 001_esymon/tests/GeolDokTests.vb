@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports DocumentFormat.OpenXml.Packaging
 Imports Renci.SshNet
 
@@ -12,43 +11,10 @@ Public Class GeolDokTests
 
     Private Shared ReadOnly Images() As String = {"T_geoldok_sketch.png", "T_geoldok_form.png"}
 
-    Private Shared Function AllControls(c As Control) As IEnumerable(Of Control)
-        Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(AllControls(x)))
-    End Function
-
-    ''' <summary>
-    ''' Answers each file dialog with the next name of Files (typed into its file name box, then
-    ''' Save/Open); closes every other modal dialog and keeps its text, as Dialogs does.
-    ''' </summary>
-    Private Class FileDialogs
-        Implements IDisposable
-        Public ReadOnly Texts As New List(Of String)
-        Public ReadOnly Files As New Queue(Of String)
-        Private WithEvents Tmr As New Timer With {.Interval = 50, .Enabled = True}
-
-        Private Sub Tmr_Tick(sender As Object, e As EventArgs) Handles Tmr.Tick
-            For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso Not x.InvokeRequired).ToList
-                If f.GetType.Name = "DialogForm" AndAlso Files.Count > 0 Then
-                    AllControls(f).OfType(Of ComboBox).Where(Function(c) c.GetType Is GetType(ComboBox)).OrderBy(Function(c) c.Top).First.Text = Files.Dequeue
-                    CType(f.AcceptButton, Button).PerformClick()
-                    Continue For
-                End If
-                Dim fi = f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                Texts.Add(If(fi IsNot Nothing, CStr(fi.GetValue(f)), f.Name & ": " & String.Join(" ", f.Controls.OfType(Of RichTextBox).Select(Function(r) r.Text))))
-                f.Close()
-            Next
-        End Sub
-
-        Sub Dispose() Implements IDisposable.Dispose
-            Tmr.Dispose()
-        End Sub
-    End Class
-
     ''' <summary>
     ''' A TestArea whose type is written by fGTMGeolDok, with tube, mouth and stope X1, a Warning row
     ''' of the technology class 3a (so no notice mail is sent) and the local ParamTranslat copy that
-    ''' fMap_Load writes. Dispose also removes those rows and the face's files on the server and in
-    ''' Downloads.
+    ''' fMap_Load writes. Dispose also removes the face's files on the server and in Downloads.
     ''' </summary>
     Private Class GeolArea
         Implements IDisposable
@@ -67,9 +33,6 @@ Public Class GeolDokTests
         End Sub
 
         Private Sub Clean()
-            For Each s In {"TypTube", "TypMouth", "TypStope", "Warning"}
-                Exec("DELETE FROM " & s & " WHERE Area = @A;", "@A", A.Name)
-            Next
             Using sftp As New SftpClient(sFTPLinq, iFTPPort, sFTPUserName, sFTPPassword)
                 sftp.Connect()
                 For Each s In Images
@@ -90,7 +53,7 @@ Public Class GeolDokTests
     ''' of every rating table with the ratings R1..R6 (R4 in its five parts), a sketch and a form
     ''' photo added through btAddSketch (the second one's type changed to Form).
     ''' </summary>
-    Private Shared Sub Fill(f As fGTMGeolDok, d As FileDialogs)
+    Private Shared Sub Fill(f As fGTMGeolDok, d As Dialogs)
         Dim sDir = IO.Path.Combine(IO.Path.GetTempPath, "T_geoldok")
         IO.Directory.CreateDirectory(sDir)
         For Each s In Images
@@ -123,7 +86,7 @@ Public Class GeolDokTests
     End Sub
 
     ''' <summary>Opens the form as Data → Geological documentation does (fMap.12.vb), enters F12 and saves it; returns its OID.</summary>
-    Private Shared Function SaveFace(d As FileDialogs) As Integer
+    Private Shared Function SaveFace(d As Dialogs) As Integer
         Using f As New fGTMGeolDok(-1, False)
             f.Show()
             Fill(f, d)
@@ -135,7 +98,7 @@ Public Class GeolDokTests
 
     <Fact>
     Public Sub FaceIsSavedWithItsRatingsAndLoadsBack()
-        Using g As New GeolArea, d As New FileDialogs
+        Using g As New GeolArea, d As New Dialogs
             Dim iOID = SaveFace(d)
             Assert.Equal({"F12 T_geoldok_type X1 X1 X1 12.5 -740000 -1040000 300 Tester G2 2024-05-02 08:30:00"},
                          Lines(Table("SELECT p.Short_name, p.Type, p.Tube, p.Mouth, p.Stope, p.MetricPoint, p.Lon_dec, p.Lat_dec, r.RL, s.Staff, s.Geology, DATE_FORMAT(s.myDate, '%Y-%m-%d %T') " &
@@ -151,10 +114,7 @@ Public Class GeolDokTests
                 AssertRatings(f)
                 Assert.Equal({"J1 Rough Dry", "J2 Smooth Damp"}, f.dgvDiskont.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) r.Cells(0).Value & " " & r.Cells(5).Value & " " & r.Cells(9).Value))
                 Assert.Equal("J1", CType(f.dgvR1.DataSource, DataTable).Rows(1)("F1"))
-                Dim t = Now
-                Do Until Images.All(Function(s) IO.File.Exists(IO.Path.Combine(KnownFolders.GetPath(KnownFolder.Downloads), s))) OrElse Now > t.AddSeconds(10)
-                    Application.DoEvents()
-                Loop
+                WaitFor(Function() Images.All(Function(s) IO.File.Exists(IO.Path.Combine(KnownFolders.GetPath(KnownFolder.Downloads), s))))
                 Assert.Equal(Images, f.dgvImages.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow AndAlso IO.File.Exists(CStr(r.Cells(2).Value))).Select(Function(r) CStr(r.Cells(1).Value)))
             End Using
             Assert.Empty(d.Texts)
@@ -167,7 +127,7 @@ Public Class GeolDokTests
     <InlineData("discont", "sMsg55_fGTMGeolDok")>
     <InlineData("rating", "sMsg51_fGTMGeolDok")>
     Public Sub SaveIsRefusedWithTheRuleMessageAndStoresNothing(sCase As String, sMsg As String)
-        Using g As New GeolArea, d As New FileDialogs
+        Using g As New GeolArea, d As New Dialogs
             Using f As New fGTMGeolDok(-1, False)
                 f.Show()
                 Fill(f, d)
@@ -186,7 +146,7 @@ Public Class GeolDokTests
 
     <Fact>
     Public Sub XmlSavedFromTheFormOpensInAFreshForm()
-        Using g As New GeolArea, d As New FileDialogs
+        Using g As New GeolArea, d As New Dialogs
             Dim sXml = IO.Path.Combine(IO.Path.GetTempPath, "T_geoldok", "F12.xml")
             IO.File.Delete(sXml)
             Using f As New fGTMGeolDok(-1, False)
@@ -211,7 +171,7 @@ Public Class GeolDokTests
 
     <Fact>
     Public Sub ReportOfTheLoadedFaceShowsItsValuesInTheBtxLayout()
-        Using g As New GeolArea, d As New FileDialogs
+        Using g As New GeolArea, d As New Dialogs
             Dim iOID = SaveFace(d)
             Using f As New fGTMGeolDok(iOID, False)
                 f.Show()
@@ -248,7 +208,7 @@ Public Class GeolDokTests
 
     <Fact>
     Public Sub ExportWritesOneRowPerDocumentationToTextAndTheTubesToXlsx()
-        Using g As New GeolArea, d As New FileDialogs
+        Using g As New GeolArea, d As New Dialogs
             ExportData(g.A)
             Exec("INSERT INTO TypTube (Area, myType) VALUES (@A, 'X2');", "@A", g.A.Name)
             Dim sBase = IO.Path.Combine(IO.Path.GetTempPath, "T_geoldok", "export")
@@ -275,7 +235,7 @@ Public Class GeolDokTests
 
     <Fact>
     Public Sub DiscontinuitiesExportAPointPerDiscontinuityAndTheRmrOnePerFace()
-        Using g As New GeolArea, d As New FileDialogs
+        Using g As New GeolArea, d As New Dialogs
             ExportData(g.A)
             Dim sBase = IO.Path.Combine(IO.Path.GetTempPath, "T_geoldok", "discont")
             For Each s In {".shp", ".shx", ".dbf", ".prj", ".txt"}

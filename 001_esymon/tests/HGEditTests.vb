@@ -3,58 +3,14 @@
 ''' </summary>
 <Collection("database")>
 Public Class HGEditTests
-    ''' <summary>A test area of fHGEdit whose object data (weirs, datalogger setups) and limits are removed too.</summary>
-    Private Class HGArea
-        Inherits TestArea
-        Implements IDisposable
-        Sub New(sName As String)
-            MyBase.New(sName, "fHGEdit")
-            Extras()
-        End Sub
-        Private Sub Extras()
-            Exec("DELETE FROM Objects_data WHERE Area = @A;", "@A", Name)
-            Exec("DELETE FROM ParamObjectLimit WHERE Area = @A;", "@A", Name)
-        End Sub
-        Private Sub DisposeAll() Implements IDisposable.Dispose
-            Extras()
-            MyBase.Dispose()
-        End Sub
-    End Class
-
     ''' <summary>Opens fHGEdit as fMap does and waits until bWorker2 has loaded the objects.</summary>
     Private Shared Function Open() As fHGEdit
         Dim f As New fHGEdit
         f.Show()
-        Dim t = Now.AddSeconds(20)
-        Do Until f.cbObjectNewData.Enabled OrElse Now > t
-            Application.DoEvents() : Threading.Thread.Sleep(10)
-        Loop
+        WaitFor(Function() f.cbObjectNewData.Enabled)
         f.cbAuthor.SelectedItem = "Tester"
         Return f
     End Function
-
-    ''' <summary>Brings the tab pages that hold c to the front, so that its buttons can be clicked.</summary>
-    Private Shared Sub Reveal(c As Control)
-        Do While c IsNot Nothing
-            If TypeOf c Is TabPage Then DirectCast(c.Parent, TabControl).SelectedTab = DirectCast(c, TabPage)
-            c = c.Parent
-        Loop
-    End Sub
-
-    ''' <summary>Clicks bt and answers the file dialog dlg it opens with sFile, as a user picking the file.</summary>
-    Private Shared Sub PickFile(dlg As FileDialog, sFile As String, bt As Button)
-        Dim bf = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-        Using t As New Timer With {.Interval = 50}
-            AddHandler t.Tick, Sub()
-                                   t.Stop()
-                                   CType(GetType(FileDialog).GetField("fileNameComboBox", bf).GetValue(dlg), ComboBox).Text = sFile
-                                   CType(GetType(FileDialog).GetField("openSaveButton", bf).GetValue(dlg), Button).PerformClick()
-                               End Sub
-            dlg.InitialDirectory = IO.Path.GetDirectoryName(sFile)
-            t.Start()
-            bt.PerformClick()
-        End Using
-    End Sub
 
     Private Shared Function Values(a As TestArea) As String()
         Return Lines(Table("SELECT Object, DATE_FORMAT(myDate, '%Y-%m-%d %H:%i'), Parameter, Operator, ValPar FROM vSampleValue_esadmin WHERE Area = @A ORDER BY Object, myDate, Parameter;", "@A", a.Name))
@@ -62,7 +18,7 @@ Public Class HGEditTests
 
     <Fact>
     Public Sub NewEntriesStoreTheEnteredFlowAndTheFlowOverTheThompsonWeir()
-        Using a As New HGArea("T_hgnew"), d As New Dialogs
+        Using a As New TestArea("T_hgnew", "fHGEdit"), d As New Dialogs
             Dim oQ = a.AddObject("Q1"), oH = a.AddObject("H1")
             For Each r In {({oQ, "FlowType", "Direct"}), ({oH, "FlowType", "Thompson"}), ({oQ, "min", "<0"}), ({oQ, "max", ">50"}), ({oH, "min", "<1"}), ({oH, "max", ">50"})}
                 Exec("INSERT INTO Objects_data (OID, Area, Parameter, ValPar) VALUES (@O, @A, @P, @V);", "@O", r(0), "@A", a.Name, "@P", r(1), "@V", r(2))
@@ -86,16 +42,14 @@ Public Class HGEditTests
 
     <Fact>
     Public Sub ChemicalImportRejectsTheBadValueAndSavesAfterTheFix()
-        Using a As New HGArea("T_hgchem"), d As New Dialogs
+        Using a As New TestArea("T_hgchem", "fHGEdit"), d As New Dialogs
             a.AddObject("C1") : a.AddObject("C2")
             Using f = Open()
                 Reveal(f.btSavChemData)
                 f.cbMaterial.SelectedItem = LocRM.GetString("Water")
-                Clipboard.SetText(String.Join(vbCrLf, {
-                    String.Join(vbTab, {LocRM.GetString("myName"), LocRM.GetString("myDateTime"), LocRM.GetString("Staff"), LocRM.GetString("Method"),
-                                        LocRM.GetString("Lab"), LocRM.GetString("LabNum"), LocRM.GetString("ValueType"), "Cl (mg/l)", "NO3 (mg/l)"}),
-                    String.Join(vbTab, {"C1", "2024-06-01 09:00", "Tester", "ICP", "LabX", "17", "1", "12.5", "<0.5"}),
-                    String.Join(vbTab, {"C2", "2024-06-01 09:00", "Tester", "ICP", "LabX", "18", "1", "abc", "3.1"})}))
+                Clipboard.SetText(Rows(String.Join("|", {LocRM.GetString("myName"), LocRM.GetString("myDateTime"), LocRM.GetString("Staff"), LocRM.GetString("Method"),
+                                                         LocRM.GetString("Lab"), LocRM.GetString("LabNum"), LocRM.GetString("ValueType"), "Cl (mg/l)", "NO3 (mg/l)"}),
+                                       "C1|2024-06-01 09:00|Tester|ICP|LabX|17|1|12.5|<0.5", "C2|2024-06-01 09:00|Tester|ICP|LabX|18|1|abc|3.1"))
                 f.btPasChemData.PerformClick()
                 f.btSavChemData.PerformClick()
                 Assert.Equal(Color.Salmon, f.dgvChemData.Rows(3).Cells(7).Style.BackColor)
@@ -111,34 +65,30 @@ Public Class HGEditTests
 
     <Fact>
     Public Sub DataloggerFileIsOrganizedByTheSetupAndImportsOnlyNewLevels()
-        Using a As New HGArea("T_hglog")
+        Using a As New TestArea("T_hglog", "fHGEdit")
             Dim o = a.AddObject("D1")
             a.Sample(o, "2024-07-01 10:00", "Waterlevel", "=", 1)
             Exec("INSERT INTO ObjectsRL (OID, myDate, RL) VALUES (@O, '2024-01-01', 300);", "@O", o)
-            ' A folder of its own: Mono's file dialog hangs in a folder with pictures (/tmp).
-            Dim sFile = IO.Path.Combine(IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())).FullName, "log.txt")
+            Dim sFile = IO.Path.Combine(NewDir(), "log.txt")
             IO.File.WriteAllLines(sFile, {"Date;Time;Level", "2024-07-01;10:00;2.5", "2024-07-01;11:00;3.25", "2024-07-01;12:00;4"})
-            Using f = Open()
-                Using d As New Dialogs
-                    Reveal(f.btSaveDatalogger)
-                    f.cbObjectDatalogger.SelectedItem = "D1"
-                    f.tbEquation.Text = "c1-v1"
-                    f.dgvConstants.Rows(f.dgvConstants.Rows.Add()).Cells(1).Value = "10"
-                    f.dgvVariables.Rows(f.dgvVariables.Rows.Add()).Cells(1).Value = "3"
-                    f.btSaveDatalogger.PerformClick()
-                    Reveal(f.btOpenDataloggerFile)
-                    f.cbObjectDataloggerData.SelectedItem = "D1"
-                    Assert.Empty(d.Texts)
-                End Using
-                PickFile(f.OpenFileDialog1, sFile, f.btOpenDataloggerFile)
-                Using d As New Dialogs
-                    f.btOrganizeData.PerformClick()
-                    Reveal(f.btDatalogDataImport)
-                    f.btDatalogDataImport.PerformClick()
-                    ' The level stored at 10:00 already is marked and kept.
-                    Assert.Equal(Color.LightYellow, f.dgvOrganizedData.Rows(0).Cells(3).Style.BackColor)
-                    Assert.Empty(d.Texts)
-                End Using
+            Using f = Open(), d As New Dialogs
+                Reveal(f.btSaveDatalogger)
+                f.cbObjectDatalogger.SelectedItem = "D1"
+                f.tbEquation.Text = "c1-v1"
+                f.dgvConstants.Rows(f.dgvConstants.Rows.Add()).Cells(1).Value = "10"
+                f.dgvVariables.Rows(f.dgvVariables.Rows.Add()).Cells(1).Value = "3"
+                f.btSaveDatalogger.PerformClick()
+                Reveal(f.btOpenDataloggerFile)
+                f.cbObjectDataloggerData.SelectedItem = "D1"
+                Assert.Empty(d.Texts)
+                d.Files.Enqueue(sFile) : f.OpenFileDialog1.InitialDirectory = IO.Path.GetDirectoryName(sFile)
+                f.btOpenDataloggerFile.PerformClick()
+                f.btOrganizeData.PerformClick()
+                Reveal(f.btDatalogDataImport)
+                f.btDatalogDataImport.PerformClick()
+                ' The level stored at 10:00 already is marked and kept.
+                Assert.Equal(Color.LightYellow, f.dgvOrganizedData.Rows(0).Cells(3).Style.BackColor)
+                Assert.Empty(d.Texts)
             End Using
             Assert.Equal({"DL_c1 10", "DL_Equation c1-v1", "DL_v1 3"}, Lines(Table("SELECT Parameter, ValPar FROM Objects_data WHERE OID = @O ORDER BY Parameter;", "@O", o)))
             Assert.Equal({"D1 2024-07-01 10:00 Waterlevel = 1", "D1 2024-07-01 11:00 Waterlevel = 6.75", "D1 2024-07-01 11:00 Waterlevel_abs = 293.25",
@@ -148,7 +98,7 @@ Public Class HGEditTests
 
     <Fact>
     Public Sub LimitsOfANewTypeAreSavedForTheCheckedObjectsAndTheNameIsNotTakenTwice()
-        Using a As New HGArea("T_hglim"), d As New Dialogs
+        Using a As New TestArea("T_hglim", "fHGEdit"), d As New Dialogs
             a.AddObject("L1") : a.AddObject("L2") : a.AddObject("L3")
             Using f = Open()
                 Reveal(f.btSaveLimits)

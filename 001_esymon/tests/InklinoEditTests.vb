@@ -8,11 +8,8 @@ Public Class InklinoEditTests
         Using a As New TestArea("T_inklino", "fInklinoEdit"), d As New Dialogs
             a.AddObject("INK1", 1.0)
             ' Header, units line, two readings and a malformed line (too few cells) between them.
-            Clipboard.SetText(String.Join(vbCrLf, {LocRM.GetString("myName") & vbTab & LocRM.GetString("myDate") & vbTab & "Depth" & vbTab & "Cum. A" & vbTab & "Cum. B" & vbTab & "Inc. A" & vbTab & "Inc. B",
-                "-" & vbTab & "-" & vbTab & "m" & vbTab & "mm" & vbTab & "mm" & vbTab & "mm" & vbTab & "mm",
-                "INK1" & vbTab & "2024-03-01" & vbTab & "0.5" & vbTab & "1.1" & vbTab & "2.1" & vbTab & "0.1" & vbTab & "0.2",
-                "INK1" & vbTab & "2024-03-01" & vbTab & "1.5",
-                "INK1" & vbTab & "2024-03-01" & vbTab & "1.0" & vbTab & "1.3" & vbTab & "2.3" & vbTab & "0.3" & vbTab & "0.4"}))
+            Clipboard.SetText(Rows(LocRM.GetString("myName") & "|" & LocRM.GetString("myDate") & "|Depth|Cum. A|Cum. B|Inc. A|Inc. B", "-|-|m|mm|mm|mm|mm",
+                                   "INK1|2024-03-01|0.5|1.1|2.1|0.1|0.2", "INK1|2024-03-01|1.5", "INK1|2024-03-01|1.0|1.3|2.3|0.3|0.4"))
             Using f As New fInklinoEdit
                 f.Show()
                 f.TabControl1.SelectedTab = f.tpData

@@ -66,9 +66,7 @@ Public Class MapControlTests
             f.chbGenerateCont.Checked = False
             f.TabControl1.SelectedTab = f.tpIDW
             f.btRunIDW.PerformClick()
-            Dim tEnd = Now.AddSeconds(20)
-            Do : Application.DoEvents() : Loop Until f.btRunIDW.Enabled OrElse Now > tEnd
-            Assert.True(f.btRunIDW.Enabled)
+            Assert.True(WaitFor(Function() f.btRunIDW.Enabled))
             f.Close()
             Dim g As New Grid
             Assert.True(g.Open(f.OutputGrid))

@@ -4,15 +4,6 @@
 ''' </summary>
 <Collection("database")>
 Public Class MapDataFormsTests
-    ''' <summary>Pumps the message loop until cond holds (the forms that load on a thread or a task).</summary>
-    Private Shared Sub WaitFor(cond As Func(Of Boolean))
-        Dim tEnd = Now.AddSeconds(60)
-        While Not cond() AndAlso Now < tEnd
-            Application.DoEvents() : Threading.Thread.Sleep(20)
-        End While
-        Assert.True(cond())
-    End Sub
-
     Private Shared Function Col(dt As Object, sName As String) As String()
         Return CType(dt, DataTable).Rows.Cast(Of DataRow).Select(Function(r) Convert.ToString(r(sName), Globalization.CultureInfo.InvariantCulture)).ToArray
     End Function
@@ -27,13 +18,13 @@ Public Class MapDataFormsTests
             Using f As New fGeneralSelect
                 f.Show()
                 f.cbArea.SelectedItem = a.Name
-                WaitFor(Function() f.tcMonitObj.TabPages.Count = 1 AndAlso f.ssInfo.Text = LocRM.GetString("Ready"))
+                Assert.True(WaitFor(Function() f.tcMonitObj.TabPages.Count = 1 AndAlso f.ssInfo.Text = LocRM.GetString("Ready")))
                 Assert.Equal({"clay", "sand"}, f.lbGeology.Items.Cast(Of String))
                 f.chbDepth.Checked = True
                 f.btGetAvailData.PerformClick()   ' no depth condition: refused
                 f.tbDepth.Text = "> 1" : f.chbGeology.Checked = True : f.lbGeology.SelectedItem = "sand"
                 f.btGetAvailData.PerformClick()
-                WaitFor(Function() f.ssInfo.Text = LocRM.GetString("Ready"))
+                Assert.True(WaitFor(Function() f.ssInfo.Text = LocRM.GetString("Ready")))
                 Dim lv = CType(f.tcMonitObj.TabPages(0).Controls(0), ListView)
                 Assert.Equal({"GA 1.5"}, lv.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text & " " & i.SubItems(2).Text))
             End Using
@@ -120,7 +111,7 @@ Public Class MapDataFormsTests
                 f.btRunIDW.PerformClick()   ' no output file: refused
                 f.tbSaveAs.Text = sGrid : f.chbGenerateCont.Checked = False
                 f.btRunIDW.PerformClick()
-                WaitFor(Function() f.btRunIDW.Enabled)
+                Assert.True(WaitFor(Function() f.btRunIDW.Enabled))
                 f.Close()
                 Assert.Equal(sGrid, f.OutputGrid)
                 sScale = f.OutputGrid_scale

@@ -1,5 +1,4 @@
 Imports System.Globalization
-Imports System.Reflection
 Imports DocumentFormat.OpenXml
 Imports DocumentFormat.OpenXml.Packaging
 Imports DocumentFormat.OpenXml.Spreadsheet
@@ -38,25 +37,17 @@ Public Class MeteoDocsObjectsTests
         Return sFile
     End Function
 
-    ''' <summary>
-    ''' A new empty folder for the files a test picks in a file dialog: Mono's dialog deadlocks making
-    ''' thumbnails when it opens in a folder with pictures, such as the shared temporary folder.
-    ''' </summary>
-    Private Shared Function NewDir() As String
-        Return IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath, Guid.NewGuid.ToString("N"))).FullName
-    End Function
-
     <Fact>
     Public Sub WeatherOfTwoStationsIsSavedWithoutTheBadRowAndNotTwice()
-        Using a As New TestArea("T_meteo", "fMeteo"), d As New Answers
+        Using a As New TestArea("T_meteo", "fMeteo"), d As New Dialogs With {.Yes = True}
             a.AddObject("MS1") : a.AddObject("MS2")
-            d.File = Workbook()
+            Dim sFile = Workbook()
+            d.Files.Enqueue(sFile)
             Using f As New fMeteo
                 f.Show()
                 f.cbAuthor.SelectedItem = "Tester"
                 ' MS1 from the clipboard; the row with a bad date stays out after the user agreed.
-                Clipboard.SetText(String.Join(vbCrLf, {"Date/Time" & vbTab & "Temp" & vbTab & "Pressure", "2024-06-01 10:00" & vbTab & "12.5" & vbTab & "101.2",
-                                                       "2024-13-01 10:30" & vbTab & "13" & vbTab & "101", "2024-06-01 11:00" & vbTab & "13,5" & vbTab & "101.3"}))
+                Clipboard.SetText(Rows("Date/Time|Temp|Pressure", "2024-06-01 10:00|12.5|101.2", "2024-13-01 10:30|13|101", "2024-06-01 11:00|13,5|101.3"))
                 f.ListView1.Items(0).Selected = True
                 f.btPaste.PerformClick()
                 f.btAddData.PerformClick()
@@ -68,7 +59,7 @@ Public Class MeteoDocsObjectsTests
                 f.Show()
                 f.cbAuthor.SelectedItem = "Tester"
                 f.ListView1.Items(1).Selected = True
-                f.OpenFileDialog1.InitialDirectory = IO.Path.GetDirectoryName(d.File)
+                f.OpenFileDialog1.InitialDirectory = IO.Path.GetDirectoryName(sFile)
                 f.cbDataSource.SelectedItem = "ZentraCloud - ZL6"
                 f.btImportData.PerformClick()
                 Assert.Equal({"Timestamp PB PC PF", "2024-06-02 10:00:00 1  5"}, {2, 3}.Select(Function(i) String.Join(" ", f.dgvImportData.Rows(i).Cells.Cast(Of DataGridViewCell).Take(4).Select(Function(c) c.Value))))
@@ -79,13 +70,13 @@ Public Class MeteoDocsObjectsTests
             Assert.Equal({"MS1 2024-06-01 10:00 Pressure 101.2", "MS1 2024-06-01 10:00 Temp 12.5", "MS1 2024-06-01 11:00 Pressure 101.3", "MS1 2024-06-01 11:00 Temp 13.5",
                           "MS2 2024-06-02 10:00 Pressure 98.7", "MS2 2024-06-02 10:00 Temp 21.5", "MS2 2024-06-02 11:00 Pressure 98.6", "MS2 2024-06-02 11:00 Temp 22.5"},
                          Lines(Table("SELECT Object, DATE_FORMAT(myDate, '%Y-%m-%d %H:%i'), Parameter, ValPar FROM vSampleValue_esadmin WHERE Area = @A ORDER BY Object, myDate, Parameter;", "@A", a.Name)))
-            IO.Directory.Delete(IO.Path.GetDirectoryName(d.File), True)
+            IO.Directory.Delete(IO.Path.GetDirectoryName(sFile), True)
         End Using
     End Sub
 
     <Fact>
     Public Sub TwoDocumentsAreUploadedAndLinkedAndDeleteLinkRemovesOnlyThatRow()
-        Using a As New TestArea("T_adddocs"), d As New Answers, sftp As New SftpClient(sFTPLinq, iFTPPort, sFTPUserName, sFTPPassword)
+        Using a As New TestArea("T_adddocs"), d As New Dialogs With {.Yes = True}, sftp As New SftpClient(sFTPLinq, iFTPPort, sFTPUserName, sFTPPassword)
             sftp.Connect()
             Dim sPaths = {"plan", "photo"}.Select(Function(s) "/" & sFTPSubDir & "/Documents/T_adddocs_" & s & ".txt").ToArray
             For Each s In sPaths.Where(AddressOf sftp.Exists) : sftp.DeleteFile(s) : Next
@@ -97,8 +88,9 @@ Public Class MeteoDocsObjectsTests
                 f.cbArea.SelectedItem = a.Name : f.cbMonitor.SelectedItem = a.Type
                 ' The plan goes to D1 and D2, the photo to D1.
                 For Each s In {"plan", "photo"}
-                    d.File = IO.Path.Combine(sDir, "T_adddocs_" & s & ".txt")
-                    IO.File.WriteAllText(d.File, s & " v1")
+                    Dim sFile = IO.Path.Combine(sDir, "T_adddocs_" & s & ".txt")
+                    IO.File.WriteAllText(sFile, s & " v1")
+                    d.Files.Enqueue(sFile)
                     f.btOpen.PerformClick()
                     f.chlbObjects.SetItemChecked(0, True) : f.chlbObjects.SetItemChecked(1, s = "plan")
                     f.btOk.PerformClick()
@@ -121,7 +113,7 @@ Public Class MeteoDocsObjectsTests
 
     <Fact>
     Public Sub ObjectIsCreatedOnceEditedAndDeleted()
-        Using a As New TestArea("T_addobj"), d As New Answers
+        Using a As New TestArea("T_addobj"), d As New Dialogs With {.Yes = True}
             Using f As New fAdd_Object()
                 f.Show()
                 f.cbArea.SelectedItem = a.Name : f.cbMonitor.SelectedItem = a.Type
@@ -145,42 +137,8 @@ Public Class MeteoDocsObjectsTests
                 f.btDelete.PerformClick()
                 Assert.Equal(1, f.AreasEdited.Count)
             End Using
-            Exec("DELETE FROM Deleted_data WHERE Area = @A;", "@A", a.Name)
             Assert.Equal({LocRM.GetString("sMsg13_fAdd_Object"), LocRM.GetString("sMsg39_fAdd_Object") & " " & iOID & "." & vbCrLf & LocRM.GetString("GoOn")}, d.Texts)
             Assert.Empty(Table("SELECT OID FROM Objects_pnts WHERE Area = @A UNION SELECT OID FROM OrderObjects WHERE Area = @A;", "@A", a.Name).Rows)
         End Using
     End Sub
-
-    ''' <summary>
-    ''' Answers the modal dialogs of the test's thread: a file dialog gets File and OK, any other dialog
-    ''' Yes; keeps the message box texts (else the form's name).
-    ''' </summary>
-    Private Class Answers
-        Implements IDisposable
-        Public ReadOnly Texts As New List(Of String)
-        Public File As String
-        Private WithEvents Tmr As New Timer With {.Interval = 50, .Enabled = True}
-
-        Private Shared Function Field(o As Object, sName As String, Optional t As Type = Nothing) As Object
-            Dim fi = If(t, o.GetType).GetField(sName, BindingFlags.NonPublic Or BindingFlags.Instance)
-            Return If(fi Is Nothing, Nothing, fi.GetValue(o))
-        End Function
-
-        Private Sub Tmr_Tick(sender As Object, e As EventArgs) Handles Tmr.Tick
-            For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso Not x.InvokeRequired).ToList
-                Dim fd = TryCast(Field(f, "owner"), FileDialog)
-                If fd IsNot Nothing Then
-                    CType(Field(fd, "fileNameComboBox", GetType(FileDialog)), ComboBox).Text = File
-                    CType(Field(fd, "openSaveButton", GetType(FileDialog)), Button).PerformClick()
-                Else
-                    Texts.Add(If(CStr(Field(f, "msgbox_text")), f.Name))
-                    f.DialogResult = DialogResult.Yes
-                End If
-            Next
-        End Sub
-
-        Sub Dispose() Implements IDisposable.Dispose
-            Tmr.Dispose()
-        End Sub
-    End Class
 End Class

@@ -56,11 +56,41 @@ Friend Module TestSupport
     Function Lines(dt As DataTable) As String()
         Return dt.Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray.Select(Function(o) Convert.ToString(o, Globalization.CultureInfo.InvariantCulture)))).ToArray
     End Function
+
+    ''' <summary>Text to paste as from a spreadsheet: the lines joined by CR LF, each "|" in them a tab.</summary>
+    Function Rows(ParamArray sLines() As String) As String
+        Return String.Join(vbCrLf, sLines.Select(Function(s) s.Replace("|", vbTab)))
+    End Function
+
+    ''' <summary>
+    ''' A new empty folder for the files a test picks in a file dialog: Mono's dialog deadlocks making
+    ''' thumbnails when it opens in a folder with pictures, such as the shared temporary folder.
+    ''' </summary>
+    Function NewDir() As String
+        Return IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath, Guid.NewGuid.ToString("N"))).FullName
+    End Function
+
+    ''' <summary>Brings the tab pages that hold c to the front, so that its buttons can be clicked.</summary>
+    Sub Reveal(c As Control)
+        Do While c IsNot Nothing
+            If TypeOf c Is TabPage Then DirectCast(c.Parent, TabControl).SelectedTab = DirectCast(c, TabPage)
+            c = c.Parent
+        Loop
+    End Sub
+
+    ''' <summary>Pumps the message loop until cond holds, a minute at most (forms that load on a thread or a task); returns cond.</summary>
+    Function WaitFor(cond As Func(Of Boolean)) As Boolean
+        Dim tEnd = Now.AddSeconds(60)
+        Do
+            Application.DoEvents() : Threading.Thread.Sleep(10)
+        Loop Until cond() OrElse Now > tEnd
+        Return cond()
+    End Function
 End Module
 
 ''' <summary>
 ''' An area listed for esadmin (the current AreaName, after a login) with one monitoring type
-''' written by sForm and the author "Tester"; Dispose removes every row of the area.
+''' written by sForm and the author "Tester"; New and Dispose remove every row of the area.
 ''' </summary>
 Friend Class TestArea
     Implements IDisposable
@@ -91,12 +121,20 @@ Friend Class TestArea
     End Function
 
     Sub Dispose() Implements IDisposable.Dispose
-        For Each s In {"ValueTab", "GeolDokTab"}
-            Exec("DELETE FROM " & s & " WHERE SID IN (SELECT SID FROM SampleTab WHERE Area = @A);", "@A", Name)
-        Next
-        Exec("DELETE FROM ObjectsRL WHERE OID IN (SELECT OID FROM Objects_pnts WHERE Area = @A);", "@A", Name)
-        For Each s In {"SampleTab", "Objects_pnts", "OrderObjects", "Documents", "TypDoc", "TypMon", "Authors", "AreaForms", "User_areas", "Areas"}
-            Exec("DELETE FROM " & s & " WHERE Area = @A;", "@A", Name)
+        Remove(Name)
+    End Sub
+
+    ''' <summary>Removes every row of the areas, also of areas that a form created.</summary>
+    Shared Sub Remove(ParamArray sAreas() As String)
+        For Each a In sAreas
+            For Each s In {"ValueTab", "GeolDokTab"}
+                Exec("DELETE FROM " & s & " WHERE SID IN (SELECT SID FROM SampleTab WHERE Area = @A);", "@A", a)
+            Next
+            Exec("DELETE FROM ObjectsRL WHERE OID IN (SELECT OID FROM Objects_pnts WHERE Area = @A);", "@A", a)
+            For Each s In {"Objects_data", "ParamObjectLimit", "Deleted_data", "AlertRecipients", "ConvergComment", "TypTube", "TypMouth", "TypStope", "Warning",
+                           "SampleTab", "Objects_pnts", "OrderObjects", "Documents", "TypDoc", "TypMon", "Authors", "AreaForms", "User_areas", "Areas"}
+                Exec("DELETE FROM " & s & " WHERE Area = @A;", "@A", a)
+            Next
         Next
     End Sub
 End Class
@@ -104,22 +142,47 @@ End Class
 ''' <summary>
 ''' Closes every modal dialog (message box, fErrorMessage...) that the test's thread opens while
 ''' this lives, and keeps its text: the message of a message box, else the form's name and the
-''' text of its rich text boxes.
+''' text of its rich text boxes. A file dialog gets the next name of Files (typed into its file
+''' name box, then Open/Save) while there is one. With Yes, a dialog is answered Yes, not closed.
 ''' </summary>
 Friend Class Dialogs
     Implements IDisposable
     Public ReadOnly Texts As New List(Of String)
+    Public ReadOnly Files As New Queue(Of String)
+    Public Yes As Boolean
     Private WithEvents Tmr As New Timer With {.Interval = 50, .Enabled = True}
+
+    Sub New()
+        ForgetFolder()
+    End Sub
+
+    ''' <summary>Mono's file dialog opens in the folder it remembers and hangs there when that folder is gone or holds pictures.</summary>
+    Private Shared Sub ForgetFolder()
+        GetType(Form).Assembly.GetType("System.Windows.Forms.MWFConfig").GetMethod("SetValue").Invoke(Nothing, {"FileDialog", "LastFolder", NewDir()})
+    End Sub
+
+    Private Shared Function Field(o As Object, sName As String, Optional t As Type = Nothing) As Object
+        Return If(t, o.GetType).GetField(sName, BindingFlags.NonPublic Or BindingFlags.Instance)?.GetValue(o)
+    End Function
 
     Private Sub Tmr_Tick(sender As Object, e As EventArgs) Handles Tmr.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso Not x.InvokeRequired).ToList
-            Dim fi = f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-            Texts.Add(If(fi IsNot Nothing, CStr(fi.GetValue(f)), f.Name & ": " & String.Join(" ", f.Controls.OfType(Of RichTextBox).Select(Function(r) r.Text))))
-            f.Close()
+            Dim fd = TryCast(Field(f, "owner"), FileDialog)
+            If fd IsNot Nothing AndAlso Files.Count > 0 Then
+                CType(Field(fd, "fileNameComboBox", GetType(FileDialog)), ComboBox).Text = Files.Dequeue
+                CType(Field(fd, "openSaveButton", GetType(FileDialog)), Button).PerformClick()
+                ForgetFolder()
+            Else
+                Texts.Add(If(CStr(Field(f, "msgbox_text")), f.Name & ": " & String.Join(" ", f.Controls.OfType(Of RichTextBox).Select(Function(r) r.Text))))
+                If Yes Then f.DialogResult = DialogResult.Yes Else f.Close()
+            End If
         Next
     End Sub
 
+    ''' <summary>Also runs the finalizers now: Mono's GDI+ is not safe when they free drawing objects while a form paints.</summary>
     Sub Dispose() Implements IDisposable.Dispose
         Tmr.Dispose()
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
     End Sub
 End Class

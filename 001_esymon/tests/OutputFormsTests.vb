@@ -1,0 +1,182 @@
+Imports System.Reflection
+Imports Renci.SshNet
+
+''' <summary>
+''' Forms that show or export stored results: inclinometry output (fInklino, issue 11), convergence
+''' entry and damage notes (fConvergence, fConvergDemage, issue 12) and documentation points (fDocuLorralin).
+''' </summary>
+<Collection("database")>
+Public Class OutputFormsTests
+    Private Shared Function NewDir() As String
+        Return IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath, Guid.NewGuid.ToString("N"))).FullName
+    End Function
+
+    <Fact>
+    Public Sub InclinometerIsExportedByDateAndShowsProfileAndPolarPlot()
+        Using a As New TestArea("T_inkout", "fInklinoEdit"), d As New Answers
+            Using f As New fInklinoEdit
+                f.Show()
+                f.tbName.Text = "INK1" : f.tbX.Text = "10" : f.tbY.Text = "20" : f.tbRL.Text = "250" : f.tbDatRL.Text = "2024-01-01" : f.tbAzimuth.Text = "30" : f.tbDepth.Text = "1.5"
+                f.btCreate.PerformClick()
+                Clipboard.SetText(String.Join(vbCrLf, {LocRM.GetString("myName") & vbTab & LocRM.GetString("myDate") & vbTab & "Depth" & vbTab & "Cum. A" & vbTab & "Cum. B" & vbTab & "Inc. A" & vbTab & "Inc. B",
+                    "-" & vbTab & "-" & vbTab & "m" & vbTab & "mm" & vbTab & "mm" & vbTab & "mm" & vbTab & "mm"}.Concat(
+                    {"2024-03-01 0.5 1.1 2.1 0.1 0.2", "2024-03-01 1.5 1.3 2.3 0.3 0.4", "2024-04-01 0.5 1.6 2.6 0.5 0.6", "2024-04-01 1.5 1.8 2.8 0.7 0.8"}.Select(Function(s) "INK1" & vbTab & s.Replace(" ", vbTab)))))
+                f.TabControl1.SelectedTab = f.tpData
+                f.cbAuthor.SelectedItem = "Tester"
+                f.btPasteNewData.PerformClick() : f.btCheckNewData.PerformClick() : f.btSaveNewData.PerformClick()
+                Assert.Equal(LocRM.GetString("sMsg2_fMeteo"), f.myStatusLabel.Text)
+            End Using
+            Dim iOID = CInt(Table("SELECT OID FROM Objects_pnts WHERE Area = @A AND Azimuth = 30;", "@A", a.Name).Rows(0)(0)), sDir = NewDir()
+            ' Export → Inclinometry: all objects of the area, no date range.
+            Using f As New fInklino(-999)
+                f.Show()
+                f.cbArea.SelectedItem = a.Name
+                f.chbSelAll.Checked = True : f.chbDate.Checked = False
+                f.FolderBrowserDialog1.SelectedPath = sDir
+                f.btExport.PerformClick()
+            End Using
+            Assert.Equal({"Depth" & vbTab & "2024-03-01_00-00-00" & vbTab & "2024-04-01_00-00-00", "0.5" & vbTab & "1.1" & vbTab & "1.6", "1.5" & vbTab & "1.3" & vbTab & "1.8"},
+                         IO.File.ReadAllLines(IO.Path.Combine(sDir, "INK1_CumA.txt")))
+            Assert.True(IO.File.Exists(IO.Path.Combine(sDir, "INK1_CumA.png")))
+            ' The object opened from the map: the profile of the first date, the polar plot of a depth.
+            Using f As New fInklino(iOID)
+                f.Show()
+                Assert.Equal({"CumA", "CumB"}, f.zgProfile.GraphPane.CurveList.Select(Function(c) c.Label.Text))
+                f.cbDepth.SelectedItem = "1.5"
+                Assert.Equal(2, f.dgvPolar.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+                ' The axes are black, grey and red; the path of the readings is drawn in blue.
+                Dim bmp = CType(f.pbGrafPolar.Image, Bitmap)
+                Assert.True(Enumerable.Range(0, bmp.Width * bmp.Height).Any(Function(k) CInt(bmp.GetPixel(k Mod bmp.Width, k \ bmp.Width).B) - bmp.GetPixel(k Mod bmp.Width, k \ bmp.Width).R > 40))
+            End Using
+            Assert.Equal({LocRM.GetString("sMsg35_fInklinoEdit")}, d.Texts)
+            IO.Directory.Delete(sDir, True)
+        End Using
+    End Sub
+
+    ''' <summary>A test area of fConvergence with points K1.1 and K1.2 of tube T1, mouth M1; tubes, mouths and damage notes are removed too.</summary>
+    Private Class ConvArea
+        Inherits TestArea
+        Implements IDisposable
+        Sub New(sName As String)
+            MyBase.New(sName, "fConvergence")
+            Extras()
+            Exec("INSERT INTO TypTube (Area, myType) VALUES (@A, 'T1'); INSERT INTO TypMouth (Area, myType) VALUES (@A, 'M1');", "@A", Name)
+            For Each s In {"K1.1", "K1.2"}
+                Exec("INSERT INTO Objects_pnts (Short_name, Area, Type, Tube, Mouth, MetricPoint) VALUES (@N, @A, @T, 'T1', 'M1', 120);", "@N", s, "@A", Name, "@T", Type)
+            Next
+        End Sub
+        Private Sub Extras()
+            Array.ForEach({"TypTube", "TypMouth", "ConvergComment"}, Sub(s) Exec("DELETE FROM " & s & " WHERE Area = @A;", "@A", Name))
+        End Sub
+        Private Sub DisposeAll() Implements IDisposable.Dispose
+            Extras()
+            MyBase.Dispose()
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub ConvergenceFileIsCheckedAndSavedWithoutTheBadValue()
+        Using a As New ConvArea("T_convin"), d As New Answers
+            d.File = IO.Path.Combine(NewDir(), "conv.txt")
+            IO.File.WriteAllLines(d.File, {"Point ID;Date;Time;Easting;Northing;Cross section heading stationing", "K1.1;2024-05-01;08:00;1.5;2.5;120", "K1.2;2024-05-01;08:00;3;x4;120"})
+            Using f As New fConvergence
+                f.Show()
+                f.cbTunnelTube.SelectedItem = "T1" : f.cbTunnelMouth.SelectedItem = "M1" : f.cbAuthor.SelectedItem = "Tester"
+                f.OpenFileDialog1.InitialDirectory = IO.Path.GetDirectoryName(d.File)
+                f.btImportData.PerformClick()
+                f.btKontrola.PerformClick()
+                Assert.Equal(Color.Yellow, f.dgvImportData.Rows(3).Cells(4).Style.BackColor)
+                Assert.Equal(LocRM.GetString("sMsg39_fConvergence"), f.myStatusLabel.Text)
+                f.btAddData.PerformClick()   ' the user agrees to import the rest
+                Assert.Equal({a.Name, a.Type}, f.AreasEdited.Single)
+            End Using
+            Assert.Equal({"sMsg35", "sMsg49", "sMsg27", "sMsg49", "sMsg26"}.Select(Function(s) LocRM.GetString(s & "_fConvergence")), d.Texts)
+            Assert.Equal({"K1.1 2024-05-01 08:00 X_converg 1.5 Tester", "K1.1 2024-05-01 08:00 Y_converg 2.5 Tester", "K1.2 2024-05-01 08:00 X_converg 3 Tester"},
+                         Lines(Table("SELECT Object, DATE_FORMAT(myDate, '%Y-%m-%d %H:%i'), Parameter, ValPar, Staff FROM vSampleValue_esadmin WHERE Area = @A ORDER BY Object, Parameter;", "@A", a.Name)))
+            IO.Directory.Delete(IO.Path.GetDirectoryName(d.File), True)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DamageNoteTypedForAPointIsSavedAndListedAgain()
+        Using a As New ConvArea("T_convdem"), d As New Answers
+            ' Opened with edit rights as fConvergence.btDemage opens it; typed into the cell, then the
+            ' focus moves to the button, as a user's click does.
+            Using f As New fConvergDemage(a.Name, bCanEdit:=True)
+                f.Show()
+                f.dgvDemage.CurrentCell = f.dgvDemage.Rows(0).Cells(7)
+                f.dgvDemage.BeginEdit(True)
+                f.dgvDemage.EditingControl.Text = "crack"
+                f.btSave.Focus()
+                f.btSave.PerformClick()
+                Assert.Equal(LocRM.GetString("sMsg1_fConvergDemage"), f.myStatusLabel.Text)
+            End Using
+            Assert.Equal({"K1.1 crack"}, Lines(Table("SELECT p.Short_name, c.myComment FROM ConvergComment c JOIN Objects_pnts p USING (OID) WHERE c.Area = @A;", "@A", a.Name)))
+            Using f As New fConvergDemage(a.Name)
+                f.Show()
+                Assert.Equal({"K1.1 crack", "K1.2 "}, f.dgvDemage.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(1).Value & " " & r.Cells(7).Value.ToString))
+                Assert.False(f.btSave.Enabled)
+            End Using
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DocumentationPointShowsItsObjectDocumentAndCoordinates()
+        Using a As New TestArea("T_doculor", "fDocuLorralinEdit"), d As New Answers, sftp As New SftpClient(sFTPLinq, iFTPPort, sFTPUserName, sFTPPassword)
+            Using f As New fDocuLorralinEdit
+                f.Show()
+                f.tbName.Text = "DP1" : f.tbX.Text = "10,5" : f.tbY.Text = "20" : f.tbRL.Text = "300" : f.tbDatRL.Text = "2024-02-01" : f.tbDepth.Text = "4"
+                f.btCreate.PerformClick()
+            End Using
+            Dim iOID = CInt(Table("SELECT OID FROM Objects_pnts WHERE Area = @A;", "@A", a.Name).Rows(0)(0))
+            sftp.Connect()
+            sftp.WriteAllText("/" & sFTPSubDir & "/Documents/T_doculor.txt", "log")
+            Exec("INSERT INTO Documents (Doc_link, Doc_name, OID, Short_name, Area, Type, EditedDate) VALUES ('/Documents/T_doculor.txt', 'T_doculor', @O, 'DP1', @A, @T, NOW());", "@O", iOID, "@A", a.Name, "@T", a.Type)
+            Using f As New fDocuLorralin(New List(Of Integer) From {iOID})
+                f.Show()
+                Assert.Equal({a.Name, a.Type, "DP1", "T_doculor.txt"}, {f.tbArea.Text, f.tbMonit.Text, f.lbObjects.Items(0), f.dgvImages.Rows(0).Cells(0).Value})
+                f.TabControl1.SelectedTab = f.tpCoords
+                Dim r = f.dgvCoords.Rows(0)
+                Assert.Equal({"DP1", "10.5", "20", "4", "2024-02-01", "300"}, {"Short_name", "Lon_dec", "Lat_dec", "Depth", "myDate", "RL"}.Select(Function(c) Convert.ToString(If(c = "myDate", CDate(r.Cells(c).Value).ToString("yyyy-MM-dd"), r.Cells(c).Value), Globalization.CultureInfo.InvariantCulture)))
+            End Using
+            sftp.DeleteFile("/" & sFTPSubDir & "/Documents/T_doculor.txt")
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Answers the modal dialogs of the test's thread: a file dialog gets File and OK, a folder dialog
+    ''' OK (its SelectedPath set before), any other dialog Yes; keeps the other dialogs' texts.
+    ''' </summary>
+    Private Class Answers
+        Implements IDisposable
+        Public ReadOnly Texts As New List(Of String)
+        Public File As String
+        Private WithEvents Tmr As New Timer With {.Interval = 50, .Enabled = True}
+
+        Private Shared Function Field(o As Object, sName As String, Optional t As Type = Nothing) As Object
+            Dim fi = If(t, o.GetType).GetField(sName, BindingFlags.NonPublic Or BindingFlags.Instance)
+            Return If(fi Is Nothing, Nothing, fi.GetValue(o))
+        End Function
+
+        Private Sub Tmr_Tick(sender As Object, e As EventArgs) Handles Tmr.Tick
+            For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso Not x.InvokeRequired).ToList
+                Dim dlg = Field(f, "owner")
+                If TypeOf dlg Is FileDialog Then
+                    CType(Field(dlg, "fileNameComboBox", GetType(FileDialog)), ComboBox).Text = File
+                    CType(Field(dlg, "openSaveButton", GetType(FileDialog)), Button).PerformClick()
+                ElseIf TypeOf dlg Is FolderBrowserDialog Then
+                    CType(Field(dlg, "okButton"), Button).PerformClick()
+                Else
+                    Texts.Add(If(CStr(Field(f, "msgbox_text")), f.Name & ": " & String.Join(" ", f.Controls.OfType(Of RichTextBox).Select(Function(r) r.Text))))
+                    f.DialogResult = DialogResult.Yes
+                End If
+            Next
+        End Sub
+
+        Sub Dispose() Implements IDisposable.Dispose
+            Tmr.Dispose()
+        End Sub
+    End Class
+End Class
