@@ -2032,6 +2032,27 @@ Module PublicSubsFcsVars
     ''' Smaže soubor z FTP serveru (cesta jako u CheckIfFtpFileExists). Vrací "ok" nebo "error".
     ''' </summary>
     ''' <summary>
+    ''' Table of iCols columns filled row by row from oControls (Nothing = empty cell); column iFillCol and
+    ''' row iFillRow take the rest of the space (-1 = none). With a fill row the table fills its parent,
+    ''' otherwise it sizes to its content at the top.
+    ''' </summary>
+    Sub PlaceControls(tlp As TableLayoutPanel, iCols As Integer, iFillCol As Integer, iFillRow As Integer, oControls() As Control)
+        tlp.ColumnCount = iCols
+        tlp.RowCount = (oControls.Length + iCols - 1) \ iCols
+        For c As Integer = 0 To iCols - 1
+            tlp.ColumnStyles.Add(New ColumnStyle(If(c = iFillCol, SizeType.Percent, SizeType.AutoSize), 100.0!))
+        Next
+        For r As Integer = 0 To tlp.RowCount - 1
+            tlp.RowStyles.Add(New RowStyle(If(r = iFillRow, SizeType.Percent, SizeType.AutoSize), 100.0!))
+        Next
+        For i As Integer = 0 To oControls.Length - 1
+            If oControls(i) IsNot Nothing Then tlp.Controls.Add(oControls(i), i Mod iCols, i \ iCols)
+        Next
+        tlp.AutoSize = iFillRow < 0
+        tlp.Dock = If(iFillRow < 0, DockStyle.Top, DockStyle.Fill)
+    End Sub
+
+    ''' <summary>
     ''' FTP upload of the files into the server folder of the documents, one after another, for a
     ''' worker's DoWork; the worker reports the share of files sent.
     ''' </summary>

@@ -41,24 +41,6 @@ Partial Class fExtenzoEdit
         bWorker = New System.ComponentModel.BackgroundWorker : bWorkerLimits = New System.ComponentModel.BackgroundWorker
         Me.SuspendLayout()
 
-        ' Table of iCols columns filled row by row from oControls (Nothing = empty cell); column iFillCol and
-        ' row iFillRow take the rest of the space (-1 = none). With a fill row the table fills its parent,
-        ' otherwise it sizes to its content at the top.
-        Dim PlaceControls = Sub(tlp As TableLayoutPanel, iCols As Integer, iFillCol As Integer, iFillRow As Integer, oControls() As Control)
-                                tlp.ColumnCount = iCols
-                                tlp.RowCount = (oControls.Length + iCols - 1) \ iCols
-                                For c As Integer = 0 To iCols - 1
-                                    tlp.ColumnStyles.Add(New ColumnStyle(If(c = iFillCol, SizeType.Percent, SizeType.AutoSize), 100.0!))
-                                Next
-                                For r As Integer = 0 To tlp.RowCount - 1
-                                    tlp.RowStyles.Add(New RowStyle(If(r = iFillRow, SizeType.Percent, SizeType.AutoSize), 100.0!))
-                                Next
-                                For i As Integer = 0 To oControls.Length - 1
-                                    If oControls(i) IsNot Nothing Then tlp.Controls.Add(oControls(i), i Mod iCols, i \ iCols)
-                                Next
-                                tlp.AutoSize = iFillRow < 0
-                                tlp.Dock = If(iFillRow < 0, DockStyle.Top, DockStyle.Fill)
-                            End Sub
         For Each oLabel As Label In {Label1, Label2, Label3, Label4, Label5, Label6, Label7, Label8, Label10, Label11, Label12,
                                      Label13, Label15, Label16, Label18, Label31}
             oLabel.AutoSize = True
