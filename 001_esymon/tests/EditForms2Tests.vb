@@ -67,6 +67,7 @@ Public Class EditForms2Tests
     <Fact>
     Public Sub AddedObjectsGiveTheEditedAreaOnceAfterClosing()
         Using a As New TestArea("T_dynamo", "fDynamoEdit"), d As New Dialogs
+            a.OrderRow()
             Dim f As New fDynamoEdit
             f.Show()
             Reveal(f.btCreate)

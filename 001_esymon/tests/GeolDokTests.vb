@@ -22,6 +22,7 @@ Public Class GeolDokTests
 
         Sub New()
             A = New TestArea("T_geoldok", "fGTMGeolDok")
+            A.OrderRow()
             Clean()
             For Each s In {"TypTube", "TypMouth", "TypStope"}
                 Exec("INSERT INTO " & s & " (Area, myType) VALUES (@A, 'X1');", "@A", A.Name)

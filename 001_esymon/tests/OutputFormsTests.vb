@@ -14,6 +14,7 @@ Public Class OutputFormsTests
     <Fact>
     Public Sub InclinometerIsExportedByDateAndShowsProfileAndPolarPlot()
         Using a As New TestArea("T_inkout", "fInklinoEdit"), d As New Answers
+            a.OrderRow()
             Using f As New fInklinoEdit
                 f.Show()
                 f.tbName.Text = "INK1" : f.tbX.Text = "10" : f.tbY.Text = "20" : f.tbRL.Text = "250" : f.tbDatRL.Text = "2024-01-01" : f.tbAzimuth.Text = "30" : f.tbDepth.Text = "1.5"
@@ -124,6 +125,7 @@ Public Class OutputFormsTests
     <Fact>
     Public Sub DocumentationPointShowsItsObjectDocumentAndCoordinates()
         Using a As New TestArea("T_doculor", "fDocuLorralinEdit"), d As New Answers, sftp As New SftpClient(sFTPLinq, iFTPPort, sFTPUserName, sFTPPassword)
+            a.OrderRow()
             Using f As New fDocuLorralinEdit
                 f.Show()
                 f.tbName.Text = "DP1" : f.tbX.Text = "10,5" : f.tbY.Text = "20" : f.tbRL.Text = "300" : f.tbDatRL.Text = "2024-02-01" : f.tbDepth.Text = "4"

@@ -113,6 +113,14 @@ Friend Class TestArea
         Return iOID
     End Function
 
+    ''' <summary>
+    ''' The edit forms number a new object after Max(Ord) of OrderObjects, which is NULL on a new
+    ''' schema: a row of the area's own (no object) gives them a number to follow.
+    ''' </summary>
+    Sub OrderRow()
+        Exec("INSERT INTO OrderObjects (Ord, Area) VALUES (0, @A);", "@A", Name)
+    End Sub
+
     ''' <summary>A sample of the object at sDate, with one value when sParam is given; returns its SID.</summary>
     Function Sample(iOID As Integer, sDate As String, Optional sParam As String = Nothing, Optional sOp As String = "=", Optional dVal As Double = 0) As Integer
         Dim iSID = Exec("INSERT INTO SampleTab (Short_name, myDate, myType, Area, Staff, OID) SELECT Short_name, @D, Type, Area, 'Tester', OID FROM Objects_pnts WHERE OID = @O;", "@D", sDate, "@O", iOID)
