@@ -51,4 +51,5 @@ Partial Class fMap
     Friend WithEvents tsmiConvergProt As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmiInclinoOut As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmiDilatometry As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiContactAdmin As System.Windows.Forms.ToolStripMenuItem
 End Class

@@ -256,6 +256,7 @@ Partial Public Class fMap
         Me.tsmiAdjSelect.Text = LocRM.GetString("sLbl23_fMap")
         Me.tsmiOptions.Text = LocRM.GetString("sLbl48_fMap")
         Me.tsmiOptions.ToolTipText = LocRM.GetString("sLbl49_fMap")
+        Me.tsmiContactAdmin.Text = LocRM.GetString("sLbl1_fSendMessageAdmin")
 
         Me.tsmiEditUser.Text = LocRM.GetString("sLbl1_fEditUser")
         Me.tsmiAddArea.Text = LocRM.GetString("sLbl44_fMap")

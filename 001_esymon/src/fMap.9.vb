@@ -297,6 +297,13 @@ Partial Public Class fMap
         frmOptions.ShowDialog()
     End Sub
 
+    Private Sub tsmiContactAdmin_Click(sender As Object, e As EventArgs) Handles tsmiContactAdmin.Click
+        Dim vh As New VersionHelper()
+        Using f As New fSendMessageAdmin(LocRM.GetString("sLbl1_fSendMessageAdmin"), "", "", "Class: fMap; Sub: tsmiContactAdmin_Click, Area: " & AreaName & ", User: " & UserName & getMacAddressHostName() & ", Version: " & vh.GetCurrentVersion())
+            f.ShowDialog()
+        End Using
+    End Sub
+
     Private Sub tsmiAbout_Click(sender As Object, e As EventArgs) Handles tsmiAbout.Click
         ' Using disposes the dialog once it closes, because a form shown modally is only hidden
         ' when closed.

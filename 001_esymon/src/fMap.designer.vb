@@ -47,6 +47,7 @@ Partial Class fMap
         Me.ToolStripSeparator14 = New System.Windows.Forms.ToolStripSeparator()
         Me.tsmiAdjSelect = New System.Windows.Forms.ToolStripMenuItem()
         Me.tsmiOptions = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsmiContactAdmin = New System.Windows.Forms.ToolStripMenuItem()
         Me.tsmiData = New System.Windows.Forms.ToolStripMenuItem()
         Me.tsmiImportData = New System.Windows.Forms.ToolStripMenuItem()
         Me.tsmiImportClipboard = New System.Windows.Forms.ToolStripMenuItem()
@@ -316,7 +317,7 @@ Partial Class fMap
         '
         'tsmiMap
         '
-        Me.tsmiMap.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmiNone, Me.tsmiIdentify, Me.tsmiSelect, Me.tsmiPolySelect, Me.ToolStripSeparator3, Me.tsmiCreate, Me.ToolStripSeparator16, Me.tsmiPan, Me.tsmiZoomIn, Me.tsmiZoomOut, Me.tsmiMeasure, Me.ToolStripSeparator4, Me.tsmiAddLyr, Me.tsmiRemLyr, Me.ToolStripSeparator5, Me.tsmiFindObject, Me.ToolStripSeparator14, Me.tsmiAdjSelect, Me.tsmiOptions})
+        Me.tsmiMap.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmiNone, Me.tsmiIdentify, Me.tsmiSelect, Me.tsmiPolySelect, Me.ToolStripSeparator3, Me.tsmiCreate, Me.ToolStripSeparator16, Me.tsmiPan, Me.tsmiZoomIn, Me.tsmiZoomOut, Me.tsmiMeasure, Me.ToolStripSeparator4, Me.tsmiAddLyr, Me.tsmiRemLyr, Me.ToolStripSeparator5, Me.tsmiFindObject, Me.ToolStripSeparator14, Me.tsmiAdjSelect, Me.tsmiOptions, Me.tsmiContactAdmin})
         Me.tsmiMap.Name = "tsmiMap"
         Me.tsmiMap.Size = New System.Drawing.Size(43, 23)
         Me.tsmiMap.Text = "Map"
@@ -445,6 +446,12 @@ Partial Class fMap
         Me.tsmiOptions.Name = "tsmiOptions"
         Me.tsmiOptions.Size = New System.Drawing.Size(151, 22)
         Me.tsmiOptions.Text = "Options"
+        '
+        'tsmiContactAdmin
+        '
+        Me.tsmiContactAdmin.Name = "tsmiContactAdmin"
+        Me.tsmiContactAdmin.Size = New System.Drawing.Size(151, 22)
+        Me.tsmiContactAdmin.Text = "Contact admin"
         '
         'tsmiData
         '
