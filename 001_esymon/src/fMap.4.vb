@@ -606,6 +606,8 @@ Partial Public Class fMap
                     AddHandler AxMap1.ShapeHighlighted, AddressOf AxMap1ShapeHighlighted
 
                     AddHandler AxMap1.MouseDownEvent, AddressOf AxMap1_MouseDownEvent
+                    ' One mouse-up handler only: a second run would start a new polygon at the point that closed one.
+                    RemoveHandler AxMap1.MouseUpEvent, AddressOf AxMap1_MouseUpEvent
                     AddHandler AxMap1.MouseUpEvent, AddressOf AxMap1_MouseUpEvent
                     AxMap1.LockWindow(tkLockMode.lmUnlock)
                     AxMap1.Redraw()

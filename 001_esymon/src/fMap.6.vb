@@ -173,7 +173,7 @@ Partial Public Class fMap
             ' forms. Polygon mode is excluded from this.
             If chbSelection.Checked = True Then
 
-                If AxMap1.CursorMode <> MapWinGIS.tkCursorMode.cmEraseByPolygon Then
+                If AxMap1.CursorMode <> MapWinGIS.tkCursorMode.cmSelectByPolygon Then
 
                     If bFireMouseUp = True Then
 
@@ -329,7 +329,7 @@ Partial Public Class fMap
 
                 ' In polygon mode, each release adds a vertex, but only while a legend layer is
                 ' selected.
-                If AxMap1.CursorMode = MapWinGIS.tkCursorMode.cmEraseByPolygon Then
+                If AxMap1.CursorMode = MapWinGIS.tkCursorMode.cmSelectByPolygon Then
 
                     If lvLegend.SelectedItems.Count > 0 Then
 
@@ -1249,7 +1249,7 @@ Partial Public Class fMap
                                     End If
 
 
-                                ElseIf AxMap1.CursorMode = MapWinGIS.tkCursorMode.cmNone Or AxMap1.CursorMode = MapWinGIS.tkCursorMode.cmSelection Or AxMap1.CursorMode = MapWinGIS.tkCursorMode.cmEraseByPolygon Then
+                                ElseIf AxMap1.CursorMode = MapWinGIS.tkCursorMode.cmNone Or AxMap1.CursorMode = MapWinGIS.tkCursorMode.cmSelection Or AxMap1.CursorMode = MapWinGIS.tkCursorMode.cmSelectByPolygon Then
 
                                     Dim result_array2() As String = Nothing
                                     Dim lsttr As New List(Of Integer)
