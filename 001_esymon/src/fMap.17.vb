@@ -75,6 +75,26 @@ Partial Public Class fMap
                 kv.Value.Enabled = bOn
                 If bOn Then ToolStripSeparator6.Visible = True
             Next
+
+            ' The area's map services, one row per service and parameter, become dtWMS and their names
+            ' the WMS combo. Rows of services already on the map stay, since a map move rebuilds them.
+            da = New MySqlDataAdapter("SELECT WMS_services.WID, WMS_name, WMS_address, Param_name, Param_value FROM WMS_services LEFT JOIN WMS_params ON " &
+                "WMS_services.WID = WMS_params.WID WHERE Area = @Area ORDER BY WMS_services.WID, WPID;", conn)
+            da.SelectCommand.Parameters.AddWithValue("@Area", sArea)
+            Dim dtAreaWMS As New DataTable
+            da.Fill(dtAreaWMS)
+            cbWMS.Items.Clear()
+            For Each dr As DataRow In dtAreaWMS.Rows
+                If Not cbWMS.Items.Contains(dr("WMS_name")) Then cbWMS.Items.Add(dr("WMS_name"))
+            Next
+            If Not IsNothing(lWMS_used) Then
+                For Each wmsRes As WMS_used In lWMS_used
+                    For Each dr As DataRow In dtWMS.Select("WID = " & wmsRes.iWID)
+                        dtAreaWMS.ImportRow(dr)
+                    Next
+                Next
+            End If
+            dtWMS = dtAreaWMS
             sLastArea = sArea
         Catch ex As Exception
             Dim vh As New VersionHelper()

@@ -35,7 +35,7 @@ Public Class StartTests
     End Sub
 
     ''' <summary>Shows a new fMap as My.Application does; a timer fills and confirms the login dialog of its Load.</summary>
-    Private Shared Function OpenMap(sUser As String, sPass As String, Optional bOnline As Boolean = True) As fMap
+    Friend Shared Function OpenMap(sUser As String, sPass As String, Optional bOnline As Boolean = True) As fMap
         Dim m = NewMap()
         Using t As New Timer With {.Interval = 50}
             AddHandler t.Tick, Sub()

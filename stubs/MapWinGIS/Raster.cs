@@ -189,6 +189,12 @@ namespace MapWinGIS
 
         public bool Open(string ImageFileName, ImageType FileType = ImageType.USE_FILE_EXTENSION, bool InRam = false, object cBack = null)
         {
+            // A GDAL WMS description opens as a layer; no map service is called here, so it has no picture to draw.
+            if (Path.GetExtension(ImageFileName).ToLowerInvariant() == ".xml" && File.Exists(ImageFileName) && File.ReadAllText(ImageFileName).TrimStart().StartsWith("<GDAL_WMS>"))
+            {
+                Filename = ImageFileName;
+                return true;
+            }
             try { using (var b = new Bitmap(ImageFileName)) Bmp = new Bitmap(b); }
             catch (Exception) { return false; }
             Filename = ImageFileName;

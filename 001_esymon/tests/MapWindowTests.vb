@@ -1,0 +1,75 @@
+Imports System.Reflection
+
+''' <summary>
+''' The map window's tools (issue 24): Select by polygon round objects of a layer, and the WMS
+''' services of an area, listed, added as a layer and removed.
+''' </summary>
+<Collection("database")>
+Public Class MapWindowTests
+    <Fact>
+    Public Sub PolygonRoundTwoObjectsOpensBoth()
+        Using a As New TestArea("T_mappoly", "fBHinfo")
+            Exec("UPDATE Areas SET Proj = 4326 WHERE Area = @A;", "@A", a.Name)
+            For Each s In {"P1", "P2", "P3"} : a.AddObject(s) : Next
+            Exec("UPDATE Objects_pnts SET Lon_dec = IF(Short_name = 'P1', 14.4, IF(Short_name = 'P2', 14.5, 14.9)), Lat_dec = 50.1 WHERE Area = @A;", "@A", a.Name)
+            AreaName = ""
+            Using m = StartTests.OpenMap("esadmin", "Admin.123"), d As New Dialogs
+                m.tsComboArea.SelectedItem = a.Name
+                m.tsComboMonitor.SelectedItem = a.Type
+                m.lvLegend.Items(0).Selected = True
+                ' Without adjusted selection the objects open at once, not through the picker.
+                blnAdjSelect = False
+                m.tsmiPolySelect.PerformClick()
+                ' Corners from 14.34 to 14.56 E round P1 and P2, short of P3, each moved in x and y from the
+                ' last (a click that keeps either is dropped); Shift on the fourth closes the polygon.
+                Dim y = m.AxMap1.Shapefile(m.AxMap1.LayerHandle(0)).Shape(0).Center.y
+                Dim X = Function(dLon As Double) dLon * 20037508.342789244 / 180
+                For Each c In {({X(14.35), y - 5000}), ({X(14.55), y - 4000}), ({X(14.56), y + 5000})}
+                    StartTests.ClickAt(m.AxMap1, New MapWinGIS.Point With {.x = c(0), .y = c(1)})
+                Next
+                Dim e = m.AxMap1.Extents
+                Dim up = CType(GetType(AxMapWinGIS.AxMap).GetField("MouseUpEvent", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(m.AxMap1), AxMapWinGIS._DMapEvents_MouseUpEventHandler)
+                up(m.AxMap1, New AxMapWinGIS._DMapEvents_MouseUpEvent(1, 1, CInt((X(14.34) - e.xMin) / (e.xMax - e.xMin) * m.AxMap1.Width), CInt((e.yMax - y - 4000) / (e.yMax - e.yMin) * m.AxMap1.Height)))
+                Dim info = Application.OpenForms.OfType(Of fBHinfo).Single
+                Assert.Equal({"P1", "P2"}, info.cbBHs4Links.Items.Cast(Of String).OrderBy(Function(s) s))
+                info.Close()
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ServicesOfTheAreaAreListedAndOneIsAddedAndRemoved()
+        Using a As New TestArea("T_mapwms", "fBHinfo")
+            Dim RemoveWMS = Sub()
+                                Exec("DELETE FROM WMS_params WHERE WID IN (SELECT WID FROM WMS_services WHERE Area = @A);", "@A", a.Name)
+                                Exec("DELETE FROM WMS_services WHERE Area = @A;", "@A", a.Name)
+                            End Sub
+            RemoveWMS()
+            Try
+                ' W2 lacks its layers parameter.
+                For Each s In {"W1", "W2"}
+                    Dim iWID = Exec("INSERT INTO WMS_services (Area, WMS_name, WMS_address) VALUES (@A, @N, 'http://wms.example/ows');", "@A", a.Name, "@N", s)
+                    For Each p In {"service|WMS", "version|1.1.1", "epsg|3857", "format|image/png", "usetransparentcolor|0", "layers|ortho"}.Take(If(s = "W1", 6, 5))
+                        Exec("INSERT INTO WMS_params (WID, Param_name, Param_value) VALUES (@W, @P, @V);", "@W", iWID, "@P", p.Split("|"c)(0), "@V", p.Split("|"c)(1))
+                    Next
+                Next
+                AreaName = ""
+                Using m = StartTests.OpenMap("esadmin", "Admin.123"), d As New Dialogs
+                    m.tsComboArea.SelectedItem = a.Name
+                    Assert.Equal({"W1", "W2"}, m.cbWMS.Items.Cast(Of String))
+                    m.cbWMS.SelectedItem = "W2"
+                    Assert.StartsWith("fErrorMessage: ", d.Texts.Single)
+                    m.cbWMS.SelectedItem = "W1"
+                    Assert.Equal({"WMS | W1"}, m.lvLegend.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
+                    Assert.Equal({"WMS | W1"}, Enumerable.Range(0, m.AxMap1.NumLayers).Select(Function(i) m.AxMap1.LayerName(m.AxMap1.LayerHandle(i))))
+                    m.lvLegend.Items(0).Selected = True
+                    m.cmiRemLyr.PerformClick()
+                    Assert.Equal({0, 0}, {m.lvLegend.Items.Count, m.AxMap1.NumLayers})
+                    Assert.Null(m.cbWMS.SelectedItem)
+                End Using
+            Finally
+                RemoveWMS()
+            End Try
+        End Using
+    End Sub
+End Class
