@@ -15,66 +15,213 @@ Partial Public Class fMap
         'natahne do mapy vsechny podkladove mapy WMS, ktere jsou zadane v databazi
         Cursor.Current = Cursors.WaitCursor
         Try
-            ' The view extent is read once and used for every data window and overlap test in this
-            ' call.
-            Dim myZoom As MapWinGIS.Extents = AxMap1.Extents
-            Dim sTempDir As String = My.Computer.FileSystem.SpecialDirectories.Temp
-            Dim aRows() As DataRow
-            ' An empty name rebuilds all layers already in lWMS_used. A given name loads that one
-            ' layer as new.
-            If sWMSName <> "" Then
-                '-------------------------------------------------------------------------------
-                '-------------------------------------------------------------------------------
-                '                  1.   NACIST LAYER
-                '-------------------------------------------------------------------------------
-                'if sWMSName<>"" then: nebudu sestavovat XML, nastavim pouze zadany layer
-                '-------------------------------------------------------------------------------
-                '-------------------------------------------------------------------------------
-                Dim wmsRes As WMS_used = New WMS_used
-                Dim aFile As StreamWriter
-                'dosahnu vsechny parametry pro WMS vrstvu a ulozim je do WMS.xml
-                aFile = My.Computer.FileSystem.OpenTextFileWriter(sAppLocalTemp & "\WMS_" & (lWMS_used.Count + 1) & ".xml", False, System.Text.Encoding.ASCII)
-                ' The file is closed also when a parameter row is missing, so that the next service can write it.
-                Try
+        ' The view extent is read once and used for every data window and overlap test in this
+        ' call.
+        Dim myZoom As MapWinGIS.Extents = AxMap1.Extents
+        Dim sTempDir As String = My.Computer.FileSystem.SpecialDirectories.Temp
+        Dim aRows() As DataRow
+        ' An empty name rebuilds all layers already in lWMS_used. A given name loads that one
+        ' layer as new.
+        If sWMSName <> "" Then
+            '-------------------------------------------------------------------------------
+            '-------------------------------------------------------------------------------
+            '                  1.   NACIST LAYER
+            '-------------------------------------------------------------------------------
+            'if sWMSName<>"" then: nebudu sestavovat XML, nastavim pouze zadany layer
+            '-------------------------------------------------------------------------------
+            '-------------------------------------------------------------------------------
+            Dim wmsRes As WMS_used = New WMS_used
+            Dim aFile As StreamWriter
+            'dosahnu vsechny parametry pro WMS vrstvu a ulozim je do WMS.xml
+            aFile = My.Computer.FileSystem.OpenTextFileWriter(sAppLocalTemp & "\WMS_" & (lWMS_used.Count + 1) & ".xml", False, System.Text.Encoding.ASCII)
+            ' The file is closed also when a parameter row is missing, so that the next service can write it.
+            Try
+            aFile.WriteLine("<GDAL_WMS>")
+            '----------------------------------------------
+            aRows = dtWMS.Select("WMS_name = '" & sWMSName & "' AND Param_name = 'service'")
+            aFile.WriteLine("  <Service name=" & Chr(34) & aRows(0)("Param_value") & Chr(34) & ">")
+            aRows = dtWMS.Select("WMS_name = '" & sWMSName & "' AND Param_name = 'version'")
+            aFile.WriteLine("    <Version>" & aRows(0)("Param_value") & "</Version>")
+            aRows = dtWMS.Select("WMS_name = '" & sWMSName & "'")
+            aFile.WriteLine("    <ServerUrl>" & aRows(0)("WMS_address") & "</ServerUrl>")
+            aRows = dtWMS.Select("WMS_name = '" & sWMSName & "' AND Param_name = 'epsg'")
+            aFile.WriteLine("    <SRS>EPSG:" & aRows(0)("Param_value") & "</SRS>")
+            aRows = dtWMS.Select("WMS_name = '" & sWMSName & "' AND Param_name = 'format'")
+            aFile.WriteLine("    <ImageFormat>" & aRows(0)("Param_value") & "</ImageFormat>")
+            'wms_layers muze mit i vice vrstev a vsechny nemusim potrebovat, tak to pouze prectu a dal odkaz na seznam
+            aRows = dtWMS.Select("WMS_name = '" & sWMSName & "' AND Param_name = 'layers'")
+            Dim sLayers As String = CStr(aRows(0)("Param_value"))
+            ' A value such as "a;b" is written as one Layers element per part.
+            If (sLayers.Contains(";")) Then
+                Dim aLayers As New List(Of String)
+                aLayers = sLayers.Split(";"c).ToList
+
+                For Each bVal In aLayers
+                    aFile.WriteLine("    <Layers>" & bVal & "</Layers>")
+                Next
+            Else
+                aFile.WriteLine("    <Layers>" & sLayers & "</Layers>")
+            End If
+
+            '---------------------------------------------
+            aFile.WriteLine("    <Transparent>TRUE</Transparent>")
+            aFile.WriteLine("  </Service>")
+            'ziskat extent apod.
+            aFile.WriteLine("  <DataWindow>")
+            ' GDAL data window corners: upper-left is (xMin, yMax), lower-right is (xMax, yMin).
+            aFile.WriteLine("    <UpperLeftX>" & myZoom.xMin & "</UpperLeftX>")
+            aFile.WriteLine("    <UpperLeftY>" & myZoom.yMax & "</UpperLeftY>")
+            aFile.WriteLine("    <LowerRightX>" & myZoom.xMax & "</LowerRightX>")
+            aFile.WriteLine("    <LowerRightY>" & myZoom.yMin & "</LowerRightY>")
+            ' Requests 1.5 times the control size, e.g. an 800 px wide map asks for 1200 px. CInt
+            ' rounds halves to even, so 801 px gives 1202.
+            aFile.WriteLine("    <SizeX>" & CInt((AxMap1.Width * 1.5)) & "</SizeX>")
+            aFile.WriteLine("    <SizeY>" & CInt((AxMap1.Height * 1.5)) & "</SizeY>")
+            aFile.WriteLine("  </DataWindow>")
+            aFile.WriteLine("  <AdviseRead>true</AdviseRead>")
+            aFile.WriteLine("  <VerifyAdviseRead>false</VerifyAdviseRead>")
+            aFile.WriteLine("  <Cache>")
+            aFile.WriteLine("    <Depth>4</Depth>")
+            aFile.WriteLine("    <Path>" & sAppLocalTemp & "\gdalwmscache</Path>")
+            aFile.WriteLine("  </Cache>")
+            aFile.WriteLine("  <MaxConnections>5</MaxConnections>")
+            aRows = dtWMS.Select("WMS_name = '" & sWMSName & "' AND Param_name = 'epsg'")
+            aFile.WriteLine("  <Projection>EPSG:" & aRows(0)("Param_value") & "</Projection>")
+            aFile.WriteLine(" </GDAL_WMS>")
+            Finally
+            aFile.Close()
+            End Try
+            '-------------------------------------------------------------------------------------------------------------------------
+            Dim img As MapWinGIS.Image = New MapWinGIS.ImageClass
+            img.Open(sAppLocalTemp & "\WMS_" & (lWMS_used.Count + 1) & ".xml", MapWinGIS.ImageType.JPEG_FILE, False, Nothing)
+            'pridam layer do mapy
+            wmsRes.iLayerHandle = AxMap1.AddLayer(img, True)
+            ' -1 means the image could not be added; nothing goes into the legend or lWMS_used.
+            If wmsRes.iLayerHandle = -1 Then
+                MsgBox("Layer not loaded")
+            Else
+                aRows = dtWMS.Select("WMS_name = '" & sWMSName & "' AND Param_name = 'usetransparentcolor'")
+                ' Every Select in this method assumes the parameter row exists; a missing one
+                ' makes aRows(0) throw.
+                If aRows(0)("Param_value") = 0 Then
+                    img.UseTransparencyColor = False
+                Else
+                    img.UseTransparencyColor = True
+                    aRows = dtWMS.Select("WMS_name = '" & sWMSName & "' AND Param_name = 'transparentcolor'")
+                    Dim sss As String() = aRows(0)("Param_value").ToString.Split(",")
+                    Dim colorTrans As System.Drawing.Color = System.Drawing.Color.FromArgb(255, 255, 255, 255)
+                    ' Same conversion as below, here always for opaque white.
+                    Dim bCOl As Byte() = BitConverter.GetBytes(colorTrans.ToArgb())
+                    img.SetTransparentColor(BitConverter.ToUInt32(bCOl, 0))
+                    img.TransparencyPercent = 100
+                End If
+                ' aRows here is filtered by the requested WMS_name, so this is that name. The "WMS
+                ' | " prefix is what the refresh branch matches legend entries on.
+                Dim sShowName As String = "WMS | " & aRows(0)("WMS_name") 'nazev layeru v legende - vzdy zacina WMS jako prefix
+                AxMap1.LayerName(wmsRes.iLayerHandle) = sShowName
+                ' Legend columns: map position, display name, layer handle, then two zeros.
+                Dim aItem As ListViewItem = New ListViewItem(AxMap1.LayerPosition(wmsRes.iLayerHandle))
+                aItem.SubItems.Add(sShowName)
+                aItem.SubItems.Add(wmsRes.iLayerHandle)
+                aItem.SubItems.Add(0)
+                aItem.SubItems.Add(0)
+                aItem.Checked = True
+                lvLegend.Items.Add(aItem)
+                SortLegend() 'seradim legendu
+                SortLayers() 'seradim vrstvy v mape
+                AxMap1.Refresh()
+                Me.AxMap1.ResumeLayout()
+                Me.AxMap1.Redraw2(tkRedrawType.RedrawSkipDataLayers)
+                wmsRes.iWID = aRows(0)("WID")
+                wmsRes.sName = aRows(0)("WMS_name")
+                ' The file index is Count + 1 taken before the Add below, so it matches the one
+                ' used when the file was written. A layer that fails to load is never added, so
+                ' the next call reuses and overwrites the same file.
+                wmsRes.sFileName = "WMS_" & (lWMS_used.Count + 1) & ".xml"
+                lWMS_used.Add(wmsRes)
+            End If
+        Else
+            '-------------------------------------------------------------------------------------------------------------------------
+            '-------------------------------------------------------------------------------------------------------------------------
+            'pokud sWMSName="" - tj. nastavujeme vsechny WMS vrstvy - v tomto pripade naplnim take lWMSused
+            '-------------------------------------------------------------------------------------------------------------------------
+            '-------------------------------------------------------------------------------------------------------------------------
+            For iWMS As Integer = 0 To lWMS_used.Count - 1
+                Dim wmsRes As WMS_used = lWMS_used(iWMS)
+                Dim dtInsert As DataTable = New DataTable
+                Dim sImgParams() As String
+                dtInsert = SestavPropTab(wmsRes.iLayerHandle)
+
+                Dim pi1 As myPoint = New myPoint
+                Dim pi2 As myPoint = New myPoint
+                pi1.x = myZoom.xMin
+                pi1.y = myZoom.yMax
+                pi2.x = myZoom.xMax
+                pi2.y = myZoom.yMin
+                Dim po1 As myPoint = New myPoint
+                Dim po2 As myPoint = New myPoint
+
+                aRows = dtWMS.Select("WMS_name = '" & wmsRes.sName & "' AND Param_name = 'xmin'")
+                ' When the current culture cannot read the value as a number, dots are swapped for
+                ' commas before CDbl, so a stored "14.25" reads as 14,25 under a comma-decimal
+                ' culture; anything still unreadable throws here.
+                If Not IsNumeric(aRows(0)("Param_value")) Then
+                    po1.x = CDbl(aRows(0)("Param_value").ToString.Replace("."c, ","c))
+                Else
+                    po1.x = CDbl(aRows(0)("Param_value"))
+                End If
+                aRows = dtWMS.Select("WMS_name = '" & wmsRes.sName & "' AND Param_name = 'ymax'")
+                If Not IsNumeric(aRows(0)("Param_value")) Then
+                    po1.y = CDbl(aRows(0)("Param_value").ToString.Replace("."c, ","c))
+                Else
+                    po1.y = CDbl(aRows(0)("Param_value"))
+                End If
+                aRows = dtWMS.Select("WMS_name = '" & wmsRes.sName & "' AND Param_name = 'xmax'")
+                If Not IsNumeric(aRows(0)("Param_value")) Then
+                    po2.x = CDbl(aRows(0)("Param_value").ToString.Replace("."c, ","c))
+                Else
+                    po2.x = CDbl(aRows(0)("Param_value"))
+                End If
+                aRows = dtWMS.Select("WMS_name = '" & wmsRes.sName & "' AND Param_name = 'ymin'")
+                If Not IsNumeric(aRows(0)("Param_value")) Then
+                    po2.y = CDbl(aRows(0)("Param_value").ToString.Replace("."c, ","c))
+                Else
+                    po2.y = CDbl(aRows(0)("Param_value"))
+                End If
+                ' Only layers whose configured xmin/ymax/xmax/ymin box meets the current view are
+                ' rebuilt; the others keep their earlier file, handle and legend entry.
+                If doOverlap(pi1, pi2, po1, po2) Then
+                    'kontrola, jestli se to cele vyjma
+                    '-------------------------------------------------------------------------------
+                    '-------------------------------------------------------------------------------
+                    '                  1.  SESTAVIT PROJECT.XML
+                    '-------------------------------------------------------------------------------
+                    '-------------------------------------------------------------------------------
+                    Dim aFile As StreamWriter
+                    'dosahnu vsechny parametry pro WMS vrstvu a ulozim je do WMS.xml
+                    aFile = My.Computer.FileSystem.OpenTextFileWriter(sAppLocalTemp & "\" & wmsRes.sFileName, False, System.Text.Encoding.ASCII)
                     aFile.WriteLine("<GDAL_WMS>")
                     '----------------------------------------------
-                    aRows = dtWMS.Select("WMS_name = '" & sWMSName & "' AND Param_name = 'service'")
+                    aRows = dtWMS.Select("WMS_name = '" & wmsRes.sName & "' AND Param_name = 'service'")
                     aFile.WriteLine("  <Service name=" & Chr(34) & aRows(0)("Param_value") & Chr(34) & ">")
-                    aRows = dtWMS.Select("WMS_name = '" & sWMSName & "' AND Param_name = 'version'")
+                    aRows = dtWMS.Select("WMS_name = '" & wmsRes.sName & "' AND Param_name = 'version'")
                     aFile.WriteLine("    <Version>" & aRows(0)("Param_value") & "</Version>")
-                    aRows = dtWMS.Select("WMS_name = '" & sWMSName & "'")
+                    aRows = dtWMS.Select("WMS_name = '" & wmsRes.sName & "'")
                     aFile.WriteLine("    <ServerUrl>" & aRows(0)("WMS_address") & "</ServerUrl>")
-                    aRows = dtWMS.Select("WMS_name = '" & sWMSName & "' AND Param_name = 'epsg'")
+                    aRows = dtWMS.Select("WMS_name = '" & wmsRes.sName & "' AND Param_name = 'epsg'")
                     aFile.WriteLine("    <SRS>EPSG:" & aRows(0)("Param_value") & "</SRS>")
-                    aRows = dtWMS.Select("WMS_name = '" & sWMSName & "' AND Param_name = 'format'")
+                    aRows = dtWMS.Select("WMS_name = '" & wmsRes.sName & "' AND Param_name = 'format'")
                     aFile.WriteLine("    <ImageFormat>" & aRows(0)("Param_value") & "</ImageFormat>")
-                    'wms_layers muze mit i vice vrstev a vsechny nemusim potrebovat, tak to pouze prectu a dal odkaz na seznam
-                    aRows = dtWMS.Select("WMS_name = '" & sWMSName & "' AND Param_name = 'layers'")
-                    Dim sLayers As String = CStr(aRows(0)("Param_value"))
-                    ' A value such as "a;b" is written as one Layers element per part.
-                    If (sLayers.Contains(";")) Then
-                        Dim aLayers As New List(Of String)
-                        aLayers = sLayers.Split(";"c).ToList
-
-                        For Each bVal In aLayers
-                            aFile.WriteLine("    <Layers>" & bVal & "</Layers>")
-                        Next
-                    Else
-                        aFile.WriteLine("    <Layers>" & sLayers & "</Layers>")
-                    End If
-
-                    '---------------------------------------------
+                    aRows = dtWMS.Select("WMS_name = '" & wmsRes.sName & "' AND Param_name = 'layers'")
+                    aFile.WriteLine("    <Layers>" & aRows(0)("Param_value") & "</Layers>")
                     aFile.WriteLine("    <Transparent>TRUE</Transparent>")
                     aFile.WriteLine("  </Service>")
                     'ziskat extent apod.
                     aFile.WriteLine("  <DataWindow>")
-                    ' GDAL data window corners: upper-left is (xMin, yMax), lower-right is (xMax, yMin).
                     aFile.WriteLine("    <UpperLeftX>" & myZoom.xMin & "</UpperLeftX>")
                     aFile.WriteLine("    <UpperLeftY>" & myZoom.yMax & "</UpperLeftY>")
                     aFile.WriteLine("    <LowerRightX>" & myZoom.xMax & "</LowerRightX>")
                     aFile.WriteLine("    <LowerRightY>" & myZoom.yMin & "</LowerRightY>")
-                    ' Requests 1.5 times the control size, e.g. an 800 px wide map asks for 1200 px. CInt
-                    ' rounds halves to even, so 801 px gives 1202.
                     aFile.WriteLine("    <SizeX>" & CInt((AxMap1.Width * 1.5)) & "</SizeX>")
                     aFile.WriteLine("    <SizeY>" & CInt((AxMap1.Height * 1.5)) & "</SizeY>")
                     aFile.WriteLine("  </DataWindow>")
@@ -85,242 +232,95 @@ Partial Public Class fMap
                     aFile.WriteLine("    <Path>" & sAppLocalTemp & "\gdalwmscache</Path>")
                     aFile.WriteLine("  </Cache>")
                     aFile.WriteLine("  <MaxConnections>5</MaxConnections>")
-                    aRows = dtWMS.Select("WMS_name = '" & sWMSName & "' AND Param_name = 'epsg'")
+                    aRows = dtWMS.Select("WMS_name = '" & wmsRes.sName & "' AND Param_name = 'epsg'")
                     aFile.WriteLine("  <Projection>EPSG:" & aRows(0)("Param_value") & "</Projection>")
                     aFile.WriteLine(" </GDAL_WMS>")
-                Finally
                     aFile.Close()
-                End Try
-                '-------------------------------------------------------------------------------------------------------------------------
-                Dim img As MapWinGIS.Image = New MapWinGIS.ImageClass
-                img.Open(sAppLocalTemp & "\WMS_" & (lWMS_used.Count + 1) & ".xml", MapWinGIS.ImageType.JPEG_FILE, False, Nothing)
-                'pridam layer do mapy
-                wmsRes.iLayerHandle = AxMap1.AddLayer(img, True)
-                ' -1 means the image could not be added; nothing goes into the legend or lWMS_used.
-                If wmsRes.iLayerHandle = -1 Then
-                    MsgBox("Layer not loaded")
-                Else
-                    aRows = dtWMS.Select("WMS_name = '" & sWMSName & "' AND Param_name = 'usetransparentcolor'")
-                    ' Every Select in this method assumes the parameter row exists; a missing one
-                    ' makes aRows(0) throw.
-                    If aRows(0)("Param_value") = 0 Then
-                        img.UseTransparencyColor = False
-                    Else
-                        img.UseTransparencyColor = True
-                        aRows = dtWMS.Select("WMS_name = '" & sWMSName & "' AND Param_name = 'transparentcolor'")
-                        Dim sss As String() = aRows(0)("Param_value").ToString.Split(",")
-                        Dim colorTrans As System.Drawing.Color = System.Drawing.Color.FromArgb(255, 255, 255, 255)
-                        ' Same conversion as below, here always for opaque white.
-                        Dim bCOl As Byte() = BitConverter.GetBytes(colorTrans.ToArgb())
-                        img.SetTransparentColor(BitConverter.ToUInt32(bCOl, 0))
-                        img.TransparencyPercent = 100
+                    If wmsRes.iLayerHandle >= 0 Then
+                        Try
+                            ' The old layer is removed before the rebuilt file is loaded; any
+                            ' error from the removal is ignored.
+                            AxMap1.RemoveLayer(wmsRes.iLayerHandle)
+                        Catch ex As Exception
+                        End Try
                     End If
-                    ' aRows here is filtered by the requested WMS_name, so this is that name. The "WMS
-                    ' | " prefix is what the refresh branch matches legend entries on.
-                    Dim sShowName As String = "WMS | " & aRows(0)("WMS_name") 'nazev layeru v legende - vzdy zacina WMS jako prefix
-                    AxMap1.LayerName(wmsRes.iLayerHandle) = sShowName
-                    ' Legend columns: map position, display name, layer handle, then two zeros.
-                    Dim aItem As ListViewItem = New ListViewItem(AxMap1.LayerPosition(wmsRes.iLayerHandle))
-                    aItem.SubItems.Add(sShowName)
-                    aItem.SubItems.Add(wmsRes.iLayerHandle)
-                    aItem.SubItems.Add(0)
-                    aItem.SubItems.Add(0)
-                    aItem.Checked = True
-                    lvLegend.Items.Add(aItem)
-                    SortLegend() 'seradim legendu
-                    SortLayers() 'seradim vrstvy v mape
-                    AxMap1.Refresh()
-                    Me.AxMap1.ResumeLayout()
-                    Me.AxMap1.Redraw2(tkRedrawType.RedrawSkipDataLayers)
-                    wmsRes.iWID = aRows(0)("WID")
-                    wmsRes.sName = aRows(0)("WMS_name")
-                    ' The file index is Count + 1 taken before the Add below, so it matches the one
-                    ' used when the file was written. A layer that fails to load is never added, so
-                    ' the next call reuses and overwrites the same file.
-                    wmsRes.sFileName = "WMS_" & (lWMS_used.Count + 1) & ".xml"
-                    lWMS_used.Add(wmsRes)
-                End If
-            Else
-                '-------------------------------------------------------------------------------------------------------------------------
-                '-------------------------------------------------------------------------------------------------------------------------
-                'pokud sWMSName="" - tj. nastavujeme vsechny WMS vrstvy - v tomto pripade naplnim take lWMSused
-                '-------------------------------------------------------------------------------------------------------------------------
-                '-------------------------------------------------------------------------------------------------------------------------
-                For iWMS As Integer = 0 To lWMS_used.Count - 1
-                    Dim wmsRes As WMS_used = lWMS_used(iWMS)
-                    Dim dtInsert As DataTable = New DataTable
-                    Dim sImgParams() As String
-                    dtInsert = SestavPropTab(wmsRes.iLayerHandle)
-
-                    Dim pi1 As myPoint = New myPoint
-                    Dim pi2 As myPoint = New myPoint
-                    pi1.x = myZoom.xMin
-                    pi1.y = myZoom.yMax
-                    pi2.x = myZoom.xMax
-                    pi2.y = myZoom.yMin
-                    Dim po1 As myPoint = New myPoint
-                    Dim po2 As myPoint = New myPoint
-
-                    aRows = dtWMS.Select("WMS_name = '" & wmsRes.sName & "' AND Param_name = 'xmin'")
-                    ' When the current culture cannot read the value as a number, dots are swapped for
-                    ' commas before CDbl, so a stored "14.25" reads as 14,25 under a comma-decimal
-                    ' culture; anything still unreadable throws here.
-                    If Not IsNumeric(aRows(0)("Param_value")) Then
-                        po1.x = CDbl(aRows(0)("Param_value").ToString.Replace("."c, ","c))
+                    Dim img As MapWinGIS.Image = New MapWinGIS.ImageClass
+                    img.Open(sAppLocalTemp & "\" & wmsRes.sFileName, MapWinGIS.ImageType.JPEG_FILE, False, Nothing)
+                    'pridam layer do mapy
+                    wmsRes.iLayerHandle = AxMap1.AddLayer(img, False)
+                    If wmsRes.iLayerHandle = -1 Then
+                        MsgBox("Layer not loaded")
                     Else
-                        po1.x = CDbl(aRows(0)("Param_value"))
-                    End If
-                    aRows = dtWMS.Select("WMS_name = '" & wmsRes.sName & "' AND Param_name = 'ymax'")
-                    If Not IsNumeric(aRows(0)("Param_value")) Then
-                        po1.y = CDbl(aRows(0)("Param_value").ToString.Replace("."c, ","c))
-                    Else
-                        po1.y = CDbl(aRows(0)("Param_value"))
-                    End If
-                    aRows = dtWMS.Select("WMS_name = '" & wmsRes.sName & "' AND Param_name = 'xmax'")
-                    If Not IsNumeric(aRows(0)("Param_value")) Then
-                        po2.x = CDbl(aRows(0)("Param_value").ToString.Replace("."c, ","c))
-                    Else
-                        po2.x = CDbl(aRows(0)("Param_value"))
-                    End If
-                    aRows = dtWMS.Select("WMS_name = '" & wmsRes.sName & "' AND Param_name = 'ymin'")
-                    If Not IsNumeric(aRows(0)("Param_value")) Then
-                        po2.y = CDbl(aRows(0)("Param_value").ToString.Replace("."c, ","c))
-                    Else
-                        po2.y = CDbl(aRows(0)("Param_value"))
-                    End If
-                    ' Only layers whose configured xmin/ymax/xmax/ymin box meets the current view are
-                    ' rebuilt; the others keep their earlier file, handle and legend entry.
-                    If doOverlap(pi1, pi2, po1, po2) Then
-                        'kontrola, jestli se to cele vyjma
-                        '-------------------------------------------------------------------------------
-                        '-------------------------------------------------------------------------------
-                        '                  1.  SESTAVIT PROJECT.XML
-                        '-------------------------------------------------------------------------------
-                        '-------------------------------------------------------------------------------
-                        Dim aFile As StreamWriter
-                        'dosahnu vsechny parametry pro WMS vrstvu a ulozim je do WMS.xml
-                        aFile = My.Computer.FileSystem.OpenTextFileWriter(sAppLocalTemp & "\" & wmsRes.sFileName, False, System.Text.Encoding.ASCII)
-                        aFile.WriteLine("<GDAL_WMS>")
-                        '----------------------------------------------
-                        aRows = dtWMS.Select("WMS_name = '" & wmsRes.sName & "' AND Param_name = 'service'")
-                        aFile.WriteLine("  <Service name=" & Chr(34) & aRows(0)("Param_value") & Chr(34) & ">")
-                        aRows = dtWMS.Select("WMS_name = '" & wmsRes.sName & "' AND Param_name = 'version'")
-                        aFile.WriteLine("    <Version>" & aRows(0)("Param_value") & "</Version>")
-                        aRows = dtWMS.Select("WMS_name = '" & wmsRes.sName & "'")
-                        aFile.WriteLine("    <ServerUrl>" & aRows(0)("WMS_address") & "</ServerUrl>")
-                        aRows = dtWMS.Select("WMS_name = '" & wmsRes.sName & "' AND Param_name = 'epsg'")
-                        aFile.WriteLine("    <SRS>EPSG:" & aRows(0)("Param_value") & "</SRS>")
-                        aRows = dtWMS.Select("WMS_name = '" & wmsRes.sName & "' AND Param_name = 'format'")
-                        aFile.WriteLine("    <ImageFormat>" & aRows(0)("Param_value") & "</ImageFormat>")
-                        aRows = dtWMS.Select("WMS_name = '" & wmsRes.sName & "' AND Param_name = 'layers'")
-                        aFile.WriteLine("    <Layers>" & aRows(0)("Param_value") & "</Layers>")
-                        aFile.WriteLine("    <Transparent>TRUE</Transparent>")
-                        aFile.WriteLine("  </Service>")
-                        'ziskat extent apod.
-                        aFile.WriteLine("  <DataWindow>")
-                        aFile.WriteLine("    <UpperLeftX>" & myZoom.xMin & "</UpperLeftX>")
-                        aFile.WriteLine("    <UpperLeftY>" & myZoom.yMax & "</UpperLeftY>")
-                        aFile.WriteLine("    <LowerRightX>" & myZoom.xMax & "</LowerRightX>")
-                        aFile.WriteLine("    <LowerRightY>" & myZoom.yMin & "</LowerRightY>")
-                        aFile.WriteLine("    <SizeX>" & CInt((AxMap1.Width * 1.5)) & "</SizeX>")
-                        aFile.WriteLine("    <SizeY>" & CInt((AxMap1.Height * 1.5)) & "</SizeY>")
-                        aFile.WriteLine("  </DataWindow>")
-                        aFile.WriteLine("  <AdviseRead>true</AdviseRead>")
-                        aFile.WriteLine("  <VerifyAdviseRead>false</VerifyAdviseRead>")
-                        aFile.WriteLine("  <Cache>")
-                        aFile.WriteLine("    <Depth>4</Depth>")
-                        aFile.WriteLine("    <Path>" & sAppLocalTemp & "\gdalwmscache</Path>")
-                        aFile.WriteLine("  </Cache>")
-                        aFile.WriteLine("  <MaxConnections>5</MaxConnections>")
-                        aRows = dtWMS.Select("WMS_name = '" & wmsRes.sName & "' AND Param_name = 'epsg'")
-                        aFile.WriteLine("  <Projection>EPSG:" & aRows(0)("Param_value") & "</Projection>")
-                        aFile.WriteLine(" </GDAL_WMS>")
-                        aFile.Close()
-                        If wmsRes.iLayerHandle >= 0 Then
-                            Try
-                                ' The old layer is removed before the rebuilt file is loaded; any
-                                ' error from the removal is ignored.
-                                AxMap1.RemoveLayer(wmsRes.iLayerHandle)
-                            Catch ex As Exception
-                            End Try
-                        End If
-                        Dim img As MapWinGIS.Image = New MapWinGIS.ImageClass
-                        img.Open(sAppLocalTemp & "\" & wmsRes.sFileName, MapWinGIS.ImageType.JPEG_FILE, False, Nothing)
-                        'pridam layer do mapy
-                        wmsRes.iLayerHandle = AxMap1.AddLayer(img, False)
-                        If wmsRes.iLayerHandle = -1 Then
-                            MsgBox("Layer not loaded")
+                        aRows = dtWMS.Select("WMS_name = '" & wmsRes.sName & "' AND Param_name = 'usetransparentcolor'")
+                        If aRows(0)("Param_value") = 0 Then
+                            img.UseTransparencyColor = False
                         Else
-                            aRows = dtWMS.Select("WMS_name = '" & wmsRes.sName & "' AND Param_name = 'usetransparentcolor'")
-                            If aRows(0)("Param_value") = 0 Then
-                                img.UseTransparencyColor = False
-                            Else
-                                img.UseTransparencyColor = True
-                                aRows = dtWMS.Select("WMS_name = '" & wmsRes.sName & "' AND Param_name = 'transparentcolor'")
-                                Dim sss As String() = aRows(0)("Param_value").ToString.Split(",")
-                                Dim colorTrans As System.Drawing.Color = System.Drawing.Color.FromArgb(255, 255, 255, 255)
-                                Dim bCOl As Byte() = BitConverter.GetBytes(colorTrans.ToArgb())
-                                img.SetTransparentColor(BitConverter.ToUInt32(bCOl, 0))
-                                img.TransparencyPercent = 100
-                            End If
-                            For Each aItem As ListViewItem In lvLegend.Items
-                                ' aRows still holds rows filtered by this WMS_name. The legend entry
-                                ' is matched on the "WMS | " display name written by the single-layer
-                                ' branch.
-                                If aItem.SubItems.Item(1).Text = "WMS | " & aRows(0)("WMS_name") Then
-                                    Dim currentLayerPosition As Integer = AxMap1.LayerPosition(wmsRes.iLayerHandle)
-                                    ' The legend keeps the layer handle in subitem 2, and RedrawLayer
-                                    ' reads it from there, so it must follow the new handle.
-                                    aItem.SubItems.Item(2).Text = wmsRes.iLayerHandle
-                                    ' AddLayer puts the new layer on top, so it is moved back to the
-                                    ' position stored in the legend's first column.
-                                    AxMap1.MoveLayer(currentLayerPosition, CInt(aItem.SubItems(0).Text))
-                                    ' The layer was added hidden at 233; its visibility is taken from
-                                    ' the legend checkbox.
-                                    AxMap1.LayerVisible(wmsRes.iLayerHandle) = aItem.Checked
-                                    Exit For
-                                End If
-                            Next
-                            SortLegend() 'seradim legendu
-                            SortLayers() 'seradim vrstvy v mape
-                            '---------------------------------------------------------------------------------------------------------------
-                            '---------------------------------------------------------------------------------------------------------------
-                            '            11. NACTENI PARAMETRU PRO DANY WMS (BRIGHTNESS ATD.)
-                            '---------------------------------------------------------------------------------------------------------------
-                            '---------------------------------------------------------------------------------------------------------------
-                            aRows = dtInsert.Select("Parameter = 'brightness'")
-                            img.Brightness = CType(aRows(0)("Value"), Single)
-                            aRows = dtInsert.Select("Parameter = 'contrast'")
-                            img.Contrast = CType(aRows(0)("Value"), Single)
-                            aRows = dtInsert.Select("Parameter = 'gamma'")
-                            img.Gamma = CType(aRows(0)("Value"), Single)
-                            aRows = dtInsert.Select("Parameter = 'hue'")
-                            img.Hue = CType(aRows(0)("Value"), Single)
-                            aRows = dtInsert.Select("Parameter = 'saturation'")
-                            img.Saturation = CType(aRows(0)("Value"), Single)
-                            aRows = dtInsert.Select("Parameter = 'use_transparency_color'")
-                            img.UseTransparencyColor = CType(aRows(0)("Value"), Boolean)
-                            aRows = dtInsert.Select("Parameter = 'transparency_color'")
-                            Dim sColorParts As String() = aRows(0)("Value").ToString.Split(",")
-                            ' Expects four comma-separated integers in A,R,G,B order, e.g.
-                            ' "255,255,255,255" is opaque white.
-                            Dim colorTransparent As System.Drawing.Color = System.Drawing.Color.FromArgb(CInt(sColorParts(0)), CInt(sColorParts(1)), CInt(sColorParts(2)), CInt(sColorParts(3)))
-                            ' GetBytes and ToUInt32 keep the bit pattern of the signed ARGB value as
-                            ' an unsigned one: white, -1, becomes 4294967295.
-                            Dim bColorBytes As Byte() = BitConverter.GetBytes(colorTransparent.ToArgb())
-                            img.TransparencyColor = BitConverter.ToUInt32(bColorBytes, 0)
-                            aRows = dtInsert.Select("Parameter = 'filltransparency'")
-                            img.TransparencyPercent = aRows(0)("Value")
-                            AxMap1.Refresh()
-                            Me.AxMap1.ResumeLayout()
-                            Me.AxMap1.Redraw2(tkRedrawType.RedrawSkipDataLayers)
+                            img.UseTransparencyColor = True
+                            aRows = dtWMS.Select("WMS_name = '" & wmsRes.sName & "' AND Param_name = 'transparentcolor'")
+                            Dim sss As String() = aRows(0)("Param_value").ToString.Split(",")
+                            Dim colorTrans As System.Drawing.Color = System.Drawing.Color.FromArgb(255, 255, 255, 255)
+                            Dim bCOl As Byte() = BitConverter.GetBytes(colorTrans.ToArgb())
+                            img.SetTransparentColor(BitConverter.ToUInt32(bCOl, 0))
+                            img.TransparencyPercent = 100
                         End If
+                        For Each aItem As ListViewItem In lvLegend.Items
+                            ' aRows still holds rows filtered by this WMS_name. The legend entry
+                            ' is matched on the "WMS | " display name written by the single-layer
+                            ' branch.
+                            If aItem.SubItems.Item(1).Text = "WMS | " & aRows(0)("WMS_name") Then
+                                Dim currentLayerPosition As Integer = AxMap1.LayerPosition(wmsRes.iLayerHandle)
+                                ' The legend keeps the layer handle in subitem 2, and RedrawLayer
+                                ' reads it from there, so it must follow the new handle.
+                                aItem.SubItems.Item(2).Text = wmsRes.iLayerHandle
+                                ' AddLayer puts the new layer on top, so it is moved back to the
+                                ' position stored in the legend's first column.
+                                AxMap1.MoveLayer(currentLayerPosition, CInt(aItem.SubItems(0).Text))
+                                ' The layer was added hidden at 233; its visibility is taken from
+                                ' the legend checkbox.
+                                AxMap1.LayerVisible(wmsRes.iLayerHandle) = aItem.Checked
+                                Exit For
+                            End If
+                        Next
+                        SortLegend() 'seradim legendu
+                        SortLayers() 'seradim vrstvy v mape
+                        '---------------------------------------------------------------------------------------------------------------
+                        '---------------------------------------------------------------------------------------------------------------
+                        '            11. NACTENI PARAMETRU PRO DANY WMS (BRIGHTNESS ATD.)
+                        '---------------------------------------------------------------------------------------------------------------
+                        '---------------------------------------------------------------------------------------------------------------
+                        aRows = dtInsert.Select("Parameter = 'brightness'")
+                        img.Brightness = CType(aRows(0)("Value"), Single)
+                        aRows = dtInsert.Select("Parameter = 'contrast'")
+                        img.Contrast = CType(aRows(0)("Value"), Single)
+                        aRows = dtInsert.Select("Parameter = 'gamma'")
+                        img.Gamma = CType(aRows(0)("Value"), Single)
+                        aRows = dtInsert.Select("Parameter = 'hue'")
+                        img.Hue = CType(aRows(0)("Value"), Single)
+                        aRows = dtInsert.Select("Parameter = 'saturation'")
+                        img.Saturation = CType(aRows(0)("Value"), Single)
+                        aRows = dtInsert.Select("Parameter = 'use_transparency_color'")
+                        img.UseTransparencyColor = CType(aRows(0)("Value"), Boolean)
+                        aRows = dtInsert.Select("Parameter = 'transparency_color'")
+                        Dim sColorParts As String() = aRows(0)("Value").ToString.Split(",")
+                        ' Expects four comma-separated integers in A,R,G,B order, e.g.
+                        ' "255,255,255,255" is opaque white.
+                        Dim colorTransparent As System.Drawing.Color = System.Drawing.Color.FromArgb(CInt(sColorParts(0)), CInt(sColorParts(1)), CInt(sColorParts(2)), CInt(sColorParts(3)))
+                        ' GetBytes and ToUInt32 keep the bit pattern of the signed ARGB value as
+                        ' an unsigned one: white, -1, becomes 4294967295.
+                        Dim bColorBytes As Byte() = BitConverter.GetBytes(colorTransparent.ToArgb())
+                        img.TransparencyColor = BitConverter.ToUInt32(bColorBytes, 0)
+                        aRows = dtInsert.Select("Parameter = 'filltransparency'")
+                        img.TransparencyPercent = aRows(0)("Value")
+                        AxMap1.Refresh()
+                        Me.AxMap1.ResumeLayout()
+                        Me.AxMap1.Redraw2(tkRedrawType.RedrawSkipDataLayers)
                     End If
-                    ' WMS_used is a structure, so the new layer handle is written back into the list; the
-                    ' next rebuild then finds and removes this layer.
-                    lWMS_used(iWMS) = wmsRes
-                Next
-            End If
+                End If
+                ' WMS_used is a structure, so the new layer handle is written back into the list; the
+                ' next rebuild then finds and removes this layer.
+                lWMS_used(iWMS) = wmsRes
+            Next
+        End If
         Catch ex As Exception
             ' A service that lacks a parameter row read above ends here, in the program's error dialog.
             Dim vh As New VersionHelper()
