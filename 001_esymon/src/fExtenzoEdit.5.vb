@@ -30,6 +30,11 @@ Partial Public Class fExtenzoEdit
         Dim dtMonObjectLim As New DataTable
         dtMonObjectLim.Clear()
         myDA.Fill(dtMonObjectLim)
+        ' btSaveDatalog_Click reads the Max cells as text (an empty one clears the limit), so Max is held as text here.
+        Dim dtText As DataTable = dtMonObjectLim.Clone
+        dtText.Columns("Max").DataType = GetType(String)
+        For Each r As DataRow In dtMonObjectLim.Rows : dtText.ImportRow(r) : Next
+        dtMonObjectLim = dtText
 
         'vyfiltruju jazyk
         Dim drs() As DataRow = dtAreaEPSG.Select($"Area = '{cbArea.SelectedItem}'")

@@ -745,7 +745,7 @@ Public Class fLastChanges
                     nRow(1) = Path.GetFileName(dDocTable.Rows.Item(i).Item("Doc_link").ToString)
                     nRow(2) = dDocTable.Rows.Item(i).Item("Type").ToString
                     nRow(3) = dDocTable.Rows.Item(i).Item("SubType").ToString
-                    nRow(4) = dDocTable.Rows.Item(i).Item("Size").ToString
+                    nRow(4) = dDocTable.Rows.Item(i).Item("Size")
                     nRow(5) = dDocTable.Rows.Item(i).Item("EditedDate").ToString
                     nRow(6) = dDocTable.Rows.Item(i).Item("Doc_link").ToString
                     dPomTable.Rows.Add(nRow)
@@ -763,7 +763,7 @@ Public Class fLastChanges
                         nRow(1) = Path.GetFileName(drSelection(i).Item("Doc_link").ToString)
                         nRow(2) = drSelection(i).Item("Type").ToString
                         nRow(3) = drSelection(i).Item("SubType").ToString
-                        nRow(4) = drSelection(i).Item("Size").ToString
+                        nRow(4) = drSelection(i).Item("Size")
                         nRow(5) = drSelection(i).Item("EditedDate").ToString
                         nRow(6) = drSelection(i).Item("Doc_link").ToString
                         dPomTable.Rows.Add(nRow)

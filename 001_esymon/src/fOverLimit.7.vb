@@ -162,8 +162,8 @@ Partial Public Class fOverLimit
                                                     ' Indexes 0 to 7 follow the column order built in
                                                     ' SestavVystTabKontrolyLimitu.
                                                     dRowInsert(0) = sOID
-                                                    dRowInsert(1) = cbMonit.SelectedItem
-                                                    dRowInsert(2) = cbArea.SelectedItem
+                                                    dRowInsert(1) = cbInclinoMonit.SelectedItem
+                                                    dRowInsert(2) = cbInclinoArea.SelectedItem
                                                     dRowInsert(3) = dvalO
                                                     dRowInsert(4) = dpomHod.Rows(i).Item("Depth")
                                                     dRowInsert(5) = drowslo(0).Item("Max")

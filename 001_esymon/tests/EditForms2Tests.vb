@@ -140,4 +140,46 @@ Public Class EditForms2Tests
             Assert.Empty(d.Texts)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub ExtensometerLimitsAreSetChangedAndClearedAndTheWarningListsThePointsAgainstThem()
+        Using a As New TestArea("T_extlim", "fExtenzoEdit"), d As New Dialogs
+            For Each p In {({"X1", 13}), ({"X2", 11.5})}
+                Dim o = a.AddObject(p(0))
+                Exec("INSERT INTO ValueTab (SID, Parameter, Operator, ValPar) VALUES (@S, 'displacement', '=', 10);", "@S", a.Sample(o, "2024-03-01", "Zero_flag", "=", 1))
+                Exec("INSERT INTO ValueTab (SID, Parameter, Operator, ValPar) VALUES (@S, 'displacement', '=', @V);", "@S", a.Sample(o, "2024-03-10", "Zero_flag", "=", 0), "@V", p(1))
+            Next
+            a.AddObject("X3")
+            Using f As New fExtenzoEdit
+                f.Show()
+                Reveal(f.btSaveDatalog)
+                For Each m In {({"2", "1.2", "0.4"}), ({"2.5", "1.2", ""})}   ' then X1 changed and X3 cleared
+                    For i = 0 To 2 : f.dgvLimits.Rows(i).Cells("Max").Value = m(i) : Next
+                    f.btSaveDatalog.PerformClick()
+                    WaitFor(Function() IsDBNull(f.dgvLimits.Rows(2).Cells("LID").Value) = (m(2) = ""))
+                Next
+            End Using
+            Assert.Equal({"X1 2.5", "X2 1.2"}, Lines(Table("SELECT Short_name, Max FROM ParamObjectLimit WHERE Area = @A ORDER BY Short_name;", "@A", a.Name)))
+            Using w As New fWarningExtenzo(a.Name, a.Type)
+                w.Show()
+                WaitFor(Function() w.dgvTop10.DataSource IsNot Nothing)
+                Assert.Equal({"X1 2.5", "X2 1.2"}, w.dgvWarning.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & " " & r.Cells(4).Value))
+            End Using
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SurveyWarningOfATypeWithoutLimitsClosesWithNoLimitsAndStartsNoCalculation()
+        Using a As New TestArea("T_svnolim", "fSurveyEdit"), d As New Dialogs
+            a.AddObject("S1")
+            ' As fSurveyEdit's View warnings opens it. Under Mono a form closed in Load is still shown.
+            Using w As New fWarningSurvey(a.Name, a.Type, Nothing)
+                w.ShowDialog()
+                Assert.Equal("No Limits", w.ErrorMessage)
+                ' No calculation thread was started on the closed form.
+                Assert.Null(GetType(fWarningSurvey).GetField("thCalc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(w))
+            End Using
+        End Using
+    End Sub
 End Class

@@ -84,6 +84,31 @@ Public Class ExportAdminTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub InclinometryMovementsOverTheLimitCarryTheInclinometryTypeAndArea()
+        Using a As New TestArea("T_ex_incl", "fInklinoEdit"), d As New Dialogs
+            Exec("INSERT INTO TypMon (Area, myType, FormWrite, FormRead) VALUES (@A, 'T_ex_incl_hg', 'fHGEdit', 'fHGEdit');", "@A", a.Name)
+            For Each p In {({"I1", 3, 4}), ({"I2", 2, 2})}
+                Dim o = a.AddObject(p(0))
+                Exec("INSERT INTO ParamObjectLimit (PID, Param_name, OID, Short_name, Area, Limit_type, Max) VALUES (31, 'CumA', @O, @N, @A, @T, 2);", "@O", o, "@N", p(0), "@A", a.Name, "@T", a.Type)
+                ' The movement of the last reading against the first, at depth 1: I1 5, I2 2.8.
+                For Each s In {({"2024-05-01", 0, 0}), ({"2024-05-10", 1, 1}), ({"2024-05-20", p(1), p(2)})}
+                    Dim iSID = a.Sample(o, s(0), "CumA", "=", s(1))
+                    Exec("UPDATE SampleTab SET Depth = 1 WHERE SID = @S; INSERT INTO ValueTab (SID, Parameter, Operator, ValPar) VALUES (@S, 'CumB', '=', @V);", "@S", iSID, "@V", s(2))
+                Next
+            Next
+            Using f As New fOverLimit(a.Name)
+                f.Show()
+                Reveal(f.btInclinoView)
+                f.dtpInclinoFrom.Value = #2024-04-01# : f.dtpInclinoTo.Value = #2024-06-30#
+                f.btInclinoView.PerformClick()
+                Assert.Equal({"I1 T_ex_incl_type T_ex_incl 5", "I2 T_ex_incl_type T_ex_incl 2.8"},
+                             Grid(f.dgvInclinoLimits, {"myObject", "TypMon", "Area", "Movement"}.Select(Function(k) LocRM.GetString(k)).ToArray).Distinct)
+            End Using
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
     ''' <summary>Removes the test account with its rows and views, as fEditUser's delete does.</summary>
     Private Shared Sub DropUser()
         For Each s In {"DROP USER IF EXISTS '" & User & "'@'localhost';", "DELETE FROM Users WHERE User_name = @U;", "DELETE FROM User_areas WHERE User_name = @U;", "CALL drop_user_views(@U);"}

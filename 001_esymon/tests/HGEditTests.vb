@@ -118,4 +118,20 @@ Public Class HGEditTests
                          Lines(Table("SELECT Short_name, Limit_type, PID, Param_name, Min, Max FROM ParamObjectLimit WHERE Area = @A ORDER BY Short_name;", "@A", a.Name)))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub ThePonceletPictureOpensForTheWeirAndTheDataloggerWeir()
+        Using a As New TestArea("T_hgpic", "fHGEdit"), d As New Dialogs
+            a.AddObject("W1")
+            Using f = Open()
+                Reveal(f.btInfo)
+                f.cbObjectNewData.SelectedItem = "W1" : f.cbWeirType.SelectedItem = "Poncelet"
+                f.btInfo.PerformClick()
+                Reveal(f.btFiedlerWeirPic)
+                f.cbObjectFiedler.SelectedItem = "W1" : f.chbFiedlerFlow.Checked = True : f.cbFiedlerWeirType.SelectedItem = "Poncelet"
+                f.btFiedlerWeirPic.PerformClick()
+            End Using
+            Assert.Equal({"fViewPicture: ", "fViewPicture: "}, d.Texts)
+        End Using
+    End Sub
 End Class

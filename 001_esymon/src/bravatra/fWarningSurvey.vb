@@ -84,7 +84,7 @@ Public Class fWarningSurvey
 
     Private Sub fWarningSurvey_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         'If predefined monitoring type of module is defined then show results
-        If sMonit <> "" Then
+        If sMonit <> "" AndAlso sError = "OK" Then
             'Compile the recipient list
             ReadRecipients(sArea, sMonit)
             ' Set status bar to information what will program do
