@@ -491,11 +491,10 @@ Public Class fWarningExtenzo
             row(3) = iFirstDisp - iLastDisp
 
             ' The limit is looked up in dtLimits, which is filled only at Load, for the type
-            ' selected then. Every point needs a row there, because dr(0) is read without a check.
-            ' Column 4 (Warn_status) holds the limit shown under the limit header, or DBNull when
-            ' none is set.
+            ' selected then. Column 4 (Warn_status) holds the limit shown under the limit header,
+            ' or DBNull when the point has no limit row or none is set.
             dr = dtLimits.Select("OID =  '" & dtFirstDate.Rows(i)("OID") & "'")
-            If IsDBNull(dr(0)("Max")) Then
+            If dr.Length = 0 OrElse IsDBNull(dr(0)("Max")) Then
                 row(4) = DBNull.Value
             Else
                 row(4) = dr(0)("Max")

@@ -145,12 +145,11 @@ Public Class EditForms2Tests
     <Fact>
     Public Sub ExtensometerLimitsAreSetChangedAndClearedAndTheWarningListsThePointsAgainstThem()
         Using a As New TestArea("T_extlim", "fExtenzoEdit"), d As New Dialogs
-            For Each p In {({"X1", 13}), ({"X2", 11.5})}
+            For Each p In {({"X1", 13}), ({"X2", 11.5}), ({"X3", 10})}
                 Dim o = a.AddObject(p(0))
                 Exec("INSERT INTO ValueTab (SID, Parameter, Operator, ValPar) VALUES (@S, 'displacement', '=', 10);", "@S", a.Sample(o, "2024-03-01", "Zero_flag", "=", 1))
                 Exec("INSERT INTO ValueTab (SID, Parameter, Operator, ValPar) VALUES (@S, 'displacement', '=', @V);", "@S", a.Sample(o, "2024-03-10", "Zero_flag", "=", 0), "@V", p(1))
             Next
-            a.AddObject("X3")
             Using f As New fExtenzoEdit
                 f.Show()
                 Reveal(f.btSaveDatalog)
@@ -164,7 +163,7 @@ Public Class EditForms2Tests
             Using w As New fWarningExtenzo(a.Name, a.Type)
                 w.Show()
                 WaitFor(Function() w.dgvTop10.DataSource IsNot Nothing)
-                Assert.Equal({"X1 2.5", "X2 1.2"}, w.dgvWarning.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & " " & r.Cells(4).Value))
+                Assert.Equal({"X1 2.5", "X2 1.2", "X3 "}, w.dgvWarning.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & " " & r.Cells(4).Value))
             End Using
             Assert.Empty(d.Texts)
         End Using
