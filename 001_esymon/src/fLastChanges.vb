@@ -455,6 +455,7 @@ Public Class fLastChanges
                 ' takes the SFTP path.
                 If sFTPType.ToLower = "ftp" Then
                     Dim client As New WebClient
+                    client.Credentials = New NetworkCredential(sFTPUserName, sFTPPassword)
                     AddHandler client.DownloadProgressChanged, AddressOf client_ProgressChanged
                     AddHandler client.DownloadFileCompleted, AddressOf client_DownloadCompleted
 

@@ -1,4 +1,3 @@
-Imports Renci.SshNet
 Imports ZedGraph
 
 ''' <summary>
@@ -128,32 +127,31 @@ Public Class BHinfoTests
     <Fact>
     Public Sub DocumentOfTheObjectOnTheServerIsListedAndDownloaded()
         Dim iOIDs As List(Of Integer) = Nothing
-        Using a = NewArea("T_bhdoc", iOIDs), d As New Dialogs, sftp As New SftpClient(sFTPLinq, iFTPPort, sFTPUserName, sFTPPassword), ms As New IO.MemoryStream
+        Using a = NewArea("T_bhdoc", iOIDs), d As New Dialogs, srv As New FileServer, ms As New IO.MemoryStream
             ' W2 has neither values nor documents.
             Open(a, {"W2"}, iOIDs.Skip(1).ToList).Dispose()
             Assert.Equal({LocRM.GetString("sMsg2_fBHinfo")}, d.Texts)
             d.Texts.Clear()
             For Each s In {"T_bhdoc.png", "T_bhdoc_missing.png"}
-                Exec("INSERT INTO Documents (Doc_link, Doc_name, OID, Short_name, Area, Type) VALUES (@L, 'Photo', @O, 'W1', @A, 'Photo');", "@L", "/Documents/" & s, "@O", iOIDs(0), "@A", a.Name)
+                Exec("INSERT INTO Documents (Doc_link, Doc_name, OID, Short_name, Area, Type) VALUES (@L, 'Photo', @O, 'W1', @A, 'Photo');", "@L", srv.Link("Documents/" & s), "@O", iOIDs(0), "@A", a.Name)
             Next
             Call New Bitmap(2, 2).Save(ms, Imaging.ImageFormat.Png)
-            sftp.Connect()
             ' Only the file that Documents links to is listed, not the other file in the folder.
             For Each s In {"T_bhdoc.png", "T_bhdoc_other.png"}
-                sftp.WriteAllBytes("/" & sFTPSubDir & "/Documents/" & s, ms.ToArray)
+                srv.WriteAllBytes("Documents/" & s, ms.ToArray)
             Next
             Dim sLocal = IO.Path.Combine(KnownFolders.GetPath(KnownFolder.Downloads), "T_bhdoc.png")
             Try
                 Using f = Open(a, {"W1"}, iOIDs.Take(1).ToList)
                     Assert.Equal({"T_bhdoc.png " & sLocal}, f.dgvImages.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & " " & r.Cells(3).Value))
+                    Assert.True(WaitFor(Function() f.pbBHinfo.Image IsNot Nothing))   ' FTP downloads after the load
                     Assert.Equal(ms.ToArray, IO.File.ReadAllBytes(sLocal))
-                    Assert.NotNull(f.pbBHinfo.Image)
                 End Using
                 Assert.Equal({LocRM.GetString("myFile") & " T_bhdoc_missing.png " & LocRM.GetString("sMsg43_fBHinfo")}, d.Texts)
                 Assert.False(IO.File.Exists(IO.Path.Combine(KnownFolders.GetPath(KnownFolder.Downloads), "T_bhdoc_missing.png")))
             Finally
                 For Each s In {"T_bhdoc.png", "T_bhdoc_other.png"}
-                    sftp.DeleteFile("/" & sFTPSubDir & "/Documents/" & s)
+                    srv.DeleteFile("Documents/" & s)
                 Next
                 IO.File.Delete(sLocal)
             End Try
@@ -163,16 +161,17 @@ Public Class BHinfoTests
     <Fact>
     Public Sub DocumentThatIsNoPictureIsDownloadedWithoutAnError()
         Dim iOIDs As List(Of Integer) = Nothing
-        Using a = NewArea("T_bhpdf", iOIDs), d As New Dialogs, sftp As New SftpClient(sFTPLinq, iFTPPort, sFTPUserName, sFTPPassword)
-            Exec("INSERT INTO Documents (Doc_link, Doc_name, OID, Short_name, Area, Type) VALUES ('/Documents/T_bhpdf.pdf', 'Plan', @O, 'W1', @A, 'Plan');", "@O", iOIDs(0), "@A", a.Name)
-            sftp.Connect()
-            sftp.WriteAllText("/" & sFTPSubDir & "/Documents/T_bhpdf.pdf", "%PDF-1.4 plan")
+        Using a = NewArea("T_bhpdf", iOIDs), d As New Dialogs, srv As New FileServer
+            Exec("INSERT INTO Documents (Doc_link, Doc_name, OID, Short_name, Area, Type) VALUES (@L, 'Plan', @O, 'W1', @A, 'Plan');", "@L", srv.Link("Documents/T_bhpdf.pdf"), "@O", iOIDs(0), "@A", a.Name)
+            srv.WriteAllText("Documents/T_bhpdf.pdf", "%PDF-1.4 plan")
             Dim sLocal = IO.Path.Combine(KnownFolders.GetPath(KnownFolder.Downloads), "T_bhpdf.pdf")
             Try
-                Open(a, {"W1"}, iOIDs.Take(1).ToList).Dispose()
+                Using f = Open(a, {"W1"}, iOIDs.Take(1).ToList)
+                    WaitFor(Function() f.ToolStripStatusLabel1.Text <> LocRM.GetString("sMsg35_fBHinfo"))   ' FTP downloads after the load
+                End Using
                 Assert.Equal("%PDF-1.4 plan", IO.File.ReadAllText(sLocal))
             Finally
-                sftp.DeleteFile("/" & sFTPSubDir & "/Documents/T_bhpdf.pdf")
+                srv.DeleteFile("Documents/T_bhpdf.pdf")
                 IO.File.Delete(sLocal)
             End Try
             Assert.Empty(d.Texts)

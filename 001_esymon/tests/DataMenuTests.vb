@@ -1,5 +1,3 @@
-Imports Renci.SshNet
-
 ''' <summary>
 ''' The forms of the Data menu (issue 17): text import, absolute water levels, types and authors,
 ''' documents.
@@ -78,18 +76,17 @@ Public Class DataMenuTests
     Public Sub DocumentsListsAndFiltersTheAreaDocumentsAndDownloadsOne()
         Using a As New TestArea("T_docs"), d As New Dialogs
             Exec("INSERT INTO TypDoc (Area, myType) VALUES (@A, 'Plan'), (@A, 'Photo');", "@A", a.Name)
-            Exec("INSERT INTO Documents (Doc_link, Doc_name, Area, Type, Short_name, EditedDate) VALUES ('/Documents/T_docs.txt', 'Site plan', @A, 'Plan', 'Sub', NOW());", "@A", a.Name)
-            Using sftp As New SftpClient(sFTPLinq, iFTPPort, sFTPUserName, sFTPPassword)
-                sftp.Connect()
-                sftp.WriteAllText("/" & sFTPSubDir & "/Documents/T_docs.txt", "plan v1")
+            Using srv As New FileServer
+                Exec("INSERT INTO Documents (Doc_link, Doc_name, Area, Type, Short_name, EditedDate) VALUES (@L, 'Site plan', @A, 'Plan', 'Sub', NOW());", "@L", srv.Link("Documents/T_docs.txt"), "@A", a.Name)
+                srv.WriteAllText("Documents/T_docs.txt", "plan v1")
                 Using f As New fDocuments
                     f.Show()
                     Assert.Equal("Site plan", f.dgvDoc.Rows.Cast(Of DataGridViewRow).Single.Cells("Doc_name").Value)
                     f.cbType.SelectedItem = "Photo"
                     Assert.Equal(0, f.dgvDoc.Rows.Count)
-                    Assert.Equal("plan v1", IO.File.ReadAllText(f.DownloadDocument("/Documents/T_docs.txt")))
+                    Assert.Equal("plan v1", IO.File.ReadAllText(f.DownloadDocument(srv.Link("Documents/T_docs.txt"))))
                 End Using
-                sftp.DeleteFile("/" & sFTPSubDir & "/Documents/T_docs.txt")
+                srv.DeleteFile("Documents/T_docs.txt")
             End Using
             Assert.Empty(d.Texts)
         End Using

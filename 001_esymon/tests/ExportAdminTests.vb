@@ -1,5 +1,4 @@
 Imports System.Reflection
-Imports Renci.SshNet
 
 ''' <summary>
 ''' The export and administration menu items of issue 18 (fMap.15.vb): blastings, precipitation
@@ -158,22 +157,21 @@ Public Class ExportAdminTests
     <Fact>
     Public Sub DocumentsWhoseFileIsMissingOnTheServerAreListed()
         Using a As New TestArea("T_ex_ftp"), d As New Dialogs
-            For Each s In {"T_ex_ftp_here.txt", "T_ex_ftp_gone.txt", "T_ex_ftp_gone.txt"}
-                Exec("INSERT INTO Documents (Doc_link, Doc_name, Area, Type, Short_name, EditedDate) VALUES (@L, @L, @A, 'Plan', 'Sub', NOW());", "@L", "/Documents/" & s, "@A", a.Name)
-            Next
-            Using sftp As New SftpClient(sFTPLinq, iFTPPort, sFTPUserName, sFTPPassword)
-                sftp.Connect()
-                sftp.WriteAllText("/" & sFTPSubDir & "/Documents/T_ex_ftp_here.txt", "here")
+            Using srv As New FileServer
+                For Each s In {"T_ex_ftp_here.txt", "T_ex_ftp_gone.txt", "T_ex_ftp_gone.txt"}
+                    Exec("INSERT INTO Documents (Doc_link, Doc_name, Area, Type, Short_name, EditedDate) VALUES (@L, @L, @A, 'Plan', 'Sub', NOW());", "@L", srv.Link("Documents/" & s), "@A", a.Name)
+                Next
+                srv.WriteAllText("Documents/T_ex_ftp_here.txt", "here")
                 Try
                     Using f As New fCheckMissingFilesOnFTP
                         f.Show()
                         f.cbArea.SelectedItem = a.Name
                         f.btCheck.PerformClick()
-                        Assert.Equal({"/Documents/T_ex_ftp_gone.txt", "/Documents/T_ex_ftp_gone.txt"}, Grid(f.dgvMissing, "Doc_link"))
+                        Assert.Equal({srv.Link("Documents/T_ex_ftp_gone.txt"), srv.Link("Documents/T_ex_ftp_gone.txt")}, Grid(f.dgvMissing, "Doc_link"))
                         Assert.Equal(LocRM.GetString("sLbl4_fCheckMissingFilesOnFTP") & ": 2, " & LocRM.GetString("sLbl3_fCheckMissingFilesOnFTP") & ": 1", f.myStatusLabel.Text)
                     End Using
                 Finally
-                    sftp.DeleteFile("/" & sFTPSubDir & "/Documents/T_ex_ftp_here.txt")
+                    srv.DeleteFile("Documents/T_ex_ftp_here.txt")
                 End Try
             End Using
             Assert.Empty(d.Texts)

@@ -1,5 +1,4 @@
 Imports DocumentFormat.OpenXml.Packaging
-Imports Renci.SshNet
 
 ''' <summary>
 ''' Geological documentation (issue 16): a face record entered in fGTMGeolDok, saved and loaded back,
@@ -33,10 +32,9 @@ Public Class GeolDokTests
         End Sub
 
         Private Sub Clean()
-            Using sftp As New SftpClient(sFTPLinq, iFTPPort, sFTPUserName, sFTPPassword)
-                sftp.Connect()
+            Using srv As New FileServer
                 For Each s In Images
-                    If sftp.Exists("/" & sFTPSubDir & "/GeolDok/" & s) Then sftp.DeleteFile("/" & sFTPSubDir & "/GeolDok/" & s)
+                    If srv.Exists("GeolDok/" & s) Then srv.DeleteFile("GeolDok/" & s)
                     IO.File.Delete(IO.Path.Combine(KnownFolders.GetPath(KnownFolder.Downloads), s))
                 Next
             End Using

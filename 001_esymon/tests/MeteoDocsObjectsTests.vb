@@ -2,7 +2,6 @@ Imports System.Globalization
 Imports DocumentFormat.OpenXml
 Imports DocumentFormat.OpenXml.Packaging
 Imports DocumentFormat.OpenXml.Spreadsheet
-Imports Renci.SshNet
 
 ''' <summary>
 ''' Issue 15: weather data (fMeteo), documents linked to objects (fAddDocs) and objects (fAdd_Object).
@@ -76,10 +75,9 @@ Public Class MeteoDocsObjectsTests
 
     <Fact>
     Public Sub TwoDocumentsAreUploadedAndLinkedAndDeleteLinkRemovesOnlyThatRow()
-        Using a As New TestArea("T_adddocs"), d As New Dialogs With {.Yes = True}, sftp As New SftpClient(sFTPLinq, iFTPPort, sFTPUserName, sFTPPassword)
-            sftp.Connect()
-            Dim sPaths = {"plan", "photo"}.Select(Function(s) "/" & sFTPSubDir & "/Documents/T_adddocs_" & s & ".txt").ToArray
-            For Each s In sPaths.Where(AddressOf sftp.Exists) : sftp.DeleteFile(s) : Next
+        Using a As New TestArea("T_adddocs"), d As New Dialogs With {.Yes = True}, srv As New FileServer
+            Dim sPaths = {"plan", "photo"}.Select(Function(s) "Documents/T_adddocs_" & s & ".txt").ToArray
+            For Each s In sPaths.Where(AddressOf srv.Exists) : srv.DeleteFile(s) : Next
             For Each s In {"D1", "D2"} : Exec("UPDATE Objects_pnts SET Lat_dec = 1, Lon_dec = 2 WHERE OID = @O;", "@O", a.AddObject(s)) : Next
             Dim sDir = NewDir()
             Using f As New fAddDocs("", "", Nothing)
@@ -103,10 +101,10 @@ Public Class MeteoDocsObjectsTests
                 Assert.True(f.DocumentsEdited)
             End Using
             Assert.Equal({LocRM.GetString("Delete") & ": T_adddocs_plan" & vbCrLf & LocRM.GetString("GoOn")}, d.Texts)
-            Assert.Equal({"D1 T_adddocs_photo /Documents/T_adddocs_photo.txt", "D2 T_adddocs_plan /Documents/T_adddocs_plan.txt"},
+            Assert.Equal({"D1 T_adddocs_photo " & srv.Link(sPaths(1)), "D2 T_adddocs_plan " & srv.Link(sPaths(0))},
                          Lines(Table("SELECT Short_name, Doc_name, Doc_link FROM Documents WHERE Area = @A ORDER BY Short_name;", "@A", a.Name)))
-            Assert.Equal({"plan v1", "photo v1"}, sPaths.Select(Function(s) sftp.ReadAllText(s)))
-            For Each s In sPaths : sftp.DeleteFile(s) : Next
+            Assert.Equal({"plan v1", "photo v1"}, sPaths.Select(Function(s) srv.ReadAllText(s)))
+            For Each s In sPaths : srv.DeleteFile(s) : Next
             IO.Directory.Delete(sDir, True)
         End Using
     End Sub

@@ -1,5 +1,4 @@
 Imports System.Reflection
-Imports Renci.SshNet
 
 ''' <summary>
 ''' Forms that show or export stored results: inclinometry output (fInklino, issue 11), convergence
@@ -98,6 +97,33 @@ Public Class OutputFormsTests
     End Sub
 
     <Fact>
+    Public Sub ConvergenceProtocolIsUploadedAndLinkedToThePointsOfItsProfile()
+        Using a As New ConvArea("T_convpdf"), d As New Answers, srv As New FileServer
+            Dim sDir = NewDir(), sPdf = IO.Path.Combine(sDir, "T_convpdf_K1.pdf")
+            d.File = IO.Path.Combine(sDir, "conv.txt")
+            IO.File.WriteAllLines(d.File, {"Point ID;Date;Time;Easting;Northing;Cross section heading stationing", "K1.1;2024-05-01;08:00;1.5;2.5;120", "K1.2;2024-05-01;08:00;3;4;120"})
+            IO.File.WriteAllText(sPdf, "%PDF-1.4 K1")
+            If srv.Exists("Convergence/T_convpdf_K1.pdf") Then srv.DeleteFile("Convergence/T_convpdf_K1.pdf")
+            Using f As New fConvergence
+                f.Show()
+                f.cbTunnelTube.SelectedItem = "T1" : f.cbTunnelMouth.SelectedItem = "M1" : f.cbAuthor.SelectedItem = "Tester"
+                f.OpenFileDialog1.InitialDirectory = sDir
+                f.btImportData.PerformClick()
+                d.File = sPdf
+                f.btAddPDFs.PerformClick()   ' matched by its name to profile K1
+                f.btAddData.PerformClick()
+                Assert.True(WaitFor(Function() f.myStatusLabel.Text = LocRM.GetString("sMsg2_fMeteo")))   ' the upload has ended
+            End Using
+            Assert.Equal({LocRM.GetString("sMsg49_fConvergence")}, d.Texts)   ' no earlier data: go on
+            Assert.Equal("%PDF-1.4 K1", srv.ReadAllText("Convergence/T_convpdf_K1.pdf"))
+            Assert.Equal({"K1.1 T_convpdf_K1 " & srv.Link("Convergence/T_convpdf_K1.pdf"), "K1.2 T_convpdf_K1 " & srv.Link("Convergence/T_convpdf_K1.pdf")},
+                         Lines(Table("SELECT Short_name, Doc_name, Doc_link FROM Documents WHERE Area = @A ORDER BY Short_name;", "@A", a.Name)))
+            srv.DeleteFile("Convergence/T_convpdf_K1.pdf")
+            IO.Directory.Delete(sDir, True)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub DamageNoteTypedForAPointIsSavedAndListedAgain()
         Using a As New ConvArea("T_convdem"), d As New Answers
             ' Opened with edit rights as fConvergence.btDemage opens it; typed into the cell, then the
@@ -123,16 +149,15 @@ Public Class OutputFormsTests
 
     <Fact>
     Public Sub DocumentationPointShowsItsObjectDocumentAndCoordinates()
-        Using a As New TestArea("T_doculor", "fDocuLorralinEdit"), d As New Answers, sftp As New SftpClient(sFTPLinq, iFTPPort, sFTPUserName, sFTPPassword)
+        Using a As New TestArea("T_doculor", "fDocuLorralinEdit"), d As New Answers, srv As New FileServer
             Using f As New fDocuLorralinEdit
                 f.Show()
                 f.tbName.Text = "DP1" : f.tbX.Text = "10,5" : f.tbY.Text = "20" : f.tbRL.Text = "300" : f.tbDatRL.Text = "2024-02-01" : f.tbDepth.Text = "4"
                 f.btCreate.PerformClick()
             End Using
             Dim iOID = CInt(Table("SELECT OID FROM Objects_pnts WHERE Area = @A;", "@A", a.Name).Rows(0)(0))
-            sftp.Connect()
-            sftp.WriteAllText("/" & sFTPSubDir & "/Documents/T_doculor.txt", "log")
-            Exec("INSERT INTO Documents (Doc_link, Doc_name, OID, Short_name, Area, Type, EditedDate) VALUES ('/Documents/T_doculor.txt', 'T_doculor', @O, 'DP1', @A, @T, NOW());", "@O", iOID, "@A", a.Name, "@T", a.Type)
+            srv.WriteAllText("Documents/T_doculor.txt", "log")
+            Exec("INSERT INTO Documents (Doc_link, Doc_name, OID, Short_name, Area, Type, EditedDate) VALUES (@L, 'T_doculor', @O, 'DP1', @A, @T, NOW());", "@L", srv.Link("Documents/T_doculor.txt"), "@O", iOID, "@A", a.Name, "@T", a.Type)
             Using f As New fDocuLorralin(New List(Of Integer) From {iOID})
                 f.Show()
                 Assert.Equal({a.Name, a.Type, "DP1", "T_doculor.txt"}, {f.tbArea.Text, f.tbMonit.Text, f.lbObjects.Items(0), f.dgvImages.Rows(0).Cells(0).Value})
@@ -140,7 +165,7 @@ Public Class OutputFormsTests
                 Dim r = f.dgvCoords.Rows(0)
                 Assert.Equal({"DP1", "10.5", "20", "4", "2024-02-01", "300"}, {"Short_name", "Lon_dec", "Lat_dec", "Depth", "myDate", "RL"}.Select(Function(c) Convert.ToString(If(c = "myDate", CDate(r.Cells(c).Value).ToString("yyyy-MM-dd"), r.Cells(c).Value), Globalization.CultureInfo.InvariantCulture)))
             End Using
-            sftp.DeleteFile("/" & sFTPSubDir & "/Documents/T_doculor.txt")
+            srv.DeleteFile("Documents/T_doculor.txt")
             Assert.Empty(d.Texts)
         End Using
     End Sub

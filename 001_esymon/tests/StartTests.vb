@@ -59,7 +59,7 @@ Public Class StartTests
         UserRights = "" : UserRole = "" : sFTPType = "" : sFTPLinq = "" : iFTPPort = 0 : sFTPUserName = "" : sFTPPassword = "" : sFTPSubDir = ""
         Using m = OpenMap(sUser, sPass, bOnline)
             Assert.Equal({sUser, sRights, sRole}, {UserName, UserRights, UserRole})
-            Assert.Equal({"sftp", "files.example", "22", "ftpuser", "ftppass", "srv/esymon"}, {sFTPType, sFTPLinq, CStr(iFTPPort), sFTPUserName, sFTPPassword, sFTPSubDir})
+            Assert.Equal({"ftp", "ftp://files.example/", "21", "ftpuser", "ftppass", "srv/esymon"}, {sFTPType, sFTPLinq, CStr(iFTPPort), sFTPUserName, sFTPPassword, sFTPSubDir})
             Assert.Equal({Not bOnline, bOnline, bOnline, sRole = "Master"}, {m.tsmiOffline.Available, m.tsmiMap.Available, m.tsComboArea.Enabled, m.tsmiAdmin.Available})
         End Using
         LogIn()
