@@ -4,7 +4,7 @@
 #     with three program accounts: esadmin/Admin.123 (full access, Master), espower/Power.123
 #     (power user, Supervizor), esreader/Reader.123 (select only, Reader)
 #   SFTP (openssh-server, port 22) and FTP (vsftpd, port 21): account ftpuser/ftppass, files in /srv/esymon
-#     (App.config FTP* keys; sFTPSubDir srv/esymon makes the SFTP paths /srv/esymon/...)
+#     (App.config FTP* keys; sFTPSubDir srv/esymon makes the SFTP paths /srv/esymon/...; FTP sees /srv/esymon as /)
 #   SMTP receiver on port 25 with STARTTLS, messages kept in /tmp/esymon-mail (ESYMON_MAIL_DIR)
 #   HTTPS version file server on port 8443 (scripts/update)
 # Options: --reset-db drops and reloads the database and the accounts.
@@ -80,7 +80,7 @@ fi
 # The file server account and its folders (GetActualFTPFolderName reads folder_structure.txt)
 id ftpuser >/dev/null 2>&1 || useradd -d "$FILES" -s /bin/bash ftpuser
 echo 'ftpuser:ftppass' | chpasswd
-mkdir -p "$FILES"/Documents "$FILES"/GeolDok "$FILES"/Convergence "$FILES"/Emails
+mkdir -p "$FILES"/Documents "$FILES"/GeolDok "$FILES"/Convergence "$FILES"/Emails "$FILES"/Archive
 [ -f "$FILES/folder_structure.txt" ] || printf 'FolderName;Type\nDocuments;Dokumenty\nGeolDok;Geol_dok\nConvergence;Konvergence\n' > "$FILES/folder_structure.txt"
 chown -R ftpuser: "$FILES"
 
@@ -91,10 +91,10 @@ fi
 up 22 || service ssh start >/dev/null
 wait_up 22
 
-# FTP
-if ! up 21; then
-  mkdir -p /var/run/vsftpd/empty
-  cat > "$STATE/vsftpd.conf" <<'CONF'
+# FTP: ftpuser is kept in its root /srv/esymon, so "/" names it (the dilatometry import lists "/" and moves
+# its files to /Archive); a running server whose configuration changed is restarted with the new one
+mkdir -p /var/run/vsftpd/empty
+cat > "$STATE/vsftpd.new" <<'CONF'
 listen=YES
 listen_address=127.0.0.1
 background=YES
@@ -102,6 +102,8 @@ anonymous_enable=NO
 local_enable=YES
 write_enable=YES
 local_umask=022
+chroot_local_user=YES
+allow_writeable_chroot=YES
 pasv_enable=YES
 pasv_min_port=40000
 pasv_max_port=40100
@@ -111,6 +113,12 @@ isolate_network=NO
 secure_chroot_dir=/var/run/vsftpd/empty
 pam_service_name=vsftpd
 CONF
+if ! cmp -s "$STATE/vsftpd.new" "$STATE/vsftpd.conf"; then
+  pkill -xf "vsftpd $STATE/vsftpd.conf" || true
+  while up 21; do sleep 0.2; done
+fi
+mv "$STATE/vsftpd.new" "$STATE/vsftpd.conf"
+if ! up 21; then
   vsftpd "$STATE/vsftpd.conf"
   wait_up 21
 fi

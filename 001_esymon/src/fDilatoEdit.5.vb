@@ -514,7 +514,7 @@ Partial Public Class fDilatoEdit
         Try
             request.Method = WebRequestMethods.Ftp.ListDirectoryDetails
             request.UsePassive = True
-            request.Credentials = New Net.NetworkCredential("<FTP_USER>", "<FTP_PASSWORD>")
+            request.Credentials = New Net.NetworkCredential(sFTPUserName, sFTPPassword)
 
             request.UsePassive = True
             request.UseBinary = True

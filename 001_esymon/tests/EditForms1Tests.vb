@@ -89,6 +89,34 @@ Public Class EditForms1Tests
     End Sub
 
     <Fact>
+    Public Sub DilatometerFilesOnTheServerAreImportedAndArchivedAndAnUnknownOneIsReported()
+        Using a As New TestArea("T_ef1_dilimp", "fDilatoEdit"), d As New Dialogs, srv As New FileServer
+            For Each s In {"1", "2"}
+                Dim iOID = a.AddObject("DIL" & s)
+                Exec("UPDATE Objects_pnts SET OrigID = @I WHERE OID = @O;", "@I", "TDIL00" & s, "@O", iOID)
+                Exec("INSERT INTO Objects_data (OID, Short_name, Area, Parameter, ValPar) VALUES (@O, @N, @A, 'displacement', '50');", "@O", iOID, "@N", "DIL" & s, "@A", a.Name)
+            Next
+            ' The import (Run) lists the FTP account's root: a file per dilatometer, its OrigID from name position 5.
+            Dim sFiles = {"dila_TDIL001.csv", "dila_TDIL002.csv", "dila_TDIL009.csv"}
+            For Each s In sFiles
+                srv.WriteAllText(s, """2024-05-01 08:00:00"",1,0." & s(11) & ",12.5,OK" & vbLf & """2024-05-02 08:00:00"",2,1." & s(11) & ",13,OK")
+            Next
+            Using f As New fDilatoEdit
+                f.Show()
+                Reveal(f.btRunProcess) : f.btRunProcess.PerformClick()
+                Assert.Contains("object ID TDIL009 is either missing or ambiguous", f.rtbProgress.Text)
+            End Using
+            Assert.Equal({"DIL1 2024-05-01 displacement 0.1", "DIL1 2024-05-01 Temp_field 12.5", "DIL1 2024-05-02 displacement 1.1", "DIL1 2024-05-02 Temp_field 13",
+                          "DIL2 2024-05-01 displacement 0.2", "DIL2 2024-05-01 Temp_field 12.5", "DIL2 2024-05-02 displacement 1.2", "DIL2 2024-05-02 Temp_field 13"},
+                         Lines(Table("SELECT s.Short_name, DATE_FORMAT(s.myDate, '%Y-%m-%d'), v.Parameter, v.ValPar FROM SampleTab s JOIN ValueTab v ON v.SID = s.SID WHERE s.Area = @A ORDER BY 1, 2, 3;", "@A", a.Name)))
+            Assert.Equal({True, True, False}, sFiles.Select(Function(s) srv.Exists("Archive/" & s)))
+            Assert.True(srv.Exists(sFiles(2)))
+            For Each s In {"Archive/" & sFiles(0), "Archive/" & sFiles(1), sFiles(2)} : srv.DeleteFile(s) : Next
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub DocuBatchPointWithoutReferenceLevelGetsNoLevelRow()
         Using a As New TestArea("T_ef1_docurl", "fDocuLorralinEdit"), d As New Dialogs
             a.AddObject("E0")

@@ -308,7 +308,7 @@ Partial Public Class fDilatoEdit
 
         Try
             'nastaveni objektu FtpWebRequest
-            ftpRequest.Credentials = New System.Net.NetworkCredential("<ftp-user>", "<ftp-password>")
+            ftpRequest.Credentials = New System.Net.NetworkCredential(sFTPUserName, sFTPPassword)
             ftpRequest.Method = System.Net.WebRequestMethods.Ftp.DownloadFile
             ftpRequest.UsePassive = True
             ftpRequest.Timeout = -1 'bez casu
@@ -350,7 +350,7 @@ Partial Public Class fDilatoEdit
 
             reqFTP.Method = "RENAME"
             reqFTP.UsePassive = True
-            reqFTP.Credentials = New System.Net.NetworkCredential("<ftp-user>", "<ftp-password>")
+            reqFTP.Credentials = New System.Net.NetworkCredential(sFTPUserName, sFTPPassword)
             reqFTP.UsePassive = True
             reqFTP.UseBinary = True
             reqFTP.EnableSsl = False
@@ -376,7 +376,7 @@ Partial Public Class fDilatoEdit
         Else
             Using webClient As New System.Net.WebClient
 
-                webClient.Credentials = New System.Net.NetworkCredential("<ftp-user>", "<ftp-password>")
+                webClient.Credentials = New System.Net.NetworkCredential(sFTPUserName, sFTPPassword)
 
                 'Uplods the file to the server
                 webClient.UploadFile(serverUri, "STOR", fileName)
