@@ -60,13 +60,12 @@ Public Class MapDataFormsTests
 
     <Fact>
     Public Sub LastEditedDocumentsWithoutAFileOnTheServerAreListedWithAnEmptySize()
-        Using a As New TestArea("T_lastdoc"), d As New Dialogs, sftp As New Renci.SshNet.SftpClient(sFTPLinq, iFTPPort, sFTPUserName, sFTPPassword)
+        Using a As New TestArea("T_lastdoc"), d As New Dialogs, srv As New FileServer
             Exec("INSERT INTO TypDoc (Area, myType) VALUES (@A, 'T_lastdoc_plan');", "@A", a.Name)
             For Each s In {"T_lastdoc_here.txt", "T_lastdoc_gone.txt"}
-                Exec("INSERT INTO Documents (Doc_link, Doc_name, Area, Type, Short_name, EditedDate) VALUES (@L, @L, @A, 'T_lastdoc_plan', 'Sub', NOW());", "@L", "/Documents/" & s, "@A", a.Name)
+                Exec("INSERT INTO Documents (Doc_link, Doc_name, Area, Type, Short_name, EditedDate) VALUES (@L, @L, @A, 'T_lastdoc_plan', 'Sub', NOW());", "@L", srv.Link("Documents/" & s), "@A", a.Name)
             Next
-            sftp.Connect()
-            sftp.WriteAllText("/" & sFTPSubDir & "/Documents/T_lastdoc_here.txt", New String("x"c, 2048))
+            srv.WriteAllText("Documents/T_lastdoc_here.txt", New String("x"c, 2048))
             Try
                 Using f As New fLastChanges(a.Name)
                     f.Show()
@@ -75,7 +74,7 @@ Public Class MapDataFormsTests
                     Assert.Equal({"T_lastdoc_here.txt 2", "T_lastdoc_gone.txt "}, Col(f.dgvDoc.DataSource, LocRM.GetString("Document")).Zip(Col(f.dgvDoc.DataSource, LocRM.GetString("mySize")), Function(x, y) x & " " & y))
                 End Using
             Finally
-                sftp.DeleteFile("/" & sFTPSubDir & "/Documents/T_lastdoc_here.txt")
+                srv.DeleteFile("Documents/T_lastdoc_here.txt")
             End Try
             Assert.Empty(d.Texts)
         End Using
