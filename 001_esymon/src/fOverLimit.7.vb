@@ -102,10 +102,10 @@ Partial Public Class fOverLimit
                     ' OID.
                     drowslo = dtablim.Select("Short_name = '" & sOID & "'")
 
-                    If drowslo.Count > 0 Then
+                    If drowslo.Count > 0 AndAlso dpomHod.Rows(i).Item("Parameter") = spomA Then
                         ' Every row of the object dated before the current row's date, newest
                         ' first, so element 0 carries the previous reading date. The lookup runs
-                        ' again for every parameter and depth row.
+                        ' again for the CumA row of every depth.
                         drowslh = dpomHod.Select("Object = '" & sOID & "' AND myDate < '" & Format(dvalO, "yyyy-MM-dd HH:mm:ss") & "'", "myDate DESC")
                         Dim dvalOp As Date = Nothing
                         If drowslh.Count > 0 Then
