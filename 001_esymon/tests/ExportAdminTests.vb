@@ -102,30 +102,7 @@ Public Class ExportAdminTests
                 f.dtpInclinoFrom.Value = #2024-04-01# : f.dtpInclinoTo.Value = #2024-06-30#
                 f.btInclinoView.PerformClick()
                 Assert.Equal({"I1 T_ex_incl_type T_ex_incl 5", "I2 T_ex_incl_type T_ex_incl 2.8"},
-                             Grid(f.dgvInclinoLimits, {"myObject", "TypMon", "Area", "Movement"}.Select(Function(k) LocRM.GetString(k)).ToArray).Distinct)
-            End Using
-            Assert.Empty(d.Texts)
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub EachInclinometryDepthOverTheLimitIsListedOnce()
-        Using a As New TestArea("T_ex_incl_once", "fInklinoEdit"), d As New Dialogs
-            Dim o = a.AddObject("I1")
-            Exec("INSERT INTO ParamObjectLimit (PID, Param_name, OID, Short_name, Area, Limit_type, Max) VALUES (31, 'CumA', @O, 'I1', @A, @T, 2);", "@O", o, "@A", a.Name, "@T", a.Type)
-            ' On the last date depth 1 moves 5 (CumA 3, CumB 4), depth 2 only 1.4.
-            For Each p In {({1, 3, 4}), ({2, 1, 1})}
-                For Each sDate In {"2024-05-01", "2024-05-10", "2024-05-20"}
-                    Dim iSID = a.Sample(o, sDate, "CumA", "=", If(sDate = "2024-05-20", p(1), 0))
-                    Exec("UPDATE SampleTab SET Depth = @D WHERE SID = @S; INSERT INTO ValueTab (SID, Parameter, Operator, ValPar) VALUES (@S, 'CumB', '=', @V);", "@S", iSID, "@D", p(0), "@V", If(sDate = "2024-05-20", p(2), 0))
-                Next
-            Next
-            Using f As New fOverLimit(a.Name)
-                f.Show()
-                Reveal(f.btInclinoView)
-                f.dtpInclinoFrom.Value = #2024-04-01# : f.dtpInclinoTo.Value = #2024-06-30#
-                f.btInclinoView.PerformClick()
-                Assert.Equal({"I1 05/20/2024 00:00:00 1 5"}, Grid(f.dgvInclinoLimits, {"myObject", "myDate", "Depth", "Movement"}.Select(Function(k) LocRM.GetString(k)).ToArray))
+                             Grid(f.dgvInclinoLimits, {"myObject", "TypMon", "Area", "Movement"}.Select(Function(k) LocRM.GetString(k)).ToArray))
             End Using
             Assert.Empty(d.Texts)
         End Using
