@@ -555,8 +555,8 @@ Public Class fWarningExtenzo
     Private Sub ColorAvalues(dgv As DataGridView)
         For i = 0 To dgv.Rows.Count - 1
             ' Both cells are converted to Integer before comparing, so fractions are rounded away.
-            ' For example, Δp 2.4 against a limit of 2 is not painted.
-            If checkSituation(dgv.Rows(i).Cells(3).Value, ">", dgv.Rows(i).Cells(4).Value) = True Then
+            ' For example, Δp 2.4 against a limit of 2 is not painted. A row with no limit is never painted.
+            If Not IsDBNull(dgv.Rows(i).Cells(4).Value) AndAlso checkSituation(dgv.Rows(i).Cells(3).Value, ">", dgv.Rows(i).Cells(4).Value) = True Then
                 dgv.Rows(i).Cells(3).Style.BackColor = Color.Red
             End If
         Next
