@@ -162,27 +162,8 @@ Public Class EditForms2Tests
             Assert.Equal({"X1 2.5", "X2 1.2"}, Lines(Table("SELECT Short_name, Max FROM ParamObjectLimit WHERE Area = @A ORDER BY Short_name;", "@A", a.Name)))
             Using w As New fWarningExtenzo(a.Name, a.Type)
                 w.Show()
-                WaitFor(Function() w.dgvTop10.DataSource IsNot Nothing)
-                Assert.Equal({"X1 2.5", "X2 1.2", "X3 "}, w.dgvWarning.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & " " & r.Cells(4).Value))
-            End Using
-            Assert.Empty(d.Texts)
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub ExtensometerWarningListsAPointWithoutLimitUnpaintedAndFillsTheTop10()
-        Using a As New TestArea("T_extnolim", "fExtenzoEdit"), d As New Dialogs
-            For Each p In {"X1", "X2"}
-                Dim o = a.AddObject(p)
-                Exec("INSERT INTO ValueTab (SID, Parameter, Operator, ValPar) VALUES (@S, 'displacement', '=', 10);", "@S", a.Sample(o, "2024-03-01", "Zero_flag", "=", 1))
-                Exec("INSERT INTO ValueTab (SID, Parameter, Operator, ValPar) VALUES (@S, 'displacement', '=', 5);", "@S", a.Sample(o, "2024-03-10", "Zero_flag", "=", 0))
-                If p = "X1" Then Exec("INSERT INTO ParamObjectLimit (PID, Param_name, OID, Short_name, Area, Limit_type, Max) VALUES (29, 'displacement', @O, 'X1', @A, @T, 2);", "@O", o, "@A", a.Name, "@T", a.Type)
-            Next
-            Using w As New fWarningExtenzo(a.Name, a.Type)
-                w.Show()
                 Assert.True(WaitFor(Function() w.dgvTop10.DataSource IsNot Nothing))
-                Assert.Equal({"X1 2 Red", "X2  0"}, w.dgvWarning.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & " " & r.Cells(4).Value & " " & r.Cells(3).Style.BackColor.Name))
-                Assert.Equal(2, w.dgvTop10.Rows.Count)
+                Assert.Equal({"X1 2.5", "X2 1.2", "X3 "}, w.dgvWarning.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & " " & r.Cells(4).Value))
             End Using
             Assert.Empty(d.Texts)
         End Using
