@@ -162,7 +162,7 @@ Public Class EditForms2Tests
             Assert.Equal({"X1 2.5", "X2 1.2"}, Lines(Table("SELECT Short_name, Max FROM ParamObjectLimit WHERE Area = @A ORDER BY Short_name;", "@A", a.Name)))
             Using w As New fWarningExtenzo(a.Name, a.Type)
                 w.Show()
-                WaitFor(Function() w.dgvTop10.DataSource IsNot Nothing)
+                Assert.True(WaitFor(Function() w.dgvTop10.DataSource IsNot Nothing))
                 Assert.Equal({"X1 2.5", "X2 1.2", "X3 "}, w.dgvWarning.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & " " & r.Cells(4).Value))
             End Using
             Assert.Empty(d.Texts)
