@@ -410,6 +410,7 @@ Partial Public Class fMap
 
                         result_array = TryCast(selection_list, Integer())
                         If result_array Is Nothing Then
+                            Pnts4Poly2Select = Nothing
                             Exit Sub
                         End If
 

@@ -38,6 +38,35 @@ Public Class MapWindowTests
     End Sub
 
     <Fact>
+    Public Sub PolygonAfterOneThatCatchesNothingOpensOnlyWhatLiesInIt()
+        Using a As New TestArea("T_mappoly2", "fBHinfo")
+            Exec("UPDATE Areas SET Proj = 4326 WHERE Area = @A;", "@A", a.Name)
+            For Each s In {"P1", "P2", "P3"} : a.AddObject(s) : Next
+            Exec("UPDATE Objects_pnts SET Lon_dec = IF(Short_name = 'P1', 14.4, IF(Short_name = 'P2', 14.5, 14.9)), Lat_dec = 50.1 WHERE Area = @A;", "@A", a.Name)
+            AreaName = ""
+            Using m = StartTests.OpenMap("esadmin", "Admin.123"), d As New Dialogs
+                m.tsComboArea.SelectedItem = a.Name
+                m.tsComboMonitor.SelectedItem = a.Type
+                m.lvLegend.Items(0).Selected = True
+                blnAdjSelect = False
+                m.tsmiPolySelect.PerformClick()
+                ' First a polygon from 14.64 to 14.76 E that holds nothing, then one from 14.34 to 14.46 E round
+                ' P1; their corners in one ring would hold P2 as well. Shift on each fourth corner closes one.
+                Dim y = m.AxMap1.Shapefile(m.AxMap1.LayerHandle(0)).Shape(0).Center.y
+                Dim e = m.AxMap1.Extents
+                Dim up = CType(GetType(AxMapWinGIS.AxMap).GetField("MouseUpEvent", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(m.AxMap1), AxMapWinGIS._DMapEvents_MouseUpEventHandler)
+                Dim c = {14.65, -5000, 14.75, -4000, 14.76, 5000, 14.64, 4000, 14.45, 5000, 14.35, 4000, 14.34, -5000, 14.46, -4000}
+                For i = 0 To 7
+                    up(m.AxMap1, New AxMapWinGIS._DMapEvents_MouseUpEvent(1, If(i Mod 4 = 3, 1, 0), CInt((c(2 * i) * 20037508.342789244 / 180 - e.xMin) / (e.xMax - e.xMin) * m.AxMap1.Width), CInt((e.yMax - y - c(2 * i + 1)) / (e.yMax - e.yMin) * m.AxMap1.Height)))
+                Next
+                Dim info = Application.OpenForms.OfType(Of fBHinfo).Single
+                Assert.Equal({"P1"}, info.cbBHs4Links.Items.Cast(Of String))
+                info.Close()
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ServicesOfTheAreaAreListedAndOneIsAddedAndRemoved()
         Using a As New TestArea("T_mapwms", "fBHinfo")
             Dim RemoveWMS = Sub()
