@@ -226,7 +226,7 @@ Partial Public Class fBHinfo
         ProgressBar1.Value = 0
 
         'tole je zato ker okrog dokumentov tudi če je v moduli otvorjen je sprejet še upload ali brisanje dokumenta. ... In okrog delov za izpis poročila na razpolago tudi Documents report, kjer naštavamo tudi okrog path-e 2020-05-13
-        If UserRights <> "Reader" Then btUploadDoc.Enabled = True
+        If UserRole <> "Reader" Then btUploadDoc.Enabled = True
     End Sub
 
     Private Sub tsmiDelete_Click(sender As Object, e As EventArgs) Handles tsmiDelete.Click

@@ -441,8 +441,8 @@ Partial Public Class fBHinfo
                 End Try
 
             Else
-                ' The upload button is enabled only when the sites have no documents yet and the
-                ' user is not a Reader.
+                ' With no documents there is no download to wait for, so the upload button is enabled
+                ' here; with documents client_DownloadCompleted enables it when their download ends.
                 If UserRights <> "Reader" Then
                     btUploadDoc.Enabled = True
 

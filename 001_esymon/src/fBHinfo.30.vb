@@ -5,15 +5,14 @@ Partial Public Class fBHinfo
 
     ''' <summary>
     ''' Stáhne soubory jeden po druhém do downDirect (DownloadFile), po každém posune ProgressBar1;
-    ''' nakonec ukáže náhled prvního řádku dgvImages.
+    ''' nakonec předá client_DownloadCompleted (stav, tlačítko btUploadDoc) a ukáže náhled prvního řádku dgvImages.
     ''' </summary>
     Private Async Sub DownloadAsync(ByVal fileURIs As List(Of String), ByVal downDirect As String)
         For Each sURI As String In fileURIs
             Await Task.Run(Function() DownloadFile(sURI, Path.Combine(downDirect, sURI.Substring(sURI.LastIndexOf("/") + 1))))
             ProgressBar1.Increment(1)
         Next
-        ToolStripStatusLabel1.Text = LocRM.GetString("sMsg36_fBHinfo")
-        ProgressBar1.Value = 0
+        client_DownloadCompleted(Nothing, Nothing)
         Try
             pbBHinfo.Image = myGetImage(dgvImages.Rows(0).Cells(3).Value)
         Catch ex As Exception

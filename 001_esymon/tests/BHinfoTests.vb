@@ -177,4 +177,69 @@ Public Class BHinfoTests
             Assert.Empty(d.Texts)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub UploadButtonIsEnabledWhenTheDocumentsAreDownloadedForAMasterNotForAReader()
+        Dim iOIDs As List(Of Integer) = Nothing
+        Using a = NewArea("T_bhupbt", iOIDs), d As New Dialogs, srv As New FileServer
+            Exec("INSERT INTO User_areas (User_name, Area) VALUES ('esreader', @A);", "@A", a.Name)
+            Exec("INSERT INTO Documents (Doc_link, Doc_name, OID, Short_name, Area, Type) VALUES (@L, 'Plan', @O, 'W1', @A, 'Plan');", "@L", srv.Link("Documents/T_bhupbt.txt"), "@O", iOIDs(0), "@A", a.Name)
+            srv.WriteAllText("Documents/T_bhupbt.txt", "plan")
+            Try
+                For Each u In {("esadmin", "Admin.123", True), ("esreader", "Reader.123", False)}
+                    Using l As New fLogIn
+                        l.Show()
+                        l.tbUserName.Text = u.Item1 : l.tbPassword.Text = u.Item2 : l.cbLanguage.SelectedItem = "EN"
+                        l.btOK.PerformClick()
+                    End Using
+                    Using f = Open(a, {"W1", "W2"}, iOIDs)
+                        Assert.True(WaitFor(Function() f.ToolStripStatusLabel1.Text = LocRM.GetString("sMsg5_fDocuments")))   ' FTP downloads after the load
+                        Assert.Equal(u.Item1 & " " & u.Item3, UserName & " " & f.btUploadDoc.Enabled)
+                    End Using
+                Next
+            Finally
+                LogIn()
+                srv.DeleteFile("Documents/T_bhupbt.txt")
+                IO.File.Delete(IO.Path.Combine(KnownFolders.GetPath(KnownFolder.Downloads), "T_bhupbt.txt"))
+            End Try
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UploadedDocumentIsListedWithItsPathInTheLinkColumn()
+        Dim iOIDs As List(Of Integer) = Nothing
+        Using a = NewArea("T_bhupl", iOIDs), srv As New FileServer, t As New Timer With {.Interval = 10}
+            WaterSample(a, iOIDs(0), "2024-03-01", "Waterlevel", 1)   ' values and no documents: no message at the load
+            Exec("UPDATE Objects_pnts SET Lat_dec = 1, Lon_dec = 2 WHERE Area = @A;", "@A", a.Name)   ' fAddDocs lists objects with coordinates
+            If srv.Exists("Documents/T_bhupl.txt") Then srv.DeleteFile("Documents/T_bhupl.txt")
+            Dim sFile = IO.Path.Combine(NewDir(), "T_bhupl.txt"), sLocal = IO.Path.Combine(KnownFolders.GetPath(KnownFolder.Downloads), "T_bhupl.txt")
+            IO.File.WriteAllText(sFile, "plan")
+            ' The fAddDocs that btUploadDoc opens for W1 and W2 uploads the file that its file dialog gets, then is closed.
+            AddHandler t.Tick, Sub()
+                                   Dim x = Application.OpenForms.OfType(Of fAddDocs).FirstOrDefault
+                                   If x Is Nothing Then Return
+                                   t.Stop()
+                                   Using d As New Dialogs
+                                       d.Files.Enqueue(sFile)
+                                       x.btOpen.PerformClick()
+                                       x.btOk.PerformClick()
+                                   End Using
+                                   x.Close()
+                               End Sub
+            Try
+                Using f = Open(a, {"W1", "W2"}, iOIDs)
+                    t.Start()
+                    Reveal(f.btUploadDoc)
+                    f.btUploadDoc.PerformClick()
+                    Assert.Equal({"T_bhupl.txt " & sLocal}, f.dgvImages.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & " " & r.Cells(3).Value))
+                    Assert.NotEqual(sLocal, f.dgvImages.Rows(0).Cells(1).Value)
+                    WaitFor(Function() f.ToolStripStatusLabel1.Text <> LocRM.GetString("sMsg35_fBHinfo"))   ' FTP downloads after the listing
+                End Using
+            Finally
+                If srv.Exists("Documents/T_bhupl.txt") Then srv.DeleteFile("Documents/T_bhupl.txt")
+                IO.File.Delete(sLocal) : IO.Directory.Delete(IO.Path.GetDirectoryName(sFile), True)
+            End Try
+        End Using
+    End Sub
 End Class

@@ -309,7 +309,7 @@ Partial Public Class fBHinfo
                 Dim newRow As Integer = dgvImages.Rows.Add()
                 Dim i1 As DataGridViewRow = dgvImages.Rows(newRow)
                 i1.Cells(0).Value = NazevSouboru
-                i1.Cells(1).Value = cestaSouboru
+                i1.Cells(3).Value = cestaSouboru
             Next
             ' progress bar
             ToolStripStatusLabel1.Text = LocRM.GetString("sMsg35_fBHinfo")
@@ -326,7 +326,7 @@ Partial Public Class fBHinfo
             Try
                 ' Any failure to load the first row's preview is ignored, so the form stays usable
                 ' without a picture.
-                pbBHinfo.Image = myGetImage(dgvImages.Rows(0).Cells(1).Value)
+                pbBHinfo.Image = myGetImage(dgvImages.Rows(0).Cells(3).Value)
             Catch ex As Exception
             End Try
         End If
