@@ -443,7 +443,7 @@ Partial Public Class fBHinfo
             Else
                 ' With no documents there is no download to wait for, so the upload button is enabled
                 ' here; with documents client_DownloadCompleted enables it when their download ends.
-                If UserRights <> "Reader" Then
+                If UserRole <> "Reader" Then
                     btUploadDoc.Enabled = True
 
                 End If

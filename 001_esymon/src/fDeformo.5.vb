@@ -173,7 +173,7 @@ Partial Public Class fDeformo
         da.Fill(dt)
         SestavImgTab()
         If dt.Rows.Count = 0 Then
-            If UserRights <> "Reader" Then btUploadDoc.Enabled = True
+            If UserRole <> "Reader" Then btUploadDoc.Enabled = True
             Exit Sub
         End If
         lFileNamesDownload = dt.Rows.Cast(Of DataRow).Select(Function(r) r("Doc_link").ToString).Distinct.ToList

@@ -180,7 +180,7 @@ Public Class fDocuLorralin
         Else
             Call SestavImgTab()
         End If
-        If UserRights <> "Reader" Then
+        If UserRole <> "Reader" Then
             btUploadDoc.Enabled = True
         End If
         ' From here on, status changes made by the user are written to the database.
@@ -1535,7 +1535,7 @@ Public Class fDocuLorralin
         ProgressBar1.Value = 0
         ProgressBar1.Minimum = 0
         ProgressBar1.Maximum = 0
-        If UserRights <> "Reader" Then btUploadDoc.Enabled = True
+        If UserRole <> "Reader" Then btUploadDoc.Enabled = True
         bDownload = False
     End Sub
 

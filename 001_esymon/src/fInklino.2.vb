@@ -315,7 +315,7 @@ Partial Public Class fInklino
             Else
                 ' Upload is offered only when the borehole has no documents yet and the user is
                 ' not a Reader.
-                If UserRights <> "Reader" Then btUploadDoc.Enabled = True
+                If UserRole <> "Reader" Then btUploadDoc.Enabled = True
             End If
 
         Else

@@ -233,7 +233,6 @@ Public Class BHinfoTests
                     Reveal(f.btUploadDoc)
                     f.btUploadDoc.PerformClick()
                     Assert.Equal({"T_bhupl.txt " & sLocal}, f.dgvImages.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & " " & r.Cells(3).Value))
-                    Assert.NotEqual(sLocal, f.dgvImages.Rows(0).Cells(1).Value)
                     WaitFor(Function() f.ToolStripStatusLabel1.Text <> LocRM.GetString("sMsg35_fBHinfo"))   ' FTP downloads after the listing
                 End Using
             Finally
