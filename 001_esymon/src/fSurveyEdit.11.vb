@@ -150,6 +150,7 @@ Partial Public Class fSurveyEdit
     Private Sub btViewWarn_Click(sender As Object, e As EventArgs) Handles btViewWarn.Click
         Using f As New fWarningSurvey(cbArea.SelectedItem, cbMonit.SelectedItem, If(chbWarnEditObjs.Checked AndAlso lOIDs.Count > 0, lOIDs.Distinct.ToList, Nothing))
             f.ShowDialog()
+            If f.ErrorMessage = "No Limits" Then MsgBox(LocRM.GetString("sMsg5_fOverLimit"), MsgBoxStyle.Information, LocRM.GetString("sLbl1_fSurveyEdit"))
         End Using
     End Sub
 

@@ -143,6 +143,29 @@ Public Class EditForms2Tests
     End Sub
 
     <Fact>
+    Public Sub SurveyWarningOfTheTypeWithLimitsInAnAreaOfTwoTypesListsItsWarnings()
+        Using a As New TestArea("T_svtwo", "fSurveyEdit"), d As New Dialogs
+            Dim o = a.AddObject("S1")
+            Exec("INSERT INTO TypMon (Area, myType, FormWrite, FormRead) VALUES (@A, 'T_svtwo_b', 'fSurveyEdit', 'fSurveyEdit');", "@A", a.Name)
+            Exec("INSERT INTO Objects_pnts (Short_name, Area, Type) VALUES ('B1', @A, 'T_svtwo_b');", "@A", a.Name)
+            Exec("INSERT INTO ParamObjectLimit (PID, Param_name, OID, Short_name, Area, Limit_type, Max) VALUES (29, 'displacement', @O, 'S1', @A, @T, 4);", "@O", o, "@A", a.Name, "@T", a.Type)
+            For Each m In {({"2024-10-01", 100, 1}), ({"2024-10-05", 100.005, 0})}   ' zero and a later measurement, 5 mm apart in X
+                Dim iSID = a.Sample(o, m(0), "Zero_flag", "=", m(2))
+                For Each p In {({"X_survey", m(1)}), ({"Y_survey", 200}), ({"Z_survey", 50})}
+                    Exec("INSERT INTO ValueTab (SID, Parameter, Operator, ValPar) VALUES (@S, @P, '=', @V);", "@S", iSID, "@P", p(0), "@V", p(1))
+                Next
+            Next
+            Using w As New fWarningSurvey(a.Name, a.Type)
+                w.Show()
+                Assert.Equal("OK", w.ErrorMessage)
+                WaitFor(Function() w.dgvWarning.Rows.Count > 0 AndAlso w.dgvWarning.Columns(3).HeaderText <> "Delta_p")
+                Assert.Equal({"S1 5 4"}, w.dgvWarning.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & " " & r.Cells(3).Value & " " & r.Cells(7).Value))
+            End Using
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ExtensometerLimitsAreSetChangedAndClearedAndTheWarningListsThePointsAgainstThem()
         Using a As New TestArea("T_extlim", "fExtenzoEdit"), d As New Dialogs
             For Each p In {({"X1", 13}), ({"X2", 11.5}), ({"X3", 10})}
@@ -180,6 +203,19 @@ Public Class EditForms2Tests
                 ' No calculation thread was started on the closed form.
                 Assert.Null(GetType(fWarningSurvey).GetField("thCalc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(w))
             End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SurveyViewWarningsOfATypeWithoutLimitsSaysNoLimitsFound()
+        Using a As New TestArea("T_svnomsg", "fSurveyEdit"), d As New Dialogs
+            a.AddObject("S1")
+            Using f As New fSurveyEdit
+                f.Show()
+                Reveal(f.btViewWarn)
+                f.btViewWarn.PerformClick()
+            End Using
+            Assert.Contains(LocRM.GetString("sMsg5_fOverLimit"), d.Texts)
         End Using
     End Sub
 End Class

@@ -65,8 +65,10 @@ Public Class fWarningSurvey
         cbSurveyLimTyp.Items.Add(LocRM.GetString("Maximum"))
 
         ' This must follow the area selection above. The limits are filtered by cbMonit's
-        ' selection, which at this point is set only when ReadTypMonit found a single monitoring
-        ' type.
+        ' selection: the type passed to the constructor, which Shown calculates, or else the
+        ' single type that ReadTypMonit preselected. bNacitani is still True, so selecting it
+        ' starts no calculation.
+        If sMonit <> "" AndAlso cbMonit.Items.Contains(sMonit) Then cbMonit.SelectedItem = sMonit
         FillOverviewTable(dgvOveview)
 
         Me.ResumeLayout()
