@@ -130,6 +130,8 @@ Public Class EditForms2Tests
                 f.btSaveDatalog.PerformClick()
             End Using
             Assert.Equal({"S2 displacement " & a.Type & " 4"}, Lines(Table("SELECT Short_name, Param_name, Limit_type, Max FROM ParamObjectLimit WHERE Area = @A;", "@A", a.Name)))
+            ' A second survey type with an object: the warning is for the type passed in.
+            Exec("INSERT INTO TypMon (Area, myType, FormWrite, FormRead) VALUES (@A, 'T_svlimit_b', 'fSurveyEdit', 'fSurveyEdit'); INSERT INTO Objects_pnts (Short_name, Area, Type) VALUES ('B1', @A, 'T_svlimit_b');", "@A", a.Name)
             Using w As New fWarningSurvey(a.Name, a.Type)
                 w.Show()
                 WaitFor(Function() w.dgvWarning.Rows.Count > 0 AndAlso w.dgvWarning.Columns(3).HeaderText <> "Delta_p")
@@ -137,29 +139,6 @@ Public Class EditForms2Tests
                 Assert.Equal({"S2", "5", "4"}, {r.Cells(0).Value, r.Cells(3).Value, r.Cells(7).Value}.Select(Function(o) CStr(o)))
                 Assert.Equal(Color.Red, r.Cells(3).Style.BackColor)
                 Assert.Equal("S1", w.dgvSurveyMissing.Rows(0).Cells(1).Value)
-            End Using
-            Assert.Empty(d.Texts)
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub SurveyWarningOfTheTypeWithLimitsInAnAreaOfTwoTypesListsItsWarnings()
-        Using a As New TestArea("T_svtwo", "fSurveyEdit"), d As New Dialogs
-            Dim o = a.AddObject("S1")
-            Exec("INSERT INTO TypMon (Area, myType, FormWrite, FormRead) VALUES (@A, 'T_svtwo_b', 'fSurveyEdit', 'fSurveyEdit');", "@A", a.Name)
-            Exec("INSERT INTO Objects_pnts (Short_name, Area, Type) VALUES ('B1', @A, 'T_svtwo_b');", "@A", a.Name)
-            Exec("INSERT INTO ParamObjectLimit (PID, Param_name, OID, Short_name, Area, Limit_type, Max) VALUES (29, 'displacement', @O, 'S1', @A, @T, 4);", "@O", o, "@A", a.Name, "@T", a.Type)
-            For Each m In {({"2024-10-01", 100, 1}), ({"2024-10-05", 100.005, 0})}   ' zero and a later measurement, 5 mm apart in X
-                Dim iSID = a.Sample(o, m(0), "Zero_flag", "=", m(2))
-                For Each p In {({"X_survey", m(1)}), ({"Y_survey", 200}), ({"Z_survey", 50})}
-                    Exec("INSERT INTO ValueTab (SID, Parameter, Operator, ValPar) VALUES (@S, @P, '=', @V);", "@S", iSID, "@P", p(0), "@V", p(1))
-                Next
-            Next
-            Using w As New fWarningSurvey(a.Name, a.Type)
-                w.Show()
-                Assert.Equal("OK", w.ErrorMessage)
-                WaitFor(Function() w.dgvWarning.Rows.Count > 0 AndAlso w.dgvWarning.Columns(3).HeaderText <> "Delta_p")
-                Assert.Equal({"S1 5 4"}, w.dgvWarning.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & " " & r.Cells(3).Value & " " & r.Cells(7).Value))
             End Using
             Assert.Empty(d.Texts)
         End Using
