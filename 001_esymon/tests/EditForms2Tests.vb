@@ -130,6 +130,8 @@ Public Class EditForms2Tests
                 f.btSaveDatalog.PerformClick()
             End Using
             Assert.Equal({"S2 displacement " & a.Type & " 4"}, Lines(Table("SELECT Short_name, Param_name, Limit_type, Max FROM ParamObjectLimit WHERE Area = @A;", "@A", a.Name)))
+            ' A second survey type with an object: the warning is for the type passed in.
+            Exec("INSERT INTO TypMon (Area, myType, FormWrite, FormRead) VALUES (@A, 'T_svlimit_b', 'fSurveyEdit', 'fSurveyEdit'); INSERT INTO Objects_pnts (Short_name, Area, Type) VALUES ('B1', @A, 'T_svlimit_b');", "@A", a.Name)
             Using w As New fWarningSurvey(a.Name, a.Type)
                 w.Show()
                 WaitFor(Function() w.dgvWarning.Rows.Count > 0 AndAlso w.dgvWarning.Columns(3).HeaderText <> "Delta_p")
@@ -180,6 +182,19 @@ Public Class EditForms2Tests
                 ' No calculation thread was started on the closed form.
                 Assert.Null(GetType(fWarningSurvey).GetField("thCalc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(w))
             End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SurveyViewWarningsOfATypeWithoutLimitsSaysNoLimitsFound()
+        Using a As New TestArea("T_svnomsg", "fSurveyEdit"), d As New Dialogs
+            a.AddObject("S1")
+            Using f As New fSurveyEdit
+                f.Show()
+                Reveal(f.btViewWarn)
+                f.btViewWarn.PerformClick()
+            End Using
+            Assert.Contains(LocRM.GetString("sMsg5_fOverLimit"), d.Texts)
         End Using
     End Sub
 End Class
