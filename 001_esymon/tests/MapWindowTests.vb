@@ -9,17 +9,7 @@ Public Class MapWindowTests
     <Fact>
     Public Sub PolygonRoundTwoObjectsOpensBoth()
         Using a As New TestArea("T_mappoly", "fBHinfo")
-            Exec("UPDATE Areas SET Proj = 4326 WHERE Area = @A;", "@A", a.Name)
-            For Each s In {"P1", "P2", "P3"} : a.AddObject(s) : Next
-            Exec("UPDATE Objects_pnts SET Lon_dec = IF(Short_name = 'P1', 14.4, IF(Short_name = 'P2', 14.5, 14.9)), Lat_dec = 50.1 WHERE Area = @A;", "@A", a.Name)
-            AreaName = ""
-            Using m = StartTests.OpenMap("esadmin", "Admin.123"), d As New Dialogs
-                m.tsComboArea.SelectedItem = a.Name
-                m.tsComboMonitor.SelectedItem = a.Type
-                m.lvLegend.Items(0).Selected = True
-                ' Without adjusted selection the objects open at once, not through the picker.
-                blnAdjSelect = False
-                m.tsmiPolySelect.PerformClick()
+            Using m = PolygonMap(a), d As New Dialogs
                 ' Corners from 14.34 to 14.56 E round P1 and P2, short of P3, each moved in x and y from the
                 ' last (a click that keeps either is dropped); Shift on the fourth closes the polygon.
                 Dim y = m.AxMap1.Shapefile(m.AxMap1.LayerHandle(0)).Shape(0).Center.y
@@ -40,16 +30,7 @@ Public Class MapWindowTests
     <Fact>
     Public Sub PolygonAfterOneThatCatchesNothingOpensOnlyWhatLiesInIt()
         Using a As New TestArea("T_mappoly2", "fBHinfo")
-            Exec("UPDATE Areas SET Proj = 4326 WHERE Area = @A;", "@A", a.Name)
-            For Each s In {"P1", "P2", "P3"} : a.AddObject(s) : Next
-            Exec("UPDATE Objects_pnts SET Lon_dec = IF(Short_name = 'P1', 14.4, IF(Short_name = 'P2', 14.5, 14.9)), Lat_dec = 50.1 WHERE Area = @A;", "@A", a.Name)
-            AreaName = ""
-            Using m = StartTests.OpenMap("esadmin", "Admin.123"), d As New Dialogs
-                m.tsComboArea.SelectedItem = a.Name
-                m.tsComboMonitor.SelectedItem = a.Type
-                m.lvLegend.Items(0).Selected = True
-                blnAdjSelect = False
-                m.tsmiPolySelect.PerformClick()
+            Using m = PolygonMap(a), d As New Dialogs
                 ' First a polygon from 14.64 to 14.76 E that holds nothing, then one from 14.34 to 14.46 E round
                 ' P1; their corners in one ring would hold P2 as well. Shift on each fourth corner closes one.
                 Dim y = m.AxMap1.Shapefile(m.AxMap1.LayerHandle(0)).Shape(0).Center.y
@@ -65,6 +46,22 @@ Public Class MapWindowTests
             End Using
         End Using
     End Sub
+
+    ''' <summary>P1, P2 and P3 at 14.4, 14.5 and 14.9 E on the map of the area, in Select by polygon mode.</summary>
+    Private Shared Function PolygonMap(a As TestArea) As fMap
+        Exec("UPDATE Areas SET Proj = 4326 WHERE Area = @A;", "@A", a.Name)
+        For Each s In {"P1", "P2", "P3"} : a.AddObject(s) : Next
+        Exec("UPDATE Objects_pnts SET Lon_dec = IF(Short_name = 'P1', 14.4, IF(Short_name = 'P2', 14.5, 14.9)), Lat_dec = 50.1 WHERE Area = @A;", "@A", a.Name)
+        AreaName = ""
+        Dim m = StartTests.OpenMap("esadmin", "Admin.123")
+        m.tsComboArea.SelectedItem = a.Name
+        m.tsComboMonitor.SelectedItem = a.Type
+        m.lvLegend.Items(0).Selected = True
+        ' Without adjusted selection the objects open at once, not through the picker.
+        blnAdjSelect = False
+        m.tsmiPolySelect.PerformClick()
+        Return m
+    End Function
 
     <Fact>
     Public Sub ServicesOfTheAreaAreListedAndOneIsAddedAndRemoved()
