@@ -1,18 +1,12 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' Forms that show or export stored results: inclinometry output (fInklino, issue 11), convergence
 ''' entry and damage notes (fConvergence, fConvergDemage, issue 12) and documentation points (fDocuLorralin).
 ''' </summary>
 <Collection("database")>
 Public Class OutputFormsTests
-    Private Shared Function NewDir() As String
-        Return IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath, Guid.NewGuid.ToString("N"))).FullName
-    End Function
-
     <Fact>
     Public Sub InclinometerIsExportedByDateAndShowsProfileAndPolarPlot()
-        Using a As New TestArea("T_inkout", "fInklinoEdit"), d As New Answers
+        Using a As New TestArea("T_inkout", "fInklinoEdit"), d As New Dialogs With {.Yes = True}
             a.OrderRow()
             Using f As New fInklinoEdit
                 f.Show()
@@ -76,13 +70,14 @@ Public Class OutputFormsTests
 
     <Fact>
     Public Sub ConvergenceFileIsCheckedAndSavedWithoutTheBadValue()
-        Using a As New ConvArea("T_convin"), d As New Answers
-            d.File = IO.Path.Combine(NewDir(), "conv.txt")
-            IO.File.WriteAllLines(d.File, {"Point ID;Date;Time;Easting;Northing;Cross section heading stationing", "K1.1;2024-05-01;08:00;1.5;2.5;120", "K1.2;2024-05-01;08:00;3;x4;120"})
+        Using a As New ConvArea("T_convin"), d As New Dialogs With {.Yes = True}
+            Dim sFile = IO.Path.Combine(NewDir(), "conv.txt")
+            IO.File.WriteAllLines(sFile, {"Point ID;Date;Time;Easting;Northing;Cross section heading stationing", "K1.1;2024-05-01;08:00;1.5;2.5;120", "K1.2;2024-05-01;08:00;3;x4;120"})
+            d.Files.Enqueue(sFile)
             Using f As New fConvergence
                 f.Show()
                 f.cbTunnelTube.SelectedItem = "T1" : f.cbTunnelMouth.SelectedItem = "M1" : f.cbAuthor.SelectedItem = "Tester"
-                f.OpenFileDialog1.InitialDirectory = IO.Path.GetDirectoryName(d.File)
+                f.OpenFileDialog1.InitialDirectory = IO.Path.GetDirectoryName(sFile)
                 f.btImportData.PerformClick()
                 f.btKontrola.PerformClick()
                 Assert.Equal(Color.Yellow, f.dgvImportData.Rows(3).Cells(4).Style.BackColor)
@@ -93,16 +88,16 @@ Public Class OutputFormsTests
             Assert.Equal({"sMsg35", "sMsg49", "sMsg27", "sMsg49", "sMsg26"}.Select(Function(s) LocRM.GetString(s & "_fConvergence")), d.Texts)
             Assert.Equal({"K1.1 2024-05-01 08:00 X_converg 1.5 Tester", "K1.1 2024-05-01 08:00 Y_converg 2.5 Tester", "K1.2 2024-05-01 08:00 X_converg 3 Tester"},
                          Lines(Table("SELECT Object, DATE_FORMAT(myDate, '%Y-%m-%d %H:%i'), Parameter, ValPar, Staff FROM vSampleValue_esadmin WHERE Area = @A ORDER BY Object, Parameter;", "@A", a.Name)))
-            IO.Directory.Delete(IO.Path.GetDirectoryName(d.File), True)
+            IO.Directory.Delete(IO.Path.GetDirectoryName(sFile), True)
         End Using
     End Sub
 
     <Fact>
     Public Sub ConvergenceProtocolIsUploadedAndLinkedToThePointsOfItsProfile()
-        Using a As New ConvArea("T_convpdf"), d As New Answers, srv As New FileServer
+        Using a As New ConvArea("T_convpdf"), d As New Dialogs With {.Yes = True}, srv As New FileServer
             Dim sDir = NewDir(), sPdf = IO.Path.Combine(sDir, "T_convpdf_K1.pdf")
-            d.File = IO.Path.Combine(sDir, "conv.txt")
-            IO.File.WriteAllLines(d.File, {"Point ID;Date;Time;Easting;Northing;Cross section heading stationing", "K1.1;2024-05-01;08:00;1.5;2.5;120", "K1.2;2024-05-01;08:00;3;4;120"})
+            d.Files.Enqueue(IO.Path.Combine(sDir, "conv.txt")) : d.Files.Enqueue(sPdf)
+            IO.File.WriteAllLines(d.Files.Peek, {"Point ID;Date;Time;Easting;Northing;Cross section heading stationing", "K1.1;2024-05-01;08:00;1.5;2.5;120", "K1.2;2024-05-01;08:00;3;4;120"})
             IO.File.WriteAllText(sPdf, "%PDF-1.4 K1")
             If srv.Exists("Convergence/T_convpdf_K1.pdf") Then srv.DeleteFile("Convergence/T_convpdf_K1.pdf")
             Using f As New fConvergence
@@ -110,7 +105,6 @@ Public Class OutputFormsTests
                 f.cbTunnelTube.SelectedItem = "T1" : f.cbTunnelMouth.SelectedItem = "M1" : f.cbAuthor.SelectedItem = "Tester"
                 f.OpenFileDialog1.InitialDirectory = sDir
                 f.btImportData.PerformClick()
-                d.File = sPdf
                 f.btAddPDFs.PerformClick()   ' matched by its name to profile K1
                 f.btAddData.PerformClick()
                 Assert.True(WaitFor(Function() f.myStatusLabel.Text = LocRM.GetString("sMsg2_fMeteo")))   ' the upload has ended
@@ -126,7 +120,7 @@ Public Class OutputFormsTests
 
     <Fact>
     Public Sub DamageNoteTypedForAPointIsSavedAndListedAgain()
-        Using a As New ConvArea("T_convdem"), d As New Answers
+        Using a As New ConvArea("T_convdem"), d As New Dialogs With {.Yes = True}
             ' Opened with edit rights as fConvergence.btDemage opens it; typed into the cell, then the
             ' focus moves to the button, as a user's click does.
             Using f As New fConvergDemage(a.Name, bCanEdit:=True)
@@ -150,7 +144,7 @@ Public Class OutputFormsTests
 
     <Fact>
     Public Sub DocumentationPointShowsItsObjectDocumentAndCoordinates()
-        Using a As New TestArea("T_doculor", "fDocuLorralinEdit"), d As New Answers, srv As New FileServer
+        Using a As New TestArea("T_doculor", "fDocuLorralinEdit"), d As New Dialogs With {.Yes = True}, srv As New FileServer
             a.OrderRow()
             Using f As New fDocuLorralinEdit
                 f.Show()
@@ -171,39 +165,4 @@ Public Class OutputFormsTests
             Assert.Empty(d.Texts)
         End Using
     End Sub
-
-    ''' <summary>
-    ''' Answers the modal dialogs of the test's thread: a file dialog gets File and OK, a folder dialog
-    ''' OK (its SelectedPath set before), any other dialog Yes; keeps the other dialogs' texts.
-    ''' </summary>
-    Private Class Answers
-        Implements IDisposable
-        Public ReadOnly Texts As New List(Of String)
-        Public File As String
-        Private WithEvents Tmr As New Timer With {.Interval = 50, .Enabled = True}
-
-        Private Shared Function Field(o As Object, sName As String, Optional t As Type = Nothing) As Object
-            Dim fi = If(t, o.GetType).GetField(sName, BindingFlags.NonPublic Or BindingFlags.Instance)
-            Return If(fi Is Nothing, Nothing, fi.GetValue(o))
-        End Function
-
-        Private Sub Tmr_Tick(sender As Object, e As EventArgs) Handles Tmr.Tick
-            For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso Not x.InvokeRequired).ToList
-                Dim dlg = Field(f, "owner")
-                If TypeOf dlg Is FileDialog Then
-                    CType(Field(dlg, "fileNameComboBox", GetType(FileDialog)), ComboBox).Text = File
-                    CType(Field(dlg, "openSaveButton", GetType(FileDialog)), Button).PerformClick()
-                ElseIf TypeOf dlg Is FolderBrowserDialog Then
-                    CType(Field(dlg, "okButton"), Button).PerformClick()
-                Else
-                    Texts.Add(If(CStr(Field(f, "msgbox_text")), f.Name & ": " & String.Join(" ", f.Controls.OfType(Of RichTextBox).Select(Function(r) r.Text))))
-                    f.DialogResult = DialogResult.Yes
-                End If
-            Next
-        End Sub
-
-        Sub Dispose() Implements IDisposable.Dispose
-            Tmr.Dispose()
-        End Sub
-    End Class
 End Class

@@ -151,7 +151,8 @@ End Class
 ''' Closes every modal dialog (message box, fErrorMessage...) that the test's thread opens while
 ''' this lives, and keeps its text: the message of a message box, else the form's name and the
 ''' text of its rich text boxes. A file dialog gets the next name of Files (typed into its file
-''' name box, then Open/Save) while there is one. With Yes, a dialog is answered Yes, not closed.
+''' name box, then Open/Save) while there is one. With Yes, a dialog is answered Yes, not closed,
+''' and a folder dialog OK (its SelectedPath set before).
 ''' </summary>
 Friend Class Dialogs
     Implements IDisposable
@@ -180,6 +181,8 @@ Friend Class Dialogs
                 CType(Field(fd, "fileNameComboBox", GetType(FileDialog)), ComboBox).Text = Files.Dequeue
                 CType(Field(fd, "openSaveButton", GetType(FileDialog)), Button).PerformClick()
                 ForgetFolder()
+            ElseIf Yes AndAlso TypeOf Field(f, "owner") Is FolderBrowserDialog Then
+                CType(Field(Field(f, "owner"), "okButton"), Button).PerformClick()
             Else
                 Texts.Add(If(CStr(Field(f, "msgbox_text")), f.Name & ": " & String.Join(" ", f.Controls.OfType(Of RichTextBox).Select(Function(r) r.Text))))
                 If Yes Then f.DialogResult = DialogResult.Yes Else f.Close()
