@@ -126,9 +126,9 @@ Partial Public Class fOverLimit
                                 'najprv vyber predosly datum a cislo parametra cum_A
                                 'potom vyber predosly datum a cislo parametra cum_B
                                 'ak su obidva vyplnene, tak mozno pokracujem v tom, ze najdem rovnaku hlbku pre akt. datum cum_A čo chcem zratať a odpočítam od predošlého datumu a dtto cum_B
-                                drowA = dpomHod.Select("Object = '" & sOID & "' AND myDate < '" & Format(dvalOp, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " &
+                                drowA = dpomHod.Select("Object = '" & sOID & "' AND myDate = '" & Format(dvalOp, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " &
                                                      dpomHod.Rows(i).Item("Depth").ToString.Replace(",", ".") & " AND Parameter = '" & spomA & "'")
-                                drowB = dpomHod.Select("Object = '" & sOID & "' AND myDate < '" & Format(dvalOp, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " &
+                                drowB = dpomHod.Select("Object = '" & sOID & "' AND myDate = '" & Format(dvalOp, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " &
                                                      dpomHod.Rows(i).Item("Depth").ToString.Replace(",", ".") & " AND Parameter = '" & spomB & "'")
 
                                 If drowA.Count > 0 Then

@@ -87,11 +87,11 @@ Public Class ExportAdminTests
     Public Sub InclinometryMovementsOverTheLimitCarryTheInclinometryTypeAndArea()
         Using a As New TestArea("T_ex_incl", "fInklinoEdit"), d As New Dialogs
             Exec("INSERT INTO TypMon (Area, myType, FormWrite, FormRead) VALUES (@A, 'T_ex_incl_hg', 'fHGEdit', 'fHGEdit');", "@A", a.Name)
-            For Each p In {({"I1", 3, 4}), ({"I2", 2, 2})}
+            For Each p In {({"I1", 3, 4, 0, 0}), ({"I2", 1, 1, 2, 2})}
                 Dim o = a.AddObject(p(0))
                 Exec("INSERT INTO ParamObjectLimit (PID, Param_name, OID, Short_name, Area, Limit_type, Max) VALUES (31, 'CumA', @O, @N, @A, @T, 2);", "@O", o, "@N", p(0), "@A", a.Name, "@T", a.Type)
-                ' The movement of the last reading against the first, at depth 1: I1 5, I2 2.8.
-                For Each s In {({"2024-05-01", 0, 0}), ({"2024-05-10", 1, 1}), ({"2024-05-20", p(1), p(2)})}
+                ' Each reading against the one before, at depth 1: I1 moves 5 twice, I2 1.4 twice (2.8 from the first).
+                For Each s In {({"2024-05-01", 0, 0}), ({"2024-05-10", p(1), p(2)}), ({"2024-05-20", p(3), p(4)})}
                     Dim iSID = a.Sample(o, s(0), "CumA", "=", s(1))
                     Exec("UPDATE SampleTab SET Depth = 1 WHERE SID = @S; INSERT INTO ValueTab (SID, Parameter, Operator, ValPar) VALUES (@S, 'CumB', '=', @V);", "@S", iSID, "@V", s(2))
                 Next
@@ -101,8 +101,8 @@ Public Class ExportAdminTests
                 Reveal(f.btInclinoView)
                 f.dtpInclinoFrom.Value = #2024-04-01# : f.dtpInclinoTo.Value = #2024-06-30#
                 f.btInclinoView.PerformClick()
-                Assert.Equal({"I1 T_ex_incl_type T_ex_incl 5", "I2 T_ex_incl_type T_ex_incl 2.8"},
-                             Grid(f.dgvInclinoLimits, {"myObject", "TypMon", "Area", "Movement"}.Select(Function(k) LocRM.GetString(k)).ToArray))
+                Assert.Equal({"I1 T_ex_incl_type T_ex_incl 05/10/2024 00:00:00 5", "I1 T_ex_incl_type T_ex_incl 05/20/2024 00:00:00 5"},
+                             Grid(f.dgvInclinoLimits, {"myObject", "TypMon", "Area", "myDate", "Movement"}.Select(Function(k) LocRM.GetString(k)).ToArray))
             End Using
             Assert.Empty(d.Texts)
         End Using
