@@ -207,7 +207,7 @@ Module PublicSubsFcsVars
         For i As Integer = 0 To dt.Rows.Count - 1
             ' Every material in the view must also exist in Material. Otherwise iArr is empty and
             ' iArr(0) throws.
-            Dim iArr() As DataRow = dtMat.Select("Material = '" & dt.Rows(i).Item("Material") & "'")
+            Dim iArr() As DataRow = dtMat.Select("Material = '" & dt.Rows(i).Item("Material").ToString.Replace("'", "''") & "'")
             dt.Rows(i).Item("MID") = iArr(0)("MID")
         Next
         Return dt
@@ -434,7 +434,7 @@ Module PublicSubsFcsVars
         For j As Integer = 0 To dtlvHeader.Rows.Count - 1
             ' A parameter with no match in dtSQL keeps null Ord, PID, Param_orig and units. A null
             ' source value also leaves its cell null.
-            iar = dtSQL.Select("Param_name = '" & dtlvHeader.Rows(j).Item("Param_name") & "'")
+            iar = dtSQL.Select("Param_name = '" & dtlvHeader.Rows(j).Item("Param_name").ToString.Replace("'", "''") & "'")
             If iar.Count > 0 Then
                 If Not IsDBNull(iar(0).Item("Ord")) Then dtlvHeader.Rows(j).Item("Ord") = iar(0).Item("Ord")
                 If Not IsDBNull(iar(0).Item("PID")) Then dtlvHeader.Rows(j).Item("PID") = iar(0).Item("PID")
@@ -445,7 +445,7 @@ Module PublicSubsFcsVars
             End If
         Next
         ' Rows of other materials stay in the returned table but are not put into the controls.
-        iar = dtlvHeader.Select("Material = '" & sMatrice & "'", "Ord ASC")
+        iar = dtlvHeader.Select("Material = '" & sMatrice.Replace("'", "''") & "'", "Ord ASC")
 
         ' Nahrání dat do dílčích controlů (Tab a Grid). Neořádný word jsem vyřešil tím, že to importuju zvlášť 
         For Each kp In oControls
@@ -591,6 +591,7 @@ Module PublicSubsFcsVars
         ' Obsahuje řádky, které buď začínají "#", a to je název souřadného systému, a nebo obsahuje číslo EPSG resp. kóda a pro 
         ' daný souřadný systém definici a vstupní parameteteru pro transformaci
         oText = My.Computer.FileSystem.OpenTextFileReader(FileName)
+        Try
         ' deklarace tabulky a orientation for MySQL command
 
         ' vytvoření záhlaví DataTable
@@ -637,12 +638,15 @@ Module PublicSubsFcsVars
                 myDt.Rows.Add(row)
             End If
         Loop
-        oText.Close()
+        Finally
+            oText.Close()
+        End Try
         ' otevřu spojení databáze
         conn.Open()
         ' conn must be closed on entry, because Open on an open connection throws. Each row is a
         ' separate INSERT with no transaction, so a failure part way leaves the earlier rows in
-        ' esri and conn open.
+        ' esri; conn is closed again either way.
+        Try
         For j = 0 To myDt.Rows.Count - 1
             Dim q As String = "INSERT INTO esri (EPSG, Proj4, Descript) VALUES (@EPSG, @Proj4, @Descript);"
             Dim cmd As New MySqlCommand(q, conn)
@@ -652,8 +656,10 @@ Module PublicSubsFcsVars
             cmd.ExecuteNonQuery()
         Next j
 
-        ' uzavření DB spojení
-        conn.Close()
+        Finally
+            ' uzavření DB spojení
+            conn.Close()
+        End Try
 
     End Sub
 
@@ -926,7 +932,7 @@ Module PublicSubsFcsVars
             Try
                 ' On this branch sFTPLinq is a host name, and iFTPPort must hold a real port. The
                 ' -999 default is outside the valid port range, and the client rejects it.
-                Dim sftp As New SftpClient(sFTPLinq, iFTPPort, sFTPUserName, sFTPPassword)
+                Using sftp As New SftpClient(sFTPLinq, iFTPPort, sFTPUserName, sFTPPassword)
                 sftp.Connect()
                 Dim sPath As String
                 ' Without a subdirectory the relative path resolves against the login's starting
@@ -955,6 +961,7 @@ Module PublicSubsFcsVars
                 End Using
                 ' ftp Disconnect it works 
                 sftp.Disconnect()
+                End Using
 
                 If dtFTPDir.Rows.Count > 0 Then
                     iArr = dtFTPDir.Select("Type = '" & sFolderTypeNeeded & "'")
