@@ -86,15 +86,22 @@ Partial Public Class fBHinfo
         ' selection.
         myCmd = New MySql.Data.MySqlClient.MySqlCommand("DELETE FROM `AxesNum_" & PublicSubsFcsVars.UserName & "`;", PublicSubsFcsVars.cous)
         PublicSubsFcsVars.cous.Open()
-        myCmd.ExecuteNonQuery()
-        For i = 0 To dtAxesNum.Rows.Count - 1
-            myCmd = New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO `AxesNum_" & PublicSubsFcsVars.UserName & "` (PID, Param_name, Axis) VALUES (@PID, @Param_name, @Axis);", PublicSubsFcsVars.cous)
-            myCmd.Parameters.AddWithValue("@PID", dtAxesNum.Rows(i)("PID"))
-            myCmd.Parameters.AddWithValue("@Param_name", dtAxesNum.Rows(i)("Param_name"))
-            myCmd.Parameters.AddWithValue("@Axis", dtAxesNum.Rows(i)("Axis"))
+        Try
+            Dim myTrans As MySql.Data.MySqlClient.MySqlTransaction = PublicSubsFcsVars.cous.BeginTransaction()
+            myCmd.Transaction = myTrans
             myCmd.ExecuteNonQuery()
-        Next
-        PublicSubsFcsVars.cous.Close()
+            For i = 0 To dtAxesNum.Rows.Count - 1
+                myCmd = New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO `AxesNum_" & PublicSubsFcsVars.UserName & "` (PID, Param_name, Axis) VALUES (@PID, @Param_name, @Axis);", PublicSubsFcsVars.cous)
+                myCmd.Transaction = myTrans
+                myCmd.Parameters.AddWithValue("@PID", dtAxesNum.Rows(i)("PID"))
+                myCmd.Parameters.AddWithValue("@Param_name", dtAxesNum.Rows(i)("Param_name"))
+                myCmd.Parameters.AddWithValue("@Axis", dtAxesNum.Rows(i)("Axis"))
+                myCmd.ExecuteNonQuery()
+            Next
+            myTrans.Commit()
+        Finally
+            PublicSubsFcsVars.cous.Close()
+        End Try
     End Sub
 
     '---kontrola - je rozsah datumu korektní?
