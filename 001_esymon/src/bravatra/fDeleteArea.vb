@@ -93,6 +93,9 @@ Public Class fDeleteArea
         ' The Fill above opens and closes the connection by itself. From here on it stays open
         ' until the Close below, so it must be closed when this handler starts.
         Call conn.Open()
+        Dim tr As MySqlTransaction = Nothing
+        Try
+        tr = conn.BeginTransaction()
 
         ' The area row is removed first. The lookups that follow match on the area name, not the
         ' AID, so they still find the linked records.
@@ -305,7 +308,13 @@ Public Class fDeleteArea
         cmd.Parameters.AddWithValue("@Date", Format(Now(), "yyyy-MM-dd HH:mm:ss"))
         cmd.ExecuteNonQuery()
 
-        Call conn.Close()
+        tr.Commit()
+        Catch
+            If tr IsNot Nothing Then tr.Rollback()
+            Throw
+        Finally
+            Call conn.Close()
+        End Try
 
         Cursor.Current = Cursors.Default
 
@@ -314,6 +323,7 @@ Public Class fDeleteArea
         ' Reached only if every statement above ran without an exception, so the count includes
         ' only completed deletions.
         iNum += 1
+        cbArea.Items.Remove(cbArea.SelectedItem)
 
     End Sub
 
