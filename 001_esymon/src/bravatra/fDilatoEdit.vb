@@ -34,6 +34,9 @@ Partial Public Class fDilatoEdit
         dtsource.Clear()
         sdaSel.Fill(dtsource)
 
+        If dtsource.Rows.Count = 0 Then
+            Return "D: Treshold value of displacement for object ID " & Orig_ID & " is missing." & vbNewLine & "The file could not be processed."
+        End If
         Dim dTresh As Double = dtsource.Rows(0)("ValPar") 'value of treshold, where e-mail is send
 
         Dim rowsSel As DataRow() = dtAreaEPSG.Select("Area = '" & currArea & "'")
@@ -59,10 +62,17 @@ Partial Public Class fDilatoEdit
 
         'downloads data to local disk
         Dim dlFile As String = sDest & sFileName
-        DownloadFile(sFile, dlFile)
+        Try
+            If File.Exists(dlFile) Then File.Delete(dlFile)
+        Catch ex As Exception
+            Return "D: The local file " & dlFile & " could not be replaced." & vbNewLine & "The file could not be processed."
+        End Try
+        If DownloadFile(sFile, dlFile) <> "ok" Then
+            Return "D: The file " & sFile & " could not be downloaded." & vbNewLine & "The file could not be processed."
+        End If
 
         Dim lChanges As Boolean = False
-        Dim sw As New StreamWriter(sOutputFile, True)
+        Using sw As New StreamWriter(sOutputFile, True)
 
         Dim lDates As New List(Of Date)
         Dim dtInput As New DataTable
@@ -104,7 +114,7 @@ Partial Public Class fDilatoEdit
         End If
 
         Dim DateStart As String = lDates.Min.ToString("yyyy-MM-dd HH:mm")
-        Dim DateEnd As String = lDates.Max.ToString("yyyy-MM-dd HH:mm")
+        Dim DateEnd As String = lDates.Max.ToString("yyyy-MM-dd HH:mm:ss")
 
         sqlString = "SELECT OID, Short_name, myDate FROM SampleTab WHERE OID = " & currOID & " AND Area = @Area AND myType = @Type AND myDate >= @DateStart AND myDate <= @DateEnd;"
         sdaSel = New MySql.Data.MySqlClient.MySqlDataAdapter(sqlString, conn)
@@ -130,12 +140,12 @@ Partial Public Class fDilatoEdit
                     For j = 0 To dtsource.Rows.Count - 1
                         If CDate(dtInput.Rows(i)("myDate")) = CDate(dtsource.Rows(j)("myDate")) Then
                             lFound = True
-                            lChanges = True
                             Exit For
                         End If
                     Next
 
                     If Not lFound Then
+                        lChanges = True
                         Dim newRow As DataRow = dtNewOnly.NewRow
                         newRow("myDate") = dtInput.Rows(i)("myDate")
                         newRow("myDisp") = dtInput.Rows(i)("myDisp")
@@ -183,6 +193,7 @@ Partial Public Class fDilatoEdit
         End If
 
         sw.Close()
+        End Using
         File.Delete(dlFile)
         Return "M: " & sFileName & " was processed."
     End Function
@@ -236,13 +247,13 @@ Partial Public Class fDilatoEdit
         SmtpMail.DeliveryMethod = Net.Mail.SmtpDeliveryMethod.Network
         SmtpMail.Timeout = 20000
 
-        Try
-            For Each sEmail As String In listOfEmails
+        For Each sEmail As String In listOfEmails
+            Try
                 SmtpMail.Send("sender@mailservice.example", sEmail, sHeader, sWarning)
-            Next
-        Catch ex As Exception
-            'email could not be send
-        End Try
+            Catch ex As Exception
+                'email could not be send
+            End Try
+        Next
 
     End Sub
 
