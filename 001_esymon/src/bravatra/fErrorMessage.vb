@@ -59,6 +59,8 @@ Public Class fErrorMessage
                         vbCrLf & vbCrLf & "Error text: " & vbCrLf & sText &
                         vbCrLf & vbCrLf & "Additional info: " & vbCrLf & sInfo)
         Catch ex As Exception
+        Finally
+            SmtpMail.Dispose()
         End Try
 
         ' A failed send also reaches this point, so the dialog always closes; Abort asks the
