@@ -109,8 +109,13 @@ Partial Public Class fMap
                     img.UseTransparencyColor = True
                     aRows = dtWMS.Select("WMS_name = '" & sWMSName & "' AND Param_name = 'transparentcolor'")
                     Dim sss As String() = aRows(0)("Param_value").ToString.Split(",")
-                    Dim colorTrans As System.Drawing.Color = System.Drawing.Color.FromArgb(255, 255, 255, 255)
-                    ' Same conversion as below, here always for opaque white.
+                    Dim colorTrans As System.Drawing.Color
+                    If sss.Length = 4 Then
+                        colorTrans = System.Drawing.Color.FromArgb(CInt(sss(0)), CInt(sss(1)), CInt(sss(2)), CInt(sss(3)))
+                    Else
+                        colorTrans = System.Drawing.Color.FromArgb(CInt(sss(0)), CInt(sss(1)), CInt(sss(2)))
+                    End If
+                    ' Same conversion as below, for the configured color.
                     Dim bCOl As Byte() = BitConverter.GetBytes(colorTrans.ToArgb())
                     img.SetTransparentColor(BitConverter.ToUInt32(bCOl, 0))
                     img.TransparencyPercent = 100
@@ -213,7 +218,9 @@ Partial Public Class fMap
                     aRows = dtWMS.Select("WMS_name = '" & wmsRes.sName & "' AND Param_name = 'format'")
                     aFile.WriteLine("    <ImageFormat>" & aRows(0)("Param_value") & "</ImageFormat>")
                     aRows = dtWMS.Select("WMS_name = '" & wmsRes.sName & "' AND Param_name = 'layers'")
-                    aFile.WriteLine("    <Layers>" & aRows(0)("Param_value") & "</Layers>")
+                    For Each bVal As String In CStr(aRows(0)("Param_value")).Split(";"c)
+                        aFile.WriteLine("    <Layers>" & bVal & "</Layers>")
+                    Next
                     aFile.WriteLine("    <Transparent>TRUE</Transparent>")
                     aFile.WriteLine("  </Service>")
                     'ziskat extent apod.
@@ -397,8 +404,8 @@ Partial Public Class fMap
                         aItem.Selected = True
                         ' The map layer is removed by the handle stored in subitem 2 before the
                         ' legend row itself is dropped.
-                        AxMap1.RemoveLayer(CInt(lvLegend.SelectedItems(0).SubItems(2).Text))
-                        Dim itmAct As ListViewItem = lvLegend.SelectedItems(0)
+                        AxMap1.RemoveLayer(CInt(aItem.SubItems(2).Text))
+                        Dim itmAct As ListViewItem = aItem
                         lvLegend.Items.Remove(itmAct)
                         sLastArea = ""
                         sLastMonitoring = ""
