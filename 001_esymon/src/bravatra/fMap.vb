@@ -482,7 +482,7 @@ Partial Public Class fMap
                 Dim myUtils2 As New UtilsClass()
                 Dim result As Boolean = myUtils2.GenerateContour(sGridFile, sContourFile, iContourInterval, Double.NaN, True, 1)
                 Dim MyShapeFile As New Shapefile
-                MyShapeFile.Open(sContourFile)
+                If result AndAlso MyShapeFile.Open(sContourFile) Then
                 ' Contours share the grid's projection so both layers line up.
                 MyShapeFile.GeoProjection = myProj
                 Dim iLyrHandle2 As Integer = AxMap1.AddLayer(MyShapeFile, True)
@@ -496,6 +496,7 @@ Partial Public Class fMap
                 ' Contour items get no colorscheme subitem.
                 lvItem.Checked = True
                 lvLegend.Items.Add(lvItem)
+                End If
             End If
 
             ' Runs only after both layers and legend items exist, so they are ordered together.
@@ -545,6 +546,8 @@ Partial Public Class fMap
         Dim width_parameter = Math.Max(tz.Width, tzz.Width)
         width_parameter = Math.Max(width_parameter + 24, tzDummy.Width + 8)
         Dim bmp As New Bitmap(width_parameter, 140)
+        grDummy.Dispose()
+        bmpDummy.Dispose()
         grDummy = Graphics.FromImage(bmp)
 
         ' Title is centred horizontally, 4 px from the top.
@@ -554,6 +557,8 @@ Partial Public Class fMap
             ' spans y 26 to 126.
             grDummy.DrawImage(grImage, CInt((width_parameter - (Math.Max(tz.Width, tzz.Width) + 16)) / 2) + Math.Max(tz.Width, tzz.Width) + 16 - 12, CInt(26), CInt(12), CInt(100))
         End Using
+        If MyImageScale IsNot Nothing Then MyImageScale.Close()
+        MyGridScale.Close()
 
         ' Six labels run from y 120 (min) up to y 20 (max) in steps of (max-min)/5. E.g. min 0,
         ' max 50 gives 0, 10, 20, 30, 40, 50. Values are rounded to whole numbers by CInt.
@@ -563,6 +568,9 @@ Partial Public Class fMap
         grDummy.DrawString(CInt(min + 3 * ((max - min) / 5)), fontDummy, br2, CInt((width_parameter - (Math.Max(tz.Width, tzz.Width) + 16)) / 2) - 4, CInt(60))
         grDummy.DrawString(CInt(min + 4 * ((max - min) / 5)), fontDummy, br2, CInt((width_parameter - (Math.Max(tz.Width, tzz.Width) + 16)) / 2) - 4, CInt(40))
         grDummy.DrawString(CInt(max), fontDummy, br2, CInt((width_parameter - (Math.Max(tz.Width, tzz.Width) + 16)) / 2) - 4, CInt(20))
+        grDummy.Dispose()
+        fontDummy.Dispose()
+        br2.Dispose()
 
         Dim netPicTag As String()
         ' Keeps this call's inputs on the box as strings. min and max are converted using the
@@ -573,6 +581,7 @@ Partial Public Class fMap
         ' A reused box keeps its name and z-order. Only a new box gets the next "scale_" number
         ' and is brought to the front.
         If Not IsNothing(pb) Then
+            If pb.Image IsNot Nothing Then pb.Image.Dispose()
             pb.Image = Nothing
             novaSlika = False
         Else
