@@ -41,11 +41,10 @@ Public Class fSendMessageAdmin
         ' If UserName matches no row, the three fields stay empty and OverVstup makes the user
         ' fill them in.
         If MyTable.Rows.Count > 0 Then
-            ' A NULL column comes back as DBNull, which cannot convert to String, so Load would
-            ' throw.
-            tbName.Text = MyTable.Rows(0).Item("User_name")
-            tbEmail.Text = MyTable.Rows(0).Item("Email")
-            tbCompany.Text = MyTable.Rows(0).Item("Company")
+            ' A NULL column comes back as DBNull, whose ToString gives an empty field.
+            tbName.Text = MyTable.Rows(0).Item("User_name").ToString
+            tbEmail.Text = MyTable.Rows(0).Item("Email").ToString
+            tbCompany.Text = MyTable.Rows(0).Item("Company").ToString
         End If
     End Sub
 
@@ -71,16 +70,21 @@ Public Class fSendMessageAdmin
         'odeslani zpravy
         sMsg = "Error: " & Now.ToString
         ' Body is the "Error: <time>" line, a blank line, the message, a blank line, then
-        ' "Additional info:" and sInfo.
+        ' "Additional info:" and sInfo, a blank line, then the sender's name, e-mail and company.
         sMsg = sMsg & vbCrLf & vbCrLf & rtbMessage.Text & vbCrLf & vbCrLf & "Additional info: " & vbCrLf & sInfo
+        sMsg = sMsg & vbCrLf & vbCrLf & "Name: " & tbName.Text & vbCrLf & "Email: " & tbEmail.Text & vbCrLf & "Company: " & tbCompany.Text
         Try
             client.Send("sender@mailhost.example",
                                "reports@mailhost.example",
                                tbSubject.Text,
                                sMsg)
         Catch ex As Exception
+            MsgBox(ex.Message, vbExclamation, LocRM.GetString("sLbl1_fSendMessageAdmin"))
+            Exit Sub
+        Finally
+            client.Dispose()
         End Try
-        ' Reached whether Send returns or throws.
+        ' Reached only when Send returns.
         Me.Close()
     End Sub
 
