@@ -73,7 +73,7 @@ Public Class fWarningMessage
     End Sub
 
     Private Sub btSend_Click(sender As Object, e As EventArgs) Handles btSend.Click
-        Dim client = New SmtpClient()
+        Using client As New SmtpClient()
 
         client.Host = "smtp.mailhost.example"
         client.EnableSsl = True
@@ -82,15 +82,16 @@ Public Class fWarningMessage
         ' Milliseconds, so each Send may wait up to 20 seconds.
         client.Timeout = 20000
 
-        ' A failed Send ends the loop, so recipients after it get nothing. The dialog closes
-        ' either way.
-        Try
-            ' Only ticked recipients get mail. With none ticked, nothing is sent and the form
-            ' still closes.
-            For Each checkedItem As ListViewItem In lvRecipients.CheckedItems
-                Dim sRec As String = checkedItem.Text
+        ' A failed Send skips only that recipient, so the others still get mail. The errors are
+        ' shown and the dialog stays open.
+        Dim sErrors As String = ""
+        ' Only ticked recipients get mail. With none ticked, nothing is sent and the form
+        ' still closes.
+        For Each checkedItem As ListViewItem In lvRecipients.CheckedItems
+            Dim sRec As String = checkedItem.Text
+            Try
                 If (boolIsBodyHtml) Then
-                    Dim msg As New MailMessage("warning@alerts.example", sRec)
+                    Using msg As New MailMessage("warning@alerts.example", sRec)
                     msg.IsBodyHtml = True
                     msg.Body = sBody
                     ' Each message gets its own timestamp, so recipients may see different times.
@@ -98,16 +99,22 @@ Public Class fWarningMessage
                     msg.Subject = "Warning: " & Now.ToString()
 
                     client.Send(msg)
+                    End Using
 
                 Else
                     client.Send("warning@alerts.example", sRec, "Warning: " & Now.ToString(), sBody)
                 End If
+            Catch ex As Exception
+                sErrors &= sRec & ": " & ex.Message & vbCrLf
+            End Try
 
-            Next
+        Next
 
-        Catch ex As Exception
-
-        End Try
+        If sErrors <> "" Then
+            MessageBox.Show(sErrors, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return
+        End If
+        End Using
 
         Me.Close()
     End Sub
