@@ -91,6 +91,7 @@ Partial Public Class fAddDocs
             daDoc.Fill(dDoc)
             conn.Close()
         Catch ex As Exception
+            conn.Close()
             Dim VersionHelper As New VersionHelper
             Dim sInputErrorForMessageBox As String = "Class: fAddDocs; Sub: fAddDocs_Load, Area: " & sArea & ", User: " & UserName & getMacAddressHostName() & ", " & Environment.UserName & ", Version: " & VersionHelper.GetCurrentVersion()
             Using fChyba As New fErrorMessage(ex.Message, ex.ToString, sInputErrorForMessageBox)
@@ -253,6 +254,7 @@ Partial Public Class fAddDocs
                     myLargestFont = TextRenderer.MeasureText(rw("Object").ToString, fontItem)
                 End If
             Next
+            fontItem.Dispose()
             ' The width is the widest name in 11 pt plus 5 px of padding. For example, a widest
             ' name of 120 px gives a 125 px column.
             chlbObjects.ColumnWidth = myLargestFont.Width + 5
@@ -314,6 +316,7 @@ Partial Public Class fAddDocs
                     myLargestFont = TextRenderer.MeasureText(rw("Object").ToString, fontItem)
                 End If
             Next
+            fontItem.Dispose()
             ' Unlike the add tab, no padding is added here. The column is exactly as wide as the
             ' widest measured name.
             lbObjects.ColumnWidth = myLargestFont.Width
