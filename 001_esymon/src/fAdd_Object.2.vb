@@ -188,7 +188,11 @@ Partial Public Class fAdd_Object
                 lstObjRLref.Add(dtEditObjRL.Rows(i)("OID"))
             Next
             lstObjRLref = lstObjRLref.Distinct.ToList
+            Dim oldPages As List(Of TabPage) = tcRL.TabPages.Cast(Of TabPage).ToList()
             tcRL.TabPages.Clear()
+            For Each oldTp As TabPage In oldPages
+                oldTp.Dispose()
+            Next
             ' This creates one tab per point that has reference levels, and each tab is named by
             ' its OID. Such points are removed from lstOIDref, so what remains are points with no
             ' ObjectsRL rows.
@@ -364,6 +368,7 @@ Partial Public Class fAdd_Object
             Dim hti As DataGridView.HitTestInfo = Me.dgvObject.HitTest(e.X, e.Y)
 
             ' set the ContextMenuStrip based on where the cell was clicked
+            dgvObject.ContextMenuStrip = Nothing
             If hti.Type = DataGridViewHitTestType.ColumnHeader Then
                 ' The context menu is attached only for header clicks on columns after the first.
                 If hti.ColumnIndex > 0 Then
