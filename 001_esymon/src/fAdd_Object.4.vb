@@ -104,7 +104,7 @@ Partial Public Class fAdd_Object
                     ' Required. An empty or unknown water type is flagged because it matches no
                     ' row.
                     Case 3 'WaterType
-                        Dim dr1() = dtWaterTypes.Select("myType = '" & dgvObjectEdit.Rows(i).Cells(j).Value & "'")
+                        Dim dr1() = dtWaterTypes.Select("myType = '" & Convert.ToString(dgvObjectEdit.Rows(i).Cells(j).Value).Replace("'", "''") & "'")
 
                         If dr1.Count = 0 Then
                             dgvObjectEdit.Rows(i).Cells(j).Style.BackColor = Color.Salmon
@@ -134,7 +134,7 @@ Partial Public Class fAdd_Object
                             dgvObjectEdit.Rows(i).Cells(j).Style.BackColor = Color.White
                             dgvObjectEdit.Rows(i).Cells(j).ToolTipText = ""
                         Else
-                            Dim dr2() = dtWaterTubeTypes.Select("myType = '" & dgvObjectEdit.Rows(i).Cells(j).Value & "'")
+                            Dim dr2() = dtWaterTubeTypes.Select("myType = '" & Convert.ToString(dgvObjectEdit.Rows(i).Cells(j).Value).Replace("'", "''") & "'")
                             If dr2.Count = 0 Then
                                 dgvObjectEdit.Rows(i).Cells(j).Style.BackColor = Color.Salmon
                                 dgvObjectEdit.Rows(i).Cells(j).ToolTipText = LocRM.GetString("sMsg41_fAdd_Object")
@@ -150,7 +150,7 @@ Partial Public Class fAdd_Object
                             dgvObjectEdit.Rows(i).Cells(j).Style.BackColor = Color.White
                             dgvObjectEdit.Rows(i).Cells(j).ToolTipText = ""
                         Else
-                            Dim dr3() = dtWaterMouthTypes.Select("myType = '" & dgvObjectEdit.Rows(i).Cells(j).Value & "'")
+                            Dim dr3() = dtWaterMouthTypes.Select("myType = '" & Convert.ToString(dgvObjectEdit.Rows(i).Cells(j).Value).Replace("'", "''") & "'")
                             If dr3.Count = 0 Then
                                 dgvObjectEdit.Rows(i).Cells(j).Style.BackColor = Color.Salmon
                                 dgvObjectEdit.Rows(i).Cells(j).ToolTipText = LocRM.GetString("sMsg42_fAdd_Object")
@@ -166,7 +166,7 @@ Partial Public Class fAdd_Object
                             dgvObjectEdit.Rows(i).Cells(j).Style.BackColor = Color.White
                             dgvObjectEdit.Rows(i).Cells(j).ToolTipText = ""
                         Else
-                            Dim dr4() = dtStoreTypes.Select("myType = '" & dgvObjectEdit.Rows(i).Cells(j).Value & "'")
+                            Dim dr4() = dtStoreTypes.Select("myType = '" & Convert.ToString(dgvObjectEdit.Rows(i).Cells(j).Value).Replace("'", "''") & "'")
                             If dr4.Count = 0 Then
                                 dgvObjectEdit.Rows(i).Cells(j).Style.BackColor = Color.Salmon
                                 dgvObjectEdit.Rows(i).Cells(j).ToolTipText = LocRM.GetString("sMsg43_fAdd_Object")
