@@ -10,6 +10,7 @@ Partial Public Class fAdd_Object
     Private Sub SaveEdits()
         ' Declared outside Try so the error report can include the last statement built.
         Dim sSQL = "UPDATE Objects_pnts SET " 'query
+        Dim trRL As MySqlTransaction = Nothing
 
         Try
             Dim iAnyRecordChanges As Boolean = False
@@ -84,11 +85,11 @@ Partial Public Class fAdd_Object
                         For iRecord As Integer = 0 To rsRL.Count - 1
                             ' Readings are compared by position, so a reordered grid counts as a
                             ' change.
-                            If rsRL(iRecord).Item("myDate") <> dtgridTab.Rows(iRecord).Cells("myDate").Value Then
+                            If IsDBNull(rsRL(iRecord).Item("myDate")) <> IsDBNull(dtgridTab.Rows(iRecord).Cells("myDate").Value) OrElse (Not IsDBNull(rsRL(iRecord).Item("myDate")) AndAlso rsRL(iRecord).Item("myDate") <> dtgridTab.Rows(iRecord).Cells("myDate").Value) Then
                                 IsRowChanged = True
                                 Exit For
                             End If
-                            If rsRL(iRecord).Item("RL") <> dtgridTab.Rows(iRecord).Cells("RL").Value Then
+                            If IsDBNull(rsRL(iRecord).Item("RL")) <> IsDBNull(dtgridTab.Rows(iRecord).Cells("RL").Value) OrElse (Not IsDBNull(rsRL(iRecord).Item("RL")) AndAlso rsRL(iRecord).Item("RL") <> dtgridTab.Rows(iRecord).Cells("RL").Value) Then
                                 IsRowChanged = True
                                 Exit For
                             End If
@@ -98,25 +99,26 @@ Partial Public Class fAdd_Object
                     If IsRowChanged Then
                         ' Safe-update mode is switched off only around the delete and switched
                         ' back on afterwards.
+                        trRL = conn.BeginTransaction()
                         sSQL = "SET SQL_SAFE_UPDATES = 0;"
-                        Dim dbCmd As New MySqlCommand(sSQL, conn)
+                        Dim dbCmd As New MySqlCommand(sSQL, conn, trRL)
                         dbCmd.ExecuteNonQuery()
 
                         ' A changed history is replaced whole: every reading for this point is
                         ' deleted, then the grid rows are inserted again.
                         sSQL = "DELETE FROM ObjectsRL WHERE OID = @OID;"
-                        dbCmd = New MySqlCommand(sSQL, conn)
+                        dbCmd = New MySqlCommand(sSQL, conn, trRL)
                         dbCmd.Parameters.AddWithValue("@OID", dtgridTab.Rows(0).Cells("OID").Value)
                         dbCmd.ExecuteNonQuery()
 
                         sSQL = "SET SQL_SAFE_UPDATES = 1;"
-                        dbCmd = New MySqlCommand(sSQL, conn)
+                        dbCmd = New MySqlCommand(sSQL, conn, trRL)
                         dbCmd.ExecuteNonQuery()
 
                         ' Stops at Rows.Count - 2 so the placeholder row is not inserted.
                         For iRecord As Integer = 0 To dtgridTab.Rows.Count - 2
                             sSQL = "INSERT INTO ObjectsRL ( OID, Short_name, myDate, RL ) VALUES ( @OID, @Short_name, @myDate, @RL );"
-                            dbCmd = New MySqlCommand(sSQL, conn)
+                            dbCmd = New MySqlCommand(sSQL, conn, trRL)
                             dbCmd.Parameters.AddWithValue("@OID", dtgridTab.Rows(iRecord).Cells(0).Value)
                             dbCmd.Parameters.AddWithValue("@Short_name", dtgridTab.Rows(iRecord).Cells(1).Value)
                             ' Dates are sent in MySQL DATETIME text form.
@@ -124,6 +126,8 @@ Partial Public Class fAdd_Object
                             dbCmd.Parameters.AddWithValue("@RL", dtgridTab.Rows(iRecord).Cells(3).Value.ToString.Replace(",", "."))
                             dbCmd.ExecuteNonQuery()
                         Next
+                        trRL.Commit()
+                        trRL = Nothing
 
                         iAnyRecordChanges = True
                     End If
@@ -150,6 +154,7 @@ Partial Public Class fAdd_Object
 
             ' Closes the connection if the error happened while it was open.
             If conn.State = ConnectionState.Open Then
+                If trRL IsNot Nothing Then trRL.Rollback()
                 conn.Close()
             End If
         End Try
