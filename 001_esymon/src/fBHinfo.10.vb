@@ -90,6 +90,9 @@ Partial Public Class fBHinfo
                 dgvWindRoute.DataSource = dsWindSpeed.Tables("Output_filter")
 
             Else
+                If dsWindSpeed.Tables.Contains("Output_filter") = True Then
+                    dsWindSpeed.Tables.Remove("Output_filter")
+                End If
                 dgvWindRoute.DataSource = dsWindSpeed.Tables("Output")
             End If
         Else
@@ -170,7 +173,7 @@ Partial Public Class fBHinfo
                     dtrMinMax = dsWindSpeed.Tables("MinMax").Select("Item = 'Maximum'")
                     iConstant = Math.Ceiling(dtrMinMax(0).Item("Value"))
 
-                    If chbWindSpeed.Checked = True Then
+                    If chbWindSpeed.Checked = True AndAlso IsNothing(dsWindSpeed.Tables("Output_filter")) = False Then
                         NakresliBody(pbWindRoute, dsWindSpeed.Tables("Output_filter"), 2, 3, iConstant)
                     Else
                         NakresliBody(pbWindRoute, dsWindSpeed.Tables("Output"), 2, 3, iConstant)
@@ -234,7 +237,7 @@ Partial Public Class fBHinfo
                 ' so that both share one scale.
                 NakresliPodkladOsy(pbWindRoute, iConstant, dMaj) 'iMaxValue, dMajorUnit
 
-                If chbWindSpeed.Checked = True Then
+                If chbWindSpeed.Checked = True AndAlso IsNothing(dsWindSpeed.Tables("Output_filter")) = False Then
                     NakresliBody(pbWindRoute, dsWindSpeed.Tables("Output_filter"), 2, 3, iConstant) 'X column, Y column, iMaxValue
                 Else
                     NakresliBody(pbWindRoute, dsWindSpeed.Tables("Output"), 2, 3, iConstant)
@@ -288,7 +291,7 @@ Partial Public Class fBHinfo
 
                 NakresliPodkladOsy(pbWindRoute, iConstant, dMaj) 'iMaxValue, dMajorUnit
 
-                If chbWindSpeed.Checked = True Then
+                If chbWindSpeed.Checked = True AndAlso IsNothing(dsWindSpeed.Tables("Output_filter")) = False Then
                     NakresliBody(pbWindRoute, dsWindSpeed.Tables("Output_filter"), 2, 3, iConstant) 'X column, Y column, iMaxValue
                 Else
                     NakresliBody(pbWindRoute, dsWindSpeed.Tables("Output"), 2, 3, iConstant)
@@ -324,9 +327,9 @@ Partial Public Class fBHinfo
 
                     Dim strExtension As String = IO.Path.GetExtension(SaveFileDialog1.FileName)
 
-                    ' The extension match is case-sensitive. A name ending in ".JPG" or any other
-                    ' extension matches no case, and nothing is written.
-                    Select Case strExtension
+                    ' The extension match ignores case. Any other extension matches no case, and
+                    ' nothing is written.
+                    Select Case strExtension.ToLower()
                         Case ".jpg"
                             Dim jgpEncoder As Imaging.ImageCodecInfo = GetEncoderInfo("image/jpeg")
                             Dim myEncoder As System.Drawing.Imaging.Encoder = Imaging.Encoder.Quality
@@ -335,9 +338,9 @@ Partial Public Class fBHinfo
                             Dim myEncoderParameters As Imaging.EncoderParameters = New Imaging.EncoderParameters(1)
 
                             myEncoderParameters.Param(0) = myEncoderParameter
-                            bmpMeteo.Save(SaveFileDialog1.FileName, jgpEncoder, myEncoderParameters)
+                            pbWindRoute.Image.Save(SaveFileDialog1.FileName, jgpEncoder, myEncoderParameters)
                         Case ".png"
-                            bmpMeteo.Save(SaveFileDialog1.FileName, Imaging.ImageFormat.Png)
+                            pbWindRoute.Image.Save(SaveFileDialog1.FileName, Imaging.ImageFormat.Png)
                     End Select
                 End If
             End If
@@ -353,7 +356,7 @@ Partial Public Class fBHinfo
 
                     Dim strExtension As String = IO.Path.GetExtension(SaveFileDialog1.FileName)
 
-                    Select Case strExtension
+                    Select Case strExtension.ToLower()
                         Case ".jpg"
                             Dim jgpEncoder As Imaging.ImageCodecInfo = GetEncoderInfo("image/jpeg")
                             Dim myEncoder As System.Drawing.Imaging.Encoder = Imaging.Encoder.Quality
@@ -361,9 +364,9 @@ Partial Public Class fBHinfo
                             Dim myEncoderParameters As Imaging.EncoderParameters = New Imaging.EncoderParameters(1)
 
                             myEncoderParameters.Param(0) = myEncoderParameter
-                            bmpMeteo.Save(SaveFileDialog1.FileName, jgpEncoder, myEncoderParameters)
+                            pbPolar.Image.Save(SaveFileDialog1.FileName, jgpEncoder, myEncoderParameters)
                         Case ".png"
-                            bmpMeteo.Save(SaveFileDialog1.FileName, Imaging.ImageFormat.Png)
+                            pbPolar.Image.Save(SaveFileDialog1.FileName, Imaging.ImageFormat.Png)
                     End Select
                 End If
             End If
