@@ -279,6 +279,12 @@ Partial Public Class fBHinfo
                 sNames += selrow.Cells(0).Value & ", "
             End If
         Next
+        If lNameValues.Count = 0 Then
+            ToolStripStatusLabel1.Text = LocRM.GetString("Ready")
+            StatusStrip1.Refresh()
+            Cursor.Current = Cursors.Default
+            Exit Sub
+        End If
         ' This drops the trailing ", " left by the loop.
         sNamesSelect = Strings.Left(sNamesSelect, Len(sNamesSelect) - 2) & ")"
         sNames = Strings.Left(sNames, Len(sNames) - 2)
@@ -351,9 +357,13 @@ Partial Public Class fBHinfo
                 If conn.State = ConnectionState.Open Then
                     conn.Close()
                 End If
+                ToolStripStatusLabel1.Text = LocRM.GetString("Ready")
+                StatusStrip1.Refresh()
+                Cursor.Current = Cursors.Default
+                Exit Sub
             End Try
 
-            ' This log insert runs whether or not the DELETE above succeeded.
+            ' This log insert runs only after the DELETE above succeeded.
             sSQL = "INSERT INTO Deleted_data ( myUser, Area, myTable, myColumn, Record, myDate ) VALUES ( @myUser, @Area, 'Documents', @myColumn, @Record, @myDate );"
             Try
                 command = New MySqlCommand(sSQL, conn)
