@@ -35,6 +35,11 @@ Partial Public Class fBHinfo
 
         ' All cells are reset to white first, so colours from an earlier check do not remain.
         DataGridView1.DefaultCellStyle.BackColor = Color.White
+        For iRow As Integer = 0 To DataGridView1.Rows.Count - 1
+            For iCol As Integer = 0 To DataGridView1.Rows(iRow).Cells.Count - 1
+                DataGridView1.Rows(iRow).Cells(iCol).Style.BackColor = Color.White
+            Next
+        Next
 
         ' vymazu tabulky
         xLast.Clear()
@@ -49,15 +54,14 @@ Partial Public Class fBHinfo
 
         For i As Integer = 0 To xLast.Rows.Count - 1
             ' ziskani parametru u zmen, v db
-            drAkt = dtPuvodHodn.Select("SID=" & CLng(xLast.Rows(i).Item("SID")) & " AND myDate='" & CDate(xLast.Rows(i).Item("MaxOfmyDate")) & "'")
+            drAkt = dtPuvodHodn.Select("SID=" & CLng(xLast.Rows(i).Item("SID")) & " AND myDate='" & CDate(xLast.Rows(i).Item("MaxOfmyDate")) & "' AND Parameter='" & xLast.Rows(i).Item("Parameter").ToString().Replace("'", "''") & "'")
             ' Row i of xAll pairs with row i of xLast because both come from the same table with
             ' the same distinct SID and Parameter columns, so they list the same groups in the
             ' same order.
-            drPuv = dtPuvodHodn.Select("SID=" & CLng(xAll.Rows(i).Item("SID")) & " AND myDate='" & CDate(xAll.Rows(i).Item("MinOfmyDate")) & "'")
+            drPuv = dtPuvodHodn.Select("SID=" & CLng(xAll.Rows(i).Item("SID")) & " AND myDate='" & CDate(xAll.Rows(i).Item("MinOfmyDate")) & "' AND Parameter='" & xAll.Rows(i).Item("Parameter").ToString().Replace("'", "''") & "'")
 
-            ' The select matches only on SID and date, not on Parameter. When two parameters of
-            ' one sample share the latest timestamp, the select returns more than one row and the
-            ' check stops with sMsg14.
+            ' Both selects match on SID, date and Parameter. Only two edits of the same parameter
+            ' with the same timestamp return more than one row, and the check stops with sMsg14.
             Select Case drAkt.Length
                 Case 0
                     ' chyba - neexistuje parametr
@@ -138,7 +142,9 @@ Partial Public Class fBHinfo
                                     da.SelectCommand.Parameters.AddWithValue("@SID", drAkt(0).Item("SID"))
                                     da.SelectCommand.Parameters.AddWithValue("@Parameter", drAkt(0).Item("Parameter"))
                                     da.Fill(dtOldValue)
-                                    If IsDBNull(dtOldValue.Rows(0).Item("Old")) Then
+                                    If dtOldValue.Rows.Count = 0 Then
+                                        sOldValue = ""
+                                    ElseIf IsDBNull(dtOldValue.Rows(0).Item("Old")) Then
                                         sOldValue = ""
                                     Else
                                         sOldValue = dtOldValue.Rows(0).Item("Old")
@@ -157,7 +163,11 @@ Partial Public Class fBHinfo
                                     drr = dtZapisUpdate.NewRow
                                     ' The Old column keeps a history: the stored text, then "|",
                                     ' then the description of this change.
-                                    drr.Item("Query") = "UPDATE ValueTab SET ValueTab.Operator='" & dRelOperator & "', ValueTab.ValPar=" & sVal & ", ValueTab.Old='" & SqlText(sOldValue & "|" & sNewVal) & "', ValueTab.Edited='" & SqlText(UserName) & "'  WHERE ValueTab.SID=" & drAkt(0).Item("SID") & " AND ValueTab.Parameter='" & SqlText(drAkt(0).Item("Parameter")) & "';"
+                                    If dtOldValue.Rows.Count = 0 Then
+                                        drr.Item("Query") = "INSERT INTO ValueTab ( SID, Parameter, Operator, ValPar, Old, Edited ) VALUES ( " & drAkt(0).Item("SID") & ", '" & SqlText(drAkt(0).Item("Parameter")) & "', '" & dRelOperator & "', " & sVal & ", null, null );"
+                                    Else
+                                        drr.Item("Query") = "UPDATE ValueTab SET ValueTab.Operator='" & dRelOperator & "', ValueTab.ValPar=" & sVal & ", ValueTab.Old='" & SqlText(sOldValue & "|" & sNewVal) & "', ValueTab.Edited='" & SqlText(UserName) & "'  WHERE ValueTab.SID=" & drAkt(0).Item("SID") & " AND ValueTab.Parameter='" & SqlText(drAkt(0).Item("Parameter")) & "';"
+                                    End If
                                     dtZapisUpdate.Rows.Add(drr)
                                 Else
                                     ' zobrazeni predesle hodnoty
