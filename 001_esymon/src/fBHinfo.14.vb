@@ -199,8 +199,9 @@ Partial Public Class fBHinfo
 
         ElseIf drRowsCanBeUsed.Count = 1 Then
             dtTmpFinal = dtTmp.Copy
-            dtTmpFinal.Rows(0).Item("ObjCount") = 1
-            dtTmpFinal.Rows(0).Item("ObjAvail") = dtTmpFinal.Rows(0).Item("Object")
+            Dim iUsed As Integer = dtTmp.Rows.IndexOf(drRowsCanBeUsed(0))
+            dtTmpFinal.Rows(iUsed).Item("ObjCount") = 1
+            dtTmpFinal.Rows(iUsed).Item("ObjAvail") = dtTmpFinal.Rows(iUsed).Item("Object")
         Else
             ' No usable row, so the list stays empty and the status shows sMsg32_fBHinfo.
             dtTmpFinal = dtTmp.Copy
@@ -296,7 +297,7 @@ Partial Public Class fBHinfo
             ' Values with Operator '<' count as 0 in Min, Avg and Max. For example, 3, <1 and 5
             ' give Min 0, Avg 2.67 and Max 5. FirstValPar and LastValPar take the raw value at the
             ' earliest and latest date.
-            strSQL = "SELECT Object, Uni_name AS Parameter, Min(myDate) AS MinOfDate, Max(myDate) AS MaxOfDate, Min(Case when Operator='<' Then '0' Else ValPar end) As MinValPar, Avg(Case when Operator='<' Then '0' Else ValPar end) As AvgValPar, Max(Case when Operator='<' Then '0' Else ValPar end) As MaxValPar, SUBSTRING_INDEX(GROUP_CONCAT(CAST(ValPar AS CHAR) ORDER BY myDate),',',1) As FirstValPar, SUBSTRING_INDEX(GROUP_CONCAT(CAST(ValPar AS CHAR) ORDER BY myDate Desc),',',1) As LastValPar FROM `vSampleValue_" & PublicSubsFcsVars.UserName & "` INNER JOIN Parameter_" & PublicSubsFcsVars.LangName & " ON `vSampleValue_" & PublicSubsFcsVars.UserName & "`.Parameter = Parameter_" & PublicSubsFcsVars.LangName & ".Param_name WHERE (Object " & sSector & " And Area = @area And myDate " & sDate & ") GROUP BY Object, Uni_name;"
+            strSQL = "SELECT Object, Uni_name AS Parameter, Min(myDate) AS MinOfDate, Max(myDate) AS MaxOfDate, Min(Case when Operator='<' Then 0 Else ValPar end) As MinValPar, Avg(Case when Operator='<' Then 0 Else ValPar end) As AvgValPar, Max(Case when Operator='<' Then 0 Else ValPar end) As MaxValPar, SUBSTRING_INDEX(GROUP_CONCAT(CAST(ValPar AS CHAR) ORDER BY myDate),',',1) As FirstValPar, SUBSTRING_INDEX(GROUP_CONCAT(CAST(ValPar AS CHAR) ORDER BY myDate Desc),',',1) As LastValPar FROM `vSampleValue_" & PublicSubsFcsVars.UserName & "` INNER JOIN Parameter_" & PublicSubsFcsVars.LangName & " ON `vSampleValue_" & PublicSubsFcsVars.UserName & "`.Parameter = Parameter_" & PublicSubsFcsVars.LangName & ".Param_name WHERE (Object " & sSector & " And Area = @area And myDate " & sDate & ") GROUP BY Object, Uni_name;"
         Else
             strSQL = "SELECT Object, myDate, myDate AS MinOfDate, myDate AS MaxOfDate, Uni_name AS Parameter, Operator, ValPar FROM `vSampleValue_" & PublicSubsFcsVars.UserName & "` INNER JOIN Parameter_" & PublicSubsFcsVars.LangName & " ON `vSampleValue_" & PublicSubsFcsVars.UserName & "`.Parameter = Parameter_" & PublicSubsFcsVars.LangName & ".Param_name WHERE (Object " & sSector & " And Area = @area And myDate " & sDate & ") ORDER BY myDate;"
         End If
