@@ -105,13 +105,13 @@ Partial Public Class fBHinfo
                     End If
 
                     ' Na is divided without a charge factor. It feeds both the cation total and
-                    ' the Na+K sum, for example 60 / 30 = 2.0.
-                    rowNew("ValConc") = dVal0 / 30
+                    ' the Na+K sum, for example 60 / 23 ≈ 2.61.
+                    rowNew("ValConc") = dVal0 / 23
                     rowNew("MinOfDate") = rowsFilter(i)("MinOfDate").ToString
                     rowNew("MaxOfDate") = rowsFilter(i)("MaxOfDate").ToString
                     tNew.Rows.Add(rowNew)
-                    dtotCat = dtotCat + dVal0 / 30
-                    dNaK = dNaK + dVal0 / 30
+                    dtotCat = dtotCat + dVal0 / 23
+                    dNaK = dNaK + dVal0 / 23
                     iCount = iCount + 1
                 Case "k"
                     rowNew = tNew.NewRow
