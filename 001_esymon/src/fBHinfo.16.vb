@@ -16,6 +16,7 @@ Partial Class fBHinfo
 
         ' A zero-width or zero-height pbPiper makes the Bitmap constructor throw, so the control
         ' needs a real size before this runs. bmpPiper is replaced on every call.
+        Dim bmpOld As System.Drawing.Image = Me.bmpPiper
         bmpPiper = New System.Drawing.Bitmap(pbPiper.Width, pbPiper.Height)
         g = System.Drawing.Graphics.FromImage(Me.bmpPiper)
 
@@ -33,6 +34,7 @@ Partial Class fBHinfo
         length = Math.Min(pbPiper.Height * 0.4333333, pbPiper.Height * 0.778 * Math.Sin(angle) / 1.75)
 
         ' Defaults replace only fonts passed as Nothing; caller fonts are used unchanged.
+        Dim bOwnTitle As Boolean = fntTitle Is Nothing, bOwnDate As Boolean = fntDate Is Nothing, bOwnIon As Boolean = fntIon Is Nothing, bOwnPercent As Boolean = fntPercent Is Nothing
         If fntTitle Is Nothing Then fntTitle = New System.Drawing.Font("Microsoft Sans Serif", 11, FontStyle.Bold)
         If fntDate Is Nothing Then fntDate = New System.Drawing.Font("Microsoft Sans Serif", 9, FontStyle.Regular)
         If fntIon Is Nothing Then fntIon = New System.Drawing.Font("Microsoft Sans Serif", 9, FontStyle.Bold)
@@ -178,6 +180,7 @@ Partial Class fBHinfo
         Next
 
         ' End Arrow Cap of major SO4 + Cl 
+        pen.Dispose()
         pen = New System.Drawing.Pen(Color.Black, 3)
         Dim cap1 As New System.Drawing.Drawing2D.AdjustableArrowCap(1, 3, True)
         cap1.WidthScale = 4
@@ -717,7 +720,14 @@ Partial Class fBHinfo
 
         ' The bitmap is assigned only after all drawing, so the control never shows a partly drawn
         ' diagram.
+        g.Dispose()
+        pen.Dispose()
+        If bOwnTitle Then fntTitle.Dispose()
+        If bOwnDate Then fntDate.Dispose()
+        If bOwnIon Then fntIon.Dispose()
+        If bOwnPercent Then fntPercent.Dispose()
         Me.pbPiper.Image = Me.bmpPiper
+        If bmpOld IsNot Nothing Then bmpOld.Dispose()
 
     End Sub
 End Class
