@@ -22,6 +22,7 @@ Partial Public Class fBHinfo
 
         ' The bitmap takes the picture box size at call time, so after a resize the diagram must
         ' be drawn again.
+        Dim bmpOld As Image = bmpDurov
         bmpDurov = New Bitmap(pbDurov.Width, pbDurov.Height)
         g = Graphics.FromImage(bmpDurov)
         p = New Pen(Color.Black, 2)
@@ -33,6 +34,7 @@ Partial Public Class fBHinfo
         ' lenDurov is the side of each triangle and of the central square. For a width of 800 it
         ' is 200, and the 10 % grid step i is 20.
         lenDurov = pbDurov.Width * 0.25
+        Dim fntDefault As Font() = {fntTitle, fntDate, fntIon, fntPercent}
 
         If fntTitle Is Nothing Then
             fntTitle = New Font("Microsoft Sans Serif", 11, FontStyle.Bold) ' Значения по умолчанию
@@ -213,6 +215,7 @@ Partial Public Class fBHinfo
                 End If
             End If
 
+            If rowMinMax.Count > 0 Then
             ' Only elements 1 and 2 are read: the value for the bottom line and the step between
             ' lines.
             Dim pHLimInt As Double() = pHMinMaxInt(CDbl(rowMinMax(0).Item("MinValPar")), CDbl(rowMinMax(0).Item("MaxValPar")))
@@ -232,6 +235,7 @@ Partial Public Class fBHinfo
                 End If
                 g.DrawString(Format(nVal, sf_str), fntPercent, Brushes.Black, rect)
             Next
+            End If
         End If
 
         pt1.X = n1 + lenDurov
@@ -271,6 +275,7 @@ Partial Public Class fBHinfo
                     rowMinMax = dtMinMax.Select("Parameter='TDS_field'")
                 End If
             End If
+            If rowMinMax.Count > 0 Then
             ' Labels fall by one step per column, from the right edge leftwards. Unlike pH, the
             ' value is not clamped at 0 and is printed with ToString, without a format.
             Dim pHLimInt As Double() = TDSMinMaxInt(CDbl(rowMinMax(0).Item("MinValPar")), CDbl(rowMinMax(0).Item("MaxValPar")))
@@ -292,6 +297,7 @@ Partial Public Class fBHinfo
                     gr.DrawString(nVal.ToString(), fntPercent, Brushes.Black, rect)
                 End Using
             Next
+            End If
         End If
 
         'Ca
@@ -416,6 +422,14 @@ Partial Public Class fBHinfo
         ' The image is assigned only after drawing ends, so the box never shows a half-drawn
         ' diagram.
         pbDurov.Image = bmpDurov
+        If bmpOld IsNot Nothing Then bmpOld.Dispose()
+        g.Dispose()
+        p.Dispose()
+        sf.Dispose()
+        If fntDefault(0) Is Nothing Then fntTitle.Dispose()
+        If fntDefault(1) Is Nothing Then fntDate.Dispose()
+        If fntDefault(2) Is Nothing Then fntIon.Dispose()
+        If fntDefault(3) Is Nothing Then fntPercent.Dispose()
 
     End Sub
 End Class
