@@ -41,6 +41,7 @@ Partial Public Class fBHinfo
         Dim dr As DataRow()
         Dim brush As SolidBrush
         Dim len10 As Double = lenDurov / 10
+        Dim bOwnLegend As Boolean = fntLegend Is Nothing
         If fntLegend Is Nothing Then fntLegend = New System.Drawing.Font("Microsoft Sans Serif", 8, FontStyle.Regular)
         ' The sample name is measured once. It sizes both the legend row and the label box.
         szText = gfx.MeasureString(dtVstup.TableName, fntLegend)
@@ -117,6 +118,7 @@ Partial Public Class fBHinfo
                     brush = New SolidBrush(Color.Red)
                     gfx.FillEllipse(brush, rectUzel)
             End Select
+            brush.Dispose()
             rectUzel = New RectangleF(CInt(pbDurov.Width * 0.8), CInt(pbDurov.Height * 0.1) + iOdsazLeg * iDelkaHodnot, szText.Width, szText.Height)
             gfx.DrawString(dtVstup.TableName, fntLegend, Brushes.Black, rectUzel)
         End If
@@ -199,6 +201,7 @@ Partial Public Class fBHinfo
                 brush = New SolidBrush(Color.Red)
                 gfx.FillEllipse(brush, rectUzel)
         End Select
+        brush.Dispose()
 
         'vyrabim spojnici pod aniony
         ptKonecTDS.X = ptStup.X + lenDurov * 4
@@ -278,6 +281,7 @@ Partial Public Class fBHinfo
                 brush = New SolidBrush(Color.Red)
                 gfx.FillEllipse(brush, rectUzel)
         End Select
+        brush.Dispose()
         'uroven rozpustenych latek
         ptVBpHVR.X = ptStupAni.X
         ' This is a vertical line running 3 lenDurov down from the anion point. It is reused below
@@ -345,6 +349,7 @@ Partial Public Class fBHinfo
                 gfx.FillEllipse(brush, rectUzel)
         End Select
         'vodivost 
+        brush.Dispose()
         ptVBTDS.X = pVBaniDur.X + lenDurov
         ptVBTDS.Y = pVBaniDur.Y
         ptVBHCO.X = pVBcatDur.X + lenDurov
@@ -441,6 +446,7 @@ Partial Public Class fBHinfo
                 brush = New SolidBrush(Color.Red)
                 gfx.FillEllipse(brush, rectUzel)
         End Select
+        brush.Dispose()
         'vyrabim bod pro pH
         ptVBpH.X = pVBcatDur.X
         ptVBpH.Y = pVBcatDur.Y
@@ -470,7 +476,6 @@ Partial Public Class fBHinfo
         ' and 9, pH 7.5 and lenDurov 200 give 0.5 × 100 = 50 px below the row.
         ptVBpH.Y = ptVBpHRaj.Y + lenDurov * 0.5 * ((dr(0).Item("ValConc") - dMinMax(0)) / (dMinMax(1) - dMinMax(0)))
         rectUzel = New RectangleF(CInt(ptVBpH.X) - iSym / 2, CInt(ptVBpH.Y) - iSym / 2, iSym, iSym)
-        gfx.FillEllipse(brush, rectUzel)
 
         Select Case iShape
             Case 1 To 8
@@ -530,6 +535,9 @@ Partial Public Class fBHinfo
                 gfx.FillEllipse(brush, rectUzel)
         End Select
 
+        brush.Dispose()
+        gfx.Dispose()
+        If bOwnLegend Then fntLegend.Dispose()
         ' The bitmap is reassigned so the picture box shows the newly drawn points.
         pbDurov.Image = bmpDurov
     End Sub
