@@ -45,11 +45,13 @@ Partial Public Class fBHinfo
                 dblMaxpH = dblMinpH + 2
                 dblStep = 0.4
             ' For example, 6.3 to 9.1 is a spread of 2.8, giving 6 to 11 in steps of 1.
-            Case dblpHvar >= 1.9 And dblpHvar < 4.9
+            ' A spread whose floored minimum plus 5 stays below the maximum, e.g. 6.8 to 11.5,
+            ' takes the next band, 6 to 16 in steps of 2.
+            Case dblpHvar >= 1.9 And dblpHvar < 4.9 And Math.Floor(pHmin) + 5 >= pHmax
                 dblMinpH = Math.Floor(pHmin)
                 dblMaxpH = dblMinpH + 5
                 dblStep = 1
-            Case dblpHvar >= 4.9 And dblpHvar < 9.9
+            Case dblpHvar >= 1.9 And dblpHvar < 9.9
                 dblMinpH = Math.Floor(pHmin)
                 dblMaxpH = dblMinpH + 10
                 dblStep = 2
@@ -123,7 +125,7 @@ Partial Public Class fBHinfo
         Dim x As Double = ((C.Y - A.Y) * b1 * b2 +
                             a1 * b2 * A.X -
                             a2 * b1 * C.X) / (a1 * b2 - a2 * b1)
-        Dim y As Double = A.Y + a1 / b1 * (x - A.X)
+        Dim y As Double = If(b1 = 0, C.Y + a2 / b2 * (x - C.X), A.Y + a1 / b1 * (x - A.X))
         rsl = New PointF(x, y)
         Return rsl
     End Function
@@ -283,6 +285,10 @@ Partial Public Class fBHinfo
                 request.Abort()
             Catch ex As WebException
                 Dim response As FtpWebResponse = DirectCast(ex.Response, FtpWebResponse)
+                If response Is Nothing Then
+                    request.Abort()
+                    Throw
+                End If
                 If FtpStatusCode.ActionNotTakenFileUnavailable = response.StatusCode Then
                     response.Close()
                     response.Dispose()
@@ -604,6 +610,7 @@ Partial Public Class fBHinfo
             ' Refresh 
             zgc.Refresh()
         End If
+        _form.Dispose()
 
     End Sub
 
