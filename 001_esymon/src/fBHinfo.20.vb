@@ -65,7 +65,11 @@ Partial Public Class fBHinfo
                         If IsNumeric(dtInput.Rows(iRow).Item(iCol)) = True Then
                             'Y = ((X - A) / (B - A)) * (D-C) + C
                             'Y = ((ValoreNumerico - MinValoreRange ) / (MaxValoreRange - MinValoreRange))* (MaxIntervValori - MinInterValori) +  MinInterValori
-                            newRow1.Item(iCol) = (((dtInput.Rows(iRow).Item(iCol) - itemToUpdate.Item(0).MinData) / (itemToUpdate.Item(0).MaxData - itemToUpdate.Item(0).MinData)) * (dRangeMax - dRangeMin)) + dRangeMin
+                            If itemToUpdate.Item(0).MaxData = itemToUpdate.Item(0).MinData Then
+                                newRow1.Item(iCol) = dRangeMin
+                            Else
+                                newRow1.Item(iCol) = (((dtInput.Rows(iRow).Item(iCol) - itemToUpdate.Item(0).MinData) / (itemToUpdate.Item(0).MaxData - itemToUpdate.Item(0).MinData)) * (dRangeMax - dRangeMin)) + dRangeMin
+                            End If
                         Else
                             ' In a normalized column, non-numeric text is written as null rather
                             ' than copied.
