@@ -175,7 +175,7 @@ Partial Class fBHinfo
                 iTemp4ObjDepPar.sParameter = vSampleValue_DATA.Rows(i).Item("Parameter")
                 ' Every returned parameter must exist in dtParametry, as its first match supplies
                 ' PID and unit.
-                Dim dynastyRows() As DataRow = dtParametry.Select("Param_name = '" & vSampleValue_DATA.Rows(i).Item("Parameter") & "'")
+                Dim dynastyRows() As DataRow = dtParametry.Select("Param_name = '" & CStr(vSampleValue_DATA.Rows(i).Item("Parameter")).Replace("'", "''") & "'")
                 iTemp4ObjDepPar.iPID = dynastyRows(0).Item("PID")
                 Dim tmptmpPIDParamName As PIDParamName
                 tmptmpPIDParamName = Nothing
@@ -338,9 +338,9 @@ Partial Class fBHinfo
                     ' or a depth filter already applied) and depth 0 match a limit at any depth,
                     ' and only the first matching limit row is used.
                     If lColumns4Graf(i).dDepth > 0 Then
-                        iRows = vSampleValue_DATA.Select("Short_name = '" & lColumns4Graf(i).sObject & "' AND Param_name = '" & lColumns4Graf(i).sParameter & "' AND Depth = " & lColumns4Graf(i).dDepth)
+                        iRows = vSampleValue_DATA.Select("Short_name = '" & lColumns4Graf(i).sObject & "' AND Param_name = '" & lColumns4Graf(i).sParameter.Replace("'", "''") & "' AND Depth = " & lColumns4Graf(i).dDepth.ToString(System.Globalization.CultureInfo.InvariantCulture))
                     Else
-                        iRows = vSampleValue_DATA.Select("Short_name = '" & lColumns4Graf(i).sObject & "' AND Param_name = '" & lColumns4Graf(i).sParameter & "'")
+                        iRows = vSampleValue_DATA.Select("Short_name = '" & lColumns4Graf(i).sObject & "' AND Param_name = '" & lColumns4Graf(i).sParameter.Replace("'", "''") & "'")
                     End If
                     If iRows.Count > 0 Then
                         If Not IsDBNull(iRows(0).Item("Min")) Then
