@@ -120,12 +120,12 @@ Partial Public Class fBHinfo
             iObj.sParameter = myDataTable.Rows(i).Item("Parameter")
             ' The parameter's PID and unit come from dtParametry by name, and the first match is
             ' taken.
-            qD = Me.dtParametry.Select("Param_name = '" & myDataTable.Rows(i).Item("Parameter") & "'")
-            iObj.iPID = qD(0).Item("PID")
+            qD = Me.dtParametry.Select("Param_name = '" & CStr(myDataTable.Rows(i).Item("Parameter")).Replace("'", "''") & "'")
+            If qD.Length > 0 Then iObj.iPID = qD(0).Item("PID")
             sMaterial = myDataTable.Rows(i).Item("Material")
             ' Material picks the unit column, so "Water" reads Unit_water. A null unit becomes an
             ' empty string.
-            If IsDBNull(qD(0).Item("Unit_" & sMaterial.ToLower())) Then
+            If qD.Length = 0 OrElse IsDBNull(qD(0).Item("Unit_" & sMaterial.ToLower())) Then
                 iObj.sUnit = ""
             Else
                 iObj.sUnit = qD(0).Item("Unit_" & sMaterial.ToLower())
@@ -322,7 +322,7 @@ Partial Public Class fBHinfo
                 Dim dtx As New MySqlDataAdapter(sSQL, conn)
                 dtx.SelectCommand.Parameters.AddWithValue("@area", sArea)
                 dtx.Fill(myDtx)
-                If myDtx.Rows.Count > 0 Then
+                If myDtx.Rows.Count > 0 AndAlso Not IsDBNull(myDtx.Rows(0).Item("MaxDatum")) Then
                     Dim dDonor As Date, dRamec As Date, sRamec As String
                     dDonor = myDtx.Rows(0).Item("MaxDatum")
                     dRamec = dDonor.AddDays(-1 * iDaysBackwards)
@@ -406,7 +406,7 @@ Partial Public Class fBHinfo
         For i = 0 To myDataTable2.Rows.Count - 1
             ' The first catalogue row with the same name is used. With no match, or with null
             ' catalogue fields, the corresponding cells stay empty.
-            myDataRows = myDataTable.Select("Param_name = '" & myDataTable2.Rows(i).Item("Param_name") & "'")
+            myDataRows = myDataTable.Select("Param_name = '" & CStr(myDataTable2.Rows(i).Item("Param_name")).Replace("'", "''") & "'")
             If myDataRows.Count > 0 Then
                 If Not IsDBNull(myDataRows(0).Item("Ord")) Then
                     myDataTable2.Rows(i).Item("Ord") = myDataRows(0).Item("Ord")
