@@ -285,14 +285,14 @@ Partial Public Class fBHinfo
 
                 'check whether the expected pictures really exist
                 If sFTPType.ToLower = "ftp" Then
-                    For Each vZrel In zRel
+                    For Each vZrel In zRel.ToList()
                         If CheckIfFtpFileExists(vZrel) = False Then
                             MsgBox(LocRM.GetString("myFile") & " " & Path.GetFileName(vZrel) & " " & LocRM.GetString("sMsg43_fBHinfo"), MsgBoxStyle.Exclamation, LocRM.GetString("sMsgTitle_fBHinfo"))
-                            ' Exit For is needed because zRel is the list being enumerated;
-                            ' continuing after Remove would throw InvalidOperationException on the
-                            ' next step.
+                            ' The loop runs over a copy of zRel, so removing a missing file here
+                            ' does not disturb the enumeration; the remaining files are still
+                            ' checked.
                             zRel.Remove(vZrel)
-                            Exit For
+                            Continue For
                         End If
 
                         ' Takes the text after the last slash, e.g. "/Documents/a.pdf" gives
@@ -313,6 +313,7 @@ Partial Public Class fBHinfo
                             .Cells(0).Value = srel
                             'file size
                             .Cells(2).Value = Math.Round(response.ContentLength / 1000, 0)
+                            response.Close()
                             'path to the file
                             .Cells(3).Value = sFilePath
 
@@ -322,6 +323,7 @@ Partial Public Class fBHinfo
                             requestDate.Method = WebRequestMethods.Ftp.GetDateTimestamp
                             Dim dateResponse As FtpWebResponse = requestDate.GetResponse
                             .Cells(1).Value = dateResponse.LastModified
+                            dateResponse.Close()
                         End With
                     Next
 
@@ -352,6 +354,7 @@ Partial Public Class fBHinfo
 
                     ' Connect to the server
                     sftp.Connect()
+                    Try
 
                     ' See the list of files in the folder
                     ' see List<T> in MSDN: http://msdn.microsoft.com/en-us/library/6sh2ey19(v=vs.110)
@@ -364,7 +367,7 @@ Partial Public Class fBHinfo
                         Dim myRel() As DataRow
                         ' A remote file is listed only when Documents has a link to it under
                         ' either of the two path prefixes; other files in the folder are ignored.
-                        myRel = dtDoc.Select("Doc_link = '/esymon/Documents/" & sFileName & "' OR Doc_link = '/Documents/" & sFileName & "'")
+                        myRel = dtDoc.Select("Doc_link = '/esymon/Documents/" & sFileName.Replace("'", "''") & "' OR Doc_link = '/Documents/" & sFileName.Replace("'", "''") & "'")
                         If myRel.Count > 0 Then
                             Dim index2 As Integer = dgvImages.Rows.Add()
                             With dgvImages.Rows(index2)
@@ -382,14 +385,17 @@ Partial Public Class fBHinfo
                         End If
                     Next
 
+                    Finally
                     ' Disconnect...
                     sftp.Disconnect()
+                    sftp.Dispose()
+                    End Try
 
-                    For Each vZrel In zRel
+                    For Each vZrel In zRel.ToList()
                         If CheckIfFtpFileExists(vZrel) = False Then
                             MsgBox(LocRM.GetString("myFile") & " " & Path.GetFileName(vZrel) & " " & LocRM.GetString("sMsg43_fBHinfo"), MsgBoxStyle.Exclamation, LocRM.GetString("sMsgTitle_fBHinfo"))
                             zRel.Remove(vZrel)
-                            Exit For
+                            Continue For
                         End If
                     Next
 
