@@ -219,8 +219,11 @@ Partial Public Class fBHinfo
 
                     Dim oCmd As MySqlCommand = New MySqlCommand(sSql, conn)
                     conn.Open()
-                    oCmd.ExecuteNonQuery()
-                    conn.Close()
+                    Try
+                        oCmd.ExecuteNonQuery()
+                    Finally
+                        conn.Close()
+                    End Try
                 Next
 
                 ' Reloading shows the values as they are now stored in the database.
