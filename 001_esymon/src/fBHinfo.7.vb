@@ -24,6 +24,7 @@ Partial Public Class fBHinfo
                         bmpToSave.Save(SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Wmf)
                 End Select
             End If
+            bmpToSave.Dispose()
         Else
             ' This branch assumes the menu was opened on a FlowLayoutPanel. Any other
             ' non-PictureBox control makes CType throw.
@@ -44,6 +45,7 @@ Partial Public Class fBHinfo
                         bmpToSave.Save(SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Wmf)
                 End Select
             End If
+            bmpToSave.Dispose()
         End If
     End Sub
 
@@ -331,9 +333,11 @@ Partial Public Class fBHinfo
             Else
                 iPltHeight = PublicSubsFcsVars.iSizePiper + 4
             End If
+            g1.Dispose()
             ' The legend bitmap is 300 pixels wide and has one row per possible point set plus a
             ' 50-pixel margin. For example, 3 objects, 2 dates with no aggregation, a symbol size
             ' of 10 and a text height of 15 give rows of 19 and a height of 3 * 2 * 19 + 50 = 164.
+            If bmpGeochemLegend IsNot Nothing Then bmpGeochemLegend.Dispose()
             bmpGeochemLegend = New Bitmap(300, objs.Count * (iMax + 1) * iPltHeight + 50)
 
             For iSteps As Integer = 0 To iMax
@@ -367,6 +371,7 @@ Partial Public Class fBHinfo
             ' ShowDialog blocks until the preview window is closed.
             Dim frmView As fViewPicture = New fViewPicture(bmpGeochemLegend, 2)
             frmView.ShowDialog()
+            frmView.Dispose()
         End If
     End Sub
 #End Region
