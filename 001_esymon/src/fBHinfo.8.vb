@@ -291,7 +291,7 @@ Partial Public Class fBHinfo
                     lWellCollection.Add(Well)
                 Next
 
-                Dim WellCollection(0) As String
+                Dim WellCollection(-1) As String
                 Dim WellCounter As Integer = 0
                 For Each str As String In lWellCollection.Distinct.ToList
                     ReDim Preserve WellCollection(WellCounter)
@@ -317,6 +317,7 @@ Partial Public Class fBHinfo
                             ' MinOfDate and MaxOfDate of the result, and shows a single date when
                             ' the two are equal.
                             dt = CreateTab4GeochemVrt(WellCollection(I - 1), sAggregate, Date.MinValue)
+                            If IsNothing(dt) OrElse dt.Rows.Count = 0 Then Continue For
                             If CDate(dt.Rows(0).Item("MinOfDate")) = CDate(dt.Rows(0).Item("MaxOfDate")) Then
                                 strDateStiff = CDate(dt.Rows(0).Item("MinOfDate")).ToString(CultureInfo.CurrentCulture.DateTimeFormat.ShortDatePattern)
                             Else
