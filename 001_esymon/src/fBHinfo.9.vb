@@ -412,6 +412,7 @@ Partial Public Class fBHinfo
         Dim ds As New DataSet
 
         ds.ReadXml(reader)
+        reader.Close()
         ' The grid shows the second table read from the file, minus its first column. The
         ' highlight in btCalcLange_Click counts on this row and column layout.
         ds.Tables(1).Columns.RemoveAt(0)
