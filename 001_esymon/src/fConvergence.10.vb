@@ -97,6 +97,7 @@ Partial Public Class fConvergence
                     Dim dt As New DataTable
                     dt.Clear()
                     da.Fill(dt)
+                    If dt.Rows.Count = 0 Then Continue For
 
                     'Read OIDs of points and create string of OIDs for further use
                     Dim lOIDOri As New List(Of Integer)
@@ -260,6 +261,7 @@ Partial Public Class fConvergence
                 ' The MDTM reply is "213 " followed by yyyyMMddHHmmss, so the 14 characters from
                 ' index 4 are the timestamp.
                 dReturnEditDoc = Date.ParseExact(response.StatusDescription.Substring(4, 14), "yyyyMMddHHmmss", System.Globalization.CultureInfo.InvariantCulture, System.Globalization.DateTimeStyles.None)
+                response.Close()
             Else
                 ' Everything after the last slash of Doc_link is the file name. The part before
                 ' it, slash included, is the folder that gets listed.
@@ -412,6 +414,8 @@ Partial Public Class fConvergence
             If sftp.IsConnected Then
                 sftp.Disconnect()
             End If
+        Finally
+            sftp.Dispose()
         End Try
     End Sub
 
