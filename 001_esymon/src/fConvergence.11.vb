@@ -227,15 +227,16 @@ ORDER BY `vSampleValue_" & UserName & "`.Object, `vSampleValue_" & UserName & "`
         '---------------------------------
 
         Dim cisloObjIdx As Integer = 0
-        ' All source column indexes start at 0. A heading that no column in row 0 contains
-        ' therefore falls back to the first column and is compared against that column's values.
+        ' All source column indexes except the time one start at 0. A heading that no column in
+        ' row 0 contains therefore falls back to the first column and is compared against that
+        ' column's values. A missing time column adds no time to the date.
         Dim cisloZeroFlag As Integer = 0
         Dim cisloHeadingSTng As Integer = 0
         Dim cisloXConvIdx As Integer = 0
         Dim cisloYConvIdx As Integer = 0
         Dim cisloHConvIdx As Integer = 0
         Dim cisloTimestampIdx As Integer = 0
-        Dim cisloTimeIdx As Integer = 0
+        Dim cisloTimeIdx As Integer = -1
         Dim cisloDeltaHIdx As Integer = 0
         Dim cisloDeltaLIdx As Integer = 0
         Dim cisloDeltaStngIdx As Integer = 0
@@ -411,11 +412,11 @@ ORDER BY `vSampleValue_" & UserName & "`.Object, `vSampleValue_" & UserName & "`
         ' cell that does not parse as a date throws.
         For R As Integer = StartRow To dgvImportData.Rows.Count - 2
             'najdu zdrojovy radek
-            Dim myDateC As String = Format(CDate(dgvImportData.Rows(R).Cells(cisloTimestampIdx).Value & " " & dgvImportData.Rows(R).Cells(cisloTimeIdx).Value), "yyyy-MM-dd HH:mm:ss")
+            Dim myDateC As String = Format(CDate(dgvImportData.Rows(R).Cells(cisloTimestampIdx).Value & If(cisloTimeIdx >= 0, " " & Convert.ToString(dgvImportData.Rows(R).Cells(cisloTimeIdx).Value), "")), "yyyy-MM-dd HH:mm:ss")
             ' Matches on the object name and the full timestamp including seconds, so a reading
             ' that differs by one second counts as missing. When several stored samples match,
             ' only the first one is compared.
-            Dim foundRows As System.Data.DataRow() = myNewTable.Select("Object = '" & dgvImportData.Rows(R).Cells(cisloObjIdx).Value & "' AND myDate = '" & myDateC & "'")
+            Dim foundRows As System.Data.DataRow() = myNewTable.Select("Object = '" & Convert.ToString(dgvImportData.Rows(R).Cells(cisloObjIdx).Value).Replace("'", "''") & "' AND myDate = '" & myDateC & "'")
             ' Every parameter block below uses the same pattern: parse the stored value, compare
             ' it with the import cell, and on a mismatch add one row carrying the parameter's code
             ' from 1 to 10.
@@ -437,9 +438,9 @@ ORDER BY `vSampleValue_" & UserName & "`.Object, `vSampleValue_" & UserName & "`
                     myRow(0) = 1
                     myRow(1) = myVal
                     ' The suggested statement writes the import value as CDbl gives it back with
-                    ' the current culture's number format, and it keys on SID plus parameter name.
+                    ' the invariant number format, and it keys on SID plus parameter name.
                     ' The statement is only stored in the table here and is never executed.
-                    myRow(2) = "UPDATE ValueTab SET ValPar = " & CDbl(dgvImportData.Rows(R).Cells(cisloDeltaHIdx).Value) & " WHERE SID = " & foundRows(0)(0) & " AND Parameter = 'Delta_H';"
+                    myRow(2) = "UPDATE ValueTab SET ValPar = " & CDbl(dgvImportData.Rows(R).Cells(cisloDeltaHIdx).Value).ToString(System.Globalization.CultureInfo.InvariantCulture) & " WHERE SID = " & foundRows(0)(0) & " AND Parameter = 'Delta_H';"
                     myNewOVTable.Rows.Add(myRow)
                 End If
 
@@ -449,7 +450,7 @@ ORDER BY `vSampleValue_" & UserName & "`.Object, `vSampleValue_" & UserName & "`
                     Dim myRow As System.Data.DataRow = myNewOVTable.NewRow()
                     myRow(0) = 2
                     myRow(1) = myVal
-                    myRow(2) = "UPDATE ValueTab SET ValPar = " & CDbl(dgvImportData.Rows(R).Cells(cisloDeltaLIdx).Value) & " WHERE SID = " & foundRows(0)(0) & " AND Parameter = 'Delta_L';"
+                    myRow(2) = "UPDATE ValueTab SET ValPar = " & CDbl(dgvImportData.Rows(R).Cells(cisloDeltaLIdx).Value).ToString(System.Globalization.CultureInfo.InvariantCulture) & " WHERE SID = " & foundRows(0)(0) & " AND Parameter = 'Delta_L';"
                     myNewOVTable.Rows.Add(myRow)
                 End If
 
@@ -459,7 +460,7 @@ ORDER BY `vSampleValue_" & UserName & "`.Object, `vSampleValue_" & UserName & "`
                     Dim myRow As System.Data.DataRow = myNewOVTable.NewRow()
                     myRow(0) = 3
                     myRow(1) = myVal
-                    myRow(2) = "UPDATE ValueTab SET ValPar = " & CDbl(dgvImportData.Rows(R).Cells(cisloDeltaStngIdx).Value) & " WHERE SID = " & foundRows(0)(0) & " AND Parameter = 'Delta_stng';"
+                    myRow(2) = "UPDATE ValueTab SET ValPar = " & CDbl(dgvImportData.Rows(R).Cells(cisloDeltaStngIdx).Value).ToString(System.Globalization.CultureInfo.InvariantCulture) & " WHERE SID = " & foundRows(0)(0) & " AND Parameter = 'Delta_stng';"
                     myNewOVTable.Rows.Add(myRow)
                 End If
 
@@ -469,7 +470,7 @@ ORDER BY `vSampleValue_" & UserName & "`.Object, `vSampleValue_" & UserName & "`
                     Dim myRow As System.Data.DataRow = myNewOVTable.NewRow()
                     myRow(0) = 4
                     myRow(1) = myVal
-                    myRow(2) = "UPDATE ValueTab SET ValPar = " & CDbl(dgvImportData.Rows(R).Cells(cisloHeadingSTng).Value) & " WHERE SID = " & foundRows(0)(0) & " AND Parameter = 'Heading_stng';"
+                    myRow(2) = "UPDATE ValueTab SET ValPar = " & CDbl(dgvImportData.Rows(R).Cells(cisloHeadingSTng).Value).ToString(System.Globalization.CultureInfo.InvariantCulture) & " WHERE SID = " & foundRows(0)(0) & " AND Parameter = 'Heading_stng';"
                     myNewOVTable.Rows.Add(myRow)
                 End If
 
@@ -479,7 +480,7 @@ ORDER BY `vSampleValue_" & UserName & "`.Object, `vSampleValue_" & UserName & "`
                     Dim myRow As System.Data.DataRow = myNewOVTable.NewRow()
                     myRow(0) = 5
                     myRow(1) = myVal
-                    myRow(2) = "UPDATE ValueTab SET ValPar = " & CDbl(dgvImportData.Rows(R).Cells(cisloHorOffsetIdx).Value) & " WHERE SID = " & foundRows(0)(0) & " AND Parameter = 'Horizontal_offset';"
+                    myRow(2) = "UPDATE ValueTab SET ValPar = " & CDbl(dgvImportData.Rows(R).Cells(cisloHorOffsetIdx).Value).ToString(System.Globalization.CultureInfo.InvariantCulture) & " WHERE SID = " & foundRows(0)(0) & " AND Parameter = 'Horizontal_offset';"
                     myNewOVTable.Rows.Add(myRow)
                 End If
 
@@ -489,7 +490,7 @@ ORDER BY `vSampleValue_" & UserName & "`.Object, `vSampleValue_" & UserName & "`
                     Dim myRow As System.Data.DataRow = myNewOVTable.NewRow()
                     myRow(0) = 6
                     myRow(1) = myVal
-                    myRow(2) = "UPDATE ValueTab SET ValPar = " & CDbl(dgvImportData.Rows(R).Cells(cisloHConvIdx).Value) & " WHERE SID = " & foundRows(0)(0) & " AND Parameter = 'H_converg';"
+                    myRow(2) = "UPDATE ValueTab SET ValPar = " & CDbl(dgvImportData.Rows(R).Cells(cisloHConvIdx).Value).ToString(System.Globalization.CultureInfo.InvariantCulture) & " WHERE SID = " & foundRows(0)(0) & " AND Parameter = 'H_converg';"
                     myNewOVTable.Rows.Add(myRow)
                 End If
 
@@ -499,7 +500,7 @@ ORDER BY `vSampleValue_" & UserName & "`.Object, `vSampleValue_" & UserName & "`
                     Dim myRow As System.Data.DataRow = myNewOVTable.NewRow()
                     myRow(0) = 7
                     myRow(1) = myVal
-                    myRow(2) = "UPDATE ValueTab SET ValPar = " & CDbl(dgvImportData.Rows(R).Cells(cisloVertOffsetIdx).Value) & " WHERE SID = " & foundRows(0)(0) & " AND Parameter = 'Vertical_offset';"
+                    myRow(2) = "UPDATE ValueTab SET ValPar = " & CDbl(dgvImportData.Rows(R).Cells(cisloVertOffsetIdx).Value).ToString(System.Globalization.CultureInfo.InvariantCulture) & " WHERE SID = " & foundRows(0)(0) & " AND Parameter = 'Vertical_offset';"
                     myNewOVTable.Rows.Add(myRow)
                 End If
 
@@ -509,7 +510,7 @@ ORDER BY `vSampleValue_" & UserName & "`.Object, `vSampleValue_" & UserName & "`
                     Dim myRow As System.Data.DataRow = myNewOVTable.NewRow()
                     myRow(0) = 8
                     myRow(1) = myVal
-                    myRow(2) = "UPDATE ValueTab SET ValPar = " & CDbl(dgvImportData.Rows(R).Cells(cisloXConvIdx).Value) & " WHERE SID = " & foundRows(0)(0) & " AND Parameter = 'X_converg';"
+                    myRow(2) = "UPDATE ValueTab SET ValPar = " & CDbl(dgvImportData.Rows(R).Cells(cisloXConvIdx).Value).ToString(System.Globalization.CultureInfo.InvariantCulture) & " WHERE SID = " & foundRows(0)(0) & " AND Parameter = 'X_converg';"
                     myNewOVTable.Rows.Add(myRow)
                 End If
 
@@ -519,7 +520,7 @@ ORDER BY `vSampleValue_" & UserName & "`.Object, `vSampleValue_" & UserName & "`
                     Dim myRow As System.Data.DataRow = myNewOVTable.NewRow()
                     myRow(0) = 9
                     myRow(1) = myVal
-                    myRow(2) = "UPDATE ValueTab SET ValPar = " & CDbl(dgvImportData.Rows(R).Cells(cisloYConvIdx).Value) & " WHERE SID = " & foundRows(0)(0) & " AND Parameter = 'Y_converg';"
+                    myRow(2) = "UPDATE ValueTab SET ValPar = " & CDbl(dgvImportData.Rows(R).Cells(cisloYConvIdx).Value).ToString(System.Globalization.CultureInfo.InvariantCulture) & " WHERE SID = " & foundRows(0)(0) & " AND Parameter = 'Y_converg';"
                     myNewOVTable.Rows.Add(myRow)
                 End If
 
@@ -529,7 +530,7 @@ ORDER BY `vSampleValue_" & UserName & "`.Object, `vSampleValue_" & UserName & "`
                     Dim myRow As System.Data.DataRow = myNewOVTable.NewRow()
                     myRow(0) = 10
                     myRow(1) = myVal
-                    myRow(2) = "UPDATE ValueTab SET ValPar = " & CDbl(dgvImportData.Rows(R).Cells(cisloZeroFlag).Value) & " WHERE SID = " & foundRows(0)(0) & " AND Parameter = 'Zero_flag';"
+                    myRow(2) = "UPDATE ValueTab SET ValPar = " & CDbl(dgvImportData.Rows(R).Cells(cisloZeroFlag).Value).ToString(System.Globalization.CultureInfo.InvariantCulture) & " WHERE SID = " & foundRows(0)(0) & " AND Parameter = 'Zero_flag';"
                     myNewOVTable.Rows.Add(myRow)
                 End If
             Else
@@ -552,6 +553,7 @@ ORDER BY `vSampleValue_" & UserName & "`.Object, `vSampleValue_" & UserName & "`
         ' closes it.
         Dim dr As New fViewTable_mini(myNewOVTable)
         dr.ShowDialog()
+        dr.Dispose()
     End Sub
 
 #End Region
