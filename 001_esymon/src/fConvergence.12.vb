@@ -137,7 +137,7 @@ Partial Public Class fConvergence
             ' The first row sets the column count; any later row with a different number of cells
             ' is dropped without notice, and the first row itself is kept as data.
             For Each row As String In rows
-                Dim cols As String() = row.TrimStart.Split(Chr(9)) 'columns (tab sep.)
+                Dim cols As String() = row.TrimStart(Chr(10)).Split(Chr(9)) 'columns (tab sep.)
                 If blnHeader Then
                     For i = 0 To cols.GetLength(0) - 1
                         Dim col As System.Data.DataColumn = New System.Data.DataColumn
