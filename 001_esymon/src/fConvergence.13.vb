@@ -66,8 +66,8 @@ Partial Public Class fConvergence
         Dim sAreaEdited As List(Of String)
 
         For Each iOID As Integer In iOIDs
-            ' The name and area come from the current combo selection on every pass, so the log
-            ' records that name even when a nonzero OID was passed.
+            ' The name and area start from the current combo selection on every pass; for a
+            ' nonzero OID they are replaced by the stored values of that object below.
             sObjekts = cbObject.SelectedItem.ToString
             sInsObjekts = cbArea.SelectedItem.ToString
             myStatusLabel.Text = LocRM.GetString("sMsg27_fAdd_Object") & ": " & sObjekts
@@ -86,12 +86,14 @@ Partial Public Class fConvergence
                 iOID = mytable.Rows(0).Item(0)
                 sTyp = mytable.Rows(0).Item(1)
             Else
-                sSQL = "SELECT Type FROM Objects_pnts WHERE OID = " & iOID & ";"
+                sSQL = "SELECT Type, Short_name, Area FROM Objects_pnts WHERE OID = " & iOID & ";"
                 myAdapter = New MySqlDataAdapter(sSQL, conn)
                 mytable = New DataTable
                 mytable.Clear()
                 myAdapter.Fill(mytable)
                 sTyp = mytable.Rows(0).Item(0)
+                sObjekts = Convert.ToString(mytable.Rows(0).Item(1))
+                sInsObjekts = Convert.ToString(mytable.Rows(0).Item(2))
             End If
 
             ' The sample IDs are read before anything is deleted. mytable keeps this list for the
