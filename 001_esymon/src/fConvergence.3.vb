@@ -367,8 +367,10 @@ Partial Public Class fConvergence
         If e.Exception.Message.ToLower.Contains("datagridviewcomboboxcell") Then
 
             Dim dc As New DataGridViewComboBoxCell
-            dc = TryCast(dgvImportData.Rows(0).Cells(e.ColumnIndex), DataGridViewComboBoxCell)
-            dc.Value = dc.Items(0)
+            dc = TryCast(dgvImportData.Rows(e.RowIndex).Cells(e.ColumnIndex), DataGridViewComboBoxCell)
+            If dc IsNot Nothing AndAlso dc.Items.Count > 0 Then
+                dc.Value = dc.Items(0)
+            End If
 
         End If
     End Sub
