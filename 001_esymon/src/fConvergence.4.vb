@@ -322,6 +322,7 @@ Partial Public Class fConvergence
         'definovani commandu
         Dim cmd As MySqlCommand = New MySqlCommand("START TRANSACTION;", conn)
         conn.Open()
+        Try
         cmd.ExecuteNonQuery()
 
         'Objects_pnts
@@ -350,10 +351,6 @@ Partial Public Class fConvergence
         ' OID was sent as null, so this is the value the database generated for the new row.
         Dim myOID As Integer = dt.Rows(0).Item("OID")
 
-        cmd = New MySqlCommand("COMMIT;", conn)
-        cmd.ExecuteNonQuery()
-        conn.Close()
-
         'vytvoreni novych casovych Ord
         ' max ord
         s = "SELECT Max(Ord) AS Maximum FROM OrderObjects;"
@@ -362,15 +359,13 @@ Partial Public Class fConvergence
         dt.Clear()
         da.Fill(dt)
         ' The new point is placed after every existing one, e.g. a maximum Ord of 41 gives 42.
-        Dim myOrd As Integer = dt.Rows(0).Item(0) + 1
+        Dim myOrd As Integer = If(IsDBNull(dt.Rows(0).Item(0)), 0, dt.Rows(0).Item(0)) + 1
         'insert do OrderObjects
         s = "INSERT INTO OrderObjects ( OID, Ord, Short_name, Area ) VALUES ( " & myOID & ", " & myOrd & ", @Name, @Area );"
         cmd = New MySqlCommand(s, conn)
         cmd.Parameters.AddWithValue("@Name", myName)
         cmd.Parameters.AddWithValue("@Area", myArea)
-        conn.Open()
         cmd.ExecuteNonQuery()
-        conn.Close()
 
         ''INSERT into ObjectsRL
         Dim myRLdat As String = Format(CDate(tbDatRL.Text), "yyyy-MM-dd")
@@ -380,9 +375,17 @@ Partial Public Class fConvergence
         cmd.Parameters.AddWithValue("@Name", myName)
         cmd.Parameters.AddWithValue("@Date", myRLdat)
         cmd.Parameters.AddWithValue("@RL", myRL)
-        conn.Open()
         cmd.ExecuteNonQuery()
-        conn.Close()
+
+        cmd = New MySqlCommand("COMMIT;", conn)
+        cmd.ExecuteNonQuery()
+        Catch
+            cmd = New MySqlCommand("ROLLBACK;", conn)
+            cmd.ExecuteNonQuery()
+            Throw
+        Finally
+            conn.Close()
+        End Try
 
         'store area and Monit for recalulation
         Dim item As List(Of String) = New List(Of String)
