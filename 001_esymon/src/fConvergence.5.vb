@@ -58,7 +58,7 @@ Partial Public Class fConvergence
         myAdapter = New MySqlDataAdapter(sCom, conn)
         myDataTab.Clear()
         myAdapter.Fill(myDataTab)
-        Dim iOrd As Integer = CInt(myDataTab.Rows(0).Item(0) + 1)
+        Dim iOrd As Integer = If(IsDBNull(myDataTab.Rows(0).Item(0)), 1, CInt(myDataTab.Rows(0).Item(0) + 1))
         Dim sArea As String = Me.cbArea.SelectedItem
         Dim sTypMon As String = Me.cbMonit.SelectedItem
         Dim add As Integer
@@ -92,9 +92,11 @@ Partial Public Class fConvergence
                 End If
             End If
 
-            ' The transaction covers only the Objects_pnts insert and the id read.
+            ' The transaction covers the Objects_pnts insert, the id read and the order and
+            ' elevation inserts.
             Dim myComm As New MySqlCommand("START TRANSACTION;", conn)
             conn.Open()
+            Try
             myComm.ExecuteNonQuery()
 
             sCom = "INSERT INTO Objects_pnts ( OID, OrigID, Short_name, Area, Type, Lat_dec, Lon_dec, Tube, Mouth, Stope, MetricPoint, Description ) VALUES ( null, null, @ShortName, @Area, @Type, @LatY, @LongX, @Tube, @Mouth, @Stope, @Station, @Descrip );"
@@ -120,21 +122,15 @@ Partial Public Class fConvergence
             myAdapter.Fill(myDataTab)
             Dim iOID As Integer = myDataTab.Rows(0).Item("OID")
 
-            myComm = New MySqlCommand("COMMIT;", conn)
-            myComm.ExecuteNonQuery()
-            conn.Close()
-
-            ' The order and elevation inserts run after COMMIT, each with its own open and close.
-            ' A failure here leaves the Objects_pnts row already stored without them. Ord is iOrd
+            ' The order and elevation inserts run before COMMIT on the same connection.
+            ' A failure here rolls back the Objects_pnts row as well. Ord is iOrd
             ' + add and add starts at 2: with Max(Ord) = 10, iOrd is 11, so the first imported
             ' point gets Ord 13 and the next 14.
             sCom = "INSERT INTO OrderObjects ( OID, Ord, Short_name, Area ) VALUES ( " & iOID & ", " & iOrd + add & ", @ShortName, @Area );"
             myComm = New MySqlCommand(sCom, conn)
             myComm.Parameters.AddWithValue("@ShortName", sBHID)
             myComm.Parameters.AddWithValue("@Area", sArea)
-            conn.Open()
             myComm.ExecuteNonQuery()
-            conn.Close()
 
             Dim sDateUse As String = Format(sDate, "yyyy-MM-dd")
             sCom = "INSERT INTO ObjectsRL ( OID, Short_name, myDate, RL ) VALUES ( " & iOID & ", @ShortName, @Date, @RL );"
@@ -142,9 +138,19 @@ Partial Public Class fConvergence
             myComm.Parameters.AddWithValue("@ShortName", sBHID)
             myComm.Parameters.AddWithValue("@Date", sDateUse)
             myComm.Parameters.AddWithValue("@RL", dZ)
-            conn.Open()
             myComm.ExecuteNonQuery()
-            conn.Close()
+
+            myComm = New MySqlCommand("COMMIT;", conn)
+            myComm.ExecuteNonQuery()
+            Catch
+                If conn.State = ConnectionState.Open Then
+                    Dim myRollback As New MySqlCommand("ROLLBACK;", conn)
+                    myRollback.ExecuteNonQuery()
+                End If
+                Throw
+            Finally
+                conn.Close()
+            End Try
         Next
         Dim myTab As New List(Of String)
         myTab.Add(sArea)
