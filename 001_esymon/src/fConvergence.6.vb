@@ -49,6 +49,7 @@ Partial Public Class fConvergence
             End If
         End If
 
+        If sWhere.Length = 6 Then sWhere = ""
         Return sWhere
     End Function
 
@@ -61,11 +62,16 @@ Partial Public Class fConvergence
         da = New MySqlDataAdapter(sSQL, conn)
 
         dt.Clear()
-        ' Any exception from Fill is swallowed, so the caller gets an empty or partly filled table
-        ' instead of an error.
+        ' If Fill fails, the error is shown and Nothing is returned instead of an empty or partly
+        ' filled table.
         Try
             da.Fill(dt)
         Catch ex As Exception
+            Dim st As New VersionHelper
+            Using fe As New fErrorMessage(ex.Message, ex.ToString, "Class: fConvergence; Sub: ReadObjects, SQL: " & sSQL & ", User: " & UserName & getMacAddressHostName() & ", Version: " & st.GetCurrentVersion)
+                fe.ShowDialog()
+            End Using
+            Return Nothing
         End Try
 
         Return dt
@@ -148,7 +154,7 @@ Partial Public Class fConvergence
             'goes through the clipboard one row at a time
             For Each row In rows
                 'function for split row to columns (TAB)
-                Dim columns() As String = row.TrimStart.Split(ControlChars.Tab)
+                Dim columns() As String = row.TrimStart(ControlChars.Lf).Split(ControlChars.Tab)
 
                 If (isColName) Then
                     'create datatable colums
@@ -210,10 +216,10 @@ Partial Public Class fConvergence
                 For Each sItem In sSplit
                     iCol = iCol + 1
                 Next
-                ' iRowCount is 1 for the first line, so the column count comes only from line
-                ' iRow. For example, with iRow = 3 and a third line of 7 fields, the columns are
-                ' Column0 to Column6.
-                If iRowCount = iRow Then
+                ' iRowCount is 1 for the first line, so the column count comes from the widest
+                ' line from line iRow on. For example, with iRow = 3 and a widest line of 7 fields,
+                ' the columns are Column0 to Column6.
+                If iRowCount >= iRow Then
                     If iCol > iMaxColumn Then
                         iMaxColumn = iCol
                     End If
@@ -234,16 +240,15 @@ Partial Public Class fConvergence
         iRowCount = 0
 
         'READ TABLE ROW
-        Using reader As StreamReader = New System.IO.StreamReader(sFile)
+        Using reader As StreamReader = New System.IO.StreamReader(sFile, Encoding.GetEncoding(iCodePage))
             Dim myEncoding As Encoding = Encoding.GetEncoding(iCodePage)
 
             'Read first row
             sRow = reader.ReadLine()
             iRowCount += 1
             While Not sRow Is Nothing
-                ' Lines before iRow are skipped, and line iRow itself becomes the first row. No
-                ' row may have more fields than line iRow, or dr(iCol) would point past the last
-                ' column.
+                ' Lines before iRow are skipped, and line iRow itself becomes the first row. Every
+                ' row fits, because the columns match the widest line from line iRow on.
                 If iRowCount >= iRow Then
                     dr = dt.NewRow()
                     iCol = 0
@@ -277,7 +282,7 @@ Partial Public Class fConvergence
         End Using
 
         'Trimm all cells
-        For iRow = 1 To dt.Rows.Count - 1
+        For iRow = 0 To dt.Rows.Count - 1
             For iCol = 0 To dt.Columns.Count - 1
                 ' Column 2 keeps its trailing whitespace; only its leading whitespace is removed.
                 If iCol = 2 Then
@@ -500,10 +505,10 @@ Partial Public Class fConvergence
                 Dim sPointPrefix As String
                 sObjectname = dgvImportData.Rows(iRow).Cells(iColumnObject).Value
                 Dim lastPoint = sObjectname.LastIndexOf(".")
+                If lastPoint < 0 Then lastPoint = sObjectname.Length
 
-                ' The prefix is the text before the last dot, so "A1.05" gives "A1". Each object
-                ' value must contain a dot, because a LastIndexOf result of -1 makes Substring
-                ' throw.
+                ' The prefix is the text before the last dot, so "A1.05" gives "A1". An object
+                ' value without a dot is taken whole as its prefix.
                 sPointPrefix = sObjectname.Substring(0, lastPoint)
                 listPointPrefix.Add(sPointPrefix)
             Next
