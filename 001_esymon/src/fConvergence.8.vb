@@ -75,9 +75,10 @@ Partial Public Class fConvergence
             listOfObjDT1.Sort()
 
             For i As Integer = 1 To listOfObjDT1.Count - 1
-                ' Neighbours in the sorted list are compared on date and time only, but the grid
+                ' Neighbours in the sorted list are compared on point, date and time, and the grid
                 ' rows marked below are those that equal item i on point, date and time together.
-                If listOfObjDT1.Item(i).DateData = listOfObjDT1.Item(i - 1).DateData _
+                If listOfObjDT1.Item(i).ObjData = listOfObjDT1.Item(i - 1).ObjData _
+                    AndAlso listOfObjDT1.Item(i).DateData = listOfObjDT1.Item(i - 1).DateData _
                     AndAlso listOfObjDT1.Item(i).TimeData = listOfObjDT1.Item(i - 1).TimeData Then
 
                     For j As Integer = iStart To dgvImportData.Rows.Count - 2
@@ -231,7 +232,7 @@ Partial Public Class fConvergence
                 dgvImportData.Rows(i).Cells(nObj).Style.BackColor = myTempColor
             Else
                 dgvImportData.Refresh()
-                myRandom = New Random()
+                myRandom = New Random(myRandom.Next())
                 myAbsColor = System.Drawing.Color.FromName(myColorList.Item(myRandom.Next(0, myColorList.Count)))
 
                 If myAbsColor.GetBrightness < 0.75 Then
