@@ -134,7 +134,7 @@ Partial Public Class fConvergence
                                 olocvalue.Value.ToString.ToLower = LocRM.GetString("MetPoint").ToLower OrElse
                                 olocvalue.Value.ToString.ToLower = LocRM.GetString("myDate").ToLower OrElse
                                 olocvalue.Value.ToString.ToLower = LocRM.GetString("myTime").ToLower OrElse
-                                olocvalue.Value.ToString.ToLower = "Comment" Then
+                                olocvalue.Value.ToString.ToLower = "comment" Then
                             ElseIf olocvalue.Value = LocRM.GetString("sLbl13_fASCIIDataImportOption") Then
                             Else
                                 Dim odata() As DataRow
@@ -145,9 +145,9 @@ Partial Public Class fConvergence
                                 ' myDate.
                                 sdatetime = Format(CDate(dgvImportData.Rows(i).Cells(DatumColumnNum).Value & " " & dgvImportData.Rows(i).Cells(CasColumnNum).Value), "yyyy-MM-dd HH:mm:ss")
 
-                                odata = dt.Select("Object = '" & dgvImportData.Rows(i).Cells(ObjektColumnNum).Value &
+                                odata = dt.Select("Object = '" & Convert.ToString(dgvImportData.Rows(i).Cells(ObjektColumnNum).Value).Replace("'", "''") &
                                                   "' AND myDate = '" & sdatetime &
-                                                  "' AND Parameter = '" & olocvalue.Value & "'")
+                                                  "' AND Parameter = '" & olocvalue.Value.ToString.Replace("'", "''") & "'")
 
                                 ' A matching stored value marks the cell light yellow and italic.
                                 ' The function returns how many cells were marked.
@@ -259,6 +259,10 @@ Partial Public Class fConvergence
                 Return True
             Catch ex As WebException
                 Dim response As FtpWebResponse = ex.Response
+                If response Is Nothing Then
+                    request.Abort()
+                    Return True
+                End If
                 If FtpStatusCode.ActionNotTakenFileUnavailable = response.StatusCode Then
                     response.Close()
                     response.Dispose()
