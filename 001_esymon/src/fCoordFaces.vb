@@ -103,13 +103,13 @@ Public Class fCoordFaces
         dgvData.ClipboardCopyMode = DataGridViewClipboardCopyMode.EnableAlwaysIncludeHeaderText
         Dim old As DataObject = dgvData.GetClipboardContent
         ' True keeps the data on the clipboard after the program is closed.
-        Clipboard.SetDataObject(old, True)
+        If old IsNot Nothing Then Clipboard.SetDataObject(old, True)
     End Sub
 
     Private Sub tsmiCopyNoHead_Click(sender As Object, e As EventArgs) Handles tsmiCopyNoHead.Click
         dgvData.ClipboardCopyMode = DataGridViewClipboardCopyMode.EnableWithoutHeaderText
         Dim old As DataObject = dgvData.GetClipboardContent
-        Clipboard.SetDataObject(old, True)
+        If old IsNot Nothing Then Clipboard.SetDataObject(old, True)
     End Sub
 
     Private Sub btView_Click(sender As Object, e As EventArgs) Handles btView.Click
