@@ -95,6 +95,7 @@ Public Class fData4Grid
 
         Call ReadPar()
 
+        Me.cbMatrice.Items.Clear()
         If dtParametry.Rows.Count > 0 Then
             Dim myList As New List(Of String)
             For i As Integer = 0 To dtParametry.Rows.Count - 1
@@ -132,7 +133,7 @@ Public Class fData4Grid
             Call PrintListView(Me.cbMatrice.SelectedItem, dtParametry)
         Else
             ' Prefix match: "Ni" matches every name starting with Ni.
-            Dim rRecords() As DataRow = dtParametry.Select("Param_name like '" & Me.tbParamSelect.Text & "%'")
+            Dim rRecords() As DataRow = dtParametry.Select("Param_name like '" & EscapeLikeValue(Me.tbParamSelect.Text) & "%'")
             If rRecords.Count > 0 Then
                 Call PrintListView(Me.cbMatrice.SelectedItem, rRecords.CopyToDataTable)
             Else
@@ -213,6 +214,7 @@ Public Class fData4Grid
 
         ' Add MultiSelect
         Me.lvDatum.MultiSelect = True
+        bIgnoreItemChecked = False
 
         Cursor.Current = Cursors.Default
     End Sub
@@ -254,6 +256,7 @@ Public Class fData4Grid
         Me.lvDatum.CheckBoxes = True
         ' Add MultiSelect
         Me.lvDatum.MultiSelect = True
+        bIgnoreItemChecked = False
         Cursor.Current = Cursors.Default
     End Sub
     Private Sub chbIgnoreHours_CheckedChanged(sender As Object, e As EventArgs) Handles chbIgnoreHours.CheckedChanged
@@ -298,6 +301,7 @@ Public Class fData4Grid
         Me.lvDatum.CheckBoxes = True
         ' Add MultiSelect
         Me.lvDatum.MultiSelect = True
+        bIgnoreItemChecked = False
         Cursor.Current = Cursors.Default
     End Sub
     Private Sub chbDate_CheckedChanged(sender As Object, e As EventArgs) Handles chbDate.CheckedChanged
@@ -380,7 +384,7 @@ Public Class fData4Grid
                 ' "yyyy-MM-dd,yyyy-MM-dd". The trailing comma is removed next.
                 strDates += Format(CDate(lvs.Text), "yyyy-MM-dd") & ","
             Next
-            strDates = Strings.Left(strDates, Len(strDates) - 1)
+            If strDates <> "" Then strDates = Strings.Left(strDates, Len(strDates) - 1)
 
 
             Dim myShapefile As New MapWinGIS.Shapefile
@@ -523,7 +527,7 @@ Public Class fData4Grid
         ' get content in cliboard
         Dim myDataObject As DataObject = DataGridView1.GetClipboardContent()
         ' copy it in the clippboard
-        Clipboard.SetDataObject(myDataObject, True)
+        If myDataObject IsNot Nothing Then Clipboard.SetDataObject(myDataObject, True)
     End Sub
 
     Private Sub tsmiCopyNoHead_Click(sender As Object, e As EventArgs) Handles tsmiCopyNoHead.Click
@@ -532,7 +536,7 @@ Public Class fData4Grid
         ' get content in cliboard
         Dim myDataObject As DataObject = DataGridView1.GetClipboardContent()
         ' copy it in the clippboard
-        Clipboard.SetDataObject(myDataObject, True)
+        If myDataObject IsNot Nothing Then Clipboard.SetDataObject(myDataObject, True)
     End Sub
 
     Private Sub btClose_Click(sender As Object, e As EventArgs) Handles btClose.Click
@@ -540,6 +544,20 @@ Public Class fData4Grid
         Me.Close()
     End Sub
     'Funkce
+    Private Function EscapeLikeValue(sValue As String) As String
+        Dim sb As New System.Text.StringBuilder
+        For Each ch As Char In sValue
+            Select Case ch
+                Case "["c, "]"c, "%"c, "*"c
+                    sb.Append("[").Append(ch).Append("]")
+                Case "'"c
+                    sb.Append("''")
+                Case Else
+                    sb.Append(ch)
+            End Select
+        Next
+        Return sb.ToString()
+    End Function
     Private Sub ReadArea()
         'Načtení oblastí
         Dim zacatSQL As String ' uvozovky, ridici cast, ...
@@ -636,7 +654,7 @@ Public Class fData4Grid
             ' Ord, PID and units are copied by parameter name. Names with no match keep DBNull in
             ' these columns.
             For i As Integer = 0 To Me.dtParametry.Rows.Count - 1
-                filtrSQL = "Param_name = " & "'" & Me.dtParametry.Rows(i)("Param_name") & "'"
+                filtrSQL = "Param_name = " & "'" & Me.dtParametry.Rows(i)("Param_name").ToString().Replace("'", "''") & "'"
                 drs = dtpa.Select(filtrSQL)
                 If drs.Count > 0 Then
                     If Not IsDBNull(drs(0)("Ord")) Then Me.dtParametry.Rows(i)("Ord") = drs(0)("Ord")
@@ -807,6 +825,7 @@ Public Class fData4Grid
         Me.lvDatum.CheckBoxes = True
         ' Add MultiSelect
         Me.lvDatum.MultiSelect = True
+        bIgnoreItemChecked = False
 
     End Sub
 
