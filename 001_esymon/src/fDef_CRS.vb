@@ -80,8 +80,8 @@ Public Class fDef_CRS
         If tbSearch.Text <> "" Then
             If IsNumeric(tbSearch.Text) Then
                 ' A whole number such as 4326 is matched exactly against the code column; a
-                ' fractional one such as 4326.5 falls back to the description search.
-                If CDbl(tbSearch.Text) Mod 1 = 0 Then
+                ' fractional one such as 4326.5, or one outside the Integer range, falls back to the description search.
+                If CDbl(tbSearch.Text) Mod 1 = 0 AndAlso CDbl(tbSearch.Text) >= Integer.MinValue AndAlso CDbl(tbSearch.Text) <= Integer.MaxValue Then
                     'numero intero
                     sQuery = "SELECT * FROM epsg WHERE EPSG = " & CInt(tbSearch.Text) & ";"
                 Else
@@ -122,7 +122,7 @@ Public Class fDef_CRS
 
             'ESRI
             If IsNumeric(tbSearch.Text) Then
-                If CDbl(tbSearch.Text) Mod 1 = 0 Then
+                If CDbl(tbSearch.Text) Mod 1 = 0 AndAlso CDbl(tbSearch.Text) >= Integer.MinValue AndAlso CDbl(tbSearch.Text) <= Integer.MaxValue Then
                     'numero intero
                     sQuery = "SELECT * FROM esri WHERE EPSG = " & CInt(tbSearch.Text) & ";"
                 Else
