@@ -101,12 +101,6 @@ Partial Public Class fDeformo
             Dim lr As Integer
             For lr = 0 To dt.Rows.Count - 1
 
-                ' A file missing from the server is skipped, and its database row is still
-                ' deleted.
-                If CheckIfFtpFileExists(CStr(dt.Rows(lr).Item("Doc_link"))) Then
-                    DeleteFile(CStr(dt.Rows(lr).Item("Doc_link")))
-                End If
-
                 ' DID values come from the query result and are joined into the IN list directly.
                 str_in += dt.Rows(lr).Item("DID") & ", "
             Next
@@ -135,10 +129,22 @@ Partial Public Class fDeformo
                 End Using
 
                 If conn.State = ConnectionState.Open Then conn.Close()
+                myStatusLabel.Text = LocRM.GetString("Ready")
+                StatusStrip1.Refresh()
+                Cursor.Current = Cursors.Default
+                Exit Sub
             End Try
 
-            ' This entry is written in its own Try, so it runs whether or not the DELETE
-            ' succeeded. It records every selected name.
+            For lr = 0 To dt.Rows.Count - 1
+                ' A file missing from the server is skipped, and its database row is still
+                ' deleted.
+                If CheckIfFtpFileExists(CStr(dt.Rows(lr).Item("Doc_link"))) Then
+                    DeleteFile(CStr(dt.Rows(lr).Item("Doc_link")))
+                End If
+            Next
+
+            ' This entry is written in its own Try, after the DELETE has succeeded. It records
+            ' every selected name.
             sSQL = "INSERT INTO Deleted_data ( myUser, Area, myTable, myColumn, Record, myDate ) VALUES ( " &
                 "@user, @area, 'Documents', @column, @record, @date );"
 
@@ -314,21 +320,23 @@ Partial Public Class fDeformo
         dt2 = dt.Copy
         'od konce sčítá hodnoty ValPar pro stejné datum
         Dim CheckDate As String = dt.Rows(dt.Rows.Count - 1).Item("myDate")
+        Dim CheckParam As String = CStr(dt.Rows(dt.Rows.Count - 1).Item("Parameter"))
         ' Builds cumulative displacement from the bottom up. Each row gets its own ValPar plus the
         ' already summed value of the row below, so rows must stay ordered by myDate and Depth.
         ' For one date with depths 1, 2, 3 m and ValPar 0.5, 0.2, 0.1, the Integral values are
-        ' 0.8, 0.3, 0.1. The running sum restarts only when myDate changes.
+        ' 0.8, 0.3, 0.1. The running sum restarts when myDate or Parameter changes.
         For i As Integer = dt.Rows.Count - 1 To 0 Step -1
             Dim fINT As Double = 0
             ' CheckDate still holds the date of row i + 1 here. The last row has no row below it,
             ' so it starts from zero.
-            If CheckDate = dt.Rows(i).Item("myDate") Then
+            If CheckDate = dt.Rows(i).Item("myDate") AndAlso CheckParam = CStr(dt.Rows(i).Item("Parameter")) Then
                 If i < (dt.Rows.Count - 1) Then
                     fINT = dt2.Rows(i + 1).Item("ValPar")
                 End If
             End If
             dt2.Rows(i).Item("ValPar") = dt.Rows(i).Item("ValPar") + fINT
             CheckDate = dt.Rows(i).Item("myDate")
+            CheckParam = CStr(dt.Rows(i).Item("Parameter"))
         Next
 
         dt2.TableName = "Integral"
