@@ -452,6 +452,7 @@ Partial Public Class fDeformo
 
             zgcTOP.Refresh()
         End If
+        fColor.Dispose()
 
     End Sub
     Protected Sub SetHeaderText(ByVal sender As Object, ByVal e As EventArgs)
