@@ -3,10 +3,7 @@ Partial Public Class fDeformoEdit
 
     Public ReadOnly Property AreasEdited As List(Of List(Of String))
         Get
-            ' Distinct compares the inner lists by reference, so it drops a list only when the
-            ' same instance was added more than once. Two separate lists with equal contents both
-            ' stay.
-            Dim myList As List(Of List(Of String)) = sAreasEdited.Distinct().ToList()
+            Dim myList As List(Of List(Of String)) = sAreasEdited.GroupBy(Function(l) String.Join(vbTab, l)).Select(Function(g) g.First()).ToList()
             Return myList
         End Get
     End Property
@@ -129,7 +126,7 @@ Partial Public Class fDeformoEdit
 
             ' At least one dtAreaEPSG row must exist for the selected area, because row(0) is read
             ' without a count check.
-            Dim row = dtAreaEPSG.Select("Area = '" & cbArea.SelectedItem & "'")
+            Dim row = dtAreaEPSG.Select("Area = '" & cbArea.SelectedItem.ToString.Replace("'", "''") & "'")
 
             Dim mySRS As String
 
@@ -168,6 +165,7 @@ Partial Public Class fDeformoEdit
             ' sOutputType is read only after ShowDialog returns. An empty value means no author
             ' was chosen.
             myTypMon = myForm.sOutputType
+            myForm.Dispose()
 
             ' The author list is reloaded before selecting, so a name just added in the dialog is
             ' already among the items.
@@ -183,6 +181,7 @@ Partial Public Class fDeformoEdit
             ' With no area selected, the dialog opens without an area and its result is not used.
             myForm = New fAdd_TypMon("", "Authors")
             myForm.ShowDialog()
+            myForm.Dispose()
         End If
 
     End Sub
