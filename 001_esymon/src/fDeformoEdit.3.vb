@@ -64,64 +64,66 @@ Partial Public Class fDeformoEdit
 
         utx = New MySqlCommand("START TRANSACTION;", conn)
         conn.Open()
-        utx.ExecuteNonQuery()
+        Try
+            utx.ExecuteNonQuery()
 
-        ' 1) Table: Objects
-        sq = "INSERT INTO Objects_pnts ( OID, OrigID, Short_name, Area, Type, Lat_dec, Lon_dec, MetricPoint, Depth, Description ) VALUES ( null, null, @Name, @Area, @Type, @Lat, @Lon, @Stat, @Depth, @Desc );"
-        cmd = New MySqlCommand(sq, conn)
-        cmd.Parameters.AddWithValue("@Name", sBH)
-        cmd.Parameters.AddWithValue("@Area", sArea)
-        cmd.Parameters.AddWithValue("@Type", sMonit)
-        cmd.Parameters.AddWithValue("@Lat", sY)
-        cmd.Parameters.AddWithValue("@Lon", sX)
-        cmd.Parameters.AddWithValue("@Stat", sStat)
-        cmd.Parameters.AddWithValue("@Depth", sDepth)
-        cmd.Parameters.AddWithValue("@Desc", sDesc)
-        cmd.ExecuteNonQuery()
+            ' 1) Table: Objects
+            sq = "INSERT INTO Objects_pnts ( OID, OrigID, Short_name, Area, Type, Lat_dec, Lon_dec, MetricPoint, Depth, Description ) VALUES ( null, null, @Name, @Area, @Type, @Lat, @Lon, @Stat, @Depth, @Desc );"
+            cmd = New MySqlCommand(sq, conn)
+            cmd.Parameters.AddWithValue("@Name", sBH)
+            cmd.Parameters.AddWithValue("@Area", sArea)
+            cmd.Parameters.AddWithValue("@Type", sMonit)
+            cmd.Parameters.AddWithValue("@Lat", sY)
+            cmd.Parameters.AddWithValue("@Lon", sX)
+            cmd.Parameters.AddWithValue("@Stat", sStat)
+            cmd.Parameters.AddWithValue("@Depth", sDepth)
+            cmd.Parameters.AddWithValue("@Desc", sDesc)
+            cmd.ExecuteNonQuery()
 
-        ' Read OID:
-        adp = New MySqlDataAdapter("SELECT LAST_INSERT_ID() AS OID;", conn)
-        dts = New DataTable
-        dts.Clear()
-        adp.Fill(dts)
-        ' The generated OID is the key that links the OrderObjects and ObjectsRL rows below to
-        ' this point.
-        Dim iObjID As Integer = dts.Rows(0)("OID")
+            ' Read OID:
+            adp = New MySqlDataAdapter("SELECT LAST_INSERT_ID() AS OID;", conn)
+            dts = New DataTable
+            dts.Clear()
+            adp.Fill(dts)
+            ' The generated OID is the key that links the OrderObjects and ObjectsRL rows below to
+            ' this point.
+            Dim iObjID As Integer = dts.Rows(0)("OID")
 
-        utx = New MySqlCommand("COMMIT;", conn)
-        utx.ExecuteNonQuery()
+            ' 2) Table: OrderObjects
+            sq = "SELECT Max(Ord) AS Maximum FROM OrderObjects;"
+            dts = New DataTable
+            adp = New MySqlDataAdapter(sq, conn)
+            dts.Clear()
+            adp.Fill(dts)
+            ' The new point is placed after every existing one. A current maximum of 41 gives Ord 42.
+            Dim iOrd As Integer = If(IsDBNull(dts.Rows(0)(0)), 0, CInt(dts.Rows(0)(0))) + 1
 
-        conn.Close()
+            sq = "INSERT INTO OrderObjects ( OID, Ord, Short_name, Area ) VALUES ( " & iObjID & ", " & iOrd & ", @Name, @Area );"
+            cmd = New MySqlCommand(sq, conn)
+            cmd.Parameters.AddWithValue("@Name", sBH)
+            cmd.Parameters.AddWithValue("@Area", sArea)
+            cmd.ExecuteNonQuery()
 
-        ' 2) Table: OrderObjects
-        sq = "SELECT Max(Ord) AS Maximum FROM OrderObjects;"
-        dts = New DataTable
-        adp = New MySqlDataAdapter(sq, conn)
-        dts.Clear()
-        adp.Fill(dts)
-        ' The new point is placed after every existing one. A current maximum of 41 gives Ord 42.
-        Dim iOrd As Integer = dts.Rows(0)(0) + 1
+            ' 3) Table: ObjectRL
+            Dim sRLDateStr As String = Format(CDate(tbDatRL.Text), "yyyy-MM-dd")
 
-        sq = "INSERT INTO OrderObjects ( OID, Ord, Short_name, Area ) VALUES ( " & iObjID & ", " & iOrd & ", @Name, @Area );"
-        cmd = New MySqlCommand(sq, conn)
-        cmd.Parameters.AddWithValue("@Name", sBH)
-        cmd.Parameters.AddWithValue("@Area", sArea)
-        conn.Open()
-        cmd.ExecuteNonQuery()
-        conn.Close()
+            Dim sRL As String = tbRL.Text.Replace(",", ".")
+            sq = "INSERT INTO ObjectsRL ( OID, Short_name, myDate, RL ) VALUES ( " & iObjID & ", @Name, @Date, @RL );"
+            cmd = New MySqlCommand(sq, conn)
+            cmd.Parameters.AddWithValue("@Name", sBH)
+            cmd.Parameters.AddWithValue("@Date", sRLDateStr)
+            cmd.Parameters.AddWithValue("@RL", sRL)
+            cmd.ExecuteNonQuery()
 
-        ' 3) Table: ObjectRL
-        Dim sRLDateStr As String = Format(CDate(tbDatRL.Text), "yyyy-MM-dd")
-
-        Dim sRL As String = tbRL.Text.Replace(",", ".")
-        sq = "INSERT INTO ObjectsRL ( OID, Short_name, myDate, RL ) VALUES ( " & iObjID & ", @Name, @Date, @RL );"
-        cmd = New MySqlCommand(sq, conn)
-        cmd.Parameters.AddWithValue("@Name", sBH)
-        cmd.Parameters.AddWithValue("@Date", sRLDateStr)
-        cmd.Parameters.AddWithValue("@RL", sRL)
-        conn.Open()
-        cmd.ExecuteNonQuery()
-        conn.Close()
+            utx = New MySqlCommand("COMMIT;", conn)
+            utx.ExecuteNonQuery()
+        Catch
+            utx = New MySqlCommand("ROLLBACK;", conn)
+            utx.ExecuteNonQuery()
+            Throw
+        Finally
+            conn.Close()
+        End Try
 
         ReadObject(sArea, sMonit)
 
@@ -218,7 +220,7 @@ Partial Public Class fDeformoEdit
         ' The maximum is read once before the loop, and each point gets iOrd + r. With a current
         ' maximum of 41, the rows at indexes 2 and 3 get Ord 44 and 45, so the order follows the
         ' grid rows.
-        Dim iOrd As Integer = dts.Rows(0)(0) + 1
+        Dim iOrd As Integer = If(IsDBNull(dts.Rows(0)(0)), 0, CInt(dts.Rows(0)(0))) + 1
 
         Dim sArea As String = cbArea.SelectedItem
         Dim sMonit As String = cbMonit.SelectedItem
@@ -242,9 +244,9 @@ Partial Public Class fDeformoEdit
 
             ' A blank or DBNull cell in an optional column leaves the value as DBNull, which
             ' stores SQL NULL.
-            If iDepthCol > 0 AndAlso Not IsDBNull(dgvBatchBHs.Rows(r).Cells(iDepthCol).Value) AndAlso Not dgvBatchBHs.Rows(r).Cells(iDepthCol).Value = "" Then sDepth = dgvBatchBHs.Rows(r).Cells(iDepthCol).Value.ToString.Replace(",", ".")
-            If iStatCol > 0 AndAlso Not IsDBNull(dgvBatchBHs.Rows(r).Cells(iStatCol).Value) AndAlso Not dgvBatchBHs.Rows(r).Cells(iStatCol).Value = "" Then sStat = dgvBatchBHs.Rows(r).Cells(iStatCol).Value.ToString.Replace(",", ".")
-            If iDescCol > 0 AndAlso Not IsDBNull(dgvBatchBHs.Rows(r).Cells(iDescCol).Value) AndAlso Not dgvBatchBHs.Rows(r).Cells(iDescCol).Value = "" Then sDesc = dgvBatchBHs.Rows(r).Cells(iDescCol).Value.ToString.Replace(",", ".")
+            If iDepthCol >= 0 AndAlso Not IsDBNull(dgvBatchBHs.Rows(r).Cells(iDepthCol).Value) AndAlso Not dgvBatchBHs.Rows(r).Cells(iDepthCol).Value = "" Then sDepth = dgvBatchBHs.Rows(r).Cells(iDepthCol).Value.ToString.Replace(",", ".")
+            If iStatCol >= 0 AndAlso Not IsDBNull(dgvBatchBHs.Rows(r).Cells(iStatCol).Value) AndAlso Not dgvBatchBHs.Rows(r).Cells(iStatCol).Value = "" Then sStat = dgvBatchBHs.Rows(r).Cells(iStatCol).Value.ToString.Replace(",", ".")
+            If iDescCol >= 0 AndAlso Not IsDBNull(dgvBatchBHs.Rows(r).Cells(iDescCol).Value) AndAlso Not dgvBatchBHs.Rows(r).Cells(iDescCol).Value = "" Then sDesc = dgvBatchBHs.Rows(r).Cells(iDescCol).Value.ToString
 
             Dim utx As MySqlCommand
 
@@ -252,52 +254,54 @@ Partial Public Class fDeformoEdit
             ' earlier rows are already committed.
             utx = New MySqlCommand("START TRANSACTION;", conn)
             conn.Open()
-            utx.ExecuteNonQuery()
+            Try
+                utx.ExecuteNonQuery()
 
-            ' 1) Table: Objects
-            sq = "INSERT INTO Objects_pnts ( OID, OrigID, Short_name, Area, Type, Lat_dec, Lon_dec, MetricPoint, Depth, Description ) VALUES ( null, null, @Name, @Area, @Type, @Lat, @Lon, @Stat, @Depth, @Desc );"
-            cmd = New MySqlCommand(sq, conn)
-            cmd.Parameters.AddWithValue("@Name", sBH)
-            cmd.Parameters.AddWithValue("@Area", sArea)
-            cmd.Parameters.AddWithValue("@Type", sMonit)
-            cmd.Parameters.AddWithValue("@Lat", sY)
-            cmd.Parameters.AddWithValue("@Lon", sX)
-            cmd.Parameters.AddWithValue("@Stat", sStat)
-            cmd.Parameters.AddWithValue("@Depth", sDepth)
-            cmd.Parameters.AddWithValue("@Desc", sDesc)
-            cmd.ExecuteNonQuery()
+                ' 1) Table: Objects
+                sq = "INSERT INTO Objects_pnts ( OID, OrigID, Short_name, Area, Type, Lat_dec, Lon_dec, MetricPoint, Depth, Description ) VALUES ( null, null, @Name, @Area, @Type, @Lat, @Lon, @Stat, @Depth, @Desc );"
+                cmd = New MySqlCommand(sq, conn)
+                cmd.Parameters.AddWithValue("@Name", sBH)
+                cmd.Parameters.AddWithValue("@Area", sArea)
+                cmd.Parameters.AddWithValue("@Type", sMonit)
+                cmd.Parameters.AddWithValue("@Lat", sY)
+                cmd.Parameters.AddWithValue("@Lon", sX)
+                cmd.Parameters.AddWithValue("@Stat", sStat)
+                cmd.Parameters.AddWithValue("@Depth", sDepth)
+                cmd.Parameters.AddWithValue("@Desc", sDesc)
+                cmd.ExecuteNonQuery()
 
-            ' Read OID:
-            adp = New MySqlDataAdapter("SELECT LAST_INSERT_ID() AS OID;", conn)
-            dts = New DataTable
-            dts.Clear()
-            adp.Fill(dts)
-            Dim iObjID As Integer = dts.Rows(0)("OID")
+                ' Read OID:
+                adp = New MySqlDataAdapter("SELECT LAST_INSERT_ID() AS OID;", conn)
+                dts = New DataTable
+                dts.Clear()
+                adp.Fill(dts)
+                Dim iObjID As Integer = dts.Rows(0)("OID")
 
-            utx = New MySqlCommand("COMMIT;", conn)
-            utx.ExecuteNonQuery()
+                ' 2) Table: OrderObjects
+                sq = "INSERT INTO OrderObjects ( OID, Ord, Short_name, Area ) VALUES ( " & iObjID & ", " & iOrd + r & ", @Name, @Area );"
+                cmd = New MySqlCommand(sq, conn)
+                cmd.Parameters.AddWithValue("@Name", sBH)
+                cmd.Parameters.AddWithValue("@Area", sArea)
+                cmd.ExecuteNonQuery()
 
-            conn.Close()
+                ' 3) Table: ObjectRL
+                Dim sRLDateStr As String = Format(dDat, "yyyy-MM-dd") ' in SQL Date must by in format yyyy-mm-dd
+                sq = "INSERT INTO ObjectsRL ( OID, Short_name, myDate, RL ) VALUES ( " & iObjID & ", @Name, @Date, @RL );"
+                cmd = New MySqlCommand(sq, conn)
+                cmd.Parameters.AddWithValue("@Name", sBH)
+                cmd.Parameters.AddWithValue("@Date", sRLDateStr)
+                cmd.Parameters.AddWithValue("@RL", sRL)
+                cmd.ExecuteNonQuery()
 
-            ' 2) Table: OrderObjects
-            sq = "INSERT INTO OrderObjects ( OID, Ord, Short_name, Area ) VALUES ( " & iObjID & ", " & iOrd + r & ", @Name, @Area );"
-            cmd = New MySqlCommand(sq, conn)
-            cmd.Parameters.AddWithValue("@Name", sBH)
-            cmd.Parameters.AddWithValue("@Area", sArea)
-            conn.Open()
-            cmd.ExecuteNonQuery()
-            conn.Close()
-
-            ' 3) Table: ObjectRL
-            Dim sRLDateStr As String = Format(dDat, "yyyy-MM-dd") ' in SQL Date must by in format yyyy-mm-dd
-            sq = "INSERT INTO ObjectsRL ( OID, Short_name, myDate, RL ) VALUES ( " & iObjID & ", @Name, @Date, @RL );"
-            cmd = New MySqlCommand(sq, conn)
-            cmd.Parameters.AddWithValue("@Name", sBH)
-            cmd.Parameters.AddWithValue("@Date", sRLDateStr)
-            cmd.Parameters.AddWithValue("@RL", sRL)
-            conn.Open()
-            cmd.ExecuteNonQuery()
-            conn.Close()
+                utx = New MySqlCommand("COMMIT;", conn)
+                utx.ExecuteNonQuery()
+            Catch
+                utx = New MySqlCommand("ROLLBACK;", conn)
+                utx.ExecuteNonQuery()
+                Throw
+            Finally
+                conn.Close()
+            End Try
 
         Next
 
