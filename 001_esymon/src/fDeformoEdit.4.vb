@@ -135,6 +135,8 @@ Partial Public Class fDeformoEdit
                 formErrMsg.ShowDialog()
             End Using
             If conn.State = ConnectionState.Open Then
+                Dim rbCommand = New MySql.Data.MySqlClient.MySqlCommand("ROLLBACK;", conn)
+                rbCommand.ExecuteNonQuery()
                 conn.Close()
             End If
             Exit Sub
@@ -321,30 +323,39 @@ Partial Public Class fDeformoEdit
                 Next
                 myWhere = Strings.Left(myWhere, Len(myWhere) - 2) & ")"
 
-                'smazani zaznamu v SampleTab
-                strQuery = "DELETE FROM SampleTab WHERE SID " & myWhere & ";"
-                MyCommand = New MySql.Data.MySqlClient.MySqlCommand(strQuery, conn)
                 conn.Open()
-                MyCommand.ExecuteNonQuery()
-                conn.Close()
+                Try
+                    MyCommand = New MySql.Data.MySqlClient.MySqlCommand("START TRANSACTION;", conn)
+                    MyCommand.ExecuteNonQuery()
 
-                'Smazani zaznamu v ValueTab
-                strQuery = "DELETE FROM ValueTab WHERE SID " & myWhere & ";"
-                MyCommand = New MySql.Data.MySqlClient.MySqlCommand(strQuery, conn)
-                conn.Open()
-                MyCommand.ExecuteNonQuery()
-                conn.Close()
+                    'smazani zaznamu v SampleTab
+                    strQuery = "DELETE FROM SampleTab WHERE SID " & myWhere & ";"
+                    MyCommand = New MySql.Data.MySqlClient.MySqlCommand(strQuery, conn)
+                    MyCommand.ExecuteNonQuery()
 
-                'zapis do Deleted_data
-                strQuery = "INSERT INTO Deleted_data ( myUser, Area, myTable, myColumn, Record, myDate ) VALUES ( @myUser, @Area, 'SampleTab,ValueTab', 'Inclino data', @Record, @myDate );"
-                MyCommand = New MySql.Data.MySqlClient.MySqlCommand(strQuery, conn)
-                MyCommand.Parameters.AddWithValue("@myUser", UserName)
-                MyCommand.Parameters.AddWithValue("@Area", cbArea.SelectedItem)
-                MyCommand.Parameters.AddWithValue("@Record", cbObj2Del.SelectedItem & ", " & cbDate2Del.SelectedItem)
-                MyCommand.Parameters.AddWithValue("@myDate", Format(Now, "yyyy-MM-dd HH:mm:ss"))
-                conn.Open()
-                MyCommand.ExecuteNonQuery()
-                conn.Close()
+                    'Smazani zaznamu v ValueTab
+                    strQuery = "DELETE FROM ValueTab WHERE SID " & myWhere & ";"
+                    MyCommand = New MySql.Data.MySqlClient.MySqlCommand(strQuery, conn)
+                    MyCommand.ExecuteNonQuery()
+
+                    'zapis do Deleted_data
+                    strQuery = "INSERT INTO Deleted_data ( myUser, Area, myTable, myColumn, Record, myDate ) VALUES ( @myUser, @Area, 'SampleTab,ValueTab', 'Inclino data', @Record, @myDate );"
+                    MyCommand = New MySql.Data.MySqlClient.MySqlCommand(strQuery, conn)
+                    MyCommand.Parameters.AddWithValue("@myUser", UserName)
+                    MyCommand.Parameters.AddWithValue("@Area", cbArea.SelectedItem)
+                    MyCommand.Parameters.AddWithValue("@Record", cbObj2Del.SelectedItem & ", " & cbDate2Del.SelectedItem)
+                    MyCommand.Parameters.AddWithValue("@myDate", Format(Now, "yyyy-MM-dd HH:mm:ss"))
+                    MyCommand.ExecuteNonQuery()
+
+                    MyCommand = New MySql.Data.MySqlClient.MySqlCommand("COMMIT;", conn)
+                    MyCommand.ExecuteNonQuery()
+                Catch
+                    MyCommand = New MySql.Data.MySqlClient.MySqlCommand("ROLLBACK;", conn)
+                    MyCommand.ExecuteNonQuery()
+                    Throw
+                Finally
+                    conn.Close()
+                End Try
 
             End If
 
