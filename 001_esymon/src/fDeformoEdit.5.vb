@@ -301,14 +301,14 @@ Partial Public Class fDeformoEdit
             End If
 
             ' Rows are split on CR only; spreadsheet rows end in CRLF, so every piece after the
-            ' first starts with the LF that TrimStart removes below. TrimStart also removes
-            ' leading tabs, so a row whose first cell is empty comes out one field short.
+            ' first starts with the LF that TrimStart removes below. Only the LF is removed, so
+            ' a row whose first cell is empty keeps its leading tab and its field count.
             Dim r As String() = s.Split(vbCr)
 
             For Each line As String In r
 
-                ' strip possible leading whitespace such as LF
-                Dim c As String() = line.TrimStart().Split(vbTab)
+                ' strip a possible leading LF
+                Dim c As String() = line.TrimStart(ControlChars.Lf).Split(vbTab)
 
                 ' initialize the data table columns
                 If bInitDt Then
