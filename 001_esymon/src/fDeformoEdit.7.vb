@@ -16,9 +16,8 @@ Partial Public Class fDeformoEdit
         Dim i As Integer
         For Each i In iOIDs  'izbrise vse podatke enega objekta
 
-            ' The name and area are always read from the combo boxes, so for a non-zero OID the
-            ' status text, log record and sAreasEdited entry use the current selection, not that
-            ' OID's own name.
+            ' The name and area are first read from the combo boxes. For a non-zero OID they are
+            ' replaced below with that OID's own name and area.
             Dim sObjname As String = cbObject.SelectedItem.ToString
             Dim sArea As String = cbArea.SelectedItem.ToString
             myStatusLabel.Text = LocRM.GetString("sMsg27_fAdd_Object") + ": " + sObjname
@@ -44,12 +43,16 @@ Partial Public Class fDeformoEdit
                 sType = dt.Rows(0).Item(1)
             Else
                 iOID = i
-                mySQL = "SELECT Type FROM Objects_pnts WHERE OID=" + iOID.ToString + ";"
+                mySQL = "SELECT Type, Short_name, Area FROM Objects_pnts WHERE OID=" + iOID.ToString + ";"
                 da = New MySqlDataAdapter(mySQL, conn)
                 dt = New DataTable
                 dt.Clear()
                 da.Fill(dt)
                 sType = dt.Rows(0).Item(0)
+                sObjname = dt.Rows(0).Item(1).ToString
+                sArea = dt.Rows(0).Item(2).ToString
+                myStatusLabel.Text = LocRM.GetString("sMsg27_fAdd_Object") + ": " + sObjname
+                Refresh()
             End If
 
             'vprasa ce zelis izbrisati z meritvami
@@ -198,6 +201,7 @@ Partial Public Class fDeformoEdit
             End If
 
             'izbriše datoteke in povezave v Documents (če obstajajo)
+            Dim lFiles2Del As New List(Of String)
             Try
                 mySQL = "SELECT Doc_link FROM Documents WHERE OID = " + iOID.ToString + ";"
                 da = New MySqlDataAdapter(mySQL, conn)
@@ -218,7 +222,7 @@ Partial Public Class fDeformoEdit
                                 ' this object's own row.
                                 If CheckIfFtpFileExists(dt.Rows(k).Item("Doc_link")) = True Then
                                     If CheckIfFileIsRelatedToOtherObject(dt.Rows(k).Item("Doc_link")) = False Then
-                                        DeleteFile(dt.Rows(k).Item("Doc_link"))
+                                        lFiles2Del.Add(dt.Rows(k).Item("Doc_link"))
                                     End If
                                 End If
                             Next
@@ -244,6 +248,11 @@ Partial Public Class fDeformoEdit
                 conn.Open()
                 cmd.ExecuteNonQuery()
                 conn.Close()
+
+                ' The files go only after their Documents rows are gone.
+                For Each sFile As String In lFiles2Del
+                    DeleteFile(sFile)
+                Next
 
             Catch ex As Exception
                 Dim vh As New VersionHelper
@@ -354,6 +363,10 @@ Partial Public Class fDeformoEdit
                 request.Abort()
             Catch ex As WebException
                 Dim response As FtpWebResponse = DirectCast(ex.Response, FtpWebResponse)
+                If response Is Nothing Then
+                    request.Abort()
+                    Return True
+                End If
                 If FtpStatusCode.ActionNotTakenFileUnavailable = response.StatusCode Then
                     response.Close()
                     response.Dispose()
