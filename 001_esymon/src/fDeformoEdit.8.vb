@@ -3,6 +3,8 @@ Imports MySql.Data.MySqlClient
 Partial Public Class fDeformoEdit
     Inherits System.Windows.Forms.Form
 
+    Private exWorkerError As Exception = Nothing
+
     ''' <summary>
     ''' Kontrola data pred ich vkladanim do DB
     ''' </summary>
@@ -89,9 +91,9 @@ Partial Public Class fDeformoEdit
         StatusStrip1.Refresh()
 
         ' Both bounds are the same instant, so the range query matches only readings at exactly
-        ' the picker's date and time.
-        Dim Datum1 As Date = dtpNewData.Value
-        Dim Datum2 As Date = dtpNewData.Value
+        ' the picker's date and time, with seconds set to zero as in saved rows.
+        Dim Datum1 As Date = New Date(dtpNewData.Value.Year, dtpNewData.Value.Month, dtpNewData.Value.Day, dtpNewData.Value.Hour, dtpNewData.Value.Minute, 0)
+        Dim Datum2 As Date = Datum1
         Dim sSQL As String = "SELECT * FROM `vSampleValue_" & PublicSubsFcsVars.UserName & "` WHERE " & _
                              "Object = @Object AND " & _
                              "Area = @Area AND " & _
@@ -121,7 +123,7 @@ Partial Public Class fDeformoEdit
                 ' time and displacement parameter. A match marks the cell LightYellow, which
                 ' excludes it from saving.
                 Dim dummy As DataRow() = m_diOld.Select("Object = '" & cbObjectNewData.SelectedItem & "' AND " & _
-                                        "myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND " & _
+                                        "myDate = '" & Format(Datum1, "yyyy-MM-dd HH:mm:ss") & "' AND " & _
                                         "Depth = '" & dgvNewData.Rows(j).Cells(0).Value.ToString & "' AND " & _
                                         "Parameter = '" & sParam & "'")
 
@@ -382,6 +384,7 @@ Partial Public Class fDeformoEdit
 
         ' If no row was written, the worker is not started. The wait loop then ends at once and
         ' the function still returns True.
+        exWorkerError = Nothing
         If bTemp = True Then
             bWorker.WorkerReportsProgress = True
             bWorker.RunWorkerAsync(iRowsCount)
@@ -399,6 +402,14 @@ Partial Public Class fDeformoEdit
         ' The temp file is deleted only after the worker has finished, because bWorker_DoWork
         ' reads it.
         System.IO.File.Delete(sAppLocalTemp & "\SampleValueTab.sql")
+
+        If exWorkerError IsNot Nothing Then
+            Dim Info As String = "Class: fDeformoEdit; Sub: UlozDataIntoDB, SampleValueTab script, Area: " & cbArea.SelectedItem & ", User: " & PublicSubsFcsVars.UserName & PublicSubsFcsVars.getMacAddressHostName
+            Using MyErrorMessage = New fErrorMessage(exWorkerError.Message, exWorkerError.ToString, Info)
+                MyErrorMessage.ShowDialog()
+            End Using
+            Return False
+        End If
 
         Return True
 
@@ -477,10 +488,20 @@ Partial Public Class fDeformoEdit
         ' The script runs on the worker thread against the form's shared connection.
         MySQL_Script.Query = sSQL.TrimEnd()
         MySQL_Script.Delimiter = "$$"
-        MySQL_Script.Execute()
+        Try
+            MySQL_Script.Execute()
+        Catch
+            ' Execute closes a connection that it opened itself, and closing rolls back.
+            If conn.State = ConnectionState.Open Then
+                Dim cmdRollback As New MySqlCommand("ROLLBACK", conn)
+                cmdRollback.ExecuteNonQuery()
+            End If
+            Throw
+        End Try
     End Sub
 
     Private Sub bWorker_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bWorker.RunWorkerCompleted
+        exWorkerError = e.Error
         ProgressBar1.Value = 0
         StatusStrip1.Refresh()
 
