@@ -64,6 +64,7 @@ Partial Public Class fDilatoEdit
 
     Private Sub dgvObject_MouseDown(sender As Object, e As MouseEventArgs) Handles dgvObject.MouseDown
         If e.Button = Windows.Forms.MouseButtons.Right Then
+            dgvObject.ContextMenuStrip = Nothing
             Dim hti As DataGridView.HitTestInfo = dgvObject.HitTest(e.X, e.Y)
             If hti.Type = DataGridViewHitTestType.ColumnHeader Then
                 ' The menu is attached only for a right-click on a record column; index 0 is the
@@ -247,6 +248,7 @@ Partial Public Class fDilatoEdit
             ' START TRANSACTION and COMMIT is appended per file.
             oWriterStart.WriteLine("START TRANSACTION$$")
             oWriterStart.Close()
+            Dim lArchive As New List(Of String)
             For Each myFile In lFiles
                 Dim parsedDate As DateTime
                 If Not DateTime.TryParse(myFile.sDate, parsedDate) Then
@@ -260,7 +262,7 @@ Partial Public Class fDilatoEdit
                 sFile = ReadFileWriteSQL(myFile.sLink, sDestFile) 'otevírám, čtu a zapisuji do SampleValueTab.sql
                 ' A file is archived on the server only when the result text starts with "M". An
                 ' empty result string throws here.
-                If sFile.Chars(0) = "M" Then MoveFile2Archive(myFile.sName, "ftp://ftpuser@files.example/")
+                If sFile.Chars(0) = "M" Then lArchive.Add(myFile.sName)
                 rtbProgress.AppendText(vbCrLf & $"{sFile}")
                 rtbProgress.AppendText(vbCrLf)
                 rtbProgress.ScrollToCaret()
@@ -273,9 +275,12 @@ Partial Public Class fDilatoEdit
             oWriterCommit.Close()
             rtbProgress.AppendText(vbCrLf & "All files was processed. Import into database has started.")
             rtbProgress.ScrollToCaret()
-            ' Files have already been moved to the archive before the script is run against the
+            ' Files are moved to the archive only after the script has been run against the
             ' database.
             WriteFileIntoDB(sDestFile)
+            For Each sArchName As String In lArchive
+                MoveFile2Archive(sArchName, "ftp://ftpuser@files.example/")
+            Next
             File.Delete(sDestFile)
             rtbProgress.AppendText(vbCrLf & "Import into database finished.")
             rtbProgress.AppendText(vbCrLf & $"Time: {Now.ToString("yyyy-MM-dd HH:mm:ss")}")
@@ -387,7 +392,7 @@ Partial Public Class fDilatoEdit
         If Not IsNothing(cbArea.SelectedItem) OrElse Not cbArea.SelectedItem = "" Then
             ' ReadArea must have filled dtAreaEPSG first. An area missing from it makes
             ' vSelArea(0) throw.
-            Dim vSelArea() As DataRow = dtAreaEPSG.Select($"Area = '{cbArea.SelectedItem}'")
+            Dim vSelArea() As DataRow = dtAreaEPSG.Select($"Area = '{cbArea.SelectedItem.ToString.Replace("'", "''")}'")
             ' Value-type descriptions are shown in the area's language, not the UI language.
             Dim sLanguage As String = vSelArea(0).Item("Lang")
             Dim sValTypSql As String = "SELECT ValueType, Description FROM ValueType WHERE LangName = @LangName ORDER BY ValueType ASC;"
