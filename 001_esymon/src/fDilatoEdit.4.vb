@@ -130,9 +130,9 @@ Partial Public Class fDilatoEdit
 
             For Each sRowdata As String In sClipboardRows
 
-                ' TrimStart removes whitespace, including a line feed, left at the start of a row
+                ' TrimStart removes a line feed left at the start of a row
                 ' after the split.
-                Dim sRowValues As String() = sRowdata.TrimStart.Split(ControlChars.Tab)
+                Dim sRowValues As String() = sRowdata.TrimStart(ControlChars.Lf).Split(ControlChars.Tab)
 
                 'establish number of columns from first row
                 If fistRow = True Then
