@@ -30,10 +30,10 @@ Partial Public Class fDilatoEdit
     ''' </summary>
     Private Sub DeleteObj(iOIDs As List(Of Integer))
         For Each iOID In iOIDs
-            ' Name and area come from the combo boxes on every pass. The log row and the list
-            ' refresh use the current selection even when an OID is given.
-            Dim sObj = cbObject.SelectedItem.ToString
-            Dim sArea = cbArea.SelectedItem.ToString
+            ' Name and area come from the combo boxes, and from the point itself when an OID is
+            ' given. The list refresh uses the current selection.
+            Dim sObj As String = If(cbObject.SelectedItem Is Nothing, String.Empty, cbObject.SelectedItem.ToString)
+            Dim sArea As String = If(cbArea.SelectedItem Is Nothing, String.Empty, cbArea.SelectedItem.ToString)
 
             myStatusLabel.Text = PublicSubsFcsVars.LocRM.GetString("sMsg27_fAdd_Object") & ": " & sObj
             StatusStrip1.Refresh()
@@ -56,13 +56,15 @@ Partial Public Class fDilatoEdit
                 iOID = dt.Rows(0).Item(0)
                 sTyp = dt.Rows(0).Item(1)
             Else
-                sSql = "SELECT Type FROM Objects_pnts WHERE OID = " & iOID & ";"
+                sSql = "SELECT Type, Short_name, Area FROM Objects_pnts WHERE OID = " & iOID & ";"
                 da = New MySqlDataAdapter(sSql, conn)
                 dt = New DataTable
                 dt.Clear()
                 da.Fill(dt)
 
                 sTyp = dt.Rows(0).Item(0)
+                sObj = dt.Rows(0).Item(1).ToString
+                sArea = dt.Rows(0).Item(2).ToString
             End If
 
             ' The sample SIDs are read before any deletion. This DataTable must stay unchanged
@@ -203,6 +205,7 @@ Partial Public Class fDilatoEdit
                 conn.Close()
             End If
 
+            Dim lFiles2Del As New List(Of String)
             Try
                 ' delete from documents get file path
                 sSql = "SELECT Doc_link FROM Documents WHERE OID = " & iOID & ";"
@@ -222,7 +225,7 @@ Partial Public Class fDilatoEdit
                                 ' under sFTPSubDir in SFTP mode.
                                 If CheckIfFtpFileExists(dt.Rows(i).Item("Doc_link")) Then
                                     If CheckIfFileIsRelatedToOtherObject(dt.Rows(i).Item("Doc_link")) = False Then
-                                        DeleteFile(dt.Rows(i).Item("Doc_link"))
+                                        lFiles2Del.Add(dt.Rows(i).Item("Doc_link"))
                                     End If
                                 End If
                             Next
@@ -246,6 +249,11 @@ Partial Public Class fDilatoEdit
                 conn.Open()
                 com.ExecuteNonQuery()
                 conn.Close()
+
+                ' The files go only after their Documents rows are gone.
+                For Each sFile As String In lFiles2Del
+                    DeleteFile(sFile)
+                Next
 
             Catch ex As Exception
                 Dim vh As New VersionHelper
@@ -316,6 +324,10 @@ Partial Public Class fDilatoEdit
 
             Catch ex As WebException
                 Dim response As FtpWebResponse = CType(ex.Response, FtpWebResponse)
+                If response Is Nothing Then
+                    request.Abort()
+                    Return True
+                End If
                 If FtpStatusCode.ActionNotTakenFileUnavailable = response.StatusCode Then
                     'Does not exist
                     response.Close()
@@ -398,7 +410,7 @@ Partial Public Class fDilatoEdit
             Try
                 Using sftp = New SftpClient(sFTPLinq, iFTPPort, sFTPUserName, sFTPPassword)
                     sftp.Connect()
-                    sftp.DeleteFile("/" & sFTPSubDir & fileuri)
+                    sftp.DeleteFile("/" & sFTPSubDir & fileuri.Replace("\", "/"))
                     sftp.Disconnect()
                 End Using
                 Return "ok"
@@ -535,6 +547,7 @@ Partial Public Class fDilatoEdit
             For Each line In sTableLines
 
                 Dim splitLine = line.Split(New String() {" "}, StringSplitOptions.RemoveEmptyEntries)
+                If splitLine(0) = "total" Then Continue For
                 Dim bFile As Boolean = If(splitLine(0).Substring(0, 1) = "d", False, True)
                 Dim bDir As Boolean = If(splitLine(0).Substring(0, 1) = "d", True, False)
 
