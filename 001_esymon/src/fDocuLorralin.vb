@@ -40,7 +40,7 @@ Public Class fDocuLorralin
     ''' </summary>
     Public ReadOnly Property AreasEdited() As List(Of List(Of String))
         Get
-            Dim lOut = sAreasEdited.Distinct.ToList()
+            Dim lOut = sAreasEdited.GroupBy(Function(l) String.Join(vbTab, l)).Select(Function(g) g.First()).ToList()
             Return lOut
         End Get
     End Property
@@ -149,7 +149,7 @@ Public Class fDocuLorralin
 
                 Next
             Else
-                Dim cli As New SftpClient(sFTPLinq, iFTPPort, sFTPUserName, sFTPPassword)
+                Using cli As New SftpClient(sFTPLinq, iFTPPort, sFTPUserName, sFTPPassword)
                 Dim sFTPSubDirName = GetActualFTPFolderName("Dokumenty")
                 Dim remoteDirectory As String = "/" & sFTPSubDir & "/" & sFTPSubDirName & "/"
                 cli.Connect()
@@ -166,7 +166,7 @@ Public Class fDocuLorralin
                         With dgvImages.Rows(iRow)
                             .Cells(0).Value = sf.Name
                             .Cells(3).Value = Path.GetExtension(sf.FullName)
-                            .Cells(4).Value = sf.FullName
+                            .Cells(4).Value = "/" & sFTPSubDirName & "/" & sf.Name
                             .Cells(5).Value = Path.Combine(KnownFolders.GetPath(KnownFolder.Downloads), sf.Name)
                             .Cells(2).Value = Math.Round(sf.Length / 1000, 0)
                             .Cells(1).Value = sf.LastWriteTime
@@ -175,6 +175,7 @@ Public Class fDocuLorralin
 
                 Next
                 cli.Disconnect()
+                End Using
             End If
 
         Else
@@ -286,20 +287,20 @@ Public Class fDocuLorralin
 
                     Next
                 Else
-                    Dim cli As New SftpClient(sFTPLinq, iFTPPort, sFTPUserName, sFTPPassword)
+                    Using cli As New SftpClient(sFTPLinq, iFTPPort, sFTPUserName, sFTPPassword)
                     Dim sFTPSubDirName = GetActualFTPFolderName("Dokumenty")
                     Dim remoteDirectory As String = "/" & sFTPSubDir & "/" & sFTPSubDirName & "/"
                     cli.Connect()
                     Dim list As List(Of SftpFile) = cli.ListDirectory(remoteDirectory).Cast(Of SftpFile).ToList()
                     For Each sf As SftpFile In list
                         Dim foundRows() As DataRow
-                        foundRows = dt.Select("Doc_link = '" & Path.GetFileName(sf.FullName) & "'")
+                        foundRows = dt.Select("Doc_link = '/esymon/Documents/" & Path.GetFileName(sf.FullName) & "' OR Doc_link = '/Documents/" & Path.GetFileName(sf.FullName) & "'")
                         If foundRows.Count > 0 Then
                             Dim iRow As Integer = dgvImages.Rows.Add
                             With dgvImages.Rows(iRow)
                                 .Cells(0).Value = sf.Name
                                 .Cells(3).Value = Path.GetExtension(sf.FullName)
-                                .Cells(4).Value = sf.FullName
+                                .Cells(4).Value = "/" & sFTPSubDirName & "/" & sf.Name
                                 .Cells(5).Value = Path.Combine(KnownFolders.GetPath(KnownFolder.Downloads), sf.Name)
                                 .Cells(2).Value = Math.Round(sf.Length / 1000, 0)
                                 .Cells(1).Value = sf.LastWriteTime
@@ -307,6 +308,7 @@ Public Class fDocuLorralin
                         End If
                     Next
                     cli.Disconnect()
+                    End Using
                 End If
             Else
                 Call SestavImgTab()
@@ -463,6 +465,9 @@ Public Class fDocuLorralin
                 ProgressBar1.Value = 0
                 If sSFTPstatus = "error" Then
                     ToolStripStatusLabel1.Text = LocRM.GetString("sMsg11_fDocuments")
+                    StatusStrip1.Refresh()
+                    Cursor.Current = Cursors.Default
+                    Exit Sub
                 Else
                     ToolStripStatusLabel1.Text = LocRM.GetString("sMsg12_fDocuments")
                 End If
@@ -550,14 +555,16 @@ Public Class fDocuLorralin
                 Dim sSel As String = "In ("
                 Dim sSelF As String = ""
                 Dim lDocNames As New List(Of String)
+                Dim lFileNames As New List(Of String)
                 For Each row As DataGridViewRow In oSorce.SelectedRows
                     If Not row.IsNewRow Then
                         ' Parameter names are numbered by position: three selected rows give "In
                         ' (@Doc_name0, @Doc_name1, @Doc_name2)" once the trailing ", " is cut.
                         sSel = sSel & "@Doc_name" & lDocNames.Count & ", "
-                        ' Rows are matched on Doc_name, the file name without extension, as stored
-                        ' on upload.
+                        ' Rows are selected on Doc_name, the file name without extension, as stored
+                        ' on upload, and then narrowed to the selected file names.
                         lDocNames.Add(Path.GetFileNameWithoutExtension(row.Cells(0).Value))
+                        lFileNames.Add(row.Cells(0).Value.ToString())
                         sSelF = sSelF + (row.Cells(0).Value & ", ")
                     End If
                 Next
@@ -572,6 +579,9 @@ Public Class fDocuLorralin
                 Dim dt As New DataTable
                 dt.Clear()
                 da.Fill(dt)
+                For r As Integer = dt.Rows.Count - 1 To 0 Step -1
+                    If Not lFileNames.Contains(Path.GetFileName(dt.Rows(r)("Doc_link").ToString())) Then dt.Rows.RemoveAt(r)
+                Next
                 If dt.Rows.Count > 0 Then
                     Dim lOIDsd = New List(Of Integer)
                     For i = 0 To dt.Rows.Count - 1
@@ -801,6 +811,7 @@ Public Class fDocuLorralin
                 e.Cancel = True
             End If
 
+            opts.DownloadedBytes = 0
             Try
                 request = WebRequest.Create(uri)
                 request.Credentials = New NetworkCredential(opts.UserName, opts.Password)
@@ -1220,6 +1231,10 @@ Public Class fDocuLorralin
                 request.Abort()
             Catch ex As WebException
                 Dim response As FtpWebResponse = ex.Response
+                If response Is Nothing Then
+                    request.Abort()
+                    Return True
+                End If
                 If (FtpStatusCode.ActionNotTakenFileUnavailable = response.StatusCode) Then
                     response.Close()
                     response.Dispose()
@@ -1285,7 +1300,7 @@ Public Class fDocuLorralin
             Try
                 Using client As New SftpClient(sFTPLinq, iFTPPort, sFTPUserName, sFTPPassword)
                     client.Connect()
-                    client.DeleteFile("/" & sFTPSubDir & fileuri)
+                    client.DeleteFile("/" & sFTPSubDir & fileuri.Replace("\", "/"))
                     client.Disconnect()
                 End Using
                 Return "ok"
@@ -1317,7 +1332,7 @@ Public Class fDocuLorralin
             With dgvImages.Rows(iRow)
                 .Cells(0).Value = Path.GetFileName(file)
                 .Cells(1).Value = IO.File.GetLastWriteTime(file)
-                .Cells(2).Value = ReturnLocalFileSize(file)
+                .Cells(2).Value = Math.Round(ReturnLocalFileSize(file) / 1000, 0)
                 .Cells(3).Value = Path.GetExtension(file)
                 .Cells(4).Value = sServerFilePath
                 .Cells(5).Value = file
@@ -1387,6 +1402,16 @@ Public Class fDocuLorralin
     End Sub
     Private Sub bWorker_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles bWorker.RunWorkerCompleted
         ProgressBar1.Value = 0
+        If e.Error IsNot Nothing Then
+            Dim ver As New VersionHelper
+            Dim M As String = "Class: fDocuLorralin; Sub: bWorker_DoWork, Area: " & AreaName & ", User: " & UserName & getMacAddressHostName() & ", Version: " & ver.GetCurrentVersion
+            Using fMsg As New fErrorMessage(e.Error.Message, e.Error.ToString, M)
+                fMsg.ShowDialog()
+            End Using
+            ToolStripStatusLabel1.Text = LocRM.GetString("sMsg11_fDocuments")
+            StatusStrip1.Refresh()
+            Exit Sub
+        End If
         ToolStripStatusLabel1.Text = LocRM.GetString("Ready")
         StatusStrip1.Refresh()
         AddDocsToDGV()
@@ -1423,7 +1448,7 @@ Public Class fDocuLorralin
 
     Private Function DownloadFileAsync(source As String, destination As String, client As SftpClient) As Task
         Return Task.Run(Sub()
-                            Using output As Stream = New IO.FileStream(destination, FileMode.OpenOrCreate)
+                            Using output As Stream = New IO.FileStream(destination, FileMode.Create)
                                 client.DownloadFile(source, output)
                             End Using
                         End Sub)
@@ -1482,6 +1507,7 @@ Public Class fDocuLorralin
                 fMsg.ShowDialog()
             End Using
 
+            sSFTPstatus = "error"
             If cli.IsConnected Then cli.Disconnect()
 
         End Try
