@@ -10,7 +10,7 @@ Partial Public Class fDocuLorralinEdit
     Private sAreasEdited As New List(Of List(Of String))
     Public ReadOnly Property AreasEdited() As List(Of List(Of String))
         Get
-            Dim filteredList As List(Of List(Of String)) = sAreasEdited.Distinct.ToList
+            Dim filteredList As List(Of List(Of String)) = sAreasEdited.GroupBy(Function(l) String.Join(vbTab, l)).Select(Function(g) g.First()).ToList()
             Return filteredList
         End Get
     End Property
@@ -97,7 +97,7 @@ Partial Public Class fDocuLorralinEdit
             Dim drC As DataRow()
             ' dtAreaEPSG needs a row for every area in the combo, because drC(0) is read without a
             ' check.
-            drC = dtAreaEPSG.Select("Area = '" & cbArea.SelectedItem & "'")
+            drC = dtAreaEPSG.Select("Area = '" & cbArea.SelectedItem.ToString.Replace("'", "''") & "'")
             Dim sEPSG As String
             ' The ESRI code and description are shown only when the area has no EPSG code.
             If IsDBNull(drC(0)("epsgE")) Then
@@ -233,7 +233,17 @@ Partial Public Class fDocuLorralinEdit
         SQLCommand.Parameters.AddWithValue("@MetricPoint", newStaton)
         SQLCommand.Parameters.AddWithValue("@Depth", newDepth)
         SQLCommand.Parameters.AddWithValue("@Desc", newDesc)
-        SQLCommand.ExecuteNonQuery()
+        Try
+            SQLCommand.ExecuteNonQuery()
+        Catch
+            Try
+                Dim rollbackCommand As New MySqlCommand("ROLLBACK;", conn)
+                rollbackCommand.ExecuteNonQuery()
+            Finally
+                conn.Close()
+            End Try
+            Throw
+        End Try
 
         da = New MySqlDataAdapter("SELECT LAST_INSERT_ID() AS OID;", conn)
         dt = New DataTable
@@ -254,9 +264,8 @@ Partial Public Class fDocuLorralinEdit
         da.Fill(dt)
 
         ' The new point goes to the end of the ordering: a Max(Ord) of 41 gives Ord 42. On an
-        ' empty OrderObjects table Max(Ord) is NULL, so this step expects at least one existing
-        ' row.
-        Dim newOrd As Integer = dt.Rows(0).Item(0) + 1
+        ' empty OrderObjects table the maximum is read as 0, so the point gets Ord 1.
+        Dim newOrd As Integer = If(IsDBNull(dt.Rows(0).Item(0)), 0, dt.Rows(0).Item(0)) + 1
         sql = "INSERT INTO OrderObjects ( " _
                 & "OID, Ord, Short_name, Area" _
                 & " ) VALUES ( " & newOID & ", " & newOrd & ", @Name, @Area );"
@@ -352,7 +361,7 @@ Partial Public Class fDocuLorralinEdit
         Dim iColStopeIndex As Integer
         Dim iColDescIndex As Integer
 
-        ' The optional columns start at -1 and are used only when found at an index above 0. Name,
+        ' The optional columns start at -1 and are used only when found. Name,
         ' X, Y, RL and date start at 0.
         iColDepthIndex = -1
         iColStationIndex = -1
@@ -412,7 +421,7 @@ Partial Public Class fDocuLorralinEdit
         ' The Ord base is read once for the whole batch, and each row gets newOrd + i. Because i
         ' starts at 2, a Max(Ord) of 41 gives newOrd 42, and the first data row is stored with Ord
         ' 44.
-        Dim newOrd As Integer = dt.Rows(0).Item(0) + 1
+        Dim newOrd As Integer = If(IsDBNull(dt.Rows(0).Item(0)), 0, dt.Rows(0).Item(0)) + 1
 
         ' All rows of the batch take the area and type selected in the combos, not values from the
         ' grid.
@@ -437,14 +446,14 @@ Partial Public Class fDocuLorralinEdit
             Dim newStope As Object = DBNull.Value
             Dim newDesc As Object = DBNull.Value
 
-            If iColDepthIndex > 0 Then newDepth = dgvBatchBHs.Rows(i).Cells(iColDepthIndex).Value.ToString.Replace(",", ".")
-            If iColStationIndex > 0 Then newStation = dgvBatchBHs.Rows(i).Cells(iColStationIndex).Value.ToString.Replace(",", ".")
+            If iColDepthIndex >= 0 Then newDepth = dgvBatchBHs.Rows(i).Cells(iColDepthIndex).Value.ToString.Replace(",", ".")
+            If iColStationIndex >= 0 Then newStation = dgvBatchBHs.Rows(i).Cells(iColStationIndex).Value.ToString.Replace(",", ".")
             ' Convert.ToString turns an empty cell into an empty string, so these text columns
             ' store "" rather than NULL when the column is present.
-            If iColTubeIndex > 0 Then newTube = Convert.ToString(dgvBatchBHs.Rows(i).Cells(iColTubeIndex).Value)
-            If iColMouthIndex > 0 Then newMouth = Convert.ToString(dgvBatchBHs.Rows(i).Cells(iColMouthIndex).Value)
-            If iColStopeIndex > 0 Then newStope = Convert.ToString(dgvBatchBHs.Rows(i).Cells(iColStopeIndex).Value)
-            If iColDescIndex > 0 Then newDesc = Convert.ToString(dgvBatchBHs.Rows(i).Cells(iColDescIndex).Value)
+            If iColTubeIndex >= 0 Then newTube = Convert.ToString(dgvBatchBHs.Rows(i).Cells(iColTubeIndex).Value)
+            If iColMouthIndex >= 0 Then newMouth = Convert.ToString(dgvBatchBHs.Rows(i).Cells(iColMouthIndex).Value)
+            If iColStopeIndex >= 0 Then newStope = Convert.ToString(dgvBatchBHs.Rows(i).Cells(iColStopeIndex).Value)
+            If iColDescIndex >= 0 Then newDesc = Convert.ToString(dgvBatchBHs.Rows(i).Cells(iColDescIndex).Value)
 
             Dim SQLCommand As New MySqlCommand("START TRANSACTION;", conn)
             conn.Open()
@@ -467,7 +476,17 @@ Partial Public Class fDocuLorralinEdit
             SQLCommand.Parameters.AddWithValue("@MetricPoint", newStation)
             SQLCommand.Parameters.AddWithValue("@Depth", newDepth)
             SQLCommand.Parameters.AddWithValue("@Desc", newDesc)
-            SQLCommand.ExecuteNonQuery()
+            Try
+                SQLCommand.ExecuteNonQuery()
+            Catch
+                Try
+                    Dim rollbackCommand As New MySqlCommand("ROLLBACK;", conn)
+                    rollbackCommand.ExecuteNonQuery()
+                Finally
+                    conn.Close()
+                End Try
+                Throw
+            End Try
 
             da = New MySqlDataAdapter("SELECT LAST_INSERT_ID() AS OID;", conn)
             dt = New DataTable
