@@ -10,10 +10,10 @@ Partial Public Class fDocuLorralinEdit
 
     Private Sub DeleteObj(ByVal iOIDs As List(Of Integer))
         For Each iOID In iOIDs
-            ' The name and area come from the current combo selection on every pass, not from
-            ' iOID. Status text, error details and the Deleted_data record all use them.
-            Dim sObject As String = cbObject.SelectedItem.ToString
-            Dim sArea As String = cbArea.SelectedItem.ToString
+            ' The name and area come from the combo selection, and from the point itself when an
+            ' OID is given. Status text, error details and the Deleted_data record all use them.
+            Dim sObject As String = If(cbObject.SelectedItem Is Nothing, String.Empty, cbObject.SelectedItem.ToString)
+            Dim sArea As String = If(cbArea.SelectedItem Is Nothing, String.Empty, cbArea.SelectedItem.ToString)
             myStatusLabel.Text = PublicSubsFcsVars.LocRM.GetString("sMsg27_fAdd_Object") & ": " & sObject
             Me.Refresh()
             Dim sSQL As String
@@ -32,12 +32,14 @@ Partial Public Class fDocuLorralinEdit
                 iOID = CInt(data.Rows(0).Item(0))
                 sType = CStr(data.Rows(0).Item(1))
             Else
-                sSQL = "SELECT Type FROM Objects_pnts WHERE OID=" & iOID & ";"
+                sSQL = "SELECT Type, Short_name, Area FROM Objects_pnts WHERE OID=" & iOID & ";"
                 Dim adapter_a As New MySqlDataAdapter(sSQL, PublicSubsFcsVars.conn)
                 Dim data_a As New DataTable
                 data_a.Clear()
                 adapter_a.Fill(data_a)
                 sType = CStr(data_a.Rows(0).Item(0))
+                sObject = data_a.Rows(0).Item(1).ToString
+                sArea = data_a.Rows(0).Item(2).ToString
             End If
             ' Sample IDs are read before any delete, from the per-user view named with UserName,
             ' so they can still be targeted after the point row is gone.
@@ -65,6 +67,7 @@ Partial Public Class fDocuLorralinEdit
             ' that already ran stay done if a later step fails.
             sSQL = "DELETE FROM Objects_pnts WHERE OID = " & iOID & ";"
             Dim command1 As MySqlCommand = New MySqlCommand(sSQL, PublicSubsFcsVars.conn)
+            Try
             PublicSubsFcsVars.conn.Open()
             command1.ExecuteNonQuery()
             PublicSubsFcsVars.conn.Close()
@@ -78,6 +81,11 @@ Partial Public Class fDocuLorralinEdit
             PublicSubsFcsVars.conn.Open()
             command1.ExecuteNonQuery()
             PublicSubsFcsVars.conn.Close()
+            Finally
+                If PublicSubsFcsVars.conn.State = ConnectionState.Open Then
+                    PublicSubsFcsVars.conn.Close()
+                End If
+            End Try
             Dim sIn As String = "In ("
             If bDeleteValues = True Then
                 Try
@@ -219,7 +227,7 @@ Partial Public Class fDocuLorralinEdit
                 PublicSubsFcsVars.conn.Close()
             End Try
             ' The table list is fixed text and is written even when samples and values were kept.
-            ' Record holds the combo short name, and myDate holds local time as text.
+            ' Record holds the point's short name, and myDate holds local time as text.
             sSQL = "INSERT INTO Deleted_data ( myUser, Area, myTable, myColumn, Record, myDate ) VALUES ( @myUser, @Area, 'Objects_pnts,OrderObjects,ObjectsRL,(SampleTab,ValueTab),Documents', '<all>', @Record, @myDate );"
             command1 = New MySqlCommand(sSQL, PublicSubsFcsVars.conn)
             command1.Parameters.AddWithValue("@myUser", PublicSubsFcsVars.UserName)
@@ -274,7 +282,7 @@ Partial Public Class fDocuLorralinEdit
             Try
                 Using client As New Renci.SshNet.SftpClient(PublicSubsFcsVars.sFTPLinq, PublicSubsFcsVars.iFTPPort, PublicSubsFcsVars.sFTPUserName, PublicSubsFcsVars.sFTPPassword)
                     client.Connect()
-                    client.DeleteFile("/" & PublicSubsFcsVars.sFTPSubDir & fileuri)
+                    client.DeleteFile("/" & PublicSubsFcsVars.sFTPSubDir & fileuri.Replace("\", "/"))
                     client.Disconnect()
                 End Using
                 Return "ok"
@@ -306,6 +314,10 @@ Partial Public Class fDocuLorralinEdit
                 myWebRequest.Abort()
             Catch WebExcept As WebException
                 Dim myFtpWebResponse As FtpWebResponse = CType(WebExcept.Response, FtpWebResponse)
+                If myFtpWebResponse Is Nothing Then
+                    myWebRequest.Abort()
+                    Return True
+                End If
                 If FtpStatusCode.ActionNotTakenFileUnavailable = myFtpWebResponse.StatusCode Then
                     myFtpWebResponse.Close()
                     myFtpWebResponse.Dispose()
