@@ -16,14 +16,14 @@ Public Class fDummyProgress
         ProgressBar1.Refresh()
     End Sub
 
-    Private Sub fDummyProgress_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+    Private Async Sub fDummyProgress_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         Timer1.Start()
 
-        ' Blocks the UI thread for 10×iTime×100 ms (3 s gives 10×300 ms), so Tick closes the form
+        ' Waits 10×iTime×100 ms without blocking the UI thread (3 s gives 10×300 ms), so Tick closes the form
         ' only after the bar fills.
         For i = 1 To 10
             ProgressBar1.Increment(1)
-            System.Threading.Thread.Sleep(iTime * 100)
+            Await System.Threading.Tasks.Task.Delay(iTime * 100)
         Next
     End Sub
 
