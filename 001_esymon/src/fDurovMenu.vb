@@ -31,27 +31,27 @@ Public Class fDurovMenu
     End Sub
 
     Private Sub btFontTitle_Click(sender As Object, e As EventArgs) Handles btFontTitle.Click
-        FontDialog1.Font = PublicSubsFcsVars.fntTitleDurov
+        FontDialog1.Font = fntT
         If FontDialog1.ShowDialog() = DialogResult.OK Then fntT = FontDialog1.Font
     End Sub
 
     Private Sub btFontDate_Click(sender As Object, e As EventArgs) Handles btFontDate.Click
-        FontDialog1.Font = PublicSubsFcsVars.fntDateDurov
+        FontDialog1.Font = fntD
         If FontDialog1.ShowDialog() = DialogResult.OK Then fntD = FontDialog1.Font
     End Sub
 
     Private Sub btFontIons_Click(sender As Object, e As EventArgs) Handles btFontIons.Click
-        FontDialog1.Font = PublicSubsFcsVars.fntIonDurov
+        FontDialog1.Font = fntI
         If FontDialog1.ShowDialog() = DialogResult.OK Then fntI = FontDialog1.Font
     End Sub
 
     Private Sub btFontLegend_Click(sender As Object, e As EventArgs) Handles btFontLegend.Click
-        FontDialog1.Font = PublicSubsFcsVars.fntLegendDurov
+        FontDialog1.Font = fntL
         If FontDialog1.ShowDialog() = DialogResult.OK Then fntL = FontDialog1.Font
     End Sub
 
     Private Sub btFontAxes_Click(sender As Object, e As EventArgs) Handles btFontAxes.Click
-        FontDialog1.Font = PublicSubsFcsVars.fntPercentDurov
+        FontDialog1.Font = fntP
         If FontDialog1.ShowDialog() = DialogResult.OK Then fntP = FontDialog1.Font
     End Sub
 
