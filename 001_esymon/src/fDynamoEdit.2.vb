@@ -101,11 +101,13 @@ Partial Public Class fDynamoEdit
             ReadTypMonit(cbArea.SelectedItem)
 
             'Reading crs of the area
-            Dim aRowsEPSG As DataRow() = dtAreaEPSG.Select("Area = '" & cbArea.SelectedItem & "'")
+            Dim aRowsEPSG As DataRow() = dtAreaEPSG.Select("Area = '" & cbArea.SelectedItem.ToString.Replace("'", "''") & "'")
             Dim sAreaCRS As String
             ' When the area has no EPSG code, the ESRI code and description are shown instead,
             ' still under the "EPSG:" caption.
-            If IsDBNull(aRowsEPSG(0)("epsgE")) Then
+            If aRowsEPSG.Length = 0 Then
+                sAreaCRS = ""
+            ElseIf IsDBNull(aRowsEPSG(0)("epsgE")) Then
                 sAreaCRS = "EPSG: " & aRowsEPSG(0)("esriE") & ", Description: " & aRowsEPSG(0)("esriD")
             Else
                 sAreaCRS = "EPSG: " & aRowsEPSG(0)("epsgE") & ", Description: " & aRowsEPSG(0)("epsgD")
@@ -142,6 +144,7 @@ Partial Public Class fDynamoEdit
             ' sOutputType is read after the dialog closes. ReadAuthor reloads the list first so
             ' that a newly added author can be selected. An empty result clears the selection.
             Dim sInput As String = fAuth.sOutputType
+            fAuth.Dispose()
             ReadAuthor()
             If sInput = "" Then
                 cbAuthor.SelectedItem = Nothing
@@ -153,6 +156,7 @@ Partial Public Class fDynamoEdit
             ' reloaded.
             fAuth = New fAdd_TypMon("", "Authors")
             fAuth.ShowDialog()
+            fAuth.Dispose()
         End If
     End Sub
 
@@ -209,6 +213,7 @@ Partial Public Class fDynamoEdit
                 cmd = New MySqlCommand("START TRANSACTION;", conn)
 
                 conn.Open()
+                Try
                 cmd.ExecuteNonQuery() '  start transaction
 
                 sSQL = "INSERT INTO Objects_pnts ( OID, OrigID, Short_name, Area, Type, Lat_dec, Lon_dec, MetricPoint, Depth, Description ) VALUES ( null, null, @Name, @Area, @Type, @Lat, @Lon, @MetricPoint, @Depth, @Description );"
@@ -231,10 +236,6 @@ Partial Public Class fDynamoEdit
                 ' This OID links the new point's rows in OrderObjects, ObjectsRL and Objects_data.
                 Dim iOID As Integer = DT.Rows(0).Item("OID")
 
-                cmd = New MySqlCommand("COMMIT;", conn)
-                cmd.ExecuteNonQuery() ' apply command
-                conn.Close()
-
                 'Read order
                 sSQL = "SELECT Max(Ord) AS Maximum FROM OrderObjects;"
                 DT = New DataTable
@@ -243,18 +244,17 @@ Partial Public Class fDynamoEdit
                 DA.Fill(DT)
 
                 ' The order number is one above the highest Ord across all areas, not per area.
-                ' For example, a maximum of 41 gives 42. It needs OrderObjects to hold a row,
-                ' since Max returns NULL on an empty table.
-                Dim iOrd As Integer = DT.Rows(0).Item(0) + 1
+                ' For example, a maximum of 41 gives 42. When OrderObjects holds no row, Max
+                ' returns NULL and the order number is 1.
+                Dim iOrd As Integer = 1
+                If Not IsDBNull(DT.Rows(0).Item(0)) Then iOrd = DT.Rows(0).Item(0) + 1
 
                 'Insert in Order
                 sSQL = "INSERT INTO OrderObjects ( OID, Ord, Short_name, Area ) VALUES ( " & iOID & ", " & iOrd & ", @Name, @Area );"
                 cmd = New MySqlCommand(sSQL, conn)
                 cmd.Parameters.AddWithValue("@Name", sName)
                 cmd.Parameters.AddWithValue("@Area", sArea)
-                conn.Open()
                 cmd.ExecuteNonQuery()
-                conn.Close()
 
                 'Checking static level readings
                 If tbRL.Text <> "" Then
@@ -266,9 +266,7 @@ Partial Public Class fDynamoEdit
                     cmd = New MySqlCommand(sSQL, conn)
                     cmd.Parameters.AddWithValue("@Name", sName)
                     cmd.Parameters.AddWithValue("@RL", sRl)
-                    conn.Open()
                     cmd.ExecuteNonQuery()
-                    conn.Close()
                 End If
 
                 'Inserting limit value
@@ -279,10 +277,20 @@ Partial Public Class fDynamoEdit
                     cmd.Parameters.AddWithValue("@Name", sName)
                     cmd.Parameters.AddWithValue("@Area", sArea)
                     cmd.Parameters.AddWithValue("@ValPar", tbLimitValueAnFor.Text.Replace(","c, "."c))
-                    conn.Open()
                     cmd.ExecuteNonQuery()
-                    conn.Close()
                 End If
+
+                cmd = New MySqlCommand("COMMIT;", conn)
+                cmd.ExecuteNonQuery() ' apply command
+                Catch
+                    If conn.State = ConnectionState.Open Then
+                        cmd = New MySqlCommand("ROLLBACK;", conn)
+                        cmd.ExecuteNonQuery()
+                    End If
+                    Throw
+                Finally
+                    conn.Close()
+                End Try
 
                 'Reading new DGV
                 ReadObject(sArea, sType)
