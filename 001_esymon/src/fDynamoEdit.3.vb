@@ -48,7 +48,7 @@ Partial Public Class fDynamoEdit
         Dim i As Integer
 
         ' Columns are found by matching the localized header text in row 0. The optional ones stay
-        ' -1 when no header matches, and later they are read only when their index is above 0.
+        ' -1 when no header matches, and later they are read only when found.
         For i = 0 To dgvBatchBHs.Columns.Count - 1 Step 1
 
             Dim rCell As New DataGridViewComboBoxCell
@@ -104,12 +104,13 @@ Partial Public Class fDynamoEdit
 
         ' Ord for each new point is largestOrdValue + r, and r starts at 2. With Max(Ord) = 10,
         ' grid rows 2 and 3 get Ord 13 and 14.
-        Dim largestOrdValue As Integer = dtOrder.Rows(0)(0) + 1
+        Dim largestOrdValue As Integer = If(IsDBNull(dtOrder.Rows(0)(0)), 0, CInt(dtOrder.Rows(0)(0))) + 1
 
         Dim cboArea As String = cbArea.SelectedItem
         Dim cboMonit As String = cbMonit.SelectedItem
 
         'Увод точек объекта
+        Try
         For r As Integer = 2 To dgvBatchBHs.Rows.Count - 1 Step 1
 
             myStatusLabel.Text = LocRM.GetString("sMsg25_fAdd_Object") & " " & dgvBatchBHs.Rows(r).Cells(iColName).Value.ToString
@@ -129,16 +130,16 @@ Partial Public Class fDynamoEdit
             Dim sDescription As String = Nothing
 
 
-            If iColDepth > 0 AndAlso Not IsDBNull(dgvBatchBHs.Rows(r).Cells(iColDepth).Value) AndAlso Not (dgvBatchBHs.Rows(r).Cells(iColDepth).Value = "") Then
+            If iColDepth >= 0 AndAlso Not IsDBNull(dgvBatchBHs.Rows(r).Cells(iColDepth).Value) AndAlso Not (dgvBatchBHs.Rows(r).Cells(iColDepth).Value = "") Then
                 sD = dgvBatchBHs.Rows(r).Cells(iColDepth).Value.ToString.Replace(",", ".")
             End If
 
-            If iColStationing > 0 AndAlso Not IsDBNull(dgvBatchBHs.Rows(r).Cells(iColStationing).Value) AndAlso Not (dgvBatchBHs.Rows(r).Cells(iColStationing).Value = "") Then
+            If iColStationing >= 0 AndAlso Not IsDBNull(dgvBatchBHs.Rows(r).Cells(iColStationing).Value) AndAlso Not (dgvBatchBHs.Rows(r).Cells(iColStationing).Value = "") Then
                 sStationing = dgvBatchBHs.Rows(r).Cells(iColStationing).Value.ToString.Replace(",", ".")
             End If
 
-            If iColDescription > 0 AndAlso Not IsDBNull(dgvBatchBHs.Rows(r).Cells(iColDescription).Value) AndAlso Not (dgvBatchBHs.Rows(r).Cells(iColDescription).Value = "") Then
-                sDescription = dgvBatchBHs.Rows(r).Cells(iColDescription).Value.ToString.Replace(",", ".")
+            If iColDescription >= 0 AndAlso Not IsDBNull(dgvBatchBHs.Rows(r).Cells(iColDescription).Value) AndAlso Not (dgvBatchBHs.Rows(r).Cells(iColDescription).Value = "") Then
+                sDescription = dgvBatchBHs.Rows(r).Cells(iColDescription).Value.ToString
             End If
 
 
@@ -199,7 +200,7 @@ Partial Public Class fDynamoEdit
             End If
 
             'zapis limitnich hodnot
-            If iColLimitValue > 0 AndAlso Not IsDBNull(dgvBatchBHs.Rows(r).Cells(iColLimitValue).Value) AndAlso Not (dgvBatchBHs.Rows(r).Cells(iColLimitValue).Value = "") Then
+            If iColLimitValue >= 0 AndAlso Not IsDBNull(dgvBatchBHs.Rows(r).Cells(iColLimitValue).Value) AndAlso Not (dgvBatchBHs.Rows(r).Cells(iColLimitValue).Value = "") Then
 
                 ' Limit values are stored as Parameter 'limit_anfor' with a null Depth.
                 ' cbObjectDatalog_SelectedIndexChanged reads them back under the same name.
@@ -217,6 +218,17 @@ Partial Public Class fDynamoEdit
             End If
 
         Next
+        Catch
+            If conn.State <> ConnectionState.Closed Then
+                Try
+                    Dim rollbackCMD As New MySqlCommand("ROLLBACK;", conn)
+                    rollbackCMD.ExecuteNonQuery()
+                Finally
+                    conn.Close()
+                End Try
+            End If
+            Throw
+        End Try
 
         ' This adds one area/type pair per click, so repeated imports into the same area add
         ' duplicates.
