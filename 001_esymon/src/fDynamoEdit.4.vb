@@ -199,29 +199,44 @@ Partial Public Class fDynamoEdit
                         sDel += dt.Rows(i).Item("SID") & ", "
                     Next i
                     sDel = Strings.Left(sDel, Len(sDel) - 2) & ")"
-                    ' SampleTab and ValueTab are deleted as separate statements, each on its own
-                    ' open and close, with no enclosing transaction.
-                    sqlSID = "DELETE FROM SampleTab WHERE SID " & sDel & ";"
-                    Dim myCmd As MySqlCommand = New MySqlCommand(sqlSID, conn)
-                    conn.Open()
-                    myCmd.ExecuteNonQuery()
-                    conn.Close()
-                    sqlSID = "DELETE FROM ValueTab WHERE SID " & sDel & ";"
-                    myCmd = New MySqlCommand(sqlSID, conn)
-                    conn.Open()
-                    myCmd.ExecuteNonQuery()
-                    conn.Close()
-                    'zápis informace o smazání do tabulky Deleted
-                    sqlSID = "INSERT INTO Deleted_data ( myUser, Area, myTable, myColumn, Record, myDate ) VALUES ( @user, @area, 'SampleTab,ValueTab', 'Dynamometric data', @record, @myDate );"
-                    myCmd = New MySqlCommand(sqlSID, conn)
-                    myCmd.Parameters.AddWithValue("@user", UserName)
-                    myCmd.Parameters.AddWithValue("@area", CStr(cbArea.SelectedItem))
-                    ' The logged record is "object, date" exactly as shown in the combo boxes.
-                    myCmd.Parameters.AddWithValue("@record", cbObj2Del.SelectedItem & ", " & cbDate2Del.SelectedItem)
-                    myCmd.Parameters.AddWithValue("@myDate", Format(Now, "yyyy-MM-dd HH:mm:ss"))
-                    conn.Open()
-                    myCmd.ExecuteNonQuery()
-                    conn.Close()
+                    ' SampleTab and ValueTab are deleted and the deletion is logged as separate
+                    ' statements inside one transaction on a single open connection.
+                    Try
+                        Dim myCmd As MySqlCommand = New MySqlCommand("START TRANSACTION;", conn)
+                        conn.Open()
+                        myCmd.ExecuteNonQuery()
+                        sqlSID = "DELETE FROM SampleTab WHERE SID " & sDel & ";"
+                        myCmd = New MySqlCommand(sqlSID, conn)
+                        myCmd.ExecuteNonQuery()
+                        sqlSID = "DELETE FROM ValueTab WHERE SID " & sDel & ";"
+                        myCmd = New MySqlCommand(sqlSID, conn)
+                        myCmd.ExecuteNonQuery()
+                        'zápis informace o smazání do tabulky Deleted
+                        sqlSID = "INSERT INTO Deleted_data ( myUser, Area, myTable, myColumn, Record, myDate ) VALUES ( @user, @area, 'SampleTab,ValueTab', 'Dynamometric data', @record, @myDate );"
+                        myCmd = New MySqlCommand(sqlSID, conn)
+                        myCmd.Parameters.AddWithValue("@user", UserName)
+                        myCmd.Parameters.AddWithValue("@area", CStr(cbArea.SelectedItem))
+                        ' The logged record is "object, date" exactly as shown in the combo boxes.
+                        myCmd.Parameters.AddWithValue("@record", cbObj2Del.SelectedItem & ", " & cbDate2Del.SelectedItem)
+                        myCmd.Parameters.AddWithValue("@myDate", Format(Now, "yyyy-MM-dd HH:mm:ss"))
+                        myCmd.ExecuteNonQuery()
+                        myCmd = New MySqlCommand("COMMIT;", conn)
+                        myCmd.ExecuteNonQuery()
+                        conn.Close()
+                    Catch ex As Exception
+                        Dim kde As String = "Class: fDynamoEdit; Sub: btDeleteData_Click, Additional: " & sqlSID & ", Area: " & cbArea.SelectedItem & ", User: " & UserName & getMacAddressHostName()
+                        Using dialog = New fErrorMessage(ex.Message, ex.ToString, kde)
+                            dialog.ShowDialog()
+                        End Using
+                        If conn.State = ConnectionState.Open Then
+                            Try
+                                Dim rbCmd As MySqlCommand = New MySqlCommand("ROLLBACK;", conn)
+                                rbCmd.ExecuteNonQuery()
+                            Catch
+                            End Try
+                            conn.Close()
+                        End If
+                    End Try
                 End If
                 ' Rereads the dates so the deleted date disappears from the list.
                 ReadDates2Del(cbArea.SelectedItem, cbMonit.SelectedItem, cbObj2Del.SelectedItem)
