@@ -19,9 +19,10 @@ Partial Public Class fDynamoEdit
 #End Region
 
     Private Sub DeleteObj(ByVal iOIDs As List(Of Integer))
+        Try
         For Each iOID As Integer In iOIDs
 
-            Dim strObj As String = cbObject.SelectedItem.ToString
+            Dim strObj As String = CStr(cbObject.SelectedItem)
             Dim strArea As String = cbArea.SelectedItem.ToString
 
             'Show update
@@ -34,8 +35,7 @@ Partial Public Class fDynamoEdit
             Dim dt As DataTable
             Dim sType As String
             ' An OID of 0 means the object is looked up from the current area and object
-            ' selections. Every pass also reads strObj and strArea from those selections, whatever
-            ' iOID is.
+            ' selections. Otherwise strObj is taken from the object's own row.
             If iOID = 0 Then
                 strSQL = "SELECT OID, Type FROM Objects_pnts " &
                          "WHERE Short_name=@ShortName And Area=@Area;"
@@ -50,12 +50,15 @@ Partial Public Class fDynamoEdit
                 iOID = dt.Rows(0).Item(0)
                 sType = dt.Rows(0).Item(1)
             Else
-                strSQL = "SELECT Type FROM Objects_pnts WHERE OID=" & iOID & ";"
+                strSQL = "SELECT Type, Short_name FROM Objects_pnts WHERE OID=" & iOID & ";"
                 da = New MySqlDataAdapter(strSQL, conn)
                 dt = New DataTable
                 dt.Clear()
                 da.Fill(dt)
                 sType = dt.Rows(0).Item(0)
+                strObj = dt.Rows(0).Item(1).ToString
+                myStatusLabel.Text = LocRM.GetString("sMsg27_fAdd_Object") & ": " & strObj
+                Me.Refresh()
             End If
 
             'Ask for deleting of samples if an OID has Samples
@@ -222,6 +225,7 @@ Partial Public Class fDynamoEdit
             End If
 
             'Ask user to delete files from the server
+            Dim lFiles2Del As New List(Of String)
             Try
                 strSQL = "SELECT Doc_link FROM Documents " &
                          "WHERE OID = " & iOID & ";"
@@ -239,7 +243,7 @@ Partial Public Class fDynamoEdit
                             ' deleted whatever the user answers here.
                             If CheckIfFtpFileExists(dt.Rows(i).Item("Doc_link")) = True Then
                                 If CheckIfFileIsRelatedToOtherObject(dt.Rows(i).Item("Doc_link")) = False Then
-                                    DeleteFile(dt.Rows(i).Item("Doc_link"))
+                                    lFiles2Del.Add(dt.Rows(i).Item("Doc_link"))
                                 End If
                             End If
                         Next
@@ -267,6 +271,11 @@ Partial Public Class fDynamoEdit
                 conn.Open()
                 com.ExecuteNonQuery()
                 conn.Close()
+
+                ' The files go only after their Documents rows are gone.
+                For Each sFile As String In lFiles2Del
+                    DeleteFile(sFile)
+                Next
             Catch ex As Exception
                 'Handle error
                 Dim objErr As New VersionHelper
@@ -315,6 +324,9 @@ Partial Public Class fDynamoEdit
             myStatusLabel.Text = LocRM.GetString("sMsg14_fHGEdit")
             Me.Refresh()
         Next
+        Finally
+            If conn.State = ConnectionState.Open Then conn.Close()
+        End Try
     End Sub
     Private Function DeleteFile(ByVal fileuri As String) As String
         'Deletes a file from the server, but what if it is used by erosion point?
@@ -391,6 +403,10 @@ Partial Public Class fDynamoEdit
             Catch ex As WebException
                 ' Any exception other than WebException is not caught here and reaches the caller.
                 Dim response As FtpWebResponse = ex.Response
+                If response Is Nothing Then
+                    request.Abort()
+                    Return True
+                End If
                 ' Only reply 550 (file unavailable) counts as missing. Any other FTP error falls
                 ' through and returns True, so the caller then tries to delete the file.
                 If FtpStatusCode.ActionNotTakenFileUnavailable = response.StatusCode Then
@@ -411,7 +427,12 @@ Partial Public Class fDynamoEdit
                 client.Connect()
 
                 'Lists a directory content
-                Dim dirs As IEnumerable(Of ISftpFile) = client.ListDirectory("/" & sFTPSubDir & Path.GetDirectoryName(fileUri).Replace("\", "/"))
+                Dim dirs As IEnumerable(Of ISftpFile)
+                Try
+                    dirs = client.ListDirectory("/" & sFTPSubDir & Path.GetDirectoryName(fileUri).Replace("\", "/"))
+                Catch ex As Renci.SshNet.Common.SftpPathNotFoundException
+                    Return False
+                End Try
 
                 'Search whether a specified directory exists
                 Dim SftpDirectory As List(Of SftpFile) = dirs.Cast(Of SftpFile)().ToList()
