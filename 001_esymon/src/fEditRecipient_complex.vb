@@ -80,6 +80,7 @@ Public Class fEditRecipient_complex
             ReadRecipTable()
             ReadRecip(sArea, sMon)
         End If
+        Rec.Dispose()
     End Sub
     Private Sub tsmiDelete_Click(sender As Object, e As EventArgs) Handles tsmiDelete.Click
         Dim Area As String
@@ -131,11 +132,11 @@ Public Class fEditRecipient_complex
 
     Dim dtRecipients As DataTable
     Private Sub ReadRecipTable()
-        Dim myArea As String = "In ("
+        Dim myArea As String = "In ('*', "
         For i = 0 To dtAreaEPSG.Rows.Count - 1
             myArea += "@Area" & i & ", "
         Next
-        ' Drops the trailing ", " and closes the list, so three areas give "In (@Area0, @Area1,
+        ' Drops the trailing ", " and closes the list, so three areas give "In ('*', @Area0, @Area1,
         ' @Area2)".
         myArea = Microsoft.VisualBasic.Left(myArea, Len(myArea) - 2) & ")"
         Dim strSelectCommand As String = "SELECT * FROM AlertRecipients WHERE Area " & myArea & ";"
@@ -159,10 +160,10 @@ Public Class fEditRecipient_complex
                 ' With no area chosen, only rows whose Area is the literal '*' are shown.
                 drowRecip = dtRecipients.Select("Area = '*'")
             Case sArea <> "" And sType = ""
-                drowRecip = dtRecipients.Select("Area = '" & sArea & "'")
+                drowRecip = dtRecipients.Select("Area = '" & sArea.Replace("'", "''") & "'")
             Case Else
 
-                drowRecip = dtRecipients.Select("Area = '" & sArea & "' AND TypMon = '" & sType & "'")
+                drowRecip = dtRecipients.Select("Area = '" & sArea.Replace("'", "''") & "' AND TypMon = '" & sType.Replace("'", "''") & "'")
         End Select
         ' Clear also removes the columns, which is why they are added again below.
         lvRecipients.Clear()
