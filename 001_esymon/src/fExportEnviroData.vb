@@ -77,7 +77,7 @@ Public Class fExportEnviroData
     End Sub
     Private Sub cbArea_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbArea.SelectedIndexChanged
         If Not IsNothing(cbArea.SelectedItem) Then
-            Dim foundRows() As DataRow = dtAreaEPSG.Select("Area = '" & cbArea.SelectedItem & "'")
+            Dim foundRows() As DataRow = dtAreaEPSG.Select("Area = '" & cbArea.SelectedItem.ToString.Replace("'", "''") & "'")
             ' Lang chooses which Parameter_<Lang> table ReadParameters reads for this area.
             sLangLocal = foundRows(0)("Lang")
             ReadTypMonit(cbArea.SelectedItem)
@@ -203,7 +203,9 @@ Public Class fExportEnviroData
             ctl.ClipboardCopyMode = DataGridViewClipboardCopyMode.EnableAlwaysIncludeHeaderText
             Dim oDataObj As DataObject = ctl.GetClipboardContent()
             ' Passing True keeps the data on the clipboard after the application closes.
-            Clipboard.SetDataObject(oDataObj, True)
+            If Not IsNothing(oDataObj) Then
+                Clipboard.SetDataObject(oDataObj, True)
+            End If
         End If
     End Sub
     Private Sub tsmiCopyNoHead_Click(sender As Object, e As EventArgs) Handles tsmiCopyNoHead.Click
@@ -214,7 +216,9 @@ Public Class fExportEnviroData
         If Not IsNothing(ctl) Then
             ctl.ClipboardCopyMode = DataGridViewClipboardCopyMode.EnableWithoutHeaderText
             Dim oDataObj As DataObject = ctl.GetClipboardContent()
-            Clipboard.SetDataObject(oDataObj, True)
+            If Not IsNothing(oDataObj) Then
+                Clipboard.SetDataObject(oDataObj, True)
+            End If
         End If
     End Sub
     Private Sub ReadArea()
@@ -251,6 +255,7 @@ Public Class fExportEnviroData
         ' cbMonit_SelectedIndexChanged ignores.
         cbMonit.SelectedItem = Nothing
         cbMonit.Items.Clear()
+        lvObjects.Items.Clear()
 
         If ds.Rows.Count = 0 Then
             myStatusLabel.Text = LocRM.GetString("sMsg1_fHGEdit")
@@ -468,7 +473,7 @@ Public Class fExportEnviroData
             Dim sMaterial As String = dtInp.Rows(i).Item("Material")
             ' The unit column is picked by material, for example material "Water" reads
             ' Unit_water.
-            If IsDBNull(foundRows(0).Item("Unit_" & sMaterial.ToLower)) Then
+            If Not dtParameters.Columns.Contains("Unit_" & sMaterial.ToLower) OrElse IsDBNull(foundRows(0).Item("Unit_" & sMaterial.ToLower)) Then
                 tmpObjDepPar.sUnit = ""
             Else
                 tmpObjDepPar.sUnit = foundRows(0).Item("Unit_" & sMaterial.ToLower)
