@@ -10,7 +10,7 @@ Partial Public Class fExtenzoEdit
     ''' </summary>
     Public ReadOnly Property AreasEdited() As List(Of List(Of String))
         Get
-            Dim aep As List(Of List(Of String)) = sAreasEdited.Distinct.ToList
+            Dim aep As List(Of List(Of String)) = sAreasEdited.GroupBy(Function(l) String.Join(vbTab, l)).Select(Function(g) g.First).ToList
             Return aep
         End Get
     End Property
@@ -104,10 +104,12 @@ Partial Public Class fExtenzoEdit
         If IsNothing(cbArea.SelectedItem) = False Then
             ReadTypMonit(cbArea.SelectedItem)
             ' Takes the first row as the area's CRS entry.
-            Dim EPSGr() As DataRow = dtAreaEPSG.Select("Area = '" & cbArea.SelectedItem & "'")
-            Dim crs As String
+            Dim EPSGr() As DataRow = dtAreaEPSG.Select("Area = '" & cbArea.SelectedItem.ToString.Replace("'", "''") & "'")
+            Dim crs As String = ""
             ' Areas without an EPSG code fall back to the ESRI code and description.
-            If IsDBNull(EPSGr(0).Item("epsgE")) = True Then
+            If EPSGr.Length = 0 Then
+                crs = ""
+            ElseIf IsDBNull(EPSGr(0).Item("epsgE")) = True Then
                 crs = "EPSG: " & EPSGr(0).Item("esriE") & ", Description: " & EPSGr(0).Item("esriD")
             Else
                 crs = "EPSG: " & EPSGr(0).Item("epsgE") & ", Description: " & EPSGr(0).Item("epsgD")
@@ -137,6 +139,7 @@ Partial Public Class fExtenzoEdit
 
             ' An empty sOutputType leaves no author selected.
             Dim outp As String = dlg.sOutputType
+            dlg.Dispose()
             ' The author list is reloaded before the selection is set, so a newly added author is
             ' already among the items.
             ReadAuthor()
@@ -148,6 +151,7 @@ Partial Public Class fExtenzoEdit
         Else
             dlg = New fAdd_TypMon("", "Authors")
             dlg.ShowDialog()
+            dlg.Dispose()
         End If
     End Sub
 
@@ -207,39 +211,49 @@ Partial Public Class fExtenzoEdit
             ' LAST_INSERT_ID is tracked per connection, so the insert and the ID query must run
             ' inside this one open connection before it closes.
             Dim cmd As New MySqlCommand("START TRANSACTION;", conn)
-            conn.Open()
-            cmd.ExecuteNonQuery()
-
-            sSQL = "INSERT INTO Objects_pnts ( OID, OrigID, Short_name, Area, Type, Lat_dec, Lon_dec, MetricPoint, Depth, Description ) " &
-                    "VALUES ( null, null, @Name, @Area, @Type, @Lat, @Lon, @Metric, @Depth, @Desc );"
-            cmd = New MySqlCommand(sSQL, conn)
-            cmd.Parameters.AddWithValue("@Name", OName)
-            cmd.Parameters.AddWithValue("@Area", Area)
-            cmd.Parameters.AddWithValue("@Type", typm)
-            ' The Y text goes to Lat_dec and the X text to Lon_dec.
-            cmd.Parameters.AddWithValue("@Lat", Y)
-            cmd.Parameters.AddWithValue("@Lon", X)
-            cmd.Parameters.AddWithValue("@Metric", Stationing)
-            cmd.Parameters.AddWithValue("@Depth", Depth)
-            cmd.Parameters.AddWithValue("@Desc", Desc)
-            cmd.ExecuteNonQuery()
-            adap = New MySqlDataAdapter("SELECT LAST_INSERT_ID() AS OID;", conn)
             Dim tbl As New DataTable
-            tbl.Clear()
-            adap.Fill(tbl)
-            Dim OID As Integer = tbl.Rows(0).Item("OID")
-            cmd = New MySqlCommand("COMMIT;", conn)
-            cmd.ExecuteNonQuery()
-            conn.Close()
+            Dim OID As Integer
+            conn.Open()
+            Try
+                cmd.ExecuteNonQuery()
 
+                sSQL = "INSERT INTO Objects_pnts ( OID, OrigID, Short_name, Area, Type, Lat_dec, Lon_dec, MetricPoint, Depth, Description ) " &
+                        "VALUES ( null, null, @Name, @Area, @Type, @Lat, @Lon, @Metric, @Depth, @Desc );"
+                cmd = New MySqlCommand(sSQL, conn)
+                cmd.Parameters.AddWithValue("@Name", OName)
+                cmd.Parameters.AddWithValue("@Area", Area)
+                cmd.Parameters.AddWithValue("@Type", typm)
+                ' The Y text goes to Lat_dec and the X text to Lon_dec.
+                cmd.Parameters.AddWithValue("@Lat", Y)
+                cmd.Parameters.AddWithValue("@Lon", X)
+                cmd.Parameters.AddWithValue("@Metric", Stationing)
+                cmd.Parameters.AddWithValue("@Depth", Depth)
+                cmd.Parameters.AddWithValue("@Desc", Desc)
+                cmd.ExecuteNonQuery()
+                adap = New MySqlDataAdapter("SELECT LAST_INSERT_ID() AS OID;", conn)
+                tbl.Clear()
+                adap.Fill(tbl)
+                OID = tbl.Rows(0).Item("OID")
+                cmd = New MySqlCommand("COMMIT;", conn)
+                cmd.ExecuteNonQuery()
+            Catch
+                cmd = New MySqlCommand("ROLLBACK;", conn)
+                cmd.ExecuteNonQuery()
+                Throw
+            Finally
+                conn.Close()
+            End Try
+
+            Try
             sSQL = "SELECT Max(Ord) AS Maximum FROM OrderObjects;"
             tbl = New DataTable
             adap = New MySqlDataAdapter(sSQL, conn)
             tbl.Clear()
             adap.Fill(tbl)
             ' The new object is ordered after the highest existing Ord, e.g. a maximum of 41 gives
-            ' 42.
-            Dim ord As Integer = tbl.Rows(0).Item(0) + 1
+            ' 42. An empty OrderObjects gives NULL, and then 1.
+            Dim ord As Integer = 1
+            If Not IsDBNull(tbl.Rows(0).Item(0)) Then ord = tbl.Rows(0).Item(0) + 1
 
             ' OID and ord are integers from the queries above, so they are concatenated directly
             ' while the text values stay parameters.
@@ -265,6 +279,9 @@ Partial Public Class fExtenzoEdit
                 cmd.ExecuteNonQuery()
                 conn.Close()
             End If
+            Finally
+                If conn.State <> ConnectionState.Closed Then conn.Close()
+            End Try
 
             ' Reloads the object list so the new point shows at once.
             ReadObject(Area, typm)
