@@ -22,16 +22,15 @@ Partial Public Class fExtenzoEdit
             Me.Refresh()
         Else
             ' Dep, Staa, sDesc and sVary start at -1. The others stay 0 when no header matches, so
-            ' a missing name, coordinate or date column reads column 0. Every optional column is
-            ' tested with > 0, so one placed in column 0 is ignored.
+            ' a missing name, coordinate or date column reads column 0. Those four are tested
+            ' with >= 0, so one placed in column 0 is used.
             Dim Vys, Zem_X, Zem_Y, Dep, RLev, Day, Staa, sDesc, sVary As Integer
             Staa = -1
             Dep = -1
             sDesc = -1
             sVary = -1
 
-            ' Requires a 'displacement' row in dtParameters. drs(0) is read for every column, not
-            ' only when a limit column exists.
+            ' Without a 'displacement' row in dtParameters there is no limit column.
             Dim drs() As DataRow = dtParameters.Select("Uni_name = 'displacement'")
 
             For q As Integer = 0 To dgvBatchBHs.Columns.Count - 1
@@ -45,7 +44,7 @@ Partial Public Class fExtenzoEdit
                 If cmb.Value = LocRM.GetString("Depth") Then Dep = q
                 If cmb.Value = LocRM.GetString("Stationing") Then Staa = q
                 If LocRM.GetString("Description") = cmb.Value Then sDesc = q
-                If LocRM.GetString("LimitValue") & " - " & drs(0)("Param_name").ToString = cmb.Value Then sVary = q
+                If drs.Count > 0 AndAlso LocRM.GetString("LimitValue") & " - " & drs(0)("Param_name").ToString = cmb.Value Then sVary = q
             Next
 
             Dim insertQuery, strError, sArea, sMonit As String
@@ -56,14 +55,19 @@ Partial Public Class fExtenzoEdit
             Dim sda As New MySqlDataAdapter(insertQuery, conn)
             dt.Clear()
             sda.Fill(dt)
-            ' MAX over an empty OrderObjects yields NULL, so this assumes the table already holds
-            ' rows. Example: Max(Ord) 10 gives iLastRow 11, and data rows 2, 3, 4 get Ord 13, 14,
+            ' MAX over an empty OrderObjects yields NULL, which counts as 0 here. Example:
+            ' Max(Ord) 10 gives iLastRow 11, and data rows 2, 3, 4 get Ord 13, 14,
             ' 15, since j starts at 2.
-            iLastRow = dt.Rows(0).Item(0) + 1
+            If IsDBNull(dt.Rows(0).Item(0)) Then
+                iLastRow = 1
+            Else
+                iLastRow = dt.Rows(0).Item(0) + 1
+            End If
 
             sArea = cbArea.SelectedItem
             sMonit = cbMonit.SelectedItem
 
+            Try
             For j As Integer = 2 To dgvBatchBHs.Rows.Count - 1
                 myStatusLabel.Text = LocRM.GetString("sMsg25_fAdd_Object") & " " & dgvBatchBHs.Rows(j).Cells(Vys).Value.ToString
                 Me.Refresh()
@@ -76,55 +80,69 @@ Partial Public Class fExtenzoEdit
                 Lev_s = Nothing
                 Staa_s = Nothing
                 Desc_s = Nothing
-                If Dep > 0 AndAlso IsDBNull(dgvBatchBHs.Rows(j).Cells(Dep).Value) = False AndAlso Not dgvBatchBHs.Rows(j).Cells(Dep).Value = "" Then
+                If Dep >= 0 AndAlso IsDBNull(dgvBatchBHs.Rows(j).Cells(Dep).Value) = False AndAlso Not dgvBatchBHs.Rows(j).Cells(Dep).Value = "" Then
                     ' The Depth column value goes to Lev_s and is stored in Depth.
                     Lev_s = dgvBatchBHs.Rows(j).Cells(Dep).Value.ToString().Replace(",", ".")
                 End If
 
-                If Staa > 0 AndAlso IsDBNull(dgvBatchBHs.Rows(j).Cells(Staa).Value) = False AndAlso Not dgvBatchBHs.Rows(j).Cells(Staa).Value = "" Then
+                If Staa >= 0 AndAlso IsDBNull(dgvBatchBHs.Rows(j).Cells(Staa).Value) = False AndAlso Not dgvBatchBHs.Rows(j).Cells(Staa).Value = "" Then
                     Staa_s = dgvBatchBHs.Rows(j).Cells(Staa).Value.ToString().Replace(",", ".")
                 End If
 
-                If sDesc > 0 AndAlso IsDBNull(dgvBatchBHs.Rows(j).Cells(sDesc).Value) = False AndAlso Not dgvBatchBHs.Rows(j).Cells(sDesc).Value = "" Then
-                    Desc_s = dgvBatchBHs.Rows(j).Cells(sDesc).Value.ToString().Replace(",", ".")
+                If sDesc >= 0 AndAlso IsDBNull(dgvBatchBHs.Rows(j).Cells(sDesc).Value) = False AndAlso Not dgvBatchBHs.Rows(j).Cells(sDesc).Value = "" Then
+                    Desc_s = dgvBatchBHs.Rows(j).Cells(sDesc).Value.ToString()
                 End If
 
                 Dim MyConnection2 As New MySql.Data.MySqlClient.MySqlCommand("START TRANSACTION;", conn)
                 ' LAST_INSERT_ID is kept per server session, so the insert and the read of the new
                 ' OID must run on this one open connection before it is closed.
-                conn.Open()
-                MyConnection2.ExecuteNonQuery()
-                ' OID is passed as null and then read back through LAST_INSERT_ID.
-                insertQuery = "INSERT INTO Objects_pnts ( OID, OrigID, Short_name, Area," _
-                             & " Type, Lat_dec, Lon_dec," _
-                             & " MetricPoint, Depth, Description ) VALUES (" _
-                             & " null, null, @Short_name, @Area," _
-                             & " @Type, @Lat_dec," _
-                             & " @Lon_dec, @MetricPoint," _
-                             & " @Depth, @Description );"
+                Dim iOID As Integer
+                Try
+                    conn.Open()
+                    MyConnection2.ExecuteNonQuery()
+                    ' OID is passed as null and then read back through LAST_INSERT_ID.
+                    insertQuery = "INSERT INTO Objects_pnts ( OID, OrigID, Short_name, Area," _
+                                 & " Type, Lat_dec, Lon_dec," _
+                                 & " MetricPoint, Depth, Description ) VALUES (" _
+                                 & " null, null, @Short_name, @Area," _
+                                 & " @Type, @Lat_dec," _
+                                 & " @Lon_dec, @MetricPoint," _
+                                 & " @Depth, @Description );"
 
-                MyConnection2 = New MySql.Data.MySqlClient.MySqlCommand(insertQuery, conn)
-                MyConnection2.Parameters.AddWithValue("@Short_name", BH)
-                MyConnection2.Parameters.AddWithValue("@Area", sArea)
-                MyConnection2.Parameters.AddWithValue("@Type", sMonit)
-                ' Latitude_Y feeds Lat_dec and Longitude_X feeds Lon_dec.
-                MyConnection2.Parameters.AddWithValue("@Lat_dec", Zem_y_s)
-                MyConnection2.Parameters.AddWithValue("@Lon_dec", Zem_x_s)
-                MyConnection2.Parameters.AddWithValue("@MetricPoint", If(Staa_s Is Nothing, DBNull.Value, CObj(Staa_s)))
-                MyConnection2.Parameters.AddWithValue("@Depth", If(Lev_s Is Nothing, DBNull.Value, CObj(Lev_s)))
-                MyConnection2.Parameters.AddWithValue("@Description", If(Desc_s Is Nothing, DBNull.Value, CObj(Desc_s)))
-                MyConnection2.ExecuteNonQuery()
+                    MyConnection2 = New MySql.Data.MySqlClient.MySqlCommand(insertQuery, conn)
+                    MyConnection2.Parameters.AddWithValue("@Short_name", BH)
+                    MyConnection2.Parameters.AddWithValue("@Area", sArea)
+                    MyConnection2.Parameters.AddWithValue("@Type", sMonit)
+                    ' Latitude_Y feeds Lat_dec and Longitude_X feeds Lon_dec.
+                    MyConnection2.Parameters.AddWithValue("@Lat_dec", Zem_y_s)
+                    MyConnection2.Parameters.AddWithValue("@Lon_dec", Zem_x_s)
+                    MyConnection2.Parameters.AddWithValue("@MetricPoint", If(Staa_s Is Nothing, DBNull.Value, CObj(Staa_s)))
+                    MyConnection2.Parameters.AddWithValue("@Depth", If(Lev_s Is Nothing, DBNull.Value, CObj(Lev_s)))
+                    MyConnection2.Parameters.AddWithValue("@Description", If(Desc_s Is Nothing, DBNull.Value, CObj(Desc_s)))
+                    MyConnection2.ExecuteNonQuery()
 
-                sda = New MySqlDataAdapter("SELECT LAST_INSERT_ID() AS OID;", conn)
-                dt = New DataTable
-                dt.Clear()
-                sda.Fill(dt)
-                Dim iOID As Integer = dt.Rows(0)("OID")
+                    sda = New MySqlDataAdapter("SELECT LAST_INSERT_ID() AS OID;", conn)
+                    dt = New DataTable
+                    dt.Clear()
+                    sda.Fill(dt)
+                    iOID = dt.Rows(0)("OID")
 
-                ' Only the Objects_pnts insert sits inside the transaction. The OrderObjects,
-                ' ObjectsRL and limit inserts below each commit on their own.
-                MyConnection2 = New MySql.Data.MySqlClient.MySqlCommand("COMMIT;", conn)
-                MyConnection2.ExecuteNonQuery()
+                    ' Only the Objects_pnts insert sits inside the transaction. The OrderObjects,
+                    ' ObjectsRL and limit inserts below each commit on their own.
+                    MyConnection2 = New MySql.Data.MySqlClient.MySqlCommand("COMMIT;", conn)
+                    MyConnection2.ExecuteNonQuery()
+                Catch
+                    If conn.State <> ConnectionState.Closed Then
+                        Try
+                            Dim cmdRollback As New MySql.Data.MySqlClient.MySqlCommand("ROLLBACK;", conn)
+                            cmdRollback.ExecuteNonQuery()
+                        Catch
+                        Finally
+                            conn.Close()
+                        End Try
+                    End If
+                    Throw
+                End Try
                 conn.Close()
 
                 insertQuery = "INSERT INTO OrderObjects ( OID, Ord, Short_name," _
@@ -160,7 +178,7 @@ Partial Public Class fExtenzoEdit
 
                 ' Limit_type takes the monitoring type, and the limit is always tied to the
                 ' displacement parameter.
-                If (sVary > 0 AndAlso IsDBNull(dgvBatchBHs.Rows(j).Cells(sVary).Value) = False AndAlso Not dgvBatchBHs.Rows(j).Cells(sVary).Value = "") Then
+                If (sVary >= 0 AndAlso IsDBNull(dgvBatchBHs.Rows(j).Cells(sVary).Value) = False AndAlso Not dgvBatchBHs.Rows(j).Cells(sVary).Value = "") Then
 
                     Dim PID As Integer = dtParameters.Select("Uni_name = 'displacement'")(0).Item("PID")
                     Dim Param_name As String = dtParameters.Select("Uni_name = 'displacement'")(0).Item("Param_name")
@@ -179,6 +197,9 @@ Partial Public Class fExtenzoEdit
                     conn.Close()
                 End If
             Next
+            Finally
+                If conn.State <> ConnectionState.Closed Then conn.Close()
+            End Try
             Dim areaAdded As New List(Of String)
             areaAdded.Add(sArea)
             areaAdded.Add(sMonit)
