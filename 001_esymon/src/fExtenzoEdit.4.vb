@@ -122,6 +122,7 @@ Partial Public Class fExtenzoEdit
                 Dim myCommand As MySqlCommand = New MySqlCommand(sSQL, conn)
                 ' Each statement opens and closes the shared connection on its own. If one throws,
                 ' the statements after it do not run.
+                Try
                 conn.Open()
                 myCommand.ExecuteNonQuery()
                 conn.Close()
@@ -143,6 +144,9 @@ Partial Public Class fExtenzoEdit
                 conn.Open()
                 myCommand.ExecuteNonQuery()
                 conn.Close()
+                Finally
+                    If conn.State <> ConnectionState.Closed Then conn.Close()
+                End Try
             End If
 
             ' Reloading drops the deleted date from cbDate2Del and clears dgvData2Del.
@@ -383,7 +387,7 @@ Partial Public Class fExtenzoEdit
         If (Not IsNothing(cbArea.SelectedItem) OrElse cbArea.SelectedItem <> "") Then
             ' Requires dtAreaEPSG to have been filled by ReadArea with a row for the selected
             ' area. Otherwise rowsACode(0) fails.
-            Dim rowsACode As DataRow() = dtAreaEPSG.Select("Area = '" & cbArea.SelectedItem & "'")
+            Dim rowsACode As DataRow() = dtAreaEPSG.Select("Area = '" & CStr(cbArea.SelectedItem).Replace("'", "''") & "'")
             Dim sLang As String = rowsACode(0)!Lang
 
 
