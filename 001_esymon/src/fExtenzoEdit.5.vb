@@ -37,7 +37,7 @@ Partial Public Class fExtenzoEdit
         dtMonObjectLim = dtText
 
         'vyfiltruju jazyk
-        Dim drs() As DataRow = dtAreaEPSG.Select($"Area = '{cbArea.SelectedItem}'")
+        Dim drs() As DataRow = dtAreaEPSG.Select($"Area = '{cbArea.SelectedItem.ToString.Replace("'", "''")}'")
         ' drs(0) requires the selected area to have a row in dtAreaEPSG; with no match this throws
         ' before the parameter query runs.
         Dim Lang As String = drs(0)("Lang")
@@ -244,7 +244,7 @@ Partial Public Class fExtenzoEdit
             'parse each line in the string into the dt
             For Each dr As String In tableRows
                 'split the row at the tabs into a temporary array
-                Dim drRowArray As String() = dr.TrimStart.Split(ControlChars.Tab)
+                Dim drRowArray As String() = dr.TrimStart(ControlChars.Lf).Split(ControlChars.Tab)
 
                 'based on the first row, recreate the datatype for each column
                 'the number of columns will be determined by the number of items
@@ -351,9 +351,10 @@ Partial Public Class fExtenzoEdit
             cell.Items.Add(LocRM.GetString("Depth"))
             cell.Items.Add(LocRM.GetString("Stationing"))
             cell.Items.Add(LocRM.GetString("Description"))
-            ' drs(0) needs at least one displacement row in dtParameters. The red status message
-            ' alone does not stop this loop.
-            cell.Items.Add(LocRM.GetString("LimitValue") & " - " & drs(0)("Param_name").ToString)
+            ' The limit item is offered only when dtParameters has at least one displacement row.
+            If drs.Count > 0 Then
+                cell.Items.Add(LocRM.GetString("LimitValue") & " - " & drs(0)("Param_name").ToString)
+            End If
         Next
 
         'vyplněním hlavní sloupců v druhém řádku
