@@ -23,10 +23,11 @@ Partial Public Class fExtenzoEdit
     ''' </summary>
     Private Sub DeleteObj(ByVal iOIDs As List(Of Integer))
 
+        Try
         For Each iOIDIt In iOIDs
 
             Dim iOID As Integer = iOIDIt
-            Dim sProfName As String = cbObject.SelectedItem.ToString
+            Dim sProfName As String = CStr(cbObject.SelectedItem)
             Dim sArea As String = cbArea.SelectedItem.ToString
 
             myStatusLabel.Text = LocRM.GetString("sMsg27_fAdd_Object") & ": " & sProfName
@@ -49,12 +50,15 @@ Partial Public Class fExtenzoEdit
                 iOID = CInt(dt.Rows(0).Item(0))
                 sType = CStr(dt.Rows(0).Item(1))
             Else
-                sSQL = "SELECT Type FROM Objects_pnts WHERE OID=" & iOID & ";"
+                sSQL = "SELECT Type, Short_name FROM Objects_pnts WHERE OID=" & iOID & ";"
                 da = New MySqlDataAdapter(sSQL, conn)
                 dt = New DataTable
                 dt.Clear()
                 da.Fill(dt)
                 sType = CStr(dt.Rows(0).Item(0))
+                sProfName = dt.Rows(0).Item(1).ToString
+                myStatusLabel.Text = LocRM.GetString("sMsg27_fAdd_Object") & ": " & sProfName
+                Refresh()
             End If
             ' This dt must not be reassigned before the SID list is built further down, because
             ' that list is read from these same rows.
@@ -204,6 +208,7 @@ Partial Public Class fExtenzoEdit
                 conn.Close()
             End If
 
+            Dim lFiles2Del As New List(Of String)
             Try
                 sSQL = "SELECT Doc_link FROM Documents WHERE OID = " & iOID & ";"
                 da = New MySqlDataAdapter(sSQL, conn)
@@ -222,7 +227,7 @@ Partial Public Class fExtenzoEdit
                             ' server.
                             If CheckIfFtpFileExists(dt.Rows(i)("Doc_link")) AndAlso CheckIfFileIsRelatedToOtherObject(dt.Rows(i)("Doc_link")) = False Then
                                 'znebi se datoteke
-                                DeleteFile(dt.Rows(i)("Doc_link"))
+                                lFiles2Del.Add(dt.Rows(i)("Doc_link"))
                             End If
                         Next
                     End If
@@ -247,6 +252,11 @@ Partial Public Class fExtenzoEdit
                 conn.Open()
                 cmd.ExecuteNonQuery()
                 conn.Close()
+
+                ' The files go only after their Documents rows are gone.
+                For Each sFile As String In lFiles2Del
+                    DeleteFile(sFile)
+                Next
             Catch ex As Exception
                 Dim MyVer As New VersionHelper
                 Dim sMoreInfo = "Class: fExtenzoEdit; Sub: DeleteObj, DELETE FROM Documents, " & "Area: " & cbArea.SelectedItem & ", SQL: " & sSQL & ", User: " & UserName & getMacAddressHostName() & ", Version: " & MyVer.GetCurrentVersion
@@ -288,6 +298,9 @@ Partial Public Class fExtenzoEdit
             myStatusLabel.Text = LocRM.GetString("sMsg14_fHGEdit")
             Refresh()
         Next
+        Finally
+            If conn.State = ConnectionState.Open Then conn.Close()
+        End Try
 
     End Sub
 
@@ -348,7 +361,8 @@ Partial Public Class fExtenzoEdit
     ''' <summary>
     ''' For FTP, the file is reported missing only when SIZE fails with 550
     ''' (ActionNotTakenFileUnavailable). Any other WebException still returns True. For SFTP,
-    ''' connection and listing errors reach the caller.
+    ''' a missing folder counts as a missing file; connection and other listing errors reach the
+    ''' caller.
     ''' </summary>
     Function CheckIfFtpFileExists(ByVal fileUri As String) As Boolean
         If sFTPType.ToLower = "ftp" Then
@@ -366,15 +380,17 @@ Partial Public Class fExtenzoEdit
             Catch ex As WebException
                 Dim response = DirectCast(ex.Response, FtpWebResponse)
 
-                If FtpStatusCode.ActionNotTakenFileUnavailable = response.StatusCode Then
+                If response IsNot Nothing AndAlso FtpStatusCode.ActionNotTakenFileUnavailable = response.StatusCode Then
                     response.Close()
                     response.Dispose()
                     request.Abort()
                     Return False
                 Else
 
-                    response.Close()
-                    response.Dispose()
+                    If response IsNot Nothing Then
+                        response.Close()
+                        response.Dispose()
+                    End If
                     request.Abort()
                 End If
 
@@ -388,7 +404,12 @@ Partial Public Class fExtenzoEdit
                 sftp.Connect()
                 ' Path.GetDirectoryName turns "/" into "\" on Windows, so it is switched back. For
                 ' example, "docs/a/b.pdf" lists "/" & sFTPSubDir & "docs/a".
-                Dim ff As IEnumerable(Of Renci.SshNet.Sftp.ISftpFile) = sftp.ListDirectory("/" & sFTPSubDir & Path.GetDirectoryName(fileUri).Replace("\", "/"))
+                Dim ff As IEnumerable(Of Renci.SshNet.Sftp.ISftpFile)
+                Try
+                    ff = sftp.ListDirectory("/" & sFTPSubDir & Path.GetDirectoryName(fileUri).Replace("\", "/"))
+                Catch ex As Renci.SshNet.Common.SftpPathNotFoundException
+                    Return False
+                End Try
                 Dim dc As List(Of Renci.SshNet.Sftp.SftpFile) = ff.Cast(Of Renci.SshNet.Sftp.SftpFile).ToList
                 Dim lc As List(Of String) = New List(Of String)
 
