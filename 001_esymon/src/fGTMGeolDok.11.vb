@@ -79,6 +79,7 @@ Partial Public Class fGTMGeolDok
         ' table is read even when online, but only the offline branches below use it.
         Dim reader As XmlReader = XmlReader.Create("paramtranslatsch.xml", New XmlReaderSettings())
         TempTable.ReadXmlSchema(reader)
+        reader.Close()
         TempTable.ReadXml(sAppLocal & "dtParamTranslat.xml")
         ' Offline, the user picks a language from the distinct Lang values in the local file. If
         ' the dialog is not confirmed, LocLangName keeps whatever value it already had.
@@ -258,6 +259,7 @@ Partial Public Class fGTMGeolDok
         If bIsOffline Then
             Dim TempTable = New DataTable
             TempTable.ReadXmlSchema(reader)
+            reader.Close()
             TempTable.ReadXml(sAppLocal & "dtParamTranslat.xml")
             Dim myRows() As DataRow = TempTable.Select("Lang = '" & LocLangName & "' AND Kod LIKE ('Pho%')", "Kod Asc")
             dt = TempTable.Clone
@@ -265,6 +267,7 @@ Partial Public Class fGTMGeolDok
                 dt.ImportRow(row)
             Next
         Else
+            reader.Close()
             Dim cmd = "SELECT Parameter FROM ParamTranslat WHERE Lang = @lang AND Kod LIKE ('Pho%') ORDER BY Kod;"
             Dim da = New MySqlDataAdapter(cmd, conn)
             da.SelectCommand.Parameters.AddWithValue("@lang", LangName)
