@@ -15,7 +15,11 @@ Partial Public Class fGTMGeolDok
         bUploading = True
 
         'Test spojeni a pripadne obnoveni
-        If Not CheckAndUpdateMySQLConnection(conn) Then Return
+        If Not CheckAndUpdateMySQLConnection(conn) Then
+            Cursor.Current = Cursors.Default
+            bUploading = False
+            Return
+        End If
 
         Try
 
