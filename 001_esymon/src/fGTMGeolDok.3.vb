@@ -306,8 +306,8 @@ Partial Public Class fGTMGeolDok
 
                 For r = 0 To dgvImages.Rows.Count - 1 Step 1
                     Dim sText As String = dgvImages.Rows(r).Cells(3).Value
-                    dr = pointTable.Select(LangName & " = '" & sText & "'")
-                    If dr(0).Item("Kod") = "PhoA" Then
+                    dr = pointTable.Select(LangName & " = '" & Replace(sText, "'", "''") & "'")
+                    If dr.Length > 0 AndAlso dr(0).Item("Kod") = "PhoA" Then
                         bMaOA = True
                         Exit For
                     End If
@@ -384,8 +384,8 @@ Partial Public Class fGTMGeolDok
 
                 For Each dr2 As DataGridViewRow In dgvImages.Rows
                     Dim sText As String = dr2.Cells(3).Value
-                    dr = pointTable.Select(LangName & " = '" & sText & "'")
-                    If dr(0).Item("Kod") = "PhoB" Then
+                    dr = pointTable.Select(LangName & " = '" & Replace(sText, "'", "''") & "'")
+                    If dr.Length > 0 AndAlso dr(0).Item("Kod") = "PhoB" Then
                         dr2.Selected = True
                     End If
                 Next
@@ -432,7 +432,7 @@ Partial Public Class fGTMGeolDok
         End If
 
         ' See if EPSG code E is null.
-        Dim dr() As DataRow = dtAreaEPSG.Select("Area = '" & cbArea.SelectedItem & "'")
+        Dim dr() As DataRow = dtAreaEPSG.Select("Area = '" & Replace(cbArea.SelectedItem.ToString, "'", "''") & "'")
         Dim sEpsg As String
         ' Without an EPSG code, the ESRI code and description are shown instead.
         If IsDBNull(dr(0).Item("epsgE")) Then
