@@ -15,11 +15,12 @@ Partial Public Class fGTMGeolDok
         If CheckAndUpdateMySQLConnection(conn) = False Then
             Exit Sub
         End If
-        ' The face is matched on name, tube, portal and stope only, not on area, and the first
+        ' The face is matched on area, name, tube, portal and stope, and the first
         ' matching row's OID is used.
-        Dim strSQL As String = "SELECT OID FROM Objects_pnts WHERE Short_name = @name AND Tube = @tube AND Mouth = @mouth AND Stope = @stope;"
+        Dim strSQL As String = "SELECT OID FROM Objects_pnts WHERE Area = @area AND Short_name = @name AND Tube = @tube AND Mouth = @mouth AND Stope = @stope;"
         Dim Table1 As New DataTable()
         Dim Adapter As New MySqlDataAdapter(strSQL, conn)
+        Adapter.SelectCommand.Parameters.AddWithValue("@area", If(CStr(cbArea.SelectedItem), ""))
         Adapter.SelectCommand.Parameters.AddWithValue("@name", tbFaceNum.Text)
         Adapter.SelectCommand.Parameters.AddWithValue("@tube", CStr(cbTunnelTube.SelectedItem))
         Adapter.SelectCommand.Parameters.AddWithValue("@mouth", CStr(cbTunnelMouth.SelectedItem))
@@ -44,6 +45,7 @@ Partial Public Class fGTMGeolDok
             Adapter.Fill(Table1)
             If Table1.Rows.Count = 0 Then
                 MsgBox(LocRM.GetString("sMsg91_fGTMGeolDok"), MsgBoxStyle.Exclamation, LocRM.GetString("sLbl1_fGTMGeolDok"))
+                formRV.Dispose()
                 Exit Sub
             Else
                 ' The table name returned by FillTable4Report picks the layout type: "btx" uses
@@ -55,6 +57,7 @@ Partial Public Class fGTMGeolDok
                 End If
                 If DRReportDefinition.Count = 0 Then
                     MsgBox(LocRM.GetString("sMsg91_fGTMGeolDok"), MsgBoxStyle.Exclamation, LocRM.GetString("sLbl1_fGTMGeolDok"))
+                    formRV.Dispose()
                     Exit Sub
                 End If
             End If
