@@ -162,7 +162,7 @@ Partial Public Class fGTMGeolDok
         ' Example: a highest Ord of 41 gives 42. On the edit path the object's OrderObjects row is
         ' deleted and rewritten with this value, so a re-saved object moves to the end of the
         ' order.
-        Dim iOrd As Integer = CInt(dt.Rows(0).Item(0) + 1)
+        Dim iOrd As Integer = If(IsDBNull(dt.Rows(0).Item(0)), 1, CInt(dt.Rows(0).Item(0)) + 1)
 
         '-- ziskam si z DB slovnik fotodokumentace -------------------------------------------------------------------------------
         sSql = "SELECT Kod,
@@ -182,6 +182,8 @@ Partial Public Class fGTMGeolDok
 
         Dim sIn_WayPlace As String = ""
         Dim sIn_WayPlace2 As String = ""
+        Dim lOldDocFiles As New List(Of String)
+        Dim lNewDocFiles As New List(Of String)
 
         ' For an existing object only: collects the files, row IDs and sample IDs that the script
         ' below deletes.
@@ -197,15 +199,10 @@ Partial Public Class fGTMGeolDok
             dt.Clear()
             da.Fill(dt)
 
-            ' The object's documentation files are deleted from the server now, while the SQL
-            ' script is still only being prepared. If the save is abandoned later or the script
-            ' fails, nothing in this handler puts these files back.
+            ' The object's documentation files are only noted here. They are deleted from the
+            ' server after the SQL script has run, unless the new save uses the same path.
             For iR As Integer = 0 To dt.Rows.Count - 1
-                ' A file is deleted only if it exists on the server, so a file that is already
-                ' missing does not stop the save.
-                If CheckIfFtpFileExists(CStr(dt.Rows(iR).Item("Value"))) Then
-                    DeleteFile(CStr(dt.Rows(iR).Item("Value")))
-                End If
+                lOldDocFiles.Add(CStr(dt.Rows(iR).Item("Value")))
             Next
 
             ' All GeolDokTab rows of the object are collected with their SIDs, so both the rows
@@ -953,7 +950,7 @@ Partial Public Class fGTMGeolDok
                 ' through the LangName column of dt_Phodok. A type missing from that dictionary
                 ' leaves drT empty and drT(0) throws. The catch below then abandons the save
                 ' before the script is run.
-                Dim drT() As DataRow = dt_Phodok.Select(LangName & " = '" & sPhotoType & "'")
+                Dim drT() As DataRow = dt_Phodok.Select(LangName & " = '" & Replace(sPhotoType, "'", "''") & "'")
 
                 Dim sFileNameOnly As String = Path.GetFileName(CStr(dgvImages.Rows(i).Cells(2).Value))
                 ' The database stores the server path: the FTP root, the current Geol_dok folder
@@ -971,6 +968,7 @@ Partial Public Class fGTMGeolDok
                 ' The local path is queued for upload, while the database gets the server path
                 ' built above.
                 sFileNamesUploaded.Add(CStr(dgvImages.Rows(i).Cells(2).Value))
+                lNewDocFiles.Add(sFileName)
 
                 'sPhoType - pokud je prvni nahrazuji, pokud je dalsi, pridavam
                 If CStr(drT(0).Item("Kod")) = "PhoA" Then 'modely
@@ -1428,9 +1426,9 @@ Partial Public Class fGTMGeolDok
                             If dt.Rows(i).Item(j) <> drOpravy(0).Item("Value") Then
 
                                 If IsDBNull(drOpravy(0).Item("OldGeolDok")) OrElse drOpravy(0).Item("OldGeolDok") = "" Then
-                                    sOldGeolDok = "Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig Entity: " & sEnt & " at " & dt.Columns(j).ColumnName & " of " & dt.Rows(i).Item(j)
+                                    sOldGeolDok = "Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig Entity: " & sEnt & " at " & dt.Columns(j).ColumnName & " of " & drOpravy(0).Item("Value")
                                 Else
-                                    sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig Entity: " & sEnt & " at " & dt.Columns(j).ColumnName & " of " & dt.Rows(i).Item(j)
+                                    sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig Entity: " & sEnt & " at " & dt.Columns(j).ColumnName & " of " & drOpravy(0).Item("Value")
                                 End If
 
                                 sEdited = UserName & ", " & CStr(Now.ToString)
@@ -2737,6 +2735,11 @@ Partial Public Class fGTMGeolDok
             ' All statements are executed only at the very end, so an error from Script.Execute
             ' also lands here. In that case sSql holds the last statement that was built, not the
             ' one the server rejected.
+            Try
+                Dim cmdRollback As New MySqlCommand("ROLLBACK", conn)
+                cmdRollback.ExecuteNonQuery()
+            Catch exRb As Exception
+            End Try
             Dim sMsg As String = "Class: fGTMGeolDok; Sub: btSave_Click, INSERT INTO GeolDokTab, Area: " & sArea & ", SQL: " & sSql & ", User: " & UserName & getMacAddressHostName() & ", Version: " & V.GetCurrentVersion
 
             Using fFMe As New fErrorMessage(ex.Message, ex.ToString, sMsg)
@@ -2750,6 +2753,14 @@ Partial Public Class fGTMGeolDok
 
             Exit Sub
         End Try
+
+        ' A file is deleted only if it exists on the server, so a file that is already
+        ' missing does not stop the save.
+        For Each sOldDoc As String In lOldDocFiles
+            If Not lNewDocFiles.Contains(sOldDoc) AndAlso CheckIfFtpFileExists(sOldDoc) Then
+                DeleteFile(sOldDoc)
+            End If
+        Next
 
         Dim lSablona(1) As String
         lSablona(0) = sArea
