@@ -502,6 +502,8 @@ Partial Public Class fGTMGeolDok
                 fMessage.ShowDialog()
             End Using
             If client.IsConnected Then client.Disconnect()
+        Finally
+            client.Dispose()
         End Try
     End Sub
 
@@ -570,12 +572,12 @@ Partial Public Class fGTMGeolDok
 
         Dim extension As String = Path.GetExtension(selectedRow.Cells(2).Value)
         ' Drops the leading dot, so ".jpg" gives the filter "JPG Image (.jpg)|*.jpg".
-        extension = extension.Substring(1, extension.Length - 1)
+        extension = extension.TrimStart("."c)
         SaveFileDialog1.Filter = extension.ToUpper() & " Image (." & extension & ")|*." & extension
         SaveFileDialog1.InitialDirectory = Path.GetFullPath(Path.GetDirectoryName(selectedRow.Cells(2).Value))
         SaveFileDialog1.RestoreDirectory = True
         If SaveFileDialog1.ShowDialog() = DialogResult.OK Then
-            File.Copy(selectedRow.Cells(2).Value, SaveFileDialog1.FileName)
+            File.Copy(selectedRow.Cells(2).Value, SaveFileDialog1.FileName, True)
         End If
     End Sub
 
