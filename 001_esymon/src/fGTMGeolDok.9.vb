@@ -42,20 +42,22 @@ Partial Public Class fGTMGeolDok
         ' is therefore stored on the server under the original name.
         sFTPFileUri = sFTPLinq & GetActualFTPFolderName("Geol_dok") & "/" & sFileName
         bUploadNotFinished = True
-        Dim request As FtpWebRequest = WebRequest.Create(sFTPFileUri)
+        Dim request As FtpWebRequest
 
         ' The only way out of this loop is a Return. Answering Yes in the error prompt runs the
         ' existence check and the upload again from the start.
         Do While bUploadNotFinished
+            request = WebRequest.Create(sFTPFileUri)
             Try
                 If CheckIfFtpFileExists(sFTPFileUri) Then
                     ' The view name depends on the user and cannot be a parameter, so only the
                     ' file name is bound.
-                    Dim sSQL As String = "SELECT * FROM vSampleGeolDok_" & UserName & " WHERE Value like @fileName;"
+                    Dim sSQL As String = "SELECT * FROM vSampleGeolDok_" & UserName & " WHERE Value = @fileName OR Value like @filePath;"
                     Dim sdaT As New MySqlDataAdapter(sSQL, conn)
-                    ' The leading % makes this match any stored Value that ends with the file
-                    ' name, so values that hold a full URI or path still match.
-                    sdaT.SelectCommand.Parameters.AddWithValue("@fileName", "%" & sFileName)
+                    ' A stored Value matches when it equals the file name or ends with "/" and the
+                    ' file name, so values that hold a full URI or path still match.
+                    sdaT.SelectCommand.Parameters.AddWithValue("@fileName", sFileName)
+                    sdaT.SelectCommand.Parameters.AddWithValue("@filePath", "%/" & sFileName.Replace("\", "\\").Replace("%", "\%").Replace("_", "\_"))
                     Dim dtT As New DataTable
                     dtT.Clear()
                     sdaT.Fill(dtT)
@@ -136,6 +138,10 @@ Partial Public Class fGTMGeolDok
                 request.Abort()
             Catch ex As WebException
                 Dim response As FtpWebResponse = ex.Response
+                If response Is Nothing Then
+                    request.Abort()
+                    Return True
+                End If
                 ' Only the 550 "file unavailable" reply means the file is absent. Any other FTP
                 ' error reply falls through and the file is reported as existing.
                 If FtpStatusCode.ActionNotTakenFileUnavailable = response.StatusCode Then
@@ -345,7 +351,7 @@ Partial Public Class fGTMGeolDok
                 Frm.ShowDialog()
             End Using
         End Try
-        Return True
+        Return String.Empty
     End Function
 
     ''' <summary>
@@ -353,7 +359,7 @@ Partial Public Class fGTMGeolDok
     ''' </summary>
     Private Function GetNumberFromString(ByVal sInput As String) As Double
         Try
-            If Not IsNumeric(sInput) Then
+            If Not IsNumeric(sInput) OrElse Not sInput.Contains(CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator) Then
                 ' In cultures whose decimal separator is not '.', dots are turned into the local
                 ' separator. For example, with ',' as separator, "2.5" becomes "2,5" and parses as
                 ' 2.5.
@@ -365,7 +371,7 @@ Partial Public Class fGTMGeolDok
                 Return CDbl(sInput)
             End If
         Catch ex As Exception
-            If ex.Message Like "Conversion from % is not valid" Then
+            If ex.Message Like "Conversion from * is not valid*" Then
                 MsgBox(LocRM.GetString("sMsg93_fGTMGeolDok"), MsgBoxStyle.Exclamation, LocRM.GetString("sLbl1_fGTMGeolDok"))
             Else
                 MsgBox(ex.Message, MsgBoxStyle.Exclamation, LocRM.GetString("sLbl1_fGTMGeolDok"))
@@ -489,7 +495,7 @@ Partial Public Class fGTMGeolDok
         dtR1.Rows.Add(Row)
 
         Row = dtR1.NewRow()
-        Row(0) = "Medium - High"
+        Row(0) = "Medium"
         Row(1) = "16-29"
         Row(2) = "25-50"
         Row(3) = "1-2"
