@@ -177,6 +177,7 @@ Public Class fGTMPhotoDoc
             ' No format is passed here. A bitmap created in memory is written with the PNG
             ' encoder, which matches the extension forced above.
             bmp.Save(sFile)
+            bmp.Dispose()
 
             For Each myControl As Control In FlowLayoutPanel1.Controls
                 Try
@@ -210,7 +211,9 @@ Public Class fGTMPhotoDoc
                 ' Only the first dropped file is used. Image.FromFile keeps the file open while
                 ' the image is in use. A file that cannot be read leaves the slot's previous image
                 ' in place.
+                Dim oldImg As Image = mypb.Image
                 mypb.Image = Image.FromFile(sFiles(0))
+                If oldImg IsNot Nothing Then oldImg.Dispose()
             Catch ex As Exception
                 MessageBox.Show("Problem opening file ")
 
@@ -640,6 +643,11 @@ Public Class fGTMPhotoDoc
     Private Sub CreateFlowLayoutPanel(iWidth As Integer, iHeight As Integer)
         ' Rebuilding from scratch drops every image already placed in the slots. Each change of
         ' layout or caption option calls this.
+        For Each oldPb As PictureBox In pBoxes
+            If oldPb.Image IsNot Nothing Then oldPb.Image.Dispose()
+            oldPb.Dispose()
+        Next
+        pBoxes.Clear()
         FlowLayoutPanel1.Controls.Clear()
         FlowLayoutPanel1.Padding = New Padding(1)
         Dim iPicCount As Integer = 5
@@ -902,9 +910,17 @@ Public Class fGTMPhotoDoc
                 ElseIf rb4.Checked Then
                     Select Case iNumOfPb
                         Case 1
-                            defPicSize = New Size(iWidth - 60, iHeight / 3 - 20)
+                            If chbBigImgTop.Checked Then
+                                defPicSize = New Size(iWidth - 60, iHeight / 3 - 20)
+                            Else
+                                defPicSize = New Size(iWidth - 60, iHeight / 3 - 80)
+                            End If
                         Case 2
-                            defPicSize = New Size(iWidth - 60, iHeight / 3 - 80)
+                            If chbBigImgTop.Checked Then
+                                defPicSize = New Size(iWidth - 60, iHeight / 3 - 80)
+                            Else
+                                defPicSize = New Size(iWidth - 60, iHeight / 3 - 20)
+                            End If
                         Case 3 To 4
                             defPicSize = New Size(iWidth / 2 - 50, iHeight / 3 - 50)
                     End Select
