@@ -21,6 +21,8 @@ Public Class fGeneralSelect
 
     Dim bUploading As Boolean = False
 
+    Dim oConnLock As New Object
+
     Dim lfchilds As New List(Of Form)
 
     ' definovat sort order
@@ -71,7 +73,7 @@ Public Class fGeneralSelect
         If (Not IsNothing(cbArea.SelectedItem)) Then
             Dim foundRows() As DataRow
 
-            foundRows = dtAreas.Select("Area = '" & cbArea.SelectedItem & "'")
+            foundRows = dtAreas.Select("Area = '" & cbArea.SelectedItem.ToString.Replace("'", "''") & "'")
             sLang = foundRows(0)("Lang")
 
             'nacteni source objektu dle Area - provazani s vTypMon - bez vyplnene hodnoty ve sloupci Depth
@@ -198,6 +200,8 @@ Public Class fGeneralSelect
 
         Dim liTemp As List(Of ObjectTypMon) = GetOIDs("Inclino")
 
+        If liTemp.Count = 0 Then Exit Sub
+
         LangName = sLang
 
         Dim fInclino As New fInklino(liTemp(0).iOID)
@@ -215,6 +219,8 @@ Public Class fGeneralSelect
     Private Sub btShowDeformo_Click(sender As Object, e As EventArgs) Handles btShowDeformo.Click
 
         Dim liTemp As List(Of ObjectTypMon) = GetOIDs("Deformo")
+
+        If liTemp.Count = 0 Then Exit Sub
 
         LangName = sLang
 
@@ -475,7 +481,7 @@ Public Class fGeneralSelect
 
             For Each o In lbValueType.SelectedItems
 
-                foundRows = dtValueType.Select("Description = '" + o.ToString() + "' AND LangName = '" + sLang + "'")
+                foundRows = dtValueType.Select("Description = '" + o.ToString().Replace("'", "''") + "' AND LangName = '" + sLang + "'")
 
                 sPodminka = sPodminka + (foundRows(0)("ValueType") & ", ")
 
@@ -508,6 +514,8 @@ Public Class fGeneralSelect
 
         Task.Run(
             Sub()
+                SyncLock oConnLock
+                Try
 
                 'Nacteni
                 Dim myCmd As MySqlCommand
@@ -729,6 +737,19 @@ Public Class fGeneralSelect
                               Cursor.Current = Cursors.Default
 
                           End Sub)
+
+                Catch ex As Exception
+                    Me.Invoke(Sub()
+                                  ToolStripProgressBar1.MarqueeAnimationSpeed = 0
+                                  ssInfo.Text = ex.Message
+                                  StatusStrip1.Refresh()
+                                  bUploading = False
+                                  Cursor.Current = Cursors.Default
+                              End Sub)
+                Finally
+                    conn.Close()
+                End Try
+                End SyncLock
 
             End Sub)
 
