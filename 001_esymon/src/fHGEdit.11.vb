@@ -422,7 +422,7 @@ Partial Public Class fHGEdit
             Dim Records() As String = ClipString.Split(SplitChars) 'array di stringe
             For Each myRecord As String In Records
                 'rimuove spazi dalla string passata
-                Dim SubRecords() As String = myRecord.TrimStart().Split(Chr(9)) 'array di sottostringhe dopo Chr(9)
+                Dim SubRecords() As String = myRecord.TrimStart(Chr(10), " "c).Split(Chr(9)) 'array di sottostringhe dopo Chr(9)
                 If FirstLine Then
                     'Add column in the datatable
                     For NumColTable As Integer = 0 To SubRecords.GetLength(0) - 1
@@ -441,17 +441,17 @@ Partial Public Class fHGEdit
                     Dim myRow As DataRow = dtImportTableHG.NewRow
                     'row represents each single data record in table
                     Dim shift As Integer = 0 'shift columns irrespectively of the current columns order 
-                    ' A raw record that starts with LF then tab had an empty first field, and that
-                    ' field was trimmed away. The first column is set to null and the trimmed
-                    ' fields move one column right. For example, LF, tab, "5", tab, "7" gives
+                    ' A raw record that starts with LF then tab has an empty first field. The
+                    ' first column is set to null and the other fields keep their own columns.
+                    ' For example, LF, tab, "5", tab, "7" gives
                     ' null, "5", "7".
                     If Convert.ToChar(myRecord.Chars(0)) = vbLf And Convert.ToChar(myRecord.Chars(1)) = vbTab Then
                         myRow.Item(0) = DBNull.Value
                         shift = 1
                     End If
 
-                    For myCol As Integer = 0 To SubRecords.GetLength(0) - 1
-                        myRow.Item(myCol + shift) = SubRecords(myCol) 'riempe la riga con le colonne che contengono valori
+                    For myCol As Integer = shift To SubRecords.GetLength(0) - 1
+                        myRow.Item(myCol) = SubRecords(myCol) 'riempe la riga con le colonne che contengono valori
                     Next
                     dtImportTableHG.Rows.Add(myRow) 'aggiunge riga
                 End If
