@@ -504,7 +504,7 @@ Partial Public Class fHGEdit
                 End If
             End If
 
-            If iParamHG > 0 Then
+            If iParamHG >= 0 Then
                 Dim sVzorky As New List(Of Zaznam)
 
                 For xRow As Integer = 2 To dgvHGdata.Rows.Count - 1
@@ -519,7 +519,7 @@ Partial Public Class fHGEdit
                     nZaznam.dDate = CType(dgvHGdata.Rows(xRow).Cells(iColDate).Value, DateTime)
                     nZaznam.sParam = dgcHead.Value.ToString
 
-                    If iColHGbegin > 0 Then
+                    If iColHGbegin >= 0 AndAlso IsDBNull(dgvHGdata.Rows(xRow).Cells(iColHGbegin).Value) = False AndAlso dgvHGdata.Rows(xRow).Cells(iColHGbegin).Value <> "" Then
                         dgvHGdata.Rows(xRow).Cells(iColHGbegin).Style.BackColor = Color.White
                         nZaznam.dHloubka = CType(dgvHGdata.Rows(xRow).Cells(iColHGbegin).Value, Double)
                     Else
@@ -549,7 +549,7 @@ Partial Public Class fHGEdit
                         dgvHGdata.Rows(slDuplicity(xRow).iRow).Cells(iColDate).ToolTipText = LocRM.GetString("sMsg34_fHGEdit")
                         dgvHGdata.Rows(slDuplicity(xRow).iRow).Cells(iParamHG).ToolTipText = LocRM.GetString("sMsg34_fHGEdit")
 
-                        If iColHGbegin > 0 Then
+                        If iColHGbegin >= 0 Then
                             dgvHGdata.Rows(slDuplicity(xRow).iRow).Cells(iColHGbegin).Style.BackColor = Color.Salmon
                             dgvHGdata.Rows(slDuplicity(xRow).iRow).Cells(iColHGbegin).ToolTipText = LocRM.GetString("sMsg34_fHGEdit")
                         End If
@@ -635,7 +635,7 @@ Partial Public Class fHGEdit
             ' Sorting ascending and taking the last row picks the most recent one, and only its
             ' existence is checked.
             For xRow As Integer = 2 To dgvHGdata.Rows.Count - 1
-                Dim drObject As DataRow = dtObjects.Select("Short_name = '" & dgvHGdata.Rows(xRow).Cells(iColName).Value.ToString & "'").LastOrDefault
+                Dim drObject As DataRow = dtObjects.Rows.Cast(Of DataRow)().LastOrDefault(Function(r) String.Equals(r.Item("Short_name").ToString, dgvHGdata.Rows(xRow).Cells(iColName).Value.ToString, StringComparison.CurrentCultureIgnoreCase))
                 Dim drRLs As DataRow = dtRLs.Select("OID = " & drObject.Item("OID") & " AND myDate <= '" & dgvHGdata.Rows(xRow).Cells(iColDate).Value.ToString & "'", "myDate ASC").LastOrDefault
                 If IsNothing(drRLs) Then
                     dgvHGdata.Rows(xRow).Cells(iColName).Style.BackColor = Color.Salmon
@@ -687,7 +687,7 @@ Partial Public Class fHGEdit
         For xRow As Integer = 2 To dgvHGdata.Rows.Count - 1
             For xVzorek As Integer = 0 To lsHGdata.Count - 1
                 If dgvHGdata.Rows(xRow).Cells(iColName).Value = lsHGdata(xVzorek).sObject Then
-                    If iColHGbegin > 0 Then
+                    If iColHGbegin >= 0 Then
                         dgvHGdata.Rows(xRow).Cells(iColHGbegin).Style.BackColor = Color.White
                         If IsDBNull(dgvHGdata.Rows(xRow).Cells(iColHGbegin).Value) Then
                             dgvHGdata.Rows(xRow).Cells(iColHGbegin).Style.BackColor = Color.Salmon
@@ -732,7 +732,7 @@ Partial Public Class fHGEdit
                             ' The time is formatted the same way as the query bounds for
                             ' comparison with myDate.
                             sCheckDate = Format(dCheckDate, "yyyy-MM-dd HH:mm:ss")
-                            sCheckObject = dgvHGdata.Rows(xRow).Cells(iColName).Value.ToString
+                            sCheckObject = dgvHGdata.Rows(xRow).Cells(iColName).Value.ToString.Replace("'", "''")
                             Select Case True
                                 Case dgcHead.Value.ToString.Contains(dtParamTable.Select("Uni_name = '" & "Waterlevel" & "'")(0).Item("Param_name"))
                                     drParamRow = dtParamTable.Select("Uni_name = '" & "Waterlevel" & "'")
@@ -764,9 +764,9 @@ Partial Public Class fHGEdit
                                 Case Else : sCheckParam = ""
                             End Select
                             drCheck = dtObjects.Select("Object = '" & sCheckObject & "' AND myDate = '" & sCheckDate & "' AND Parameter = '" & sCheckParam & "'")
-                            ' With a depth column the match also needs an equal depth. Otherwise
+                            ' With a filled depth cell the match also needs an equal depth. Otherwise
                             ' object, time and parameter are enough.
-                            If iColHGbegin > 0 Then
+                            If iColHGbegin >= 0 AndAlso IsDBNull(dgvHGdata.Rows(xRow).Cells(iColHGbegin).Value) = False AndAlso dgvHGdata.Rows(xRow).Cells(iColHGbegin).Value <> "" Then
                                 Dim dCheckDepth As Double
 
                                 dCheckDepth = GetNumberFromString_NoTry(CType(dgvHGdata.Rows(xRow).Cells(iColHGbegin).Value, String)).Value
