@@ -107,7 +107,7 @@ Partial Public Class fHGEdit
         For iRi = 0 To dt.Rows.Count - 1
             sPODMINKA += dt.Rows(iRi).Item("OID") & ", "
         Next
-        sPODMINKA = Microsoft.VisualBasic.Left(sPODMINKA, Len(sPODMINKA) - 2) & ")"
+        sPODMINKA = If(dt.Rows.Count = 0, "In (NULL)", Microsoft.VisualBasic.Left(sPODMINKA, Len(sPODMINKA) - 2) & ")")
         '
         sSQL = "SELECT * FROM ObjectsRL WHERE OID " & sPODMINKA & ";"
         adapter = New MySqlDataAdapter(sSQL, conn)
@@ -120,6 +120,7 @@ Partial Public Class fHGEdit
         Dim swSQL As StreamWriter = My.Computer.FileSystem.OpenTextFileWriter(PublicSubsFcsVars.sAppLocalTemp + "\SampleValueTab.sql", False)
         swSQL.WriteLine("START TRANSACTION$$")
         iNumRowInsQueries = iNumRowInsQueries + 1
+        Try
         'prvni smycka pres radky
         For iRVT = 2 To dgvHGdata.Rows.Count - 1
             Dim bRowComplSep As Boolean = False
@@ -150,10 +151,11 @@ Partial Public Class fHGEdit
                     'Zaznam uz v DB existuje, doplni se jen hodnoty do ValueTab
                     Dim tSampTime As DateTime = DateTime.Parse(dgvHGdata.Rows(iRVT).Cells(iMTScol).Value.ToString)
                     Dim sSample As String = CStr(dgvHGdata.Rows(iRVT).Cells(iOIDcol).Value) 'iOIDcol obsahuje Short_name
-                    Dim foundSample As DataRow() = dt.Select("Short_name = '" & sSample & "'")
+                    Dim foundSample As DataRow() = dt.Select("Short_name = '" & If(sSample, "").Replace("'", "''") & "'")
+                    If foundSample.Length = 0 Then Exit Select
                     Dim iOID As Integer = foundSample(0)("OID")
                     sSQL = "SELECT SID, OID, Object, myDate, Parameter FROM vSampleValue_" & PublicSubsFcsVars.UserName & " WHERE OID = " & iOID & " AND Area = '" & cbArea.SelectedItem & "' AND myType = '" & cbMonit.SelectedItem & "' AND myDate = '" & Format(tSampTime, "yyyy-MM-dd HH:mm") & "';"
-                    If iDepthcol > 0 Then
+                    If iDepthcol >= 0 Then
                         If IsDBNull(dgvHGdata.Rows(iRVT).Cells(iDepthcol).Value) Then
                         ElseIf dgvHGdata.Rows(iRVT).Cells(iDepthcol).Value = "" Then
                         Else
@@ -170,7 +172,7 @@ Partial Public Class fHGEdit
                         Dim myEdited As String = PublicSubsFcsVars.UserName & ", " & Now.ToString
                         Try
                             'Hladina
-                            If iWaterlcol > 0 Then
+                            If iWaterlcol >= 0 Then
                                 If IsDBNull(dgvHGdata.Rows(iRVT).Cells(iWaterlcol).Value) Then
                                 ElseIf dgvHGdata.Rows(iRVT).Cells(iWaterlcol).Value = "" Then
                                 Else
@@ -215,13 +217,13 @@ Partial Public Class fHGEdit
                                 End If
                             End If
                             'Prutok
-                            If iFlowcol > 0 Then
+                            If iFlowcol >= 0 Then
                                 If IsDBNull(dgvHGdata.Rows(iRVT).Cells(iFlowcol).Value) Then
                                 ElseIf dgvHGdata.Rows(iRVT).Cells(iFlowcol).Value = "" Then
                                 Else
                                     If dgvHGdata.Rows(iRVT).Cells(iFlowcol).Style.BackColor = Color.White Then
                                         Dim sParam As String = dtParamTable.Select("Uni_name = 'Flow_rate'")(0).Item("Param_name").ToString
-                                        Dim sValue As String = CStr(dgvHGdata.Rows(iRVT).Cells(iFlowcol).Value)
+                                        Dim sValue As String = CStr(dgvHGdata.Rows(iRVT).Cells(iFlowcol).Value).Replace(",", ".")
                                         If sValue(0) = "<"c Or sValue(0) = ">"c Then
                                             Dim myOpr As Char = sValue(0)
                                             Dim incrValStr = SqlLiteral(sValue.Substring(1, sValue.Length - 1).Replace(","c, "."c))
@@ -236,7 +238,7 @@ Partial Public Class fHGEdit
                                 End If
                             End If
                             'Teplota
-                            If iBpiptemp_field > 0 Then
+                            If iBpiptemp_field >= 0 Then
                                 If IsDBNull(dgvHGdata.Rows(iRVT).Cells(iBpiptemp_field).Value) Then
                                 ElseIf dgvHGdata.Rows(iRVT).Cells(iBpiptemp_field).Value = "" Then
                                 Else
@@ -257,7 +259,7 @@ Partial Public Class fHGEdit
                                 End If
                             End If
                             'Vodivost
-                            If iCpiptemp_field > 0 Then
+                            If iCpiptemp_field >= 0 Then
                                 If IsDBNull(dgvHGdata.Rows(iRVT).Cells(iCpiptemp_field).Value) Then
                                 ElseIf dgvHGdata.Rows(iRVT).Cells(iCpiptemp_field).Value = "" Then
                                 Else
@@ -278,7 +280,7 @@ Partial Public Class fHGEdit
                                 End If
                             End If
                             'TDS
-                            If iTDSPiptemp_field > 0 Then
+                            If iTDSPiptemp_field >= 0 Then
                                 If IsDBNull(dgvHGdata.Rows(iRVT).Cells(iTDSPiptemp_field).Value) Then
                                 ElseIf dgvHGdata.Rows(iRVT).Cells(iTDSPiptemp_field).Value = "" Then
                                 Else
@@ -299,7 +301,7 @@ Partial Public Class fHGEdit
                                 End If
                             End If
                             'pH
-                            If iPHpiptemp_field > 0 Then
+                            If iPHpiptemp_field >= 0 Then
                                 If IsDBNull(dgvHGdata.Rows(iRVT).Cells(iPHpiptemp_field).Value) Then
                                 ElseIf dgvHGdata.Rows(iRVT).Cells(iPHpiptemp_field).Value = "" Then
                                 Else
@@ -320,7 +322,7 @@ Partial Public Class fHGEdit
                                 End If
                             End If
                             'ORP
-                            If iORPpiptemp_field > 0 Then
+                            If iORPpiptemp_field >= 0 Then
                                 If IsDBNull(dgvHGdata.Rows(iRVT).Cells(iORPpiptemp_field).Value) Then
                                 ElseIf dgvHGdata.Rows(iRVT).Cells(iORPpiptemp_field).Value = "" Then
                                 Else
@@ -341,7 +343,7 @@ Partial Public Class fHGEdit
                                 End If
                             End If
                             'Kyslik
-                            If iDisOxPiptemp_field > 0 Then
+                            If iDisOxPiptemp_field >= 0 Then
                                 If IsDBNull(dgvHGdata.Rows(iRVT).Cells(iDisOxPiptemp_field).Value) Then
                                 ElseIf dgvHGdata.Rows(iRVT).Cells(iDisOxPiptemp_field).Value = "" Then
                                 Else
@@ -362,7 +364,7 @@ Partial Public Class fHGEdit
                                 End If
                             End If
                             'Tlak
-                            If iPressure > 0 Then
+                            If iPressure >= 0 Then
                                 If IsDBNull(dgvHGdata.Rows(iRVT).Cells(iPressure).Value) Then
                                 ElseIf dgvHGdata.Rows(iRVT).Cells(iPressure).Value = "" Then
                                 Else
@@ -407,18 +409,18 @@ Partial Public Class fHGEdit
                         Dim sMaterial As String = "Water"
                         Dim myEdited As String = PublicSubsFcsVars.UserName & ", " & Now.ToString
                         Dim sComment As String = "null"
-                        If iAlReadP > 0 Then sComment = "'" & MySqlHelper.EscapeString(dgvHGdata.Rows(iRVT).Cells(iAlReadP).Value.ToString) & "'"
+                        If iAlReadP >= 0 Then sComment = "'" & MySqlHelper.EscapeString(dgvHGdata.Rows(iRVT).Cells(iAlReadP).Value.ToString) & "'"
                         Dim tSampTime As DateTime = DateTime.Parse(dgvHGdata.Rows(iRVT).Cells(iMTScol).Value.ToString)
                         Dim sDTE As String = Format(tSampTime, "yyyy-MM-dd HH:mm:ss")
                         Dim sObjName As String = CStr(dgvHGdata.Rows(iRVT).Cells(iOIDcol).Value) 'iOIDcol obsahuje Short_name
                         Dim sShortName As String = MySqlHelper.EscapeString(If(sObjName, ""))
-                        Dim orNames As DataRow() = dt.Select("Short_name = '" & sObjName & "'")
+                        Dim orNames As DataRow() = dt.Select("Short_name = '" & If(sObjName, "").Replace("'", "''") & "'")
                         Dim iOID As Integer = orNames(0)("OID")
                         Dim bValueType As Byte = dgvHGdata.Rows(iRVT).Cells(iValueTypeP).Value
                         'Radek pro 1. tabulku SampleTab
-                        If iDepthcol > 0 Then
+                        If iDepthcol >= 0 Then
                             If IsDBNull(dgvHGdata.Rows(iRVT).Cells(iDepthcol).Value) OrElse dgvHGdata.Rows(iRVT).Cells(iDepthcol).Value = "" Then
-                                If iGeolP > 0 Then
+                                If iGeolP >= 0 Then
                                     If IsDBNull(dgvHGdata.Rows(iRVT).Cells(iGeolP).Value) OrElse dgvHGdata.Rows(iRVT).Cells(iGeolP).Value = "" Then
                                         sSQL = "INSERT INTO SampleTab (SID, Short_name, myDate, myType, Area, Staff, Method, Lab, LabNum, Material, myComment, Edited, OID, EditedDate, ValueType) VALUES (null, '" & sShortName & "', '" & sDTE & "', '" & mySelVarMonit & "', '" & mySelVarAreaID & "', '" & cbAuthor.SelectedItem & "', '" & sMethod & "', 'n/a', 'n/a', '" & sMaterial & "', " & sComment & ", '" & myEdited & "', " & iOID & ", '" & Now.ToString("yyyy-MM-dd HH:mm:ss") & "', " & bValueType & ")$$"
                                     Else
@@ -430,7 +432,7 @@ Partial Public Class fHGEdit
                                 End If
                             Else
                                 Dim sDepth As String = SqlLiteral(dgvHGdata.Rows(iRVT).Cells(iDepthcol).Value.ToString.Replace(",", "."))
-                                If iGeolP > 0 Then
+                                If iGeolP >= 0 Then
                                     If IsDBNull(dgvHGdata.Rows(iRVT).Cells(iGeolP).Value) OrElse dgvHGdata.Rows(iRVT).Cells(iGeolP).Value = "" Then
                                         sSQL = "INSERT INTO SampleTab (SID, Short_name, myDate, myType, Area, Staff, Method, Lab, LabNum, Material, myComment, Edited, OID, EditedDate, ValueType, Depth) VALUES (null, '" & sShortName & "', '" & sDTE & "', '" & mySelVarMonit & "', '" & mySelVarAreaID & "', '" & cbAuthor.SelectedItem & "', '" & sMethod & "', 'n/a', 'n/a', '" & sMaterial & "', " & sComment & ", '" & myEdited & "', " & iOID & ", '" & Now.ToString("yyyy-MM-dd HH:mm:ss") & "', " & bValueType & ", " & sDepth & ")$$"
                                     Else
@@ -442,7 +444,7 @@ Partial Public Class fHGEdit
                                 End If
                             End If
                         Else
-                            If iGeolP > 0 Then
+                            If iGeolP >= 0 Then
                                 If IsDBNull(dgvHGdata.Rows(iRVT).Cells(iGeolP).Value) OrElse dgvHGdata.Rows(iRVT).Cells(iGeolP).Value = "" Then
                                     sSQL = "INSERT INTO SampleTab (SID, Short_name, myDate, myType, Area, Staff, Method, Lab, LabNum, Material, myComment, Edited, OID, EditedDate, ValueType) VALUES (null, '" & sShortName & "', '" & sDTE & "', '" & mySelVarMonit & "', '" & mySelVarAreaID & "', '" & cbAuthor.SelectedItem & "', '" & sMethod & "', 'n/a', 'n/a', '" & sMaterial & "', " & sComment & ", '" & myEdited & "', " & iOID & ", '" & Now.ToString("yyyy-MM-dd HH:mm:ss") & "', " & bValueType & ")$$"
                                 Else
@@ -458,7 +460,7 @@ Partial Public Class fHGEdit
                         IsEditedDGV = True
                         'Radky pro 2. tabulku ValueTab
                         'Hladina
-                        If iWaterlcol > 0 Then
+                        If iWaterlcol >= 0 Then
                             If IsDBNull(dgvHGdata.Rows(iRVT).Cells(iWaterlcol).Value) Then
                             ElseIf dgvHGdata.Rows(iRVT).Cells(iWaterlcol).Value = "" Then
                             Else
@@ -501,7 +503,7 @@ Partial Public Class fHGEdit
                             End If
                         End If
                         'Prutok
-                        If iFlowcol > 0 Then
+                        If iFlowcol >= 0 Then
                             If IsDBNull(dgvHGdata.Rows(iRVT).Cells(iFlowcol).Value) Then
                             ElseIf dgvHGdata.Rows(iRVT).Cells(iFlowcol).Value = "" Then
                             Else
@@ -521,7 +523,7 @@ Partial Public Class fHGEdit
                             End If
                         End If
                         'Teplota
-                        If iBpiptemp_field > 0 Then
+                        If iBpiptemp_field >= 0 Then
                             If IsDBNull(dgvHGdata.Rows(iRVT).Cells(iBpiptemp_field).Value) Then
                             ElseIf dgvHGdata.Rows(iRVT).Cells(iBpiptemp_field).Value = "" Then
                             Else
@@ -541,7 +543,7 @@ Partial Public Class fHGEdit
                             End If
                         End If
                         'Vodivost
-                        If iCpiptemp_field > 0 Then
+                        If iCpiptemp_field >= 0 Then
                             If IsDBNull(dgvHGdata.Rows(iRVT).Cells(iCpiptemp_field).Value) Then
                             ElseIf dgvHGdata.Rows(iRVT).Cells(iCpiptemp_field).Value = "" Then
                             Else
@@ -561,7 +563,7 @@ Partial Public Class fHGEdit
                             End If
                         End If
                         'TDS
-                        If iTDSPiptemp_field > 0 Then
+                        If iTDSPiptemp_field >= 0 Then
                             If IsDBNull(dgvHGdata.Rows(iRVT).Cells(iTDSPiptemp_field).Value) Then
                             ElseIf dgvHGdata.Rows(iRVT).Cells(iTDSPiptemp_field).Value = "" Then
                             Else
@@ -581,7 +583,7 @@ Partial Public Class fHGEdit
                             End If
                         End If
                         'pH
-                        If iPHpiptemp_field > 0 Then
+                        If iPHpiptemp_field >= 0 Then
                             If IsDBNull(dgvHGdata.Rows(iRVT).Cells(iPHpiptemp_field).Value) Then
                             ElseIf dgvHGdata.Rows(iRVT).Cells(iPHpiptemp_field).Value = "" Then
                             Else
@@ -601,7 +603,7 @@ Partial Public Class fHGEdit
                             End If
                         End If
                         'ORP
-                        If iORPpiptemp_field > 0 Then
+                        If iORPpiptemp_field >= 0 Then
                             If IsDBNull(dgvHGdata.Rows(iRVT).Cells(iORPpiptemp_field).Value) Then
                             ElseIf dgvHGdata.Rows(iRVT).Cells(iORPpiptemp_field).Value = "" Then
                             Else
@@ -621,7 +623,7 @@ Partial Public Class fHGEdit
                             End If
                         End If
                         'Kyslik
-                        If iDisOxPiptemp_field > 0 Then
+                        If iDisOxPiptemp_field >= 0 Then
                             If IsDBNull(dgvHGdata.Rows(iRVT).Cells(iDisOxPiptemp_field).Value) Then
                             ElseIf dgvHGdata.Rows(iRVT).Cells(iDisOxPiptemp_field).Value = "" Then
                             Else
@@ -641,7 +643,7 @@ Partial Public Class fHGEdit
                             End If
                         End If
                         'Tlak
-                        If iPressure > 0 Then
+                        If iPressure >= 0 Then
                             If IsDBNull(dgvHGdata.Rows(iRVT).Cells(iPressure).Value) Then
                             ElseIf dgvHGdata.Rows(iRVT).Cells(iPressure).Value = "" Then
                             Else
@@ -684,6 +686,10 @@ Partial Public Class fHGEdit
             ProgressBar1.Increment(1)
             StatusStrip1.Refresh()
         Next
+        Catch
+            swSQL.Close()
+            Throw
+        End Try
         'konec transakce
         swSQL.WriteLine("COMMIT$$")
         iNumRowInsQueries = iNumRowInsQueries + 1
