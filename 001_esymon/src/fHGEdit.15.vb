@@ -189,6 +189,7 @@ Partial Public Class fHGEdit
             ' If no dropdown entry matches the column header, the column defaults to this first
             ' fixed field.
             Dim NameDef As String = LocRM.GetString("sLbl13_fASCIIDataImportOption")
+            Dim PIDDef As Object = DirectCast(cb.Items(0), DataRowView)(0)
             dgvChemData.Rows(0).Cells(j).Value = DirectCast(cb.Items(1), DataRowView)(0).ToString
 
             For k = 0 To cb.Items.Count - 1
@@ -197,6 +198,7 @@ Partial Public Class fHGEdit
                 If dgvChemData.Rows(1).Cells(j).Value.ToString.ToLower = DirectCast(cb.Items(k), DataRowView)(1).ToString.ToLower Then
 
                     NameDef = DirectCast(cb.Items(k), DataRowView)(1).ToString
+                    PIDDef = DirectCast(cb.Items(k), DataRowView)(0)
                     Exit For
                 Else
                     ' The display name is split on single spaces so the " (unit)" suffix can be
@@ -251,14 +253,15 @@ Partial Public Class fHGEdit
 
                     If dgvChemData.Rows(1).Cells(j).Value.ToString = sName Then
                         NameDef = DirectCast(cb.Items(k), DataRowView)(1).ToString
+                        PIDDef = DirectCast(cb.Items(k), DataRowView)(0)
                         Exit For
 
                     End If
                 End If
             Next
 
-            ' The value set here is the display name, not the PID from ValueMember.
-            dgvChemData.Rows(0).Cells(j).Value = NameDef
+            ' The value set here is the PID from ValueMember, not the display name.
+            dgvChemData.Rows(0).Cells(j).Value = PIDDef
 
 
         Next
