@@ -117,6 +117,24 @@ Public Class EditForms1Tests
     End Sub
 
     <Fact>
+    Public Sub DilatometerFileAddsTheReadingsThatTheDatabaseLacksAndNoneTwice()
+        Using a As New TestArea("T_ef1_dilnew", "fDilatoEdit"), d As New Dialogs, srv As New FileServer
+            Dim iOID = a.AddObject("DIL7")
+            Exec("UPDATE Objects_pnts SET OrigID = 'TDIL007' WHERE OID = @O;", "@O", iOID)
+            Exec("INSERT INTO Objects_data (OID, Short_name, Area, Parameter, ValPar) VALUES (@O, 'DIL7', @A, 'displacement', '50');", "@O", iOID, "@A", a.Name)
+            a.Sample(iOID, "2024-05-02 08:00:30", "displacement", "=", 9)   ' the file's last reading, already stored
+            srv.WriteAllText("dila_TDIL007.csv", """2024-05-01 08:00:00"",1,0.5,12.5,OK" & vbLf & """2024-05-01 20:00:00"",2,0.7,13,OK" & vbLf & """2024-05-02 08:00:30"",3,0.9,14,OK")
+            Using f As New fDilatoEdit
+                f.Show()
+                Reveal(f.btRunProcess) : f.btRunProcess.PerformClick()
+            End Using
+            srv.DeleteFile("Archive/dila_TDIL007.csv")
+            Assert.Equal({"2024-05-01 08:00:00 displacement 0.5", "2024-05-01 20:00:00 displacement 0.7", "2024-05-02 08:00:30 displacement 9"},
+                         Lines(Table("SELECT DATE_FORMAT(s.myDate, '%Y-%m-%d %H:%i:%s'), v.Parameter, v.ValPar FROM SampleTab s JOIN ValueTab v ON v.SID = s.SID WHERE s.Area = @A AND v.Parameter = 'displacement' ORDER BY 1;", "@A", a.Name)))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub DocuBatchPointWithoutReferenceLevelGetsNoLevelRow()
         Using a As New TestArea("T_ef1_docurl", "fDocuLorralinEdit"), d As New Dialogs
             a.AddObject("E0")
