@@ -119,18 +119,22 @@ Public Class EditForms1Tests
     <Fact>
     Public Sub DilatometerFileAddsTheReadingsThatTheDatabaseLacksAndNoneTwice()
         Using a As New TestArea("T_ef1_dilnew", "fDilatoEdit"), d As New Dialogs, srv As New FileServer
-            Dim iOID = a.AddObject("DIL7")
-            Exec("UPDATE Objects_pnts SET OrigID = 'TDIL007' WHERE OID = @O;", "@O", iOID)
-            Exec("INSERT INTO Objects_data (OID, Short_name, Area, Parameter, ValPar) VALUES (@O, 'DIL7', @A, 'displacement', '50');", "@O", iOID, "@A", a.Name)
-            a.Sample(iOID, "2024-05-02 08:00:30", "displacement", "=", 9)   ' the file's last reading, already stored
-            srv.WriteAllText("dila_TDIL007.csv", """2024-05-01 08:00:00"",1,0.5,12.5,OK" & vbLf & """2024-05-01 20:00:00"",2,0.7,13,OK" & vbLf & """2024-05-02 08:00:30"",3,0.9,14,OK")
+            ' DIL7 already holds the file's last reading (its seconds nonzero), DIL8 another reading in the file's range.
+            For Each p In {({"7", "2024-05-02 08:00:30"}), ({"8", "2024-05-01 12:00:00"})}
+                Dim iOID = a.AddObject("DIL" & p(0))
+                Exec("UPDATE Objects_pnts SET OrigID = @I WHERE OID = @O;", "@I", "TDIL00" & p(0), "@O", iOID)
+                Exec("INSERT INTO Objects_data (OID, Short_name, Area, Parameter, ValPar) VALUES (@O, @N, @A, 'displacement', '50');", "@O", iOID, "@N", "DIL" & p(0), "@A", a.Name)
+                a.Sample(iOID, p(1), "displacement", "=", 9)
+                srv.WriteAllText("dila_TDIL00" & p(0) & ".csv", """2024-05-01 08:00:00"",1,0.5,12.5,OK" & vbLf & """2024-05-01 20:00:00"",2,0.7,13,OK" & vbLf & """2024-05-02 08:00:30"",3,0.9,14,OK")
+            Next
             Using f As New fDilatoEdit
                 f.Show()
                 Reveal(f.btRunProcess) : f.btRunProcess.PerformClick()
             End Using
-            srv.DeleteFile("Archive/dila_TDIL007.csv")
-            Assert.Equal({"2024-05-01 08:00:00 displacement 0.5", "2024-05-01 20:00:00 displacement 0.7", "2024-05-02 08:00:30 displacement 9"},
-                         Lines(Table("SELECT DATE_FORMAT(s.myDate, '%Y-%m-%d %H:%i:%s'), v.Parameter, v.ValPar FROM SampleTab s JOIN ValueTab v ON v.SID = s.SID WHERE s.Area = @A AND v.Parameter = 'displacement' ORDER BY 1;", "@A", a.Name)))
+            For Each s In {"dila_TDIL007.csv", "dila_TDIL008.csv"} : srv.DeleteFile(If(srv.Exists("Archive/" & s), "Archive/" & s, s)) : Next
+            Assert.Equal({"DIL7 2024-05-01 08:00:00 0.5", "DIL7 2024-05-01 20:00:00 0.7", "DIL7 2024-05-02 08:00:30 9",
+                          "DIL8 2024-05-01 08:00:00 0.5", "DIL8 2024-05-01 12:00:00 9", "DIL8 2024-05-01 20:00:00 0.7", "DIL8 2024-05-02 08:00:30 0.9"},
+                         Lines(Table("SELECT s.Short_name, DATE_FORMAT(s.myDate, '%Y-%m-%d %H:%i:%s'), v.ValPar FROM SampleTab s JOIN ValueTab v ON v.SID = s.SID WHERE s.Area = @A AND v.Parameter = 'displacement' ORDER BY 1, 2;", "@A", a.Name)))
         End Using
     End Sub
 
