@@ -64,6 +64,28 @@ Public Class MapWindowTests
     End Function
 
     <Fact>
+    Public Sub ServiceIsShownWithItsConfiguredTransparentColor()
+        Using a As New TestArea("T_mapwmsc", "fBHinfo")
+            Try
+                Dim iWID = Exec("INSERT INTO WMS_services (Area, WMS_name, WMS_address) VALUES (@A, 'W1', 'http://wms.example/ows');", "@A", a.Name)
+                For Each p In {"service|WMS", "version|1.1.1", "epsg|3857", "format|image/png", "usetransparentcolor|1", "transparentcolor|255,0,0,0", "layers|ortho"}
+                    Exec("INSERT INTO WMS_params (WID, Param_name, Param_value) VALUES (@W, @P, @V);", "@W", iWID, "@P", p.Split("|"c)(0), "@V", p.Split("|"c)(1))
+                Next
+                AreaName = ""
+                Using m = StartTests.OpenMap("esadmin", "Admin.123"), d As New Dialogs
+                    m.tsComboArea.SelectedItem = a.Name
+                    m.cbWMS.SelectedItem = "W1"
+                    Assert.Equal(&HFF000000UI, m.AxMap1.get_Image(m.AxMap1.LayerHandle(0)).TransparencyColor)   ' opaque black
+                    Assert.Empty(d.Texts)
+                End Using
+            Finally
+                Exec("DELETE FROM WMS_params WHERE WID IN (SELECT WID FROM WMS_services WHERE Area = @A);", "@A", a.Name)
+                Exec("DELETE FROM WMS_services WHERE Area = @A;", "@A", a.Name)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ServicesOfTheAreaAreListedAndOneIsAddedAndRemoved()
         Using a As New TestArea("T_mapwms", "fBHinfo")
             Dim RemoveWMS = Sub()
