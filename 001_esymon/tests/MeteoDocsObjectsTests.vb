@@ -139,4 +139,44 @@ Public Class MeteoDocsObjectsTests
             Assert.Empty(Table("SELECT OID FROM Objects_pnts WHERE Area = @A UNION SELECT OID FROM OrderObjects WHERE Area = @A;", "@A", a.Name).Rows)
         End Using
     End Sub
+
+    ''' <summary>Readings (date, level pairs) of the object in ObjectsRL, and the grid of its reading tab in f, shown.</summary>
+    Private Shared Function Readings(f As fAdd_Object, iOID As Integer, ParamArray rl() As Object) As DataGridView
+        For k As Integer = 0 To rl.Length - 2 Step 2
+            Exec("INSERT INTO ObjectsRL (OID, Short_name, myDate, RL) VALUES (@O, 'OB1', @D, @R);", "@O", iOID, "@D", rl(k), "@R", rl(k + 1))
+        Next
+        Exec("UPDATE Objects_pnts SET Lon_dec = 10, Lat_dec = 20 WHERE OID = @O;", "@O", iOID)
+        f.Show()
+        Return f.tcRL.TabPages(0).Controls.OfType(Of DataGridView).Single
+    End Function
+
+    <Fact>
+    Public Sub ReadingsAreKeptWhenTheirNewVersionCannotBeSaved()
+        Using a As New TestArea("T_addobjrl"), d As New Dialogs
+            Dim iOID = a.AddObject("OB1")
+            Using f As New fAdd_Object(iOID)
+                Dim g = Readings(f, iOID, "2024-01-01", 1.5, "2024-02-01", 2.5)
+                ' A row with neither date nor level passes the check, but cannot be inserted; a third reading is added.
+                g.Rows(0).Cells("myDate").Value = DBNull.Value : g.Rows(0).Cells("RL").Value = DBNull.Value
+                CType(g.DataSource, DataTable).Rows.Add(iOID, "OB1", #2024-03-01#, 3.5)
+                f.btSaveEdits.PerformClick()
+            End Using
+            Assert.DoesNotContain(LocRM.GetString("sMsg25_fConvergence"), d.Texts)   ' the check let it pass
+            Assert.Equal({"2024-01-01 1.5", "2024-02-01 2.5"}, Table("SELECT DATE_FORMAT(myDate, '%Y-%m-%d'), RL FROM ObjectsRL WHERE OID = @O ORDER BY myDate;", "@O", iOID).Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & r(1)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ReadingWithoutDateAndLevelDoesNotStopTheSave()
+        Using a As New TestArea("T_addobjnull"), d As New Dialogs
+            Dim iOID = a.AddObject("OB1")
+            Using f As New fAdd_Object(iOID)
+                Readings(f, iOID, DBNull.Value, DBNull.Value, "2024-02-01", 2.5)
+                f.dgvObjectEdit.Rows(4).Cells(1).Value = "11,5"
+                f.btSaveEdits.PerformClick()
+            End Using
+            Assert.Empty(d.Texts)
+            Assert.Equal(2, Table("SELECT RLID FROM ObjectsRL WHERE OID = @O;", "@O", iOID).Rows.Count)
+        End Using
+    End Sub
 End Class
