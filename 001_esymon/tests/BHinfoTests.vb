@@ -103,6 +103,39 @@ Public Class BHinfoTests
     End Sub
 
     <Fact>
+    Public Sub OnlyCompleteDateOfOneObjectIsListedAndItsSodiumCountsWithWeight23()
+        Dim iOIDs As List(Of Integer) = Nothing
+        Using a = NewArea("T_bhpiper1", iOIDs), d As New Dialogs
+            WaterSample(a, iOIDs(0), "2024-04-01", "Ca", 40, "Mg", 0, "Na", 0, "K", 0, "HCO3", 61, "Cl", 0, "NO3", 0)   ' no SO4: not listed
+            WaterSample(a, iOIDs(0), "2024-04-02", "Ca", 0, "Mg", 0, "Na", 46, "K", 0, "HCO3", 0, "Cl", 71, "SO4", 0, "NO3", 0)
+            Using f = Open(a, {"W1"}, iOIDs.Take(1).ToList)
+                f.tcBHinfo.SelectedTab = f.tpGeochem
+                f.tcDiagrams.SelectedTab = f.tpPiper
+                Assert.Equal({"2024-04-02 00:00:00 | W1"}, f.lvDates.Items.Cast(Of ListViewItem).Select(Function(i) i.Text & " | " & i.SubItems(1).Text))
+                f.lvDates.Items(0).Checked = True
+                f.btCreateGeochem.PerformClick()
+                Assert.Equal(2, Math.Round(CDbl(f.CreateTab4GeochemVrt("W1", "", #2024-04-02#).Select("Parameter = 'Na'")(0)("ValConc")), 6))   ' 46 mg/l Na = 2 meq/l
+            End Using
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AggregateOfTwoDatesTakesTheNumericMinimumAndMaximum()
+        Dim iOIDs As List(Of Integer) = Nothing
+        Using a = NewArea("T_bhaggr", iOIDs), d As New Dialogs
+            WaterSample(a, iOIDs(0), "2024-04-01", "Ca", 9)
+            WaterSample(a, iOIDs(0), "2024-04-02", "Ca", 10)
+            Using f = Open(a, {"W1"}, iOIDs.Take(1).ToList)
+                f.cbAggregate.SelectedIndex = 1
+                Dim r = f.CreateTab4GeochemVse({#2024-04-01#, #2024-04-02#}).Tables("Geochemie").Select("Parameter = 'Ca'")(0)
+                Assert.Equal("9 10", CDbl(r("MinValPar")) & " " & CDbl(r("MaxValPar")))
+            End Using
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub EditedValueIsSavedWithItsOldValueAndEditor()
         Dim iOIDs As List(Of Integer) = Nothing
         Using a = NewArea("T_bhedit", iOIDs), d As New Dialogs
