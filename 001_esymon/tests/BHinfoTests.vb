@@ -158,6 +158,29 @@ Public Class BHinfoTests
     End Sub
 
     <Fact>
+    Public Sub TwoValuesOfOneSampleEditedTogetherAreSavedEachWithItsOwnOldValue()
+        Dim iOIDs As List(Of Integer) = Nothing
+        Using a = NewArea("T_bhedit2", iOIDs), d As New Dialogs
+            WaterSample(a, iOIDs(0), "2024-03-01", "Ca", 40, "Na", 23)
+            Using f = Open(a, {"W1"}, iOIDs.Take(1).ToList)
+                For Each it As ListViewItem In f.lvParametr_water.Items : it.Checked = True : Next
+                f.tsbEdit.PerformClick()
+                For Each e In {("Ca", "41"), ("Na", "24")}   ' edited within the same second
+                    f.DataGridView1.CurrentCell = f.DataGridView1.Rows(0).Cells(e.Item1)
+                    f.DataGridView1.BeginEdit(True)
+                    f.DataGridView1.EditingControl.Text = e.Item2
+                    f.DataGridView1.EndEdit()
+                Next
+                f.tsbSave.PerformClick()
+            End Using
+            Assert.Empty(d.Texts)
+            Dim dt = Table("SELECT v.Parameter, v.ValPar, v.Old FROM ValueTab v JOIN SampleTab s ON v.SID = s.SID WHERE s.Area = @A ORDER BY v.Parameter;", "@A", a.Name)
+            Assert.Equal({"Ca 41 |" & LocRM.GetString("sMsg18_fBHinfo") & "40" & LocRM.GetString("sMsg20_fBHinfo") & "41", "Na 24 |" & LocRM.GetString("sMsg18_fBHinfo") & "23" & LocRM.GetString("sMsg20_fBHinfo") & "24"},
+                         dt.Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & r(1) & " " & CStr(r(2)).Substring(0, CStr(r(2)).IndexOf(LocRM.GetString("sMsg21_fBHinfo")))))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub DocumentOfTheObjectOnTheServerIsListedAndDownloaded()
         Dim iOIDs As List(Of Integer) = Nothing
         Using a = NewArea("T_bhdoc", iOIDs), d As New Dialogs, srv As New FileServer, ms As New IO.MemoryStream
