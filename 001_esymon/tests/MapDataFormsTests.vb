@@ -149,6 +149,32 @@ Public Class MapDataFormsTests
     End Sub
 
     <Fact>
+    Public Sub Data4GridListsTheMaterialsOfTheChosenAreaOnlyAndMakesTheLayerAfterTheDatesAreReread()
+        Using b As New TestArea("T_d4gm2"), a As New TestArea("T_d4gm"), d As New Dialogs
+            Dim o = a.AddObject("DA")
+            Exec("UPDATE Objects_pnts SET Lat_dec = 50.1, Lon_dec = 14.4 WHERE OID = @O;", "@O", o)
+            a.Sample(o, Now.AddDays(-3).ToString("yyyy-MM-dd 10:00"), "Waterlevel", "=", 4)
+            Exec("UPDATE SampleTab SET Material = 'Water' WHERE Area = @A;", "@A", a.Name)
+            Using f As New fData4Grid
+                f.Show()
+                f.cbArea.SelectedItem = b.Name : f.cbArea.SelectedItem = a.Name
+                Assert.Equal({"Water"}, f.cbMatrice.Items.Cast(Of String))
+                f.chbOnlyMultiple.Checked = False
+                f.lvParametr.Items.Cast(Of ListViewItem).Single(Function(i) i.SubItems(1).Text = "Waterlevel").Selected = True
+                f.lvDatum.Items(0).Checked = True
+                f.btShowTable.PerformClick()
+                f.btApplyDates.PerformClick()   ' the dates are read again, none checked
+                f.btMakeLayer.PerformClick()    ' the save dialog is closed: the layer goes to the temporary folder
+                Assert.Equal(DialogResult.OK, f.DialogResult)
+            End Using
+            For Each s In {".shp", ".shx", ".dbf", ".prj"}
+                IO.File.Delete(IO.Path.ChangeExtension(strShapeName, s))
+            Next
+            Assert.Equal({": "}, d.Texts)   ' only the closed save dialog
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ExportEnviroDataPivotsTwoPointsByTwoParameters()
         Using a As New TestArea("T_enviro", "fHGEdit"), d As New Dialogs
             Dim o1 = a.AddObject("EA"), o2 = a.AddObject("EB")

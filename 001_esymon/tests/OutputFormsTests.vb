@@ -93,6 +93,43 @@ Public Class OutputFormsTests
     End Sub
 
     <Fact>
+    Public Sub ConvergenceCheckMarksOnlyTheRepeatedReadingAsDuplicate()
+        Using a As New ConvArea("T_convdup"), d As New Dialogs With {.Yes = True}
+            Dim sFile = IO.Path.Combine(NewDir(), "conv.txt")
+            IO.File.WriteAllLines(sFile, {"Point ID;Date;Time;Easting;Northing;Cross section heading stationing", "K1.1;2024-05-01;08:00;1.5;2.5;120", "K1.1;2024-05-01;08:00;1.5;2.5;120", "K1.2;2024-05-01;08:00;3;4;120"})
+            d.Files.Enqueue(sFile)
+            Using f As New fConvergence
+                f.Show()
+                f.cbTunnelTube.SelectedItem = "T1" : f.cbTunnelMouth.SelectedItem = "M1" : f.cbAuthor.SelectedItem = "Tester"
+                f.OpenFileDialog1.InitialDirectory = IO.Path.GetDirectoryName(sFile)
+                f.btImportData.PerformClick()
+                f.btKontrola.PerformClick()
+                ' K1.2 is read at the same time as K1.1, but only once.
+                Assert.Equal({Color.OrangeRed, Color.OrangeRed, Color.White}, {2, 3, 4}.Select(Function(r) f.dgvImportData.Rows(r).Cells(1).Style.BackColor))
+            End Using
+            Assert.Equal({LocRM.GetString("sMsg25_fConvergence")}, d.Texts)
+            IO.Directory.Delete(IO.Path.GetDirectoryName(sFile), True)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ConvergenceValueCheckTakesTheTimeFromTheDateWhenTheFileHasNoTimeColumn()
+        Using a As New ConvArea("T_convheur"), d As New Dialogs With {.Yes = True}
+            Dim sFile = IO.Path.Combine(NewDir(), "conv.txt")
+            IO.File.WriteAllLines(sFile, {"Point ID;Date;Easting;Northing;Cross section heading stationing", "K1.1;2024-05-01 08:00;1.5;2.5;120"})
+            d.Files.Enqueue(sFile)
+            Using f As New fConvergence
+                f.Show()
+                f.OpenFileDialog1.InitialDirectory = IO.Path.GetDirectoryName(sFile)
+                f.btImportData.PerformClick()
+                f.btHeurValPar.PerformClick()   ' nothing stored yet: the table of missing readings is shown
+            End Using
+            Assert.Equal({"fViewTable_mini: "}, d.Texts)
+            IO.Directory.Delete(IO.Path.GetDirectoryName(sFile), True)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ConvergenceProtocolIsUploadedAndLinkedToThePointsOfItsProfile()
         Using a As New ConvArea("T_convpdf"), d As New Dialogs With {.Yes = True}, srv As New FileServer
             Dim sDir = NewDir(), sPdf = IO.Path.Combine(sDir, "T_convpdf_K1.pdf")
