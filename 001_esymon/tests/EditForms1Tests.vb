@@ -187,6 +187,94 @@ Public Class EditForms1Tests
     End Sub
 
     <Fact>
+    Public Sub DeformoReadingsTakenAtAPickerTimeWithSecondsAreNotSavedTwice()
+        Using a As New TestArea("T_ef1_defosec", "fDeformoEdit"), d As New Dialogs
+            Dim iOID = a.AddObject("DF1")
+            For Each s In {"0.5", "1"}
+                Exec("INSERT INTO Objects_data (OID, Short_name, Area, Parameter, ValPar) VALUES (@O, 'DF1', @A, 'deformo_depth', @V);", "@O", iOID, "@A", a.Name, "@V", s)
+            Next
+            Using f As New fDeformoEdit
+                f.Show()
+                f.cbAuthor.SelectedItem = "Tester"
+                f.TabControl1.SelectedTab = f.tpData
+                f.cbObjectNewData.SelectedItem = "DF1"
+                f.dtpNewData.Value = #2024-06-01 10:00:30#
+                For k = 1 To 2
+                    Clipboard.SetText("0.7" & vbCrLf & "0.2")
+                    f.btPasteNewData.PerformClick()
+                    f.btSaveNewData.PerformClick()
+                Next
+                Assert.Equal(Color.LightYellow, f.dgvNewData.Rows(0).Cells(1).Style.BackColor)
+            End Using
+            Assert.Empty(d.Texts)
+            Assert.Equal({"2024-06-01 10:00:00 2"}, Lines(Table("SELECT DATE_FORMAT(myDate, '%Y-%m-%d %T'), COUNT(*) FROM SampleTab WHERE OID = @O GROUP BY myDate;", "@O", iOID)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeformoReadingsThatTheDatabaseRefusesAreReportedAsNotSaved()
+        Using a As New TestArea("T_ef1_defofail", "fDeformoEdit"), d As New Dialogs
+            Dim iOID = a.AddObject("DF1")
+            For Each s In {"1", "x"}
+                Exec("INSERT INTO Objects_data (OID, Short_name, Area, Parameter, ValPar) VALUES (@O, 'DF1', @A, 'deformo_depth', @V);", "@O", iOID, "@A", a.Name, "@V", s)
+            Next
+            Using f As New fDeformoEdit
+                f.Show()
+                f.cbAuthor.SelectedItem = "Tester"
+                f.TabControl1.SelectedTab = f.tpData
+                f.cbObjectNewData.SelectedItem = "DF1"
+                f.dtpNewData.Value = #2024-06-01#
+                Clipboard.SetText("0.7" & vbCrLf & "0.2")
+                f.btPasteNewData.PerformClick()
+                f.btSaveNewData.PerformClick()
+                Assert.Equal(LocRM.GetString("sMsg39_fConvergence"), f.myStatusLabel.Text)
+            End Using
+            Assert.Single(d.Texts)
+            Assert.StartsWith("fErrorMessage", d.Texts(0))
+            Assert.Contains("Unknown column", d.Texts(0))
+            Assert.Empty(Table("SELECT SID FROM SampleTab WHERE OID = @O;", "@O", iOID).Rows)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeformoBatchKeepsADescriptionInTheFirstColumnAsPasted()
+        Using a As New TestArea("T_ef1_defobatch", "fDeformoEdit"), d As New Dialogs
+            a.OrderRow()
+            Clipboard.SetText(Rows(LocRM.GetString("Description") & "|" & BatchHead(),
+                                   "|B1|10|20|300|2024-01-05", "north, upper|B2|11|21|301|2024-01-05"))
+            Using f As New fDeformoEdit
+                f.Show()
+                f.TabControl2.SelectedTab = f.tpAddBatch
+                f.btPaste.PerformClick()
+                f.btAddBHs.PerformClick()
+            End Using
+            Assert.Empty(d.Texts)
+            Assert.Equal({"B1  300 1", "B2 north, upper 301 1"},
+                         Lines(Table("SELECT p.Short_name, p.Description, r.RL, COUNT(o.OID) FROM Objects_pnts p JOIN ObjectsRL r ON r.OID = p.OID " &
+                                     "JOIN OrderObjects o ON o.OID = p.OID WHERE p.Area = @A GROUP BY p.OID ORDER BY p.Short_name;", "@A", a.Name)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeformoIntegralSumsEachParameterOnItsOwn()
+        Using a As New TestArea("T_ef1_defoint", "fDeformoEdit"), d As New Dialogs
+            Dim iOID = a.AddObject("DF1", 1)
+            Exec("INSERT INTO ObjectsRL (OID, Short_name, myDate, RL) VALUES (@O, 'DF1', '2024-01-01', 250);", "@O", iOID)
+            For Each r In {({"displacement", 0.5, 0.5}), ({"displacement", 1, 0.25}), ({"zz_other", 0.5, 10}), ({"zz_other", 1, 20})}
+                Dim iSID = Exec("INSERT INTO SampleTab (Short_name, myDate, myType, Area, Staff, OID, Depth) VALUES ('DF1', '2024-06-01', @T, @A, 'Tester', @O, @Z);", "@T", a.Type, "@A", a.Name, "@O", iOID, "@Z", r(1))
+                Exec("INSERT INTO ValueTab (SID, Parameter, Operator, ValPar) VALUES (@S, @P, '=', @V);", "@S", iSID, "@P", r(0), "@V", r(2))
+            Next
+            Using v As New fDeformo(iOID)
+                v.Show()
+                v.rbIntegral.Checked = True
+                v.cbParameter.SelectedItem = "displacement"
+                Assert.Equal({"0.5 0.75", "1 0.25"}, Lines(CType(v.dgvProfile.DataSource, DataTable)))
+            End Using
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub DeformoResultsShowTheDepthAndOneColumnPerDate()
         Using a As New TestArea("T_ef1_deforesult", "fDeformoEdit"), d As New Dialogs
             Dim iOID = a.AddObject("DF1", 1)
