@@ -100,6 +100,19 @@ Public Class MapDataFormsTests
     End Sub
 
     <Fact>
+    Public Sub CrsSearchForAWholeNumberBeyondTheIntegerRangeFindsNoCode()
+        LogIn()
+        Using d As New Dialogs, f As New fDef_CRS
+            f.Show()
+            f.tbSearch.Text = "4326" : f.btSearch.PerformClick()
+            Assert.Equal({"4326"}, f.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+            f.tbSearch.Text = "3000000000" : f.btSearch.PerformClick()
+            Assert.Empty(f.ListView1.Items)
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Data4GridAggregatesTwoDatesPerPointAndTheInterpolationWritesItsGrid()
         Using a As New TestArea("T_d4g"), d As New Dialogs
             For Each p In {({"DA", 50.1, 14.4, 3, 4}), ({"DB", 50.12, 14.45, 5, 2})}
