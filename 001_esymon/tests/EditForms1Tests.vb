@@ -139,6 +139,22 @@ Public Class EditForms1Tests
     End Sub
 
     <Fact>
+    Public Sub DilatometerTwoRecordsOfOneNameAreDeletedAndEachIsLogged()
+        Using a As New TestArea("T_ef1_dildel", "fDilatoEdit"), d As New Dialogs With {.Yes = True}
+            a.AddObject("DX") : a.AddObject("DX")
+            Using f As New fDilatoEdit
+                f.Show()
+                f.cbObject.SelectedItem = "DX"
+                Reveal(f.btDelete)
+                f.dgvObject.Columns(1).Selected = True : f.dgvObject.Columns(2).Selected = True
+                f.btDelete.PerformClick()
+            End Using
+            Assert.Empty(Table("SELECT OID FROM Objects_pnts WHERE Area = @A;", "@A", a.Name).Rows)
+            Assert.Equal({"DX " & a.Name, "DX " & a.Name}, Lines(Table("SELECT Record, Area FROM Deleted_data WHERE Area = @A;", "@A", a.Name)))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub DocuBatchPointWithoutReferenceLevelGetsNoLevelRow()
         Using a As New TestArea("T_ef1_docurl", "fDocuLorralinEdit"), d As New Dialogs
             a.AddObject("E0")
