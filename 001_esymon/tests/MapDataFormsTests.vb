@@ -214,6 +214,26 @@ Public Class MapDataFormsTests
     End Sub
 
     <Fact>
+    Public Sub ExportEnviroDataOfASoilSampleIsExported()
+        Using a As New TestArea("T_enviro_soil", "fHGEdit"), d As New Dialogs
+            a.Sample(a.AddObject("ES"), "2024-03-01 10:00", "Temp_field", "=", 7.5)
+            Exec("UPDATE SampleTab SET Material = 'Soil' WHERE Area = @A;", "@A", a.Name)
+            Using f As New fExportEnviroData
+                f.Show()
+                f.cbArea.SelectedItem = a.Name
+                f.chbSelAll.Checked = True
+                For Each i As ListViewItem In f.lvParameters.Items
+                    i.Checked = i.SubItems(1).Text = "Temp_field"
+                Next
+                f.dtpFromExp.Value = #2024-01-01# : f.dtpToExp.Value = #2024-12-31#
+                f.btExport.PerformClick()
+                Assert.Equal({"03/01/2024 10:00:00 7.5"}, Lines(CType(f.DataGridView1.DataSource, DataTable)))
+            End Using
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SelectGeneralGivesNothingWithoutASelectionAndTheRowTypedFor()
         UseStrings()
         Dim dt As New DataTable
