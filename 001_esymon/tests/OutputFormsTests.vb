@@ -202,4 +202,27 @@ Public Class OutputFormsTests
             Assert.Empty(d.Texts)
         End Using
     End Sub
+    <Fact>
+    Public Sub DocumentationPointDeletesOnlyTheChosenOfTwoFilesOfOneBaseName()
+        Using a As New TestArea("T_doculor2", "fDocuLorralinEdit"), d As New Dialogs With {.Yes = True}, srv As New FileServer
+            Dim iOID = a.AddObject("DP2")
+            For Each s In {"T_doculor2.txt", "T_doculor2.csv"}
+                srv.WriteAllText("Documents/" & s, "log")
+                Exec("INSERT INTO Documents (Doc_link, Doc_name, OID, Short_name, Area, Type, EditedDate) VALUES (@L, 'T_doculor2', @O, 'DP2', @A, @T, NOW());", "@L", srv.Link("Documents/" & s), "@O", iOID, "@A", a.Name, "@T", a.Type)
+            Next
+            Using f As New fDocuLorralin(New List(Of Integer) From {iOID})
+                f.Show()
+                Dim r = f.dgvImages.Rows.Cast(Of DataGridViewRow).Single(Function(x) CStr(x.Cells(0).Value) = "T_doculor2.txt")
+                f.dgvImages.ClearSelection() : r.Selected = True
+                ' As a right-click on the grid opens the menu (Mono keeps the grid in this field).
+                GetType(ContextMenuStrip).GetField("source_control", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(f.cmsDelFile, f.dgvImages)
+                f.tsmiDelete.PerformClick()
+            End Using
+            Assert.Equal({False, True}, {"T_doculor2.txt", "T_doculor2.csv"}.Select(Function(s) srv.Exists("Documents/" & s)))
+            Assert.Equal({srv.Link("Documents/T_doculor2.csv")}, Table("SELECT Doc_link FROM Documents WHERE Area = @A;", "@A", a.Name).Rows.Cast(Of DataRow).Select(Function(x) CStr(x(0))))
+            For Each s In {"T_doculor2.txt", "T_doculor2.csv"}
+                If srv.Exists("Documents/" & s) Then srv.DeleteFile("Documents/" & s)
+            Next
+        End Using
+    End Sub
 End Class
