@@ -202,6 +202,7 @@ Public Class OutputFormsTests
             Assert.Empty(d.Texts)
         End Using
     End Sub
+
     <Fact>
     Public Sub DocumentationPointDeletesOnlyTheChosenOfTwoFilesOfOneBaseName()
         Using a As New TestArea("T_doculor2", "fDocuLorralinEdit"), d As New Dialogs With {.Yes = True}, srv As New FileServer
