@@ -83,6 +83,55 @@ Public Class EditForms2Tests
         End Using
     End Sub
 
+    ''' <summary>fDynamoEdit or fExtenzoEdit, shown on its batch tab, and its paste and add buttons.</summary>
+    Private Shared Function BatchForm(sForm As String, ByRef btPaste As Button, ByRef btAdd As Button) As Form
+        If sForm = "fDynamoEdit" Then
+            Dim x As New fDynamoEdit : x.Show() : Reveal(x.btAddBHs) : btPaste = x.btPaste : btAdd = x.btAddBHs : Return x
+        End If
+        Dim y As New fExtenzoEdit : y.Show() : Reveal(y.btAddBHs) : btPaste = y.btPaste : btAdd = y.btAddBHs : Return y
+    End Function
+
+    <Theory>
+    <InlineData("fDynamoEdit")>
+    <InlineData("fExtenzoEdit")>
+    Public Sub PastedBatchKeepsTheCommasOfTheDescription(sForm As String)
+        Using a As New TestArea("T_desc_" & sForm, sForm), d As New Dialogs
+            a.OrderRow()
+            Clipboard.SetText(Rows(LocRM.GetString("myName") & "|Longitude_X|Latitude_Y|" & LocRM.GetString("Description"), "B1|10,5|20|deep, dry well"))
+            Dim btPaste As Button = Nothing, btAdd As Button = Nothing
+            Using f = BatchForm(sForm, btPaste, btAdd)
+                btPaste.PerformClick()
+                btAdd.PerformClick()
+            End Using
+            Assert.Empty(d.Texts)
+            Assert.Equal({"B1 10.5 20 deep, dry well"}, Lines(Table("SELECT Short_name, Lon_dec, Lat_dec, Description FROM Objects_pnts WHERE Area = @A;", "@A", a.Name)))
+        End Using
+    End Sub
+
+    <Theory>
+    <InlineData("fDynamoEdit")>
+    <InlineData("fExtenzoEdit")>
+    Public Sub TwoObjectsOfOneNameSelectedTogetherAreBothDeletedAndLogged(sForm As String)
+        Using a As New TestArea("T_del2_" & sForm, sForm), d As New Dialogs With {.Yes = True}
+            a.AddObject("P1") : a.AddObject("P1")
+            Dim f As Form, cbObject As ComboBox, dgvObject As DataGridView, btDelete As Button
+            If sForm = "fDynamoEdit" Then
+                Dim x As New fDynamoEdit : f = x : cbObject = x.cbObject : dgvObject = x.dgvObject : btDelete = x.btDelete
+            Else
+                Dim y As New fExtenzoEdit : f = y : cbObject = y.cbObject : dgvObject = y.dgvObject : btDelete = y.btDelete
+            End If
+            Using f
+                f.Show()
+                Reveal(btDelete)
+                cbObject.SelectedItem = "P1"
+                dgvObject.Columns(1).Selected = True : dgvObject.Columns(2).Selected = True
+                btDelete.PerformClick()
+            End Using
+            Assert.Empty(Table("SELECT OID FROM Objects_pnts WHERE Area = @A;", "@A", a.Name).Rows)
+            Assert.Equal({"P1", "P1"}, Lines(Table("SELECT Record FROM Deleted_data WHERE Area = @A;", "@A", a.Name)))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub SurveyImportRejectsTheBadRowAndSavesUnderTheParameterNames()
         Using a As New TestArea("T_survey", "fSurveyEdit"), d As New Dialogs
