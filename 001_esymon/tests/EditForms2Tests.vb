@@ -133,6 +133,19 @@ Public Class EditForms2Tests
     End Sub
 
     <Fact>
+    Public Sub AreaWithAnApostropheShowsItsCrsAndValueTypes()
+        Using a As New TestArea("T_ext'apo", "fExtenzoEdit"), d As New Dialogs
+            Using f As New fExtenzoEdit
+                f.Show()
+                f.cbArea.SelectedItem = a.Name
+                Assert.StartsWith("CRS: EPSG: 5514", f.Label11.Text)
+                Assert.NotNull(f.dgvValueTypes.DataSource)
+            End Using
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SurveyImportRejectsTheBadRowAndSavesUnderTheParameterNames()
         Using a As New TestArea("T_survey", "fSurveyEdit"), d As New Dialogs
             a.AddObject("S1") : a.AddObject("S2")
