@@ -144,6 +144,24 @@ Public Class GeolDokTests
     End Sub
 
     <Fact>
+    Public Sub ResavedDiscontinuityKeepsItsPreviousValueInTheHistory()
+        Using g As New GeolArea, d As New Dialogs
+            Dim iOID = SaveFace(d)
+            Using f As New fGTMGeolDok(iOID, False)
+                f.Show()
+                WaitFor(Function() Images.All(Function(s) IO.File.Exists(IO.Path.Combine(KnownFolders.GetPath(KnownFolder.Downloads), s))))
+                f.dgvDiskont.Rows(0).Cells(5).Value = "Smooth"
+                d.Yes = True   ' overwrite the stored face
+                f.btSave.PerformClick()
+                Assert.Equal(LocRM.GetString("sMsg2_fMeteo"), f.tsslKec.Text)
+            End Using
+            Dim dt = Table("SELECT Value, Old FROM GeolDokTab WHERE OID = @O AND Entity = 'J1' AND Param_name = 'Roughness';", "@O", iOID)
+            Assert.Equal("Smooth", CStr(dt.Rows(0)("Value")))
+            Assert.EndsWith("J1 at Roughness of Rough", CStr(dt.Rows(0)("Old")))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub XmlSavedFromTheFormOpensInAFreshForm()
         Using g As New GeolArea, d As New Dialogs
             Dim sXml = IO.Path.Combine(IO.Path.GetTempPath, "T_geoldok", "F12.xml")

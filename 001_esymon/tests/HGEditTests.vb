@@ -64,6 +64,19 @@ Public Class HGEditTests
     End Sub
 
     <Fact>
+    Public Sub PastedDataWithAnEmptyFirstColumnKeepsItsColumns()
+        Using a As New TestArea("T_hgpaste", "fHGEdit"), d As New Dialogs
+            Using f = Open()
+                Reveal(f.btPasHGdata)
+                Clipboard.SetText(Rows("|" & LocRM.GetString("myName") & "|" & LocRM.GetString("myDateTime"), "|H1|2024-05-01 10:00"))
+                f.btPasHGdata.PerformClick()
+                Assert.Equal({"", "H1", "2024-05-01 10:00"}, f.dgvHGdata.Rows(2).Cells.Cast(Of DataGridViewCell).Select(Function(c) Convert.ToString(c.Value)))
+            End Using
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub DataloggerFileIsOrganizedByTheSetupAndImportsOnlyNewLevels()
         Using a As New TestArea("T_hglog", "fHGEdit")
             Dim o = a.AddObject("D1")

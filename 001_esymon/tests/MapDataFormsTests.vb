@@ -33,6 +33,30 @@ Public Class MapDataFormsTests
     End Sub
 
     <Fact>
+    Public Sub GeneralSelectOpensNoFormWhenAReloadClearedTheChecks()
+        Using a As New TestArea("T_genincl", "fInklinoEdit"), d As New Dialogs
+            Exec("INSERT INTO TypMon (Area, myType, FormWrite, FormRead) VALUES (@A, 'T_genincl_def', 'fDeformoEdit', 'fDeformoEdit');", "@A", a.Name)
+            a.Sample(a.AddObject("IA"), "2024-01-01")
+            a.Sample(Exec("INSERT INTO Objects_pnts (Short_name, Area, Type) VALUES ('DA', @A, 'T_genincl_def');", "@A", a.Name), "2024-01-01")
+            Using f As New fGeneralSelect
+                f.Show()
+                f.cbArea.SelectedItem = a.Name
+                Assert.True(WaitFor(Function() f.tcMonitObj.TabPages.Count = 2 AndAlso f.ssInfo.Text = LocRM.GetString("Ready")))
+                For Each tp As TabPage In f.tcMonitObj.TabPages
+                    CType(tp.Controls(0), ListView).Items(0).Checked = True
+                Next
+                Assert.True(f.btShowInclino.Enabled AndAlso f.btShowDeformo.Enabled)
+                f.btGetAvailData.PerformClick()
+                Assert.True(WaitFor(Function() f.ssInfo.Text = LocRM.GetString("Ready")))
+                f.btShowInclino.PerformClick()
+                f.btShowDeformo.PerformClick()
+                Assert.Empty(Application.OpenForms.Cast(Of Form).Where(Function(x) TypeOf x Is fInklino OrElse TypeOf x Is fDeformo))
+            End Using
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub LastChangesListsRecentEditsAndAfterDateReadsTheStampOfTheLastView()
         Using a As New TestArea("T_lastch"), d As New Dialogs
             Dim sA = a.Sample(a.AddObject("LA"), "2024-01-01", "Waterlevel", "=", 1), sB = a.Sample(a.AddObject("LB"), "2024-01-02", "Waterlevel", "=", 2)
