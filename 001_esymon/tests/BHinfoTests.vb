@@ -215,6 +215,30 @@ Public Class BHinfoTests
     End Sub
 
     <Fact>
+    Public Sub EveryMissingDocumentIsReportedAndTheFileAfterThemIsListed()
+        Dim iOIDs As List(Of Integer) = Nothing
+        Using a = NewArea("T_bhmiss", iOIDs), d As New Dialogs, srv As New FileServer
+            ' Two linked files are missing on the server, and they come before the one that is there.
+            For Each s In {"T_bhmiss_a.txt", "T_bhmiss_b.txt", "T_bhmiss.txt"}
+                Exec("INSERT INTO Documents (Doc_link, Doc_name, OID, Short_name, Area, Type) VALUES (@L, 'Plan', @O, 'W1', @A, 'Plan');", "@L", srv.Link("Documents/" & s), "@O", iOIDs(0), "@A", a.Name)
+            Next
+            srv.WriteAllText("Documents/T_bhmiss.txt", "plan")
+            Dim sLocal = IO.Path.Combine(KnownFolders.GetPath(KnownFolder.Downloads), "T_bhmiss.txt")
+            Try
+                Using f = Open(a, {"W1"}, iOIDs.Take(1).ToList)
+                    Assert.Equal({"T_bhmiss.txt " & sLocal}, f.dgvImages.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & " " & r.Cells(3).Value))
+                    WaitFor(Function() f.ToolStripStatusLabel1.Text <> LocRM.GetString("sMsg35_fBHinfo"))   ' FTP downloads after the load
+                End Using
+                Assert.Equal({"T_bhmiss_a.txt", "T_bhmiss_b.txt"}.Select(Function(s) LocRM.GetString("myFile") & " " & s & " " & LocRM.GetString("sMsg43_fBHinfo")), d.Texts)
+                Assert.Equal("plan", IO.File.ReadAllText(sLocal))
+            Finally
+                srv.DeleteFile("Documents/T_bhmiss.txt")
+                IO.File.Delete(sLocal)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub DocumentThatIsNoPictureIsDownloadedWithoutAnError()
         Dim iOIDs As List(Of Integer) = Nothing
         Using a = NewArea("T_bhpdf", iOIDs), d As New Dialogs, srv As New FileServer
