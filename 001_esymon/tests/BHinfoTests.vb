@@ -136,6 +136,16 @@ Public Class BHinfoTests
     End Sub
 
     <Fact>
+    Public Sub DurovPhAxisOfAWideSpreadReachesTheHighestValueInFiveSteps()
+        Dim iOIDs As List(Of Integer) = Nothing
+        Using a = NewArea("T_bhph", iOIDs), d As New Dialogs, f = Open(a, {"W1"}, iOIDs.Take(1).ToList)
+            ' pH 6.8 to 11.5: five whole units from 6 end at 11, below the highest value, so the next band (steps of 2) is taken.
+            Dim r = CType(GetType(fBHinfo).GetMethod("pHMinMaxInt", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {6.8, 11.5}), Double())
+            Assert.Equal({6.0, 16.0, 2.0}, r)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub EditedValueIsSavedWithItsOldValueAndEditor()
         Dim iOIDs As List(Of Integer) = Nothing
         Using a = NewArea("T_bhedit", iOIDs), d As New Dialogs
