@@ -60,6 +60,23 @@ Public Class BHinfoTests
     End Sub
 
     <Fact>
+    Public Sub ParametersOfRecentSamplesAreListedWhenOneObjectHasNoSamples()
+        Dim iOIDs As List(Of Integer) = Nothing
+        Using a = NewArea("T_bhrecent", iOIDs), d As New Dialogs
+            WaterSample(a, iOIDs(0), "2024-03-01", "Waterlevel", 2.5)   ' W2 has no samples
+            bAggregateWithLimit = False   ' parameters of each object's last iDaysBackwards days
+            Try
+                Using f = Open(a, {"W1", "W2"}, iOIDs)
+                    Assert.Equal({"Waterlevel"}, f.lvParametr_water.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
+                End Using
+            Finally
+                bAggregateWithLimit = True
+            End Try
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub OneObjectSeriesShowsItsLimitAsADashedLine()
         Dim iOIDs As List(Of Integer) = Nothing
         Using a = NewArea("T_bhlimit", iOIDs), d As New Dialogs
