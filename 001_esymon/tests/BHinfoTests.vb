@@ -254,7 +254,7 @@ Public Class BHinfoTests
             Try
                 Using f = Open(a, {"W1"}, iOIDs.Take(1).ToList)
                     Assert.Equal({"T_bhmiss.txt " & sLocal}, f.dgvImages.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & " " & r.Cells(3).Value))
-                    WaitFor(Function() f.ToolStripStatusLabel1.Text <> LocRM.GetString("sMsg35_fBHinfo"))   ' FTP downloads after the load
+                    Assert.True(WaitFor(Function() f.ToolStripStatusLabel1.Text = LocRM.GetString("sMsg5_fDocuments")))   ' FTP downloads after the load
                 End Using
                 Assert.Equal({"T_bhmiss_a.txt", "T_bhmiss_b.txt"}.Select(Function(s) LocRM.GetString("myFile") & " " & s & " " & LocRM.GetString("sMsg43_fBHinfo")), d.Texts)
                 Assert.Equal("plan", IO.File.ReadAllText(sLocal))
