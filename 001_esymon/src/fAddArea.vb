@@ -211,6 +211,9 @@ Public Class fAddArea
         Dim AreaID As Long = CLng(dt.Rows(0).Item("AID"))
 
         conn.Open()
+        Dim tr As MySqlTransaction = Nothing
+        Try
+        tr = conn.BeginTransaction()
         ' The Areas row goes first. Every later table is matched on the area name in sName, so
         ' these lookups still work after the row is gone.
         sql = "DELETE FROM Areas WHERE AID = " & AreaID & ";"
@@ -590,7 +593,13 @@ Public Class fAddArea
         Cmd.Parameters.AddWithValue("@area", sName)
         Cmd.ExecuteNonQuery()
 
-        conn.Close()
+        tr.Commit()
+        Catch
+            If tr IsNot Nothing Then tr.Rollback()
+            Throw
+        Finally
+            conn.Close()
+        End Try
 
         ' Refills the list so the deleted area is no longer offered.
         Call ReadArea()
