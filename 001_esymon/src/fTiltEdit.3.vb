@@ -116,7 +116,7 @@ Partial Public Class fTiltEdit
 
             ' The new point is ordered after every existing point. For example, a highest Ord of
             ' 41 gives 42.
-            Max = dtw.Rows(0).Item(0) + 1
+            Max = If(IsDBNull(dtw.Rows(0).Item(0)), 0, dtw.Rows(0).Item(0)) + 1
 
             mySQL = "INSERT INTO OrderObjects ( OID, Ord, Short_name, Area ) VALUES ( " & IdObject & ", " & Max & ", @name, @area );"
 
@@ -286,7 +286,7 @@ Partial Public Class fTiltEdit
 
         ' Max is read once before the loop and each row adds its grid index. For example, if the
         ' highest Ord is 41, Max is 42, the first data row (i = 2) gets 44 and the next gets 45.
-        Dim Max As Integer = dtw.Rows(0).Item(0) + 1
+        Dim Max As Integer = If(IsDBNull(dtw.Rows(0).Item(0)), 0, dtw.Rows(0).Item(0)) + 1
 
         Dim areaString As String = cbArea.SelectedItem
         Dim monitorString As String = cbMonit.SelectedItem
@@ -321,7 +321,7 @@ Partial Public Class fTiltEdit
             If iColDescription > 0 Then
                 If Not IsDBNull(dgvBatchBHs.Rows(i).Cells(iColDescription).Value) Then
                     If Not dgvBatchBHs.Rows(i).Cells(iColDescription).Value = "" Then
-                        descString = dgvBatchBHs.Rows(i).Cells(iColDescription).Value.ToString.Replace(",", ".")
+                        descString = dgvBatchBHs.Rows(i).Cells(iColDescription).Value.ToString
                     End If
                 End If
             End If
