@@ -383,7 +383,7 @@ Partial Public Class fSurveyEdit
                         dSD.Fill(dTb)
                         ' The order is one past the largest Ord in the whole OrderObjects table,
                         ' not per area. With a current maximum of 41, the new point gets 42.
-                        Dim iOrdObj As Integer = dTb.Rows(0).Item(0) + 1
+                        Dim iOrdObj As Integer = If(IsDBNull(dTb.Rows(0).Item(0)), 0, dTb.Rows(0).Item(0)) + 1
 
                         sSQL = "INSERT INTO OrderObjects ( OID, Ord, Short_name, Area ) VALUES ( " & objPOID & ", " & iOrdObj & ", @Short_name, @Area );"
                         dCmd = New MySqlCommand(sSQL, conn)
