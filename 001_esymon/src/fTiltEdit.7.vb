@@ -9,9 +9,9 @@ Partial Public Class fTiltEdit
         ' Objects are handled one after another. A failure or a Cancel for one object leaves the
         ' earlier ones in the list already deleted and audited.
         For Each OID In iOIDs
-            ' The audit record and area always come from the current combo selection, even when an
-            ' OID is passed in.
-            Dim sObject As String = cbObject.SelectedItem.ToString
+            ' The area comes from the current combo selection. When an OID is passed in, the audit
+            ' record takes the object's own name.
+            Dim sObject As String = CStr(cbObject.SelectedItem)
             Dim sArea As String = cbArea.SelectedItem.ToString
 
             myStatusLabel.Text = LocRM.GetString("sMsg27_fAdd_Object") & ": " & sObject
@@ -36,12 +36,15 @@ Partial Public Class fTiltEdit
 
             Else
                 iOID = OID
-                sSel = "SELECT Type FROM Objects_pnts WHERE OID=" & iOID & ";"
+                sSel = "SELECT Type, Short_name FROM Objects_pnts WHERE OID=" & iOID & ";"
                 Dim da As New MySqlDataAdapter(sSel, conn)
                 Dim dt As New DataTable
                 dt.Clear()
                 da.Fill(dt)
                 sObjectType = dt.Rows(0)(0)
+                sObject = dt.Rows(0)(1).ToString
+                myStatusLabel.Text = LocRM.GetString("sMsg27_fAdd_Object") & ": " & sObject
+                Refresh()
 
             End If
 
@@ -201,6 +204,7 @@ Partial Public Class fTiltEdit
 
 
             'Documents
+            Dim lFiles2Del As New List(Of String)
             Try
                 sSel = "SELECT Doc_link FROM Documents WHERE OID = " & iOID & ";"
                 Dim daD As New MySqlDataAdapter(sSel, conn)
@@ -219,9 +223,9 @@ Partial Public Class fTiltEdit
                                 If CheckIfFtpFileExists(dtD.Rows(i).Item("Doc_link")) Then
                                     If CheckIfFileIsRelatedToOtherObject(dtD.Rows(i).Item("Doc_link")) = True Then
                                     Else
-                                        ' The "ok"/"error" result is not checked, and the document
-                                        ' rows are deleted either way.
-                                        DeleteFile(dtD.Rows(i).Item("Doc_link"))
+                                        ' The "ok"/"error" result is not checked. The file is
+                                        ' deleted only after the document rows are gone.
+                                        lFiles2Del.Add(dtD.Rows(i).Item("Doc_link"))
                                     End If
                                 End If
                             Next i
@@ -243,6 +247,10 @@ Partial Public Class fTiltEdit
                 conn.Open()
                 command.ExecuteNonQuery()
                 conn.Close()
+
+                For Each sFile As String In lFiles2Del
+                    DeleteFile(sFile)
+                Next
 
                 source = "SET SQL_SAFE_UPDATES = 1;"
                 command = New MySqlCommand(source, conn)
@@ -368,6 +376,10 @@ Partial Public Class fTiltEdit
                 request.Abort()
             Catch ex As WebException
                 Dim response As FtpWebResponse = CType(ex.Response, FtpWebResponse)
+                If response Is Nothing Then
+                    request.Abort()
+                    Return True
+                End If
                 ' Only the "file unavailable" status means the file is missing. Any other FTP
                 ' error is treated as the file existing.
                 If FtpStatusCode.ActionNotTakenFileUnavailable = response.StatusCode Then
