@@ -212,6 +212,7 @@ Partial Public Class fSurveyEdit
             End If
 
             ' delete documents - if user wants to do it
+            Dim lFiles2Del As New List(Of String)
             Try
                 ' delete related documents and files - if user wants to do it
                 sSQL = "SELECT Doc_link FROM Documents WHERE OID = " & iOID & ";"
@@ -231,8 +232,8 @@ Partial Public Class fSurveyEdit
                                 ' check if file is related to only one object - and that is this object and
                                 If Not CheckIfFileIsRelatedToOtherObject(CStr(tb.Rows(i)("Doc_link"))) Then
 
-                                    ' delete file from FTP server
-                                    DeleteFile(CStr(tb.Rows(i)("Doc_link")))
+                                    ' delete file from FTP server once its Documents rows are gone
+                                    lFiles2Del.Add(CStr(tb.Rows(i)("Doc_link")))
                                 End If
                             End If
                         Next i
@@ -252,6 +253,11 @@ Partial Public Class fSurveyEdit
                 PublicSubsFcsVars.conn.Open()
                 comm.ExecuteNonQuery()
                 PublicSubsFcsVars.conn.Close()
+
+                ' delete files from FTP server
+                For Each sFile As String In lFiles2Del
+                    DeleteFile(sFile)
+                Next
 
                 ' enable Workbench Safe Updates again
                 sSQL = "SET SQL_SAFE_UPDATES = 1;"
@@ -374,6 +380,10 @@ Partial Public Class fSurveyEdit
 
             Catch ftpEx As System.Net.WebException
                 Dim response As System.Net.FtpWebResponse = DirectCast(ftpEx.Response, System.Net.FtpWebResponse)
+                If response Is Nothing Then
+                    request.Abort()
+                    Return True
+                End If
                 If (System.Net.FtpStatusCode.ActionNotTakenFileUnavailable = response.StatusCode) Then
                     response.Close()
                     response.Dispose()
