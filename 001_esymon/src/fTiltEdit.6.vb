@@ -19,7 +19,7 @@ Partial Public Class fTiltEdit
             ' removes.
             Dim sCopiedRowMulti As String() = sCopiedTextMulti.Split(vbNewLine)
             For Each sCopiedRow As String In sCopiedRowMulti
-                Dim aCopiedRow As String() = sCopiedRow.TrimStart().Split(vbTab)
+                Dim aCopiedRow As String() = sCopiedRow.TrimStart(ControlChars.Lf).Split(vbTab)
                 If Isheader Then
                     For j As Integer = 0 To aCopiedRow.GetLength(0) - 1
                         Dim dc As New System.Data.DataColumn
