@@ -139,7 +139,7 @@ Partial Public Class fTiltEdit
             ReadTypMonit(cbArea.SelectedItem)
 
             'vypisuj CRS 
-            Dim rowsEPSG() As DataRow = dtAreaEPSG.Select("Area = '" & cbArea.SelectedItem & "'")
+            Dim rowsEPSG() As DataRow = dtAreaEPSG.Select("Area = '" & cbArea.SelectedItem.ToString.Replace("'", "''") & "'")
 
             'vypsat CRS
             Dim sCRS As String
