@@ -111,12 +111,15 @@ Public Class EditForms2Tests
     <Theory>
     <InlineData("fDynamoEdit")>
     <InlineData("fExtenzoEdit")>
+    <InlineData("fTiltEdit")>
     Public Sub TwoObjectsOfOneNameSelectedTogetherAreBothDeletedAndLogged(sForm As String)
         Using a As New TestArea("T_del2_" & sForm, sForm), d As New Dialogs With {.Yes = True}
             a.AddObject("P1") : a.AddObject("P1")
             Dim f As Form, cbObject As ComboBox, dgvObject As DataGridView, btDelete As Button
             If sForm = "fDynamoEdit" Then
                 Dim x As New fDynamoEdit : f = x : cbObject = x.cbObject : dgvObject = x.dgvObject : btDelete = x.btDelete
+            ElseIf sForm = "fTiltEdit" Then
+                Dim z As New fTiltEdit : f = z : cbObject = z.cbObject : dgvObject = z.dgvObject : btDelete = z.btDelete
             Else
                 Dim y As New fExtenzoEdit : f = y : cbObject = y.cbObject : dgvObject = y.dgvObject : btDelete = y.btDelete
             End If
@@ -142,6 +145,23 @@ Public Class EditForms2Tests
                 Assert.NotNull(f.dgvValueTypes.DataSource)
             End Using
             Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TiltBatchKeepsAnEmptyFirstCellAndDescriptionCommasInAnAreaWithAnApostrophe()
+        Using a As New TestArea("T_tilt'batch", "fTiltEdit"), d As New Dialogs
+            a.OrderRow()
+            Clipboard.SetText(Rows("Note|" & LocRM.GetString("myName") & "|Longitude_X|Latitude_Y|" & LocRM.GetString("Description"), "|B1|10|20|north, upper", "x|B2|11|21|"))
+            Using f As New fTiltEdit
+                f.Show()
+                Assert.StartsWith("CRS: EPSG: 5514", f.Label11.Text)
+                Reveal(f.btAddBHs)
+                f.btPaste.PerformClick()
+                f.btAddBHs.PerformClick()
+            End Using
+            Assert.Empty(d.Texts)
+            Assert.Equal({"B1 north, upper", "B2 "}, Lines(Table("SELECT Short_name, Description FROM Objects_pnts WHERE Area = @A ORDER BY Short_name;", "@A", a.Name)))
         End Using
     End Sub
 
