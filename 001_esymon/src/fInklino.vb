@@ -75,9 +75,9 @@ Partial Public Class fInklino
     ''' </summary>
     Public ReadOnly Property AreasEdited() As List(Of List(Of String))
         Get
-            ' Distinct compares the inner lists by reference, so two separate lists holding the
-            ' same strings both stay in the result.
-            Dim LstOutput As List(Of List(Of String)) = sAreasEdited.Distinct.ToList
+            ' The inner lists are compared by their strings, so two separate lists holding the
+            ' same strings give one entry.
+            Dim LstOutput As List(Of List(Of String)) = sAreasEdited.GroupBy(Function(l) String.Join(vbTab, l)).Select(Function(g) g.First).ToList
             Return LstOutput
         End Get
     End Property
