@@ -180,7 +180,7 @@ Partial Public Class fInklino
         ' SelectedItem is Nothing while the combo is cleared.
         If IsNothing(cbArea.SelectedItem) = False Then
             ' Find default language in list in Areas 
-            Dim dr() As DataRow = dtAreaEPSG.Select("Area = '" & cbArea.SelectedItem & "'")
+            Dim dr() As DataRow = dtAreaEPSG.Select("Area = '" & cbArea.SelectedItem.ToString.Replace("'", "''") & "'")
             Me.sLangLocal = dr(0)("Lang")
             ' Then show a list of Monitoring objects in cbMonit
             ReadTypMonit(cbArea.SelectedItem)
