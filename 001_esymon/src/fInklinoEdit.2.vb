@@ -141,7 +141,7 @@ Partial Public Class fInklinoEdit
 
         ' This expects the selected area to have a row in dtAreaEPSG. An empty result makes index
         ' 0 throw.
-        Dim foundAreaRow As Data.DataRow() = dtAreaEPSG.Select("Area = '" & cbArea.SelectedItem & "'")
+        Dim foundAreaRow As Data.DataRow() = dtAreaEPSG.Select("Area = '" & cbArea.SelectedItem.ToString.Replace("'", "''") & "'")
         Dim pom As String
         ' The EPSG code is preferred, and the ESRI code and description are shown only when epsgE
         ' is NULL.
@@ -490,7 +490,7 @@ Partial Public Class fInklinoEdit
         dt.Clear()
         cmd.Fill(dt)
         ' The new order number is one past the highest existing Ord. A maximum of 41 gives 42.
-        Dim OrdVal As Integer = dt.Rows(0).Item(0) + 1
+        Dim OrdVal As Integer = If(IsDBNull(dt.Rows(0).Item(0)), 0, dt.Rows(0).Item(0)) + 1
 
         sSQL = "INSERT INTO OrderObjects ( OID, Ord, Short_name, Area ) VALUES ( " & iOID & ", " & OrdVal & ", @Short_name, @Area );" 'vlozenie
         mycmd = New MySqlCommand(sSQL, conn)
