@@ -46,7 +46,7 @@ Partial Public Class fInklinoEdit
                 Dim da As New MySqlDataAdapter(sSql, conn)
                 dt.Clear()
                 da.Fill(dt)
-                Dim iNewOrd As Integer = dt.Rows(0).Item(0) + 1
+                Dim iNewOrd As Integer = If(IsDBNull(dt.Rows(0).Item(0)), 0, dt.Rows(0).Item(0)) + 1
                 Dim sArea As String = cbArea.SelectedItem
                 Dim sMonit As String = cbMonit.SelectedItem
 
