@@ -305,12 +305,11 @@ Partial Public Class fInklinoEdit
             End If
 
             ' Windows clipboard text ends lines with CR LF, so splitting on CR leaves each later
-            ' piece starting with LF. TrimStart at the next line removes that LF, but it also
-            ' removes leading tabs, so a row whose first cells are empty ends up with fewer cells
-            ' and is dropped by the length check.
+            ' piece starting with LF. TrimStart at the next line removes only that LF, so a row
+            ' whose first cells are empty keeps its leading tabs and its cell count.
             Dim theRows As String() = Str.Split(vbCr)
             For Each TheRow As String In theRows
-                Dim theCelss As String() = TheRow.TrimStart.Split(vbTab)
+                Dim theCelss As String() = TheRow.TrimStart(ControlChars.Lf).Split(vbTab)
                 ' The first line sets the column count and is also kept as a data row, so the
                 ' header text reaches the grid as row 1.
                 If bFirstLine Then
