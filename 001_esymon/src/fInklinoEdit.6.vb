@@ -28,9 +28,9 @@ Partial Public Class fInklinoEdit
         '--------------------------------------------------------------------------------------------
 
         For Each iOID In iOIDs
-            ' Name and area are read from the combo boxes on every pass, so every iOID is shown
-            ' and logged under the current selection.
-            Dim sObject As String = cbObject.SelectedItem.ToString 'zjisteni zkratky profilu
+            ' Name and area are read from the combo boxes. For a given iOID the name is then
+            ' taken from the object's own row.
+            Dim sObject As String = CStr(cbObject.SelectedItem) 'zjisteni zkratky profilu
             Dim sArea As String = cbArea.SelectedItem.ToString
             myStatusLabel.Text = PublicSubsFcsVars.LocRM.GetString("sMsg27_fAdd_Object") + ": " + sObject
             Me.Refresh()
@@ -53,13 +53,16 @@ Partial Public Class fInklinoEdit
                 sType = dtbObject.Rows(0)(1)
 
             Else 'jedná se o standardní smazání jednoho objektu
-                sSQL = "SELECT Type FROM Objects_pnts WHERE OID=" & iOID & ";"
+                sSQL = "SELECT Type, Short_name FROM Objects_pnts WHERE OID=" & iOID & ";"
                 Dim odaObjects As New MySqlDataAdapter(sSQL, conn)
                 Dim dtbObjects As New DataTable
                 dtbObjects.Clear()
                 odaObjects.Fill(dtbObjects)
                 '##add to catalog
                 sType = dtbObjects.Rows(0)(0)
+                sObject = dtbObjects.Rows(0)(1).ToString
+                myStatusLabel.Text = PublicSubsFcsVars.LocRM.GetString("sMsg27_fAdd_Object") + ": " + sObject
+                Me.Refresh()
             End If
 
             'kontrola existence vazby na vzorkování
@@ -202,6 +205,7 @@ Partial Public Class fInklinoEdit
             End If
 
             '::smazani dokumentace
+            Dim lFiles2Del As New List(Of String)
             Try
                 sSQL = "SELECT Doc_link FROM Documents WHERE OID = " & iOID & ";"
                 Dim odaDocs As New MySqlDataAdapter(sSQL, conn)
@@ -216,7 +220,7 @@ Partial Public Class fInklinoEdit
                             ' AndAlso runs the reference check, and its warning, only for files
                             ' found on the server. An exception here skips the remaining files and
                             ' the Documents delete and goes to the Catch.
-                            If CheckIfFtpFileExists(dtbDocs.Rows(j).Item("Doc_link")) AndAlso CheckIfFileIsRelatedToOtherObject(dtbDocs.Rows(j).Item("Doc_link")) = False Then DeleteFile(dtbDocs.Rows(j).Item("Doc_link"))
+                            If CheckIfFtpFileExists(dtbDocs.Rows(j).Item("Doc_link")) AndAlso CheckIfFileIsRelatedToOtherObject(dtbDocs.Rows(j).Item("Doc_link")) = False Then lFiles2Del.Add(dtbDocs.Rows(j).Item("Doc_link"))
                         Next
                     End If
                 End If
@@ -236,6 +240,10 @@ Partial Public Class fInklinoEdit
                 conn.Open()
                 odcProfile.ExecuteNonQuery()
                 conn.Close()
+                ' The files go only after their Documents rows are gone.
+                For Each sFile As String In lFiles2Del
+                    DeleteFile(sFile)
+                Next
             Catch exError As Exception
                 Dim MyVersion As New VersionHelper
                 Dim sDescription As String = "Class: fInklinoEdit; Sub: DeleteObj, DELETE FROM Documents, Area: " & cbArea.SelectedItem & ", SQL: " & sSQL & ", User: " & PublicSubsFcsVars.UserName & getMacAddressHostName() & ", Version: " & MyVersion.GetCurrentVersion
@@ -339,6 +347,10 @@ Partial Public Class fInklinoEdit
                 request.Abort()
             Catch ex As WebException
                 Dim response As FtpWebResponse = CType(ex.Response, FtpWebResponse)
+                If response Is Nothing Then
+                    request.Abort()
+                    Return True
+                End If
                 ' Only the file-unavailable status counts as missing. Any other failure status
                 ' returns True, so deleting the file is still attempted.
                 If FtpStatusCode.ActionNotTakenFileUnavailable = response.StatusCode Then
