@@ -6,9 +6,9 @@ Partial Public Class fSeismicEdit
 
     Public ReadOnly Property AreasEdited As List(Of List(Of String))
         Get
-            ' Distinct compares the inner lists by reference, so every added area and type pair
-            ' stays in the result even when the same pair is added twice.
-            Return sAreasEdited.Distinct().ToList()
+            ' The inner lists are compared by their strings, so an area and type pair added twice
+            ' is returned once.
+            Return sAreasEdited.GroupBy(Function(l) String.Join(vbTab, l)).Select(Function(g) g.First()).ToList()
         End Get
     End Property
 
@@ -85,7 +85,7 @@ Partial Public Class fSeismicEdit
         If Not IsNothing(cbArea.SelectedItem) Then
             ReadTypMonit(cbArea.SelectedItem)
 
-            Dim myRowArea() As DataRow = dtAreaEPSG.Select("Area = '" & cbArea.SelectedItem & "'")
+            Dim myRowArea() As DataRow = dtAreaEPSG.Select("Area = '" & cbArea.SelectedItem.ToString.Replace("'", "''") & "'")
             Dim myCRS As String
 
             ' When the area has no EPSG code, the ESRI code and description are shown instead.
@@ -221,7 +221,7 @@ Partial Public Class fSeismicEdit
                 myDA = New MySqlDataAdapter(mySQL, conn)
                 myDT.Clear()
                 myDA.Fill(myDT)
-                Dim myOrder As Integer = myDT.Rows(0)(0) + 1
+                Dim myOrder As Integer = If(IsDBNull(myDT.Rows(0)(0)), 0, myDT.Rows(0)(0)) + 1
 
                 mySQL = "INSERT INTO OrderObjects ( OID, Ord, Short_name, Area ) VALUES ( " & myOID & ", " & myOrder & ", @Short_name, @Area );"
                 MyCMD = New MySqlCommand(mySQL, conn)
@@ -347,7 +347,7 @@ Partial Public Class fSeismicEdit
                 Dim myDA As New MySqlDataAdapter(mySQL, conn)
                 myDT.Clear()
                 myDA.Fill(myDT)
-                Dim myOrder As Integer = myDT.Rows(0)(0) + 1
+                Dim myOrder As Integer = If(IsDBNull(myDT.Rows(0)(0)), 0, myDT.Rows(0)(0)) + 1
 
                 Dim myArea As String = cbArea.SelectedItem
                 Dim myTyp As String = cbMonit.SelectedItem
