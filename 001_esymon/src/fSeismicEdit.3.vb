@@ -314,7 +314,7 @@ Partial Public Class fSeismicEdit
     Private Sub ReadValueTypes()
         'čtení ValTypes platných pro danou Area
         If Not IsNothing(cbArea.SelectedItem) OrElse Not cbArea.SelectedItem = "" Then
-            Dim Selected_rows() As DataRow = dtAreaEPSG.Select("Area = '" & cbArea.SelectedItem & "'")
+            Dim Selected_rows() As DataRow = dtAreaEPSG.Select("Area = '" & cbArea.SelectedItem.ToString.Replace("'", "''") & "'")
             Dim sLang As String = Selected_rows(0).Item("Lang")
 
             Dim Select_Cmd As String = "SELECT ValueType, Description FROM ValueType WHERE LangName = @LangName ORDER BY ValueType ASC;"
@@ -341,7 +341,7 @@ Partial Public Class fSeismicEdit
     Private Sub ReadParamTable()
         'načítání tabulky parametrů
         If Not IsNothing(cbArea.SelectedItem) OrElse Not cbArea.SelectedItem = "" Then
-            Dim Selected_rows() As DataRow = dtAreaEPSG.Select("Area = '" & cbArea.SelectedItem & "'")
+            Dim Selected_rows() As DataRow = dtAreaEPSG.Select("Area = '" & cbArea.SelectedItem.ToString.Replace("'", "''") & "'")
             Dim sLang As String = Selected_rows(0).Item("Lang")
 
             Dim Select_Cmd As String = "SELECT * FROM Parameter_" & sLang
