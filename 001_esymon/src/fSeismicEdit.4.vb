@@ -16,9 +16,9 @@ Partial Public Class fSeismicEdit
     Private Sub DeleteObj(ByVal iOIDs As List(Of Integer))
 
         For Each iOID As Integer In iOIDs
-            ' The object name and area are read from the combo boxes on every pass. The log entry
-            ' and sAreasEdited therefore use the current selection even when an OID is given.
-            Dim sObj = cbObject.SelectedItem.ToString
+            ' The object name and area are read from the combo boxes. When an OID is given, the
+            ' name is then taken from the object's own row.
+            Dim sObj = CStr(cbObject.SelectedItem)
             Dim sArea = cbArea.SelectedItem.ToString
 
             myStatusLabel.Text = PublicSubsFcsVars.LocRM.GetString("sMsg27_fAdd_Object") & ": " & sObj 'write to status strip
@@ -39,12 +39,15 @@ Partial Public Class fSeismicEdit
                 iOID = data.Rows(0).Item(0)
                 sObjectType_OLD = data.Rows(0).Item(1)
             Else
-                SQLStr = "SELECT Type FROM Objects_pnts WHERE OID = " & iOID & ";"
+                SQLStr = "SELECT Type, Short_name FROM Objects_pnts WHERE OID = " & iOID & ";"
                 Dim Istr = New MySqlDataAdapter(SQLStr, PublicSubsFcsVars.conn)
                 Dim data = New DataTable
                 data.Clear()
                 Istr.Fill(data)
                 sObjectType_OLD = data.Rows(0).Item(0)
+                sObj = data.Rows(0).Item(1).ToString
+                myStatusLabel.Text = PublicSubsFcsVars.LocRM.GetString("sMsg27_fAdd_Object") & ": " & sObj
+                StatusStrip1.Refresh()
             End If
 
             ' The SIDs are read before any row is deleted and reused for the sample delete further
@@ -174,6 +177,7 @@ Partial Public Class fSeismicEdit
 
             End If
 
+            Dim lFiles2Del As New List(Of String)
             Try
                 'management document
                 SQLStr = "SELECT Doc_link FROM Documents WHERE OID = " & iOID & ";"
@@ -192,7 +196,7 @@ Partial Public Class fSeismicEdit
                                 If CheckIfFtpFileExists(data10.Rows(i).Item("Doc_link")) Then
                                     If CheckIfFileIsRelatedToOtherObject(data10.Rows(i).Item("Doc_link")) Then
                                     Else
-                                        DeleteFile(data10.Rows(i).Item("Doc_link"))
+                                        lFiles2Del.Add(data10.Rows(i).Item("Doc_link"))
                                     End If
                                 End If
                             Next
@@ -220,6 +224,11 @@ Partial Public Class fSeismicEdit
                 PublicSubsFcsVars.conn.Open()
                 command.ExecuteNonQuery()
                 PublicSubsFcsVars.conn.Close()
+
+                ' The files go only after their Documents rows are gone.
+                For Each sFile As String In lFiles2Del
+                    DeleteFile(sFile)
+                Next
 
             Catch ex As Exception
 
@@ -334,6 +343,10 @@ Partial Public Class fSeismicEdit
                 request.Abort()
             Catch ex As WebException
                 Dim response = DirectCast(ex.Response, FtpWebResponse)
+                If response Is Nothing Then
+                    request.Abort()
+                    Return True
+                End If
                 ' Only the 550 reply (file unavailable) counts as missing. Any other FTP error
                 ' reply is treated as the file existing.
                 If FtpStatusCode.ActionNotTakenFileUnavailable = response.StatusCode Then
@@ -423,15 +436,15 @@ Partial Public Class fSeismicEdit
                 Return False
             End If
 
-            ' Splitting on CR only leaves every line after the first beginning with LF, and the
-            ' check further down relies on that.
+            ' Splitting on CR only leaves every line after the first beginning with LF, which
+            ' TrimStart removes below.
             Dim line_delimiters As Char() = New Char() {ControlChars.Cr}
             Dim sLines As String() = sRows.Split(line_delimiters, StringSplitOptions.RemoveEmptyEntries)  'get lines of textes
 
             For Each stringRow As String In sLines
 
-                Dim stringRowSplitted As String() = stringRow.TrimStart().Split(ControlChars.Tab)
-                ' The first line's field count after TrimStart fixes the number of columns. A
+                Dim stringRowSplitted As String() = stringRow.TrimStart(ControlChars.Lf).Split(ControlChars.Tab)
+                ' The first line's field count fixes the number of columns. A
                 ' later line with more fields makes the indexing below throw, and only
                 ' FormatException is caught.
                 If countColumn = True Then
@@ -448,17 +461,8 @@ Partial Public Class fSeismicEdit
                 ' A line that is only the LF left after the final CR has length 1 and adds no row.
                 If stringRow.Length > 1 Then
                     Dim rowImportTable_Every As DataRow = dtImportTableSeis.NewRow()
-                    Dim start As Integer = 0
-                    ' Lines after the first keep the LF of a CRLF pair. TrimStart above also
-                    ' strips a leading tab, so for "\n\tx\ty" the fields are x and y. Here start =
-                    ' 1 shifts them into columns 1 and 2 and leaves column 0 empty for the blank
-                    ' first cell.
-                    If Convert.ToChar(stringRow(0)) = ControlChars.Lf And Convert.ToChar(stringRow(1)) = ControlChars.Tab Then
-                        rowImportTable_Every(0) = DBNull.Value
-                        start = 1
-                    End If
                     For i As Integer = 0 To stringRowSplitted.GetLength(0) - 1
-                        rowImportTable_Every(i + start) = stringRowSplitted(i)
+                        rowImportTable_Every(i) = stringRowSplitted(i)
                     Next
                     dtImportTableSeis.Rows.Add(rowImportTable_Every)
 
