@@ -55,6 +55,50 @@ Public Class EditForms1Tests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub SeismicPasteKeepsAnEmptyFirstHeaderCell()
+        Using a As New TestArea("T_ef1_seisempty", "fSeismicEdit"), d As New Dialogs
+            Clipboard.SetText(Rows("|Name|Date and time|Vz_seis", "1|S1|2024-05-01 10:00|1.5"))
+            Using f As New fSeismicEdit
+                f.Show()
+                f.TabControl1.SelectedTab = f.tpSeismicData
+                f.btPasSeisData.PerformClick()
+                Assert.Equal(4, f.dgvSeisData.Columns.Count)
+                Assert.Equal({"Name", "S1"}, {1, 2}.Select(Function(i) f.dgvSeisData.Rows(i).Cells(1).Value.ToString))
+            End Using
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SeismicTwoObjectsOfOneNameAreDeletedAndEachIsLogged()
+        Using a As New TestArea("T_ef1_seisdel", "fSeismicEdit"), d As New Dialogs With {.Yes = True}
+            a.AddObject("SX") : a.AddObject("SX")
+            Using f As New fSeismicEdit
+                f.Show()
+                Reveal(f.btDelete)
+                f.cbObject.SelectedItem = "SX"
+                f.dgvObject.Columns(1).Selected = True : f.dgvObject.Columns(2).Selected = True
+                f.btDelete.PerformClick()
+            End Using
+            Assert.Empty(Table("SELECT OID FROM Objects_pnts WHERE Area = @A;", "@A", a.Name).Rows)
+            Assert.Equal({"SX", "SX"}, Lines(Table("SELECT Record FROM Deleted_data WHERE Area = @A;", "@A", a.Name)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SeismicAreaWithAnApostropheShowsItsCrsAndValueTypes()
+        Using a As New TestArea("T_seis'apo", "fSeismicEdit"), d As New Dialogs
+            Using f As New fSeismicEdit
+                f.Show()
+                f.cbArea.SelectedItem = a.Name
+                Assert.StartsWith("CRS: EPSG: 5514", f.Label11.Text)
+                Assert.NotNull(f.dgvValueTypes.DataSource)
+            End Using
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
     ''' <summary>Both forms add a pasted batch through CheckBatchGrid and their own btAddBHs.</summary>
     <Theory>
     <InlineData("fDilatoEdit")>

@@ -29,4 +29,34 @@ Public Class InklinoEditTests
                          Lines(Table("SELECT Depth, Parameter, ValPar FROM vSampleValue_esadmin WHERE Area = @A AND Object = 'INK1' AND myDate = '2024-03-01' AND Staff = 'Tester' ORDER BY Depth, Parameter;", "@A", a.Name)))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub AreaWithAnApostropheShowsItsCrs()
+        Using a As New TestArea("T_ink'apo", "fInklinoEdit"), d As New Dialogs
+            Using f As New fInklinoEdit
+                f.Show()
+                f.cbArea.SelectedItem = a.Name
+                Assert.StartsWith("CRS: EPSG: 5514", f.Label11.Text)
+            End Using
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PastedBatchKeepsTheRowWhoseFirstCellIsEmpty()
+        Using a As New TestArea("T_inkbatch", "fInklinoEdit"), d As New Dialogs
+            a.OrderRow()
+            Clipboard.SetText(Rows(String.Join("|", {LocRM.GetString("Description"), LocRM.GetString("myName"), "Longitude_X", "Latitude_Y", LocRM.GetString("sLbl6_fAdd_Object"), LocRM.GetString("myDate")}),
+                                   "|B1|10|20|300|2024-01-05", "north, upper|B2|11|21|301|2024-01-05"))
+            Using f As New fInklinoEdit
+                f.Show()
+                Reveal(f.btAddBHs)
+                f.btPaste.PerformClick()
+                f.btAddBHs.PerformClick()
+            End Using
+            Assert.Empty(d.Texts)
+            Assert.Equal({"B1 300", "B2 301"},
+                         Lines(Table("SELECT p.Short_name, r.RL FROM Objects_pnts p JOIN ObjectsRL r ON r.OID = p.OID WHERE p.Area = @A ORDER BY p.Short_name;", "@A", a.Name)))
+        End Using
+    End Sub
 End Class
