@@ -107,7 +107,7 @@ Partial Public Class fHGEdit
             dt.Clear()
             da.Fill(dt)
             ' The new point goes after the current last entry: if Max(Ord) is 41, Ord becomes 42.
-            myOrd = dt.Rows(0).Item(0) + 1
+            myOrd = If(IsDBNull(dt.Rows(0).Item(0)), 0, dt.Rows(0).Item(0)) + 1
 
             sInsert = "INSERT INTO OrderObjects ( OID, Ord, Short_name, Area ) VALUES ( " & intOID & ", " & myOrd & ", @Name, @Area );"
             cmd = New MySqlCommand(sInsert, conn)
@@ -263,7 +263,7 @@ Partial Public Class fHGEdit
         da.Fill(dt)
         ' This is read once for the whole batch. Each row gets myOrd + ii with ii starting at 2,
         ' so for Max(Ord) 41 the rows get Ord 44, 45 and so on.
-        myOrd = dt.Rows(0).Item(0) + 1
+        myOrd = If(IsDBNull(dt.Rows(0).Item(0)), 0, dt.Rows(0).Item(0)) + 1
 
         Dim oblast As String
         oblast = cbArea.SelectedItem
