@@ -13,9 +13,7 @@ Partial Public Class fDilatoEdit
 
     ReadOnly Property AreasEdited As List(Of List(Of String))
         Get
-            ' Distinct runs over the inner lists, which are built fresh per save, so it compares
-            ' them as objects and not by their area and type strings.
-            Dim myList As List(Of List(Of String)) = (From x In sAreasEdited Select x).Distinct().ToList
+            Dim myList As List(Of List(Of String)) = sAreasEdited.GroupBy(Function(l) String.Join(vbTab, l)).Select(Function(g) g.First).ToList
             Return myList
         End Get
     End Property
@@ -119,7 +117,7 @@ Partial Public Class fDilatoEdit
             Dim myRows As DataRow()
             ' The area name goes into a DataTable filter inside single quotes, and row 0 must
             ' exist, so every area in the combo needs a row in dtAreaEPSG.
-            myRows = dtAreaEPSG.Select("Area = '" & cbArea.SelectedItem & "'")
+            myRows = dtAreaEPSG.Select("Area = '" & cbArea.SelectedItem.ToString.Replace("'", "''") & "'")
 
             Dim mystring As String
             ' When no EPSG code is stored, the ESRI code and description are shown instead.
@@ -280,9 +278,9 @@ Partial Public Class fDilatoEdit
                 rTmpDA.Fill(tmpDtbl)
 
                 ' New points go after the current highest Ord across all areas; with a maximum of
-                ' 40 this point gets 41. Max over an empty table returns NULL, so at least one row
-                ' is expected.
-                Dim myOrd As Integer = tmpDtbl.Rows(0).Item(0) + 1
+                ' 40 this point gets 41. Max over an empty table returns NULL, read as 0, so the
+                ' point gets 1.
+                Dim myOrd As Integer = If(IsDBNull(tmpDtbl.Rows(0).Item(0)), 0, tmpDtbl.Rows(0).Item(0)) + 1
 
                 'INSERT INTO OrderObjects
                 sQry = "INSERT INTO OrderObjects ( OID, Ord, Short_name, Area ) VALUES ( " & myOID & ", " & myOrd & ", @Name, @Area );"
@@ -462,7 +460,7 @@ Partial Public Class fDilatoEdit
                 rTmpDA.Fill(tmpDtbl)
 
                 ' One Ord base is read before the loop and every row adds its own row index.
-                Dim myOrd As Integer = tmpDtbl.Rows(0).Item(0) + 1
+                Dim myOrd As Integer = If(IsDBNull(tmpDtbl.Rows(0).Item(0)), 0, tmpDtbl.Rows(0).Item(0)) + 1
 
                 '---------------------------------------------------------------------------------------------------
                 'na zaciatku si spravim sNazvyMeraciehoMiesta, aby som mohol tie nove zapisovat do comboboxu mn cbMonitBH
