@@ -109,7 +109,7 @@ Partial Public Class fDynamoEdit
 
             ' dtAreaEPSG must hold a row for the selected area, because its Lang value picks the
             ' value-type language.
-            Dim oRows As DataRow() = dtAreaEPSG.Select("Area = '" & cbArea.SelectedItem & "'")
+            Dim oRows As DataRow() = dtAreaEPSG.Select("Area = '" & cbArea.SelectedItem.ToString.Replace("'", "''") & "'")
             Dim sLangName As String = oRows(0).Item("Lang")
 
             Dim mySQL As String = "SELECT ValueType, Description FROM ValueType WHERE LangName = @LangName ORDER BY ValueType ASC;"
