@@ -341,7 +341,7 @@ Partial Public Class fHGEdit
         If IsNothing(cbArea.SelectedItem) = False Then
             ' Every area in cbArea needs a row in dtAreaEPSG. aArea(0) is read without checking
             ' the row count, so a missing row throws here.
-            Dim aArea() As System.Data.DataRow = dtAreaEPSG.Select("Area = '" & cbArea.SelectedItem & "'")
+            Dim aArea() As System.Data.DataRow = dtAreaEPSG.Select("Area = '" & cbArea.SelectedItem.ToString.Replace("'", "''") & "'")
             Dim sCRS As String
 
             ' When there is no EPSG code, the ESRI code and description are shown instead. The
