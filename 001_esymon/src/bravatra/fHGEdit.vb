@@ -217,7 +217,7 @@ Partial Public Class fHGEdit
             ' TrimStart removes it before the line is split into cells.
             Dim Rows() As String = S.Split(ControlChars.Cr)
             For Each RowString As String In Rows
-                Dim Cells() As String = RowString.TrimStart.Split(vbTab)
+                Dim Cells() As String = RowString.TrimStart(ControlChars.Lf).Split(vbTab)
 
                 If bFirstRow Then
                     ' The column count comes from the first line only. Columns are named with the
@@ -235,17 +235,8 @@ Partial Public Class fHGEdit
                 ' imported.
                 If RowString.Length > 1 Then
                     Dim Row As DataRow = dtImportTableChem.NewRow
-                    Dim offset As Integer = 0
-                    ' TrimStart also strips a leading tab, so a line that begins with an empty
-                    ' cell loses that cell. The first column is then set to DBNull and the
-                    ' remaining cells shift right by one.
-                    If Convert.ToChar(RowString(0)) = vbLf And Convert.ToChar(RowString(1)) = vbTab Then
-                        Row(0) = DBNull.Value
-                        offset = 1
-                    End If
-
                     For c As Integer = 0 To Cells.GetLength(0) - 1
-                        Row(c + offset) = Cells(c)
+                        Row(c) = Cells(c)
                     Next
                     dtImportTableChem.Rows.Add(Row)
                 End If
