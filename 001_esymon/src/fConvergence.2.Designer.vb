@@ -69,7 +69,7 @@ Partial Class fConvergence
 
     Public ReadOnly Property AreasEdited As List(Of List(Of String))
         Get
-            Return sAreasEdited.Distinct().ToList()
+            Return sAreasEdited.GroupBy(Function(l) String.Join(vbTab, l)).Select(Function(g) g.First()).ToList()
         End Get
     End Property
 
