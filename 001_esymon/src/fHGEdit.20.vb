@@ -239,8 +239,8 @@ Partial Public Class fHGEdit
     End Sub
 
     ''' <summary>
-    ''' Row 0 shows parameter names in combo cells whose values are PIDs (FillDgvImportChem); the grid
-    ''' reports these as data errors, which are expected here.
+    ''' Row 0 holds combo cells whose values are the PIDs of their items (FillDgvImportChem). A data
+    ''' error of the grid is ignored instead of being shown in the default error dialog.
     ''' </summary>
     Private Sub dgvChemData_DataError(sender As Object, e As DataGridViewDataErrorEventArgs) Handles dgvChemData.DataError
         e.ThrowException = False
