@@ -99,6 +99,17 @@ Public Class EditForms1Tests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub DilatometerAreaWithAnApostropheShowsItsCrs()
+        Using a As New TestArea("T_dil'apo", "fDilatoEdit"), d As New Dialogs
+            Using f As New fDilatoEdit With {.Visible = True}
+                Assert.Equal(a.Name, f.cbArea.SelectedItem)
+                Assert.StartsWith("CRS: EPSG: 5514", f.Label1.Text)
+            End Using
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
     ''' <summary>Both forms add a pasted batch through CheckBatchGrid and their own btAddBHs.</summary>
     <Theory>
     <InlineData("fDilatoEdit")>

@@ -83,6 +83,18 @@ Public Class EditForms2Tests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub DynamoAreaWithAnApostropheShowsItsCrsAndValueTypes()
+        Using a As New TestArea("T_dyn'apo", "fDynamoEdit"), d As New Dialogs
+            Using f As New fDynamoEdit
+                f.Show()
+                Assert.StartsWith("CRS: EPSG: 5514", f.Label11.Text)
+                Assert.NotNull(f.dgvValueTypes.DataSource)
+            End Using
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
     ''' <summary>fDynamoEdit or fExtenzoEdit, shown on its batch tab, and its paste and add buttons.</summary>
     Private Shared Function BatchForm(sForm As String, ByRef btPaste As Button, ByRef btAdd As Button) As Form
         If sForm = "fDynamoEdit" Then

@@ -77,6 +77,31 @@ Public Class HGEditTests
     End Sub
 
     <Fact>
+    Public Sub PastedChemistryWithAnEmptyFirstColumnKeepsItsColumns()
+        Using a As New TestArea("T_hgchempaste", "fHGEdit"), d As New Dialogs
+            Using f = Open()
+                Reveal(f.btPasChemData)
+                f.cbMaterial.SelectedItem = LocRM.GetString("Water")
+                Clipboard.SetText(Rows("|" & LocRM.GetString("myName") & "|" & LocRM.GetString("myDateTime"), "|C1|2024-06-01 09:00"))
+                f.btPasChemData.PerformClick()
+                Assert.Equal({"", "C1", "2024-06-01 09:00"}, f.dgvChemData.Rows(2).Cells.Cast(Of DataGridViewCell).Take(3).Select(Function(c) Convert.ToString(c.Value)))
+            End Using
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AreaWithAnApostropheShowsItsCrs()
+        Using a As New TestArea("T_hg'apo", "fHGEdit"), d As New Dialogs
+            Using f = Open()
+                Assert.Equal(a.Name, f.cbArea.SelectedItem)
+                Assert.StartsWith("CRS: EPSG: 5514", f.Label11.Text)
+            End Using
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub DataloggerFileIsOrganizedByTheSetupAndImportsOnlyNewLevels()
         Using a As New TestArea("T_hglog", "fHGEdit")
             Dim o = a.AddObject("D1")
