@@ -383,7 +383,7 @@ Partial Public Class fOverLimit
 
         ' Every area in cbArea must have a row in dtAreaEPSG; an empty result makes the row 0
         ' access below throw.
-        drAreaEPSG = dtAreaEPSG.Select("Area = '" & cbArea.SelectedItem & "'")
+        drAreaEPSG = dtAreaEPSG.Select("Area = '" & cbArea.SelectedItem.ToString.Replace("'", "''") & "'")
 
         Dim sArea As String
 
@@ -489,7 +489,7 @@ Partial Public Class fOverLimit
         For Each lvItem In lvObjekty.CheckedItems
             ' Object names come from the first column of lvObjekty and are single-quoted for the
             ' DataTable filter.
-            sWhere = sWhere & "'" & lvItem.SubItems(0).Text & "', "
+            sWhere = sWhere & "'" & lvItem.SubItems(0).Text.Replace("'", "''") & "', "
         Next
 
         ' Drops the trailing ", ". For example, "In ('A', 'B', " becomes "In ('A', 'B')".
@@ -549,7 +549,7 @@ Partial Public Class fOverLimit
 
         If IsNothing(cbInclinoArea.SelectedItem) Then Exit Sub
 
-        drAreaEPSG = dtAreaEPSG.Select("Area = '" & cbInclinoArea.SelectedItem & "'")
+        drAreaEPSG = dtAreaEPSG.Select("Area = '" & cbInclinoArea.SelectedItem.ToString.Replace("'", "''") & "'")
         ' sLangInclino takes the Lang column of the selected area's row. The area must exist in
         ' dtAreaEPSG, or row 0 throws.
         sLangInclino = drAreaEPSG(0)("Lang")
