@@ -13,12 +13,11 @@ Partial Public Class fAdd_Object
     End Sub
 
     ''' <summary>
-    ''' Area and monitoring type of each object created, edited or deleted. Distinct compares the inner
-    ''' lists by reference, so the same pair can occur more than once.
+    ''' Area and monitoring type of each object created, edited or deleted, each pair once.
     ''' </summary>
     Public ReadOnly Property AreasEdited As List(Of List(Of String))
         Get
-            Return sAreasEdited.Distinct().ToList()
+            Return sAreasEdited.GroupBy(Function(l) String.Join(vbTab, l)).Select(Function(g) g.First()).ToList()
         End Get
     End Property
 
