@@ -13,10 +13,7 @@ Partial Public Class fDeformo
     Public ReadOnly Property AreasEdited() As List(Of List(Of String))
         Get
             Dim sAreasEdited_unique As List(Of List(Of String))
-            ' Distinct compares the inner lists by reference, not by content, so two separate
-            ' lists holding the same strings both stay; only repeated additions of one list
-            ' instance collapse to one entry.
-            sAreasEdited_unique = sAreasEdited.Distinct.ToList
+            sAreasEdited_unique = sAreasEdited.GroupBy(Function(l) String.Join(vbTab, l)).Select(Function(g) g.First()).ToList
             Return sAreasEdited_unique
         End Get
     End Property
