@@ -9,9 +9,7 @@ Partial Public Class fGTMGeolDok
     Public ReadOnly Property AreasEdited() As List(Of List(Of String))
         Get
             Dim noDuplicates As List(Of List(Of String))
-            ' Distinct compares the inner lists by reference, so only repeated entries of the same
-            ' list instance are dropped; separate lists with equal contents all stay.
-            noDuplicates = sAreasEdited.Distinct().ToList()
+            noDuplicates = sAreasEdited.GroupBy(Function(l) String.Join(vbTab, l)).Select(Function(g) g.First()).ToList()
             ' The result is a new list on each read, so adding to or removing from it leaves
             ' sAreasEdited unchanged.
             Return noDuplicates
