@@ -7,9 +7,7 @@ Partial Public Class fMeteo
 
     Public ReadOnly Property AreasEdited As List(Of List(Of String))
         Get
-            ' Distinct compares the inner lists by reference, so it drops only the same list
-            ' instance added more than once, not two lists with equal contents.
-            Dim trimmedList As List(Of List(Of String)) = sAreasEdited.Distinct().ToList()
+            Dim trimmedList As List(Of List(Of String)) = sAreasEdited.GroupBy(Function(l) String.Join(vbTab, l)).Select(Function(g) g.First()).ToList()
             Return trimmedList
         End Get
     End Property
