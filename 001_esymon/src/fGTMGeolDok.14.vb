@@ -141,7 +141,9 @@ Partial Public Class fGTMGeolDok
         If IsNothing(dtParamTranslat) Then
             Dim dt As New DataTable
             If bIsOffline Then
-                dt.ReadXmlSchema(XmlReader.Create("paramtranslatsch.xml", New XmlReaderSettings()))
+                Using reader As XmlReader = XmlReader.Create("paramtranslatsch.xml", New XmlReaderSettings())
+                    dt.ReadXmlSchema(reader)
+                End Using
                 dt.ReadXml(sAppLocal & "dtParamTranslat.xml")
             Else
                 If Not CheckAndUpdateMySQLConnection(conn) Then Return sValue
