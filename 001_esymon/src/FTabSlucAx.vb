@@ -33,19 +33,21 @@ Public Class FTabSlucAx
     Private Sub btOK_Click(sender As Object, e As EventArgs) Handles btOK.Click
         Try
             cous.Open()
-            Dim cmd As New MySqlCommand("DELETE FROM `AxesNum_" & UserName & "`;", cous)
+            Dim trans As MySqlTransaction = cous.BeginTransaction()
+            Dim cmd As New MySqlCommand("DELETE FROM `AxesNum_" & UserName & "`;", cous, trans)
             cmd.ExecuteNonQuery()
             For Each row As DataRow In dtSlucOs.Rows
                 Dim iAxis As Integer = 1
                 For j As Integer = dtSlucOs.Columns.Count - 1 To 2 Step -1
                     If Not IsDBNull(row(j)) AndAlso row(j) = True Then iAxis = CInt(dtSlucOs.Columns(j).ColumnName)
                 Next
-                cmd = New MySqlCommand("INSERT INTO `AxesNum_" & UserName & "` (PID, Param_name, Axis) VALUES (@PID, @Param_name, @Axis);", cous)
+                cmd = New MySqlCommand("INSERT INTO `AxesNum_" & UserName & "` (PID, Param_name, Axis) VALUES (@PID, @Param_name, @Axis);", cous, trans)
                 cmd.Parameters.AddWithValue("@PID", row("PID"))
                 cmd.Parameters.AddWithValue("@Param_name", row("Param_name"))
                 cmd.Parameters.AddWithValue("@Axis", iAxis)
                 cmd.ExecuteNonQuery()
             Next
+            trans.Commit()
             cous.Close()
             Me.DialogResult = DialogResult.OK
         Catch ex As Exception
