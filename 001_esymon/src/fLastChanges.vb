@@ -406,10 +406,10 @@ Public Class fLastChanges
             ' uses sAppLocalTemp.
             Dim sFilePath As String = Path.Combine(KnownFolders.GetPath(KnownFolder.Downloads), sFileName)
             If CheckIfFtpFileExists(sDownloadLink) = True Then
-                DownloadFile(sDownloadLink, sFilePath)
-
-                ' definitivne otvorenie suboru z Downloads tak ako ked stahujes z internetu manualne
-                Process.Start(sFilePath)
+                If DownloadFile(sDownloadLink, sFilePath) = "ok" Then
+                    ' definitivne otvorenie suboru z Downloads tak ako ked stahujes z internetu manualne
+                    Process.Start(sFilePath)
+                End If
             End If
             Cursor.Current = Cursors.Default
 
@@ -490,7 +490,7 @@ Public Class fLastChanges
                         myStatusLabel.Text = LocRM.GetString("sMsg5_fDocuments")
                     End If
                     StatusStrip1.Refresh()
-                    Process.Start(sFilePathDownload)
+                    If sSFTPstatus <> "error" Then Process.Start(sFilePathDownload)
                 End If
             End If
             Cursor.Current = Cursors.Default
@@ -516,9 +516,9 @@ Public Class fLastChanges
 
     Private Sub client_DownloadCompleted(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs)
 
-        myStatusLabel.Text = LocRM.GetString("sMsg5_fDocuments")
+        myStatusLabel.Text = LocRM.GetString(If(e.Error Is Nothing, "sMsg5_fDocuments", "sMsg9_fDocuments"))
         myProgressBar.Value = 0
-        Process.Start(sFilePathDownload)
+        If e.Error Is Nothing Then Process.Start(sFilePathDownload)
 
 
     End Sub
@@ -856,6 +856,7 @@ Public Class fLastChanges
                     ' bytes, 5 to 7 the date and time, and 8 onward the name. The name is rejoined
                     ' with single spaces, so runs of spaces inside a name collapse to one.
                     Dim splitEntry As String() = myDirecory.Split(New String() {" "}, StringSplitOptions.RemoveEmptyEntries)
+                    If splitEntry(0) = "total" Then Continue For
 
                     ' Entries whose permissions start with "d" are directories and are skipped.
                     ' Everything else, links included, is listed as a file.
@@ -940,6 +941,10 @@ Public Class fLastChanges
                 ftpRq.Abort()
             Catch ex As WebException
                 Dim ftpRs As FtpWebResponse = ex.Response
+                If ftpRs Is Nothing Then
+                    ftpRq.Abort()
+                    Return True
+                End If
                 ' Only 550 (file unavailable) counts as missing. Any other FTP error reply still
                 ' returns True.
                 If FtpStatusCode.ActionNotTakenFileUnavailable = ftpRs.StatusCode Then
