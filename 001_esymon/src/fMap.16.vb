@@ -452,6 +452,10 @@ Partial Public Class fMap
                 Catch ex As WebException
                     Dim response As FtpWebResponse
                     response = ex.Response
+                    If response Is Nothing Then
+                        reqFTPSize.Abort()
+                        Return True
+                    End If
                     ' Only a 550 (file unavailable) reply counts as missing. Any other FTP error
                     ' falls through and reports the file as existing.
                     If (FtpStatusCode.ActionNotTakenFileUnavailable = response.StatusCode) Then
