@@ -50,6 +50,7 @@ Partial Public Class fBHinfo
     ''' </summary>
     Private Sub DrawPiperPnts(ByVal dtVstup As DataTable, ByVal iSym As Integer, ByVal iOdsazLeg As Integer, Optional ByVal fntLegend As Font = Nothing, Optional ByVal bShowLegend As Boolean = True)
         Dim gfx As Graphics = Graphics.FromImage(bmpPiper)
+        Dim bOwnLegend As Boolean = fntLegend Is Nothing
         If fntLegend Is Nothing Then fntLegend = New Font("Microsoft Sans Serif", 8, FontStyle.Regular)
         ' length is the grid side DrawPiper left behind; the triangle base is 2·length·cos(angle)
         ' and its height length·sin(angle).
@@ -73,6 +74,7 @@ Partial Public Class fBHinfo
             gfx.DrawString(dtVstup.TableName, fntLegend, Brushes.Black, CSng(CInt(pbPiper.Width * 0.8)), y)
         End If
         gfx.Dispose()
+        If bOwnLegend Then fntLegend.Dispose()
         pbPiper.Image = bmpPiper
     End Sub
 
