@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' The export and administration menu items of issue 18 (fMap.15.vb): blastings, precipitation
 ''' totals, values over their limits, users, documents missing on the file server, unsafe edits.
@@ -124,10 +122,8 @@ Public Class ExportAdminTests
     <Fact>
     Public Sub UserIsCreatedAsReaderMadePowerUserAndDeletedWithItsAccount()
         DropUser()
-        Using yes As New Timer With {.Interval = 20, .Enabled = True}, a As New TestArea("T_ex_user"), d As New Dialogs   ' yes is made first, so it ticks before d
-            ' Answers Yes to the question before the deletion.
-            AddHandler yes.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso Equals(x.GetType.GetField("msgbox_buttons", BindingFlags.NonPublic Or BindingFlags.Instance)?.GetValue(x), MessageBoxButtons.YesNo)).
-                                     ToList.ForEach(Sub(x) x.DialogResult = DialogResult.Yes)
+        ' Yes answers the question before the deletion (a timer of its own raced with d's).
+        Using a As New TestArea("T_ex_user"), d As New Dialogs With {.Yes = True}
             Try
                 Using f As New fEditUser
                     f.Show()
@@ -156,7 +152,7 @@ Public Class ExportAdminTests
             Finally
                 DropUser()
             End Try
-            Assert.Empty(d.Texts)
+            Assert.Equal({LocRM.GetString("sMsg5_fEditUser") & " " & User & "?"}, d.Texts)
         End Using
     End Sub
 
