@@ -22,9 +22,9 @@ Partial Public Class fSurveyEdit
     Private Sub DeleteObj(ByVal iOIDs As List(Of Integer))
 
         For Each iOID In iOIDs
-            ' The combo selections are read for every OID. The status text, the log record and the
-            ' 0-OID lookup all use the currently selected object name.
-            Dim sCurrentObject As String = cbObject.SelectedItem.ToString
+            ' The combo selections are read for every OID. When an OID is given, the status text and
+            ' the log record take the object's own name.
+            Dim sCurrentObject As String = CStr(cbObject.SelectedItem)
             Dim sCurrentArea As String = cbArea.SelectedItem.ToString
             myStatusLabel.Text = PublicSubsFcsVars.LocRM.GetString("sMsg27_fAdd_Object") & ": " & sCurrentObject
             Me.Refresh()
@@ -49,12 +49,15 @@ Partial Public Class fSurveyEdit
                 sType = CStr(tb.Rows(0)(1))
             Else
                 ' read object parameters
-                sSQL = "SELECT Type FROM Objects_pnts WHERE OID=" & iOID & ";"
+                sSQL = "SELECT Type, Short_name FROM Objects_pnts WHERE OID=" & iOID & ";"
                 dad = New MySqlDataAdapter(sSQL, PublicSubsFcsVars.conn)
                 tb = New DataTable
                 tb.Clear()
                 dad.Fill(tb)
                 sType = CStr(tb.Rows(0)(0))
+                sCurrentObject = tb.Rows(0)(1).ToString
+                myStatusLabel.Text = PublicSubsFcsVars.LocRM.GetString("sMsg27_fAdd_Object") & ": " & sCurrentObject
+                Me.Refresh()
             End If
 
 
