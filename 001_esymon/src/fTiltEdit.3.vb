@@ -302,7 +302,7 @@ Partial Public Class fTiltEdit
             Dim depthString As Object = DBNull.Value
             Dim positionString As Object = DBNull.Value
             Dim descString As Object = DBNull.Value
-            If iColDepth > 0 Then
+            If iColDepth >= 0 Then
                 ' Both DBNull and an empty string count as no value and leave the parameter as
                 ' NULL.
                 If Not IsDBNull(dgvBatchBHs.Rows(i).Cells(iColDepth).Value) Then
@@ -311,14 +311,14 @@ Partial Public Class fTiltEdit
                     End If
                 End If
             End If
-            If iColStationing > 0 Then
+            If iColStationing >= 0 Then
                 If Not IsDBNull(dgvBatchBHs.Rows(i).Cells(iColStationing).Value) Then
                     If Not dgvBatchBHs.Rows(i).Cells(iColStationing).Value = "" Then
                         positionString = dgvBatchBHs.Rows(i).Cells(iColStationing).Value.ToString.Replace(",", ".")
                     End If
                 End If
             End If
-            If iColDescription > 0 Then
+            If iColDescription >= 0 Then
                 If Not IsDBNull(dgvBatchBHs.Rows(i).Cells(iColDescription).Value) Then
                     If Not dgvBatchBHs.Rows(i).Cells(iColDescription).Value = "" Then
                         descString = dgvBatchBHs.Rows(i).Cells(iColDescription).Value.ToString
@@ -387,7 +387,7 @@ Partial Public Class fTiltEdit
                 End If
             End If
             'insert limit values
-            If iColLimitTilt > 0 Then
+            If iColLimitTilt >= 0 Then
                 If Not IsDBNull(dgvBatchBHs.Rows(i).Cells(iColLimitTilt).Value) Then
                     If Not dgvBatchBHs.Rows(i).Cells(iColLimitTilt).Value = "" Then
                         sSQL = "INSERT INTO Objects_data (OID, Short_name, Area, Parameter, Depth, ValPar) VALUES " &
@@ -402,7 +402,7 @@ Partial Public Class fTiltEdit
                     End If
                 End If
             End If
-            If iColLimitSubs > 0 Then
+            If iColLimitSubs >= 0 Then
                 If Not IsDBNull(dgvBatchBHs.Rows(i).Cells(iColLimitSubs).Value) Then
                     If Not dgvBatchBHs.Rows(i).Cells(iColLimitSubs).Value = "" Then
                         sSQL = "INSERT INTO Objects_data (OID, Short_name, Area, Parameter, Depth, ValPar) VALUES " &
