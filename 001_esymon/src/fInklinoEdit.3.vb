@@ -67,13 +67,13 @@ Partial Public Class fInklinoEdit
                     ' to SQL only through the yyyy-MM-dd format below.
                     dtmyDate = dgvBatchBHs.Rows(i).Cells(iDate).Value.ToString
                     Dim sAzimuth As Object = DBNull.Value, sDepth As Object = DBNull.Value, sStationing As Object = DBNull.Value, sDescription As Object = DBNull.Value
-                    ' An optional column is used only at index 1 or higher. A missing, DBNull or
+                    ' An optional column is used only when found. A missing, DBNull or
                     ' empty cell keeps DBNull.Value, so the database gets NULL. Decimal commas
                     ' become dots before the string is sent.
-                    If iAz > 0 Then If Not IsDBNull(dgvBatchBHs.Rows(i).Cells(iAz).Value) Then If dgvBatchBHs.Rows(i).Cells(iAz).Value <> "" Then sAzimuth = dgvBatchBHs.Rows(i).Cells(iAz).Value.ToString.Replace(",", ".")
-                    If iD > 0 Then If Not IsDBNull(dgvBatchBHs.Rows(i).Cells(iD).Value) Then If dgvBatchBHs.Rows(i).Cells(iD).Value <> "" Then sDepth = dgvBatchBHs.Rows(i).Cells(iD).Value.ToString.Replace(",", ".")
-                    If iId2 > 0 Then If Not IsDBNull(dgvBatchBHs.Rows(i).Cells(iId2).Value) Then If dgvBatchBHs.Rows(i).Cells(iId2).Value <> "" Then sStationing = dgvBatchBHs.Rows(i).Cells(iId2).Value.ToString.Replace(",", ".")
-                    If iDscrp > 0 Then If Not IsDBNull(dgvBatchBHs.Rows(i).Cells(iDscrp).Value) Then If dgvBatchBHs.Rows(i).Cells(iDscrp).Value <> "" Then sDescription = dgvBatchBHs.Rows(i).Cells(iDscrp).Value.ToString
+                    If iAz >= 0 Then If Not IsDBNull(dgvBatchBHs.Rows(i).Cells(iAz).Value) Then If dgvBatchBHs.Rows(i).Cells(iAz).Value <> "" Then sAzimuth = dgvBatchBHs.Rows(i).Cells(iAz).Value.ToString.Replace(",", ".")
+                    If iD >= 0 Then If Not IsDBNull(dgvBatchBHs.Rows(i).Cells(iD).Value) Then If dgvBatchBHs.Rows(i).Cells(iD).Value <> "" Then sDepth = dgvBatchBHs.Rows(i).Cells(iD).Value.ToString.Replace(",", ".")
+                    If iId2 >= 0 Then If Not IsDBNull(dgvBatchBHs.Rows(i).Cells(iId2).Value) Then If dgvBatchBHs.Rows(i).Cells(iId2).Value <> "" Then sStationing = dgvBatchBHs.Rows(i).Cells(iId2).Value.ToString.Replace(",", ".")
+                    If iDscrp >= 0 Then If Not IsDBNull(dgvBatchBHs.Rows(i).Cells(iDscrp).Value) Then If dgvBatchBHs.Rows(i).Cells(iDscrp).Value <> "" Then sDescription = dgvBatchBHs.Rows(i).Cells(iDscrp).Value.ToString
 
                     ' The insert and the LAST_INSERT_ID read share one open connection inside one
                     ' transaction. LAST_INSERT_ID is tracked per connection, so it must be read
