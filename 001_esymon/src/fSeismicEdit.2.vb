@@ -363,7 +363,7 @@ Partial Public Class fSeismicEdit
 
                     Dim myDesc As Object = DBNull.Value
 
-                    If myColDescIdx > 0 Then
+                    If myColDescIdx >= 0 Then
                         If Not IsNothing(dgvBatchBHs.Rows(actItem).Cells(myColDescIdx).Value) Then
                             If Not IsDBNull(dgvBatchBHs.Rows(actItem).Cells(myColDescIdx).Value) Then
                                 If dgvBatchBHs.Rows(actItem).Cells(myColDescIdx).Value.ToString <> "" Then
