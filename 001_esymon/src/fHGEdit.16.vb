@@ -743,7 +743,7 @@ Partial Public Class fHGEdit
             End If
 
             'Existuje
-            If iHledDuplicita > 0 Then
+            If iHledDuplicita >= 0 Then
                 Dim re As TestCol = New TestCol
 
                 re.vr = New List(Of Zaznam)
@@ -769,7 +769,7 @@ Partial Public Class fHGEdit
                     re2.dDate = dgvChemData.Rows(i).Cells(iDateTime).Value
 
                     ' A row without a depth column or with an empty depth gets -999 as its depth.
-                    If iHloubka > 0 AndAlso Not IsDBNull(dgvChemData.Rows(i).Cells(iHloubka).Value) Then
+                    If iHloubka >= 0 AndAlso Not IsDBNull(dgvChemData.Rows(i).Cells(iHloubka).Value) Then
                         dgvChemData.Rows(i).Cells(iHloubka).Style.BackColor = Color.White
                         re2.dHloubka = dgvChemData.Rows(i).Cells(iHloubka).Value
                     Else
@@ -792,7 +792,7 @@ Partial Public Class fHGEdit
                         dgvChemData.Rows(dve(i).iRow).Cells(iDateTime).ToolTipText = LocRM.GetString("sMsg34_fHGEdit")
                         dgvChemData.Rows(dve(i).iRow).Cells(iHledDuplicita).ToolTipText = LocRM.GetString("sMsg34_fHGEdit")
 
-                        If iHloubka > 0 Then
+                        If iHloubka >= 0 Then
                             dgvChemData.Rows(dve(i).iRow).Cells(iHloubka).Style.BackColor = Color.Salmon
                             dgvChemData.Rows(dve(i).iRow).Cells(iHloubka).ToolTipText = LocRM.GetString("sMsg34_fHGEdit")
                         End If
@@ -936,7 +936,7 @@ Partial Public Class fHGEdit
             For j As Integer = 0 To DiffObject.Count - 1
                 If dgvChemData.Rows(i).Cells(iMyName).Value = DiffObject(j).sObject Then
 
-                    If iHloubka > 0 Then
+                    If iHloubka >= 0 Then
                         dgvChemData.Rows(i).Cells(iHloubka).Style.BackColor = Color.White
 
                         'chybí před importem
@@ -995,7 +995,7 @@ Partial Public Class fHGEdit
                                 arDataTable = dsa.Select("Object = '" & myObj & "' AND myDate = '" & myCasSQL & "' AND Parameter = '" & myoldname & "'")
 
                                 'Vyberu i hloubku
-                                If iHloubka > 0 Then
+                                If iHloubka >= 0 Then
                                     If Not IsDBNull(dgvChemData.Rows(i).Cells(iHloubka).Value) Then
                                         Dim dHlout As Double
                                         dHlout = GetNumberFromString_NoTry(dgvChemData.Rows(i).Cells(iHloubka).Value)
@@ -1028,7 +1028,7 @@ Partial Public Class fHGEdit
                                 arDataTable = dsa.Select("Object = '" & myObj & "' AND myDate = '" & myCasSQL & "' AND Parameter = '" & myoldname & "'")
 
                                 'Vyberu i hloubku
-                                If iHloubka > 0 Then
+                                If iHloubka >= 0 Then
                                     If Not IsDBNull(dgvChemData.Rows(i).Cells(iHloubka).Value) Then
                                         Dim dHlout As Double
                                         dHlout = GetNumberFromString_NoTry(dgvChemData.Rows(i).Cells(iHloubka).Value)
