@@ -21,8 +21,8 @@ Partial Public Class fHGEdit
 
         'CISLO SLOUPCE KDE JE NAZEV OBJEKTU (short name) 
         Dim iCelaCira As Integer = -1
-        ' Every column index stays -1 until a header matches. Later checks use "> 0", so a
-        ' descriptive column at index 0 is treated the same as a missing one.
+        ' Every column index stays -1 until a header matches. Later checks use ">= 0", so a
+        ' descriptive column at index 0 is used like any other.
         Dim iDate As Integer = -1
         Dim iDepth As Integer = -1
         Dim iDescription As Integer = -1
@@ -330,7 +330,7 @@ Partial Public Class fHGEdit
 
                     ' With a depth column and a depth value, this replaces the command above with
                     ' one that also matches Depth.
-                    If iDepth > 0 Then
+                    If iDepth >= 0 Then
 
                         ' IsDBNull must stay first. OrElse then keeps a DBNull value from being
                         ' compared with a string.
@@ -680,12 +680,12 @@ Partial Public Class fHGEdit
 
                         ' Holds a ready SQL literal, either the quoted value or the keyword null.
                         Dim sStaff As String = "null"
-                        If iStaff > 0 AndAlso dgvChemData.Rows(iRow).Cells(iStaff).Value.ToString <> "" Then
+                        If iStaff >= 0 AndAlso dgvChemData.Rows(iRow).Cells(iStaff).Value.ToString <> "" Then
                             sStaff = "'" & MySqlHelper.EscapeString(dgvChemData.Rows(iRow).Cells(iStaff).Value.ToString) & "'"
                         End If
 
                         Dim sDescription As String = "null"
-                        If iDescription > 0 AndAlso dgvChemData.Rows(iRow).Cells(iDescription).Value.ToString <> "" Then
+                        If iDescription >= 0 AndAlso dgvChemData.Rows(iRow).Cells(iDescription).Value.ToString <> "" Then
                             sDescription = "'" & MySqlHelper.EscapeString(dgvChemData.Rows(iRow).Cells(iDescription).Value.ToString) & "'"
                         End If
 
@@ -711,11 +711,11 @@ Partial Public Class fHGEdit
                         ' The four insert variants differ only in whether Depth and Geology
                         ' columns are included. Each is included only when its column exists and
                         ' the cell is not empty.
-                        If iDepth > 0 Then
+                        If iDepth >= 0 Then
 
                             If IsDBNull(dgvChemData.Rows(iRow).Cells(iDepth).Value) = True OrElse dgvChemData.Rows(iRow).Cells(iDepth).Value = "" Then
 
-                                If iGeol > 0 Then
+                                If iGeol >= 0 Then
 
                                     If IsDBNull(dgvChemData.Rows(iRow).Cells(iGeol).Value) = True OrElse dgvChemData.Rows(iRow).Cells(iGeol).Value = "" Then
 
@@ -741,7 +741,7 @@ Partial Public Class fHGEdit
                                 ' Depth goes through SqlNumber, so "1,5" is written as 1.5.
                                 Dim sDepth As String = SqlNumber(dgvChemData.Rows(iRow).Cells(iDepth).Value.ToString)
 
-                                If iGeol > 0 Then
+                                If iGeol >= 0 Then
 
                                     If IsDBNull(dgvChemData.Rows(iRow).Cells(iGeol).Value) = True OrElse dgvChemData.Rows(iRow).Cells(iGeol).Value = "" Then
 
@@ -764,7 +764,7 @@ Partial Public Class fHGEdit
 
                         Else
 
-                            If iGeol > 0 Then
+                            If iGeol >= 0 Then
 
                                 If IsDBNull(dgvChemData.Rows(iRow).Cells(iGeol).Value) = True OrElse dgvChemData.Rows(iRow).Cells(iGeol).Value = "" Then
 
