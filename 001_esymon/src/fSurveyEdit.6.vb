@@ -169,9 +169,9 @@ Partial Public Class fSurveyEdit
                     ' is set on the first match.
                     If todistinct(z) = dgv.Rows(g).Cells(iID).Value And numOfRecords < 0 Then
                         numOfRecords = g
-                        ' A combined date-time column, when it is found past the first column, is
+                        ' A combined date-time column, when it is found, is
                         ' used instead of joining the separate date and time cells.
-                        If iDateTime > 0 Then
+                        If iDateTime >= 0 Then
                             dNewDate = DateTime.Parse(dgv.Rows(g).Cells(iDateTime).Value)
                         Else
                             dNewDate = DateTime.Parse(dgv.Rows(g).Cells(iDate).Value & " " & dgv.Rows(g).Cells(iTime).Value)
@@ -341,7 +341,7 @@ Partial Public Class fSurveyEdit
                     E = dgv.Rows(g).Cells(iE).Value.ToString.Replace(",", ".")
                     N = dgv.Rows(g).Cells([iN]).Value.ToString.Replace(",", ".")
                     RL = dgv.Rows(g).Cells(iRL).Value.ToString.Replace(",", ".")
-                    If iDateTime > 0 Then
+                    If iDateTime >= 0 Then
                         dDate = DateTime.Parse(dgv.Rows(g).Cells(iDateTime).Value)
                     Else
                         dDate = DateTime.Parse(dgv.Rows(g).Cells(iDate).Value & " " & dgv.Rows(g).Cells(iTime).Value)
