@@ -254,7 +254,7 @@ Partial Public Class fSurveyEdit
                             Dim myDateText As String
                             ' A combined date-time column takes precedence. Otherwise the date and
                             ' time cells are joined with a space before parsing.
-                            If idxDateTime > 0 Then
+                            If idxDateTime >= 0 Then
                                 ' The text is formatted as yyyy-MM-dd HH:mm:ss to match the stored
                                 ' myDate text.
                                 myDateText = Format(CDate(dgv.Rows(i).Cells(idxDateTime).Value), "yyyy-MM-dd HH:mm:ss")
