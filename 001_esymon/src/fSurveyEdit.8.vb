@@ -394,8 +394,8 @@ Partial Public Class fSurveyEdit
                         Dim DTDb As String
 
                         'Moznost: ve sloupci je DateTime
-                        If SloupHeadeQvED > 0 Then
-                            ' A combined date-time column is used only at index 1 or higher.
+                        If SloupHeadeQvED >= 0 Then
+                            ' A combined date-time column is used when found.
                             ' Otherwise the separate date and time cells are joined with a space
                             ' and parsed together by CDate in the current culture. The fixed
                             ' output format lets MySQL read the value the same way in any locale.
@@ -502,9 +502,9 @@ Partial Public Class fSurveyEdit
                     Dim myQVEdited As String = UserName & ", " & Now.ToString
 
                     Dim myQVDescription As Object = DBNull.Value
-                    ' Description stays DBNull when no description column was found or it sits at
-                    ' index 0, so @Old is written as NULL.
-                    If SloupHeadeQvEDT > 0 Then myQVDescription = CStr(dgv.Rows.Item(j).Cells(SloupHeadeQvEDT).Value)
+                    ' Description stays DBNull when no description column was found, so @Old is
+                    ' written as NULL.
+                    If SloupHeadeQvEDT >= 0 Then myQVDescription = CStr(dgv.Rows.Item(j).Cells(SloupHeadeQvEDT).Value)
 
                     Dim zvOidQV As Integer = myQVID
 
@@ -520,9 +520,9 @@ Partial Public Class fSurveyEdit
                     Dim myQVDT As String
 
                     'Moznost: ve sloupci je DateTime
-                    If SloupHeadeQvED > 0 Then
-                        ' Same date rule as for the point height. The combined column counts only
-                        ' at index above 0, else date and time are joined and parsed together.
+                    If SloupHeadeQvED >= 0 Then
+                        ' Same date rule as for the point height. The combined column counts when
+                        ' found, else date and time are joined and parsed together.
                         myQVDT = Format(CDate(dgv.Rows.Item(j).Cells(SloupHeadeQvED).Value), "yyyy-MM-dd HH:mm:ss")
 
                     Else
