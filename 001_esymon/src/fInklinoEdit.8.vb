@@ -539,7 +539,7 @@ Partial Public Class fInklinoEdit
 
                 ' Group arr1(i - 1) has just ended, so its deepest reading is compared with the
                 ' Depth stored for that object in Objects_pnts.
-                Dim rw As DataRow() = dbDataSet.Select("Short_name = '" & arr1(i - 1).ObjData & "'")
+                Dim rw As DataRow() = dbDataSet.Select("Short_name = '" & arr1(i - 1).ObjData.Replace("'", "''") & "'")
                 ' A mismatch is only a warning. Cells at that depth turn Yellow and warn is set,
                 ' so the function can still return 1. Example: readings from 0.5 to 20.0 for an
                 ' object stored with Depth 20.5 flag the 20.0 rows.
@@ -596,7 +596,7 @@ Partial Public Class fInklinoEdit
         Next
 
         'FACCIO ULTIMO PUNTO
-        Dim rws As DataRow() = dbDataSet.Select("Short_name = '" & arr1(arr1.Count - 1).ObjData & "'")
+        Dim rws As DataRow() = dbDataSet.Select("Short_name = '" & arr1(arr1.Count - 1).ObjData.Replace("'", "''") & "'")
         ' The loop checks a group only when the next one begins, so the last group is checked
         ' here.
         If Depth_Max <> rws(0).Item("Depth") Then
@@ -693,13 +693,13 @@ Partial Public Class fInklinoEdit
                     Case Is = (chbObject.Checked And chbDate.Checked)
                         ' row_ex5 finds any stored value at this object, date and depth. Only when
                         ' one exists are the mapped columns checked one parameter at a time.
-                        row_ex5 = dbDataSet.Select("Object = '" & cbObjectNewData.SelectedItem & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value)
+                        row_ex5 = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value)
                     Case Is = (Not chbObject.Checked And chbDate.Checked)
-                        row_ex5 = dbDataSet.Select("Object = '" & dgvNewData.Rows(i).Cells(colObj).Value & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value)
+                        row_ex5 = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value)
                     Case Is = (chbObject.Checked And Not chbDate.Checked)
-                        row_ex5 = dbDataSet.Select("Object = '" & cbObjectNewData.SelectedItem & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value)
+                        row_ex5 = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value)
                     Case Is = (Not chbObject.Checked And Not chbDate.Checked)
-                        row_ex5 = dbDataSet.Select("Object = '" & dgvNewData.Rows(i).Cells(colObj).Value & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value)
+                        row_ex5 = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value)
                 End Select
 
                 If row_ex5.Count > 0 Then
@@ -719,13 +719,13 @@ Partial Public Class fInklinoEdit
                             Case Is = IncA
                                 Select Case ControllAdd0
                                     Case Is = (chbObject.Checked And chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & cbObjectNewData.SelectedItem & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & IncA & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & IncA & "'")
                                     Case Is = (Not chbObject.Checked And chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & dgvNewData.Rows(i).Cells(colObj).Value & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & IncA & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & IncA & "'")
                                     Case Is = (chbObject.Checked And Not chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & cbObjectNewData.SelectedItem & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & IncA & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & IncA & "'")
                                     Case Is = (Not chbObject.Checked And Not chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & dgvNewData.Rows(i).Cells(colObj).Value & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & IncA & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & IncA & "'")
                                 End Select
 
                                 ' LightYellow marks a value already stored for this object, date,
@@ -738,13 +738,13 @@ Partial Public Class fInklinoEdit
                             Case Is = IncB
                                 Select Case ControllAdd0
                                     Case Is = (chbObject.Checked And chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & cbObjectNewData.SelectedItem & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & IncB & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & IncB & "'")
                                     Case Is = (Not chbObject.Checked And chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & dgvNewData.Rows(i).Cells(colObj).Value & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & IncB & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & IncB & "'")
                                     Case Is = (chbObject.Checked And Not chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & cbObjectNewData.SelectedItem & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & IncB & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & IncB & "'")
                                     Case Is = (Not chbObject.Checked And Not chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & dgvNewData.Rows(i).Cells(colObj).Value & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & IncB & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & IncB & "'")
                                 End Select
 
                                 If row_ex_char.Count > 0 Then
@@ -754,13 +754,13 @@ Partial Public Class fInklinoEdit
                             Case Is = CumA
                                 Select Case ControllAdd0
                                     Case Is = (chbObject.Checked And chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & cbObjectNewData.SelectedItem & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & CumA & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & CumA & "'")
                                     Case Is = (Not chbObject.Checked And chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & dgvNewData.Rows(i).Cells(colObj).Value & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & CumA & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & CumA & "'")
                                     Case Is = (chbObject.Checked And Not chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & cbObjectNewData.SelectedItem & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & CumA & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & CumA & "'")
                                     Case Is = (Not chbObject.Checked And Not chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & dgvNewData.Rows(i).Cells(colObj).Value & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & CumA & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & CumA & "'")
                                 End Select
 
                                 If row_ex_char.Count > 0 Then
@@ -770,13 +770,13 @@ Partial Public Class fInklinoEdit
                             Case Is = CumB
                                 Select Case ControllAdd0
                                     Case Is = (chbObject.Checked And chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & cbObjectNewData.SelectedItem & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & CumB & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & CumB & "'")
                                     Case Is = (Not chbObject.Checked And chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & dgvNewData.Rows(i).Cells(colObj).Value & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & CumB & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & CumB & "'")
                                     Case Is = (chbObject.Checked And Not chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & cbObjectNewData.SelectedItem & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & CumB & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & CumB & "'")
                                     Case Is = (Not chbObject.Checked And Not chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & dgvNewData.Rows(i).Cells(colObj).Value & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & CumB & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & CumB & "'")
                                 End Select
 
                                 If row_ex_char.Count > 0 Then
@@ -786,13 +786,13 @@ Partial Public Class fInklinoEdit
                             Case Is = displacement_discrete
                                 Select Case ControllAdd0
                                     Case Is = (chbObject.Checked And chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & cbObjectNewData.SelectedItem & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & displacement_discrete & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & displacement_discrete & "'")
                                     Case Is = (Not chbObject.Checked And chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & dgvNewData.Rows(i).Cells(colObj).Value & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & displacement_discrete & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & displacement_discrete & "'")
                                     Case Is = (chbObject.Checked And Not chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & cbObjectNewData.SelectedItem & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & displacement_discrete & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & displacement_discrete & "'")
                                     Case Is = (Not chbObject.Checked And Not chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & dgvNewData.Rows(i).Cells(colObj).Value & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & displacement_discrete & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & displacement_discrete & "'")
                                 End Select
 
                                 If row_ex_char.Count > 0 Then
@@ -802,13 +802,13 @@ Partial Public Class fInklinoEdit
                             Case Is = displacement_cumulative
                                 Select Case ControllAdd0
                                     Case Is = (chbObject.Checked And chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & cbObjectNewData.SelectedItem & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & displacement_cumulative & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & displacement_cumulative & "'")
                                     Case Is = (Not chbObject.Checked And chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & dgvNewData.Rows(i).Cells(colObj).Value & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & displacement_cumulative & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & displacement_cumulative & "'")
                                     Case Is = (chbObject.Checked And Not chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & cbObjectNewData.SelectedItem & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & displacement_cumulative & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & displacement_cumulative & "'")
                                     Case Is = (Not chbObject.Checked And Not chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & dgvNewData.Rows(i).Cells(colObj).Value & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & displacement_cumulative & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & displacement_cumulative & "'")
                                 End Select
 
                                 If row_ex_char.Count > 0 Then
