@@ -106,10 +106,10 @@ Public Class EditForms2Tests
     <Theory>
     <InlineData("fDynamoEdit")>
     <InlineData("fExtenzoEdit")>
-    Public Sub PastedBatchKeepsTheCommasOfTheDescription(sForm As String)
+    Public Sub PastedBatchKeepsTheCommasOfTheDescriptionInTheFirstColumn(sForm As String)
         Using a As New TestArea("T_desc_" & sForm, sForm), d As New Dialogs
             a.OrderRow()
-            Clipboard.SetText(Rows(LocRM.GetString("myName") & "|Longitude_X|Latitude_Y|" & LocRM.GetString("Description"), "B1|10,5|20|deep, dry well"))
+            Clipboard.SetText(Rows(LocRM.GetString("Description") & "|" & LocRM.GetString("myName") & "|Longitude_X|Latitude_Y", "deep, dry well|B1|10,5|20"))
             Dim btPaste As Button = Nothing, btAdd As Button = Nothing
             Using f = BatchForm(sForm, btPaste, btAdd)
                 btPaste.PerformClick()
@@ -124,6 +124,7 @@ Public Class EditForms2Tests
     <InlineData("fDynamoEdit")>
     <InlineData("fExtenzoEdit")>
     <InlineData("fTiltEdit")>
+    <InlineData("fSurveyEdit")>
     Public Sub TwoObjectsOfOneNameSelectedTogetherAreBothDeletedAndLogged(sForm As String)
         Using a As New TestArea("T_del2_" & sForm, sForm), d As New Dialogs With {.Yes = True}
             a.AddObject("P1") : a.AddObject("P1")
@@ -132,6 +133,8 @@ Public Class EditForms2Tests
                 Dim x As New fDynamoEdit : f = x : cbObject = x.cbObject : dgvObject = x.dgvObject : btDelete = x.btDelete
             ElseIf sForm = "fTiltEdit" Then
                 Dim z As New fTiltEdit : f = z : cbObject = z.cbObject : dgvObject = z.dgvObject : btDelete = z.btDelete
+            ElseIf sForm = "fSurveyEdit" Then
+                Dim w As New fSurveyEdit : f = w : cbObject = w.cbObject : dgvObject = w.dgvObject : btDelete = w.btDelete
             Else
                 Dim y As New fExtenzoEdit : f = y : cbObject = y.cbObject : dgvObject = y.dgvObject : btDelete = y.btDelete
             End If
