@@ -70,46 +70,6 @@ Public Class EditForms1Tests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub SeismicTwoObjectsOfOneNameAreDeletedAndEachIsLogged()
-        Using a As New TestArea("T_ef1_seisdel", "fSeismicEdit"), d As New Dialogs With {.Yes = True}
-            a.AddObject("SX") : a.AddObject("SX")
-            Using f As New fSeismicEdit
-                f.Show()
-                Reveal(f.btDelete)
-                f.cbObject.SelectedItem = "SX"
-                f.dgvObject.Columns(1).Selected = True : f.dgvObject.Columns(2).Selected = True
-                f.btDelete.PerformClick()
-            End Using
-            Assert.Empty(Table("SELECT OID FROM Objects_pnts WHERE Area = @A;", "@A", a.Name).Rows)
-            Assert.Equal({"SX", "SX"}, Lines(Table("SELECT Record FROM Deleted_data WHERE Area = @A;", "@A", a.Name)))
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub SeismicAreaWithAnApostropheShowsItsCrsAndValueTypes()
-        Using a As New TestArea("T_seis'apo", "fSeismicEdit"), d As New Dialogs
-            Using f As New fSeismicEdit
-                f.Show()
-                f.cbArea.SelectedItem = a.Name
-                Assert.StartsWith("CRS: EPSG: 5514", f.Label11.Text)
-                Assert.NotNull(f.dgvValueTypes.DataSource)
-            End Using
-            Assert.Empty(d.Texts)
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub DilatometerAreaWithAnApostropheShowsItsCrs()
-        Using a As New TestArea("T_dil'apo", "fDilatoEdit"), d As New Dialogs
-            Using f As New fDilatoEdit With {.Visible = True}
-                Assert.Equal(a.Name, f.cbArea.SelectedItem)
-                Assert.StartsWith("CRS: EPSG: 5514", f.Label1.Text)
-            End Using
-            Assert.Empty(d.Texts)
-        End Using
-    End Sub
-
     ''' <summary>Both forms add a pasted batch through CheckBatchGrid and their own btAddBHs.</summary>
     <Theory>
     <InlineData("fDilatoEdit")>
@@ -190,22 +150,6 @@ Public Class EditForms1Tests
             Assert.Equal({"DIL7 2024-05-01 08:00:00 0.5", "DIL7 2024-05-01 20:00:00 0.7", "DIL7 2024-05-02 08:00:30 9",
                           "DIL8 2024-05-01 08:00:00 0.5", "DIL8 2024-05-01 12:00:00 9", "DIL8 2024-05-01 20:00:00 0.7", "DIL8 2024-05-02 08:00:30 0.9"},
                          Lines(Table("SELECT s.Short_name, DATE_FORMAT(s.myDate, '%Y-%m-%d %H:%i:%s'), v.ValPar FROM SampleTab s JOIN ValueTab v ON v.SID = s.SID WHERE s.Area = @A AND v.Parameter = 'displacement' ORDER BY 1, 2;", "@A", a.Name)))
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub DilatometerTwoRecordsOfOneNameAreDeletedAndEachIsLogged()
-        Using a As New TestArea("T_ef1_dildel", "fDilatoEdit"), d As New Dialogs With {.Yes = True}
-            a.AddObject("DX") : a.AddObject("DX")
-            Using f As New fDilatoEdit
-                f.Show()
-                f.cbObject.SelectedItem = "DX"
-                Reveal(f.btDelete)
-                f.dgvObject.Columns(1).Selected = True : f.dgvObject.Columns(2).Selected = True
-                f.btDelete.PerformClick()
-            End Using
-            Assert.Empty(Table("SELECT OID FROM Objects_pnts WHERE Area = @A;", "@A", a.Name).Rows)
-            Assert.Equal({"DX " & a.Name, "DX " & a.Name}, Lines(Table("SELECT Record, Area FROM Deleted_data WHERE Area = @A;", "@A", a.Name)))
         End Using
     End Sub
 

@@ -83,18 +83,6 @@ Public Class EditForms2Tests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub DynamoAreaWithAnApostropheShowsItsCrsAndValueTypes()
-        Using a As New TestArea("T_dyn'apo", "fDynamoEdit"), d As New Dialogs
-            Using f As New fDynamoEdit
-                f.Show()
-                Assert.StartsWith("CRS: EPSG: 5514", f.Label11.Text)
-                Assert.NotNull(f.dgvValueTypes.DataSource)
-            End Using
-            Assert.Empty(d.Texts)
-        End Using
-    End Sub
-
     ''' <summary>fDynamoEdit or fExtenzoEdit, shown on its batch tab, and its paste and add buttons.</summary>
     Private Shared Function BatchForm(sForm As String, ByRef btPaste As Button, ByRef btAdd As Button) As Form
         If sForm = "fDynamoEdit" Then
@@ -120,44 +108,51 @@ Public Class EditForms2Tests
         End Using
     End Sub
 
+    ''' <summary>A new edit form of that name.</summary>
+    Private Shared Function NewForm(sForm As String) As Form
+        Return CType(Activator.CreateInstance(GetType(fDynamoEdit).Assembly.GetType("esymon." & sForm)), Form)
+    End Function
+
+    Private Shared Function Ctl(Of T As Control)(f As Form, sName As String) As T
+        Return CType(f.GetType.GetProperty(sName, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), T)
+    End Function
+
     <Theory>
     <InlineData("fDynamoEdit")>
     <InlineData("fExtenzoEdit")>
     <InlineData("fTiltEdit")>
     <InlineData("fSurveyEdit")>
+    <InlineData("fSeismicEdit")>
+    <InlineData("fDilatoEdit")>
     Public Sub TwoObjectsOfOneNameSelectedTogetherAreBothDeletedAndLogged(sForm As String)
         Using a As New TestArea("T_del2_" & sForm, sForm), d As New Dialogs With {.Yes = True}
             a.AddObject("P1") : a.AddObject("P1")
-            Dim f As Form, cbObject As ComboBox, dgvObject As DataGridView, btDelete As Button
-            If sForm = "fDynamoEdit" Then
-                Dim x As New fDynamoEdit : f = x : cbObject = x.cbObject : dgvObject = x.dgvObject : btDelete = x.btDelete
-            ElseIf sForm = "fTiltEdit" Then
-                Dim z As New fTiltEdit : f = z : cbObject = z.cbObject : dgvObject = z.dgvObject : btDelete = z.btDelete
-            ElseIf sForm = "fSurveyEdit" Then
-                Dim w As New fSurveyEdit : f = w : cbObject = w.cbObject : dgvObject = w.dgvObject : btDelete = w.btDelete
-            Else
-                Dim y As New fExtenzoEdit : f = y : cbObject = y.cbObject : dgvObject = y.dgvObject : btDelete = y.btDelete
-            End If
-            Using f
+            Using f = NewForm(sForm)
                 f.Show()
-                Reveal(btDelete)
-                cbObject.SelectedItem = "P1"
+                Reveal(Ctl(Of Button)(f, "btDelete"))
+                Ctl(Of ComboBox)(f, "cbObject").SelectedItem = "P1"
+                Dim dgvObject = Ctl(Of DataGridView)(f, "dgvObject")
                 dgvObject.Columns(1).Selected = True : dgvObject.Columns(2).Selected = True
-                btDelete.PerformClick()
+                Ctl(Of Button)(f, "btDelete").PerformClick()
             End Using
             Assert.Empty(Table("SELECT OID FROM Objects_pnts WHERE Area = @A;", "@A", a.Name).Rows)
             Assert.Equal({"P1", "P1"}, Lines(Table("SELECT Record FROM Deleted_data WHERE Area = @A;", "@A", a.Name)))
         End Using
     End Sub
 
-    <Fact>
-    Public Sub AreaWithAnApostropheShowsItsCrsAndValueTypes()
-        Using a As New TestArea("T_ext'apo", "fExtenzoEdit"), d As New Dialogs
-            Using f As New fExtenzoEdit
+    ''' <summary>The area's CRS label (and the value types, where the form has them) of an area whose name holds an apostrophe.</summary>
+    <Theory>
+    <InlineData("fDynamoEdit", "Label11")>
+    <InlineData("fExtenzoEdit", "Label11")>
+    <InlineData("fSeismicEdit", "Label11")>
+    <InlineData("fDilatoEdit", "Label1")>
+    Public Sub AreaWithAnApostropheShowsItsCrsAndValueTypes(sForm As String, sLabel As String)
+        Using a As New TestArea("T_apo'" & sForm, sForm), d As New Dialogs
+            Using f = NewForm(sForm)
                 f.Show()
-                f.cbArea.SelectedItem = a.Name
-                Assert.StartsWith("CRS: EPSG: 5514", f.Label11.Text)
-                Assert.NotNull(f.dgvValueTypes.DataSource)
+                Ctl(Of ComboBox)(f, "cbArea").SelectedItem = a.Name
+                Assert.StartsWith("CRS: EPSG: 5514", Ctl(Of Label)(f, sLabel).Text)
+                If sForm <> "fDilatoEdit" Then Assert.NotNull(Ctl(Of DataGridView)(f, "dgvValueTypes").DataSource)
             End Using
             Assert.Empty(d.Texts)
         End Using
