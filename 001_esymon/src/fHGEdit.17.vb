@@ -197,7 +197,7 @@ Partial Public Class fHGEdit
         Next
 
 
-        sWHERE_cond = Microsoft.VisualBasic.Left(sWHERE_cond, Len(sWHERE_cond) - 2) & ")"
+        sWHERE_cond = If(dr.Rows.Count = 0, "In (NULL)", Microsoft.VisualBasic.Left(sWHERE_cond, Len(sWHERE_cond) - 2) & ")")
 
         ' dt holds the dated reference levels (RL) of only the objects found above. Derived
         ' absolute values are computed from it.
@@ -319,14 +319,14 @@ Partial Public Class fHGEdit
 
                     Dim rSamplesArray() As DataRow
                     'kterej samplename obsahuje iRow ? 
-                    rSamplesArray = dr.Select("Short_name = '" & myShName & "'")
+                    rSamplesArray = dr.Select("Short_name = '" & If(myShName, "").Replace("'", "''") & "'")
                     'obsahuje vždycky jen jeden řádek
                     Dim iOID As Integer = rSamplesArray(0)("OID")
 
                     ' The lookup uses a view named after the current user. The date is compared
-                    ' only to the minute, while new samples are inserted with seconds.
+                    ' to the second, the same format new samples are inserted with.
                     sSQLCmd = "SELECT SID, OID, Object, myDate, Parameter" & " FROM vSampleValue_" & PublicSubsFcsVars.UserName & " WHERE OID = " &
-                        iOID & " AND Area = '" & sArea & "' AND myType = '" & sObject & "' AND myDate = '" & Format(myDateTime, "yyyy-MM-dd HH:mm") & "';"
+                        iOID & " AND Area = '" & sArea & "' AND myType = '" & sObject & "' AND myDate = '" & Format(myDateTime, "yyyy-MM-dd HH:mm:ss") & "';"
 
                     ' With a depth column and a depth value, this replaces the command above with
                     ' one that also matches Depth.
@@ -345,7 +345,7 @@ Partial Public Class fHGEdit
                             Dim sDepth As String = dgvChemData.Rows(iRow).Cells(iDepth).Value
 
                             sSQLCmd = "SELECT SID, OID, Object, myDate, Parameter, Depth" & " FROM vSampleValue_" & PublicSubsFcsVars.UserName & " WHERE OID = " &
-                                iOID & " AND Area = '" & sArea & "' AND myType = '" & sObject & "' AND myDate = '" & Format(myDateTime, "yyyy-MM-dd HH:mm") & "' AND Depth = " & SqlNumber(sDepth) & ";"
+                                iOID & " AND Area = '" & sArea & "' AND myType = '" & sObject & "' AND myDate = '" & Format(myDateTime, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & SqlNumber(sDepth) & ";"
 
                         End If
 
@@ -467,6 +467,7 @@ Partial Public Class fHGEdit
 
                                                                 ' Nothing written so far has been executed, because
                                                                 ' the worker only starts after the loop.
+                                                                SqlFile.Close()
                                                                 Return False
 
                                                             End If
@@ -482,19 +483,19 @@ Partial Public Class fHGEdit
                                                             Select Case sParamVal(0)
 
                                                                 Case "<"
-                                                                    dVal = Vval - sParamVal.Substring(1, sParamVal.Length - 1)
+                                                                    dVal = Vval - Double.Parse(SqlNumber(sParamVal.Substring(1, sParamVal.Length - 1)), Globalization.CultureInfo.InvariantCulture)
                                                                     ' ToString follows the current culture. The comma
                                                                     ' swap turns "249,5" into the "249.5" SQL expects.
                                                                     stemp = dVal.ToString.Replace(",", ".")
                                                                     sSQLCmd = "INSERT INTO ValueTab (SID, Parameter, Operator, ValPar, Edited) VALUES (" & SID & ", '" & MySqlHelper.EscapeString(CStr(rPRA(0)("Absolute"))) & "', '>', " & stemp & ", '" & CurrUserStr & "')$$"
                                                                 Case ">"
-                                                                    dVal = Vval - sParamVal.Substring(1, sParamVal.Length - 1)
+                                                                    dVal = Vval - Double.Parse(SqlNumber(sParamVal.Substring(1, sParamVal.Length - 1)), Globalization.CultureInfo.InvariantCulture)
                                                                     stemp = dVal.ToString.Replace(",", ".")
                                                                     sSQLCmd = "INSERT INTO ValueTab (SID, Parameter, Operator, ValPar, Edited) VALUES (" & SID & ", '" & MySqlHelper.EscapeString(CStr(rPRA(0)("Absolute"))) & "', '<', " & stemp & ", '" & CurrUserStr & "')$$"
                                                                 Case Else
                                                                     ' Without an operator the result keeps '='. With RL
                                                                     ' 250.5 and 3.2, the stored value is 247.3.
-                                                                    dVal = Vval - sParamVal
+                                                                    dVal = Vval - Double.Parse(SqlNumber(sParamVal), Globalization.CultureInfo.InvariantCulture)
                                                                     Dim stemp2 As String = dVal.ToString.Replace(",", ".")
                                                                     sSQLCmd = "INSERT INTO ValueTab (SID, Parameter, Operator, ValPar, Edited) VALUES (" & SID & ", '" & MySqlHelper.EscapeString(CStr(rPRA(0)("Absolute"))) & "', '=', " & stemp2 & ", '" & CurrUserStr & "')$$"
 
@@ -582,6 +583,7 @@ Partial Public Class fHGEdit
 
                                                                 MsgBox(LocRM.GetString("myObject") & " " & myShName & " " & LocRM.GetString("sMsg108_fHGEdit"), MsgBoxStyle.Exclamation, LocRM.GetString("sLbl1_fHGEdit"))
 
+                                                                SqlFile.Close()
                                                                 Return False
 
                                                             End If
@@ -593,15 +595,15 @@ Partial Public Class fHGEdit
                                                             Select Case sParamVal(0)
 
                                                                 Case "<"
-                                                                    dVal = Vval - sParamVal.Substring(1, sParamVal.Length - 1)
+                                                                    dVal = Vval - Double.Parse(SqlNumber(sParamVal.Substring(1, sParamVal.Length - 1)), Globalization.CultureInfo.InvariantCulture)
                                                                     stemp = dVal.ToString.Replace(",", ".")
                                                                     sSQLCmd = "INSERT INTO ValueTab (SID, Parameter, Operator, ValPar, Edited) VALUES (" & SID & ", '" & MySqlHelper.EscapeString(CStr(rPRA(0)("Absolute"))) & "', '>', " & stemp & ", '" & CurrUserStr & "')$$"
                                                                 Case ">"
-                                                                    dVal = Vval - sParamVal.Substring(1, sParamVal.Length - 1)
+                                                                    dVal = Vval - Double.Parse(SqlNumber(sParamVal.Substring(1, sParamVal.Length - 1)), Globalization.CultureInfo.InvariantCulture)
                                                                     stemp = dVal.ToString.Replace(",", ".")
                                                                     sSQLCmd = "INSERT INTO ValueTab (SID, Parameter, Operator, ValPar, Edited) VALUES (" & SID & ", '" & MySqlHelper.EscapeString(CStr(rPRA(0)("Absolute"))) & "', '<', " & stemp & ", '" & CurrUserStr & "')$$"
                                                                 Case Else
-                                                                    dVal = Vval - sParamVal
+                                                                    dVal = Vval - Double.Parse(SqlNumber(sParamVal), Globalization.CultureInfo.InvariantCulture)
                                                                     Dim stemp2 As String = dVal.ToString.Replace(",", ".")
                                                                     sSQLCmd = "INSERT INTO ValueTab (SID, Parameter, Operator, ValPar, Edited) VALUES (" & SID & ", '" & MySqlHelper.EscapeString(CStr(rPRA(0)("Absolute"))) & "', '=', " & stemp2 & ", '" & CurrUserStr & "')$$"
 
@@ -641,6 +643,11 @@ Partial Public Class fHGEdit
                             ' On failure the connection is closed and the progress bar reset
                             ' before returning False.
                             If conn.State = ConnectionState.Open Then conn.Close()
+
+                            SqlFile.Close()
+                            SqlFile.Dispose()
+
+                            IO.File.Delete(sAppLocalTemp & "\SampleValueTab.sql")
 
                             ProgressBar1.Value = 0
                             StatusStrip1.Refresh()
@@ -698,7 +705,7 @@ Partial Public Class fHGEdit
 
                         ' The short name must be one of the objects fetched for the chosen area
                         ' and type.
-                        Dim rSamplesArray() As DataRow = dr.Select("Short_name = '" & myShName & "'")
+                        Dim rSamplesArray() As DataRow = dr.Select("Short_name = '" & If(myShName, "").Replace("'", "''") & "'")
                         'obsahuje vždycky jen jeden řádek
                         Dim iOID As Integer = rSamplesArray(0)("OID")
 
@@ -863,6 +870,7 @@ Partial Public Class fHGEdit
 
                                                             MsgBox(LocRM.GetString("myObject") & " " & myShName & " " & LocRM.GetString("sMsg108_fHGEdit"), MsgBoxStyle.Exclamation, LocRM.GetString("sLbl1_fHGEdit"))
 
+                                                            SqlFile.Close()
                                                             Return False
 
                                                         End If
@@ -874,15 +882,15 @@ Partial Public Class fHGEdit
                                                         Select Case sParamVal(0)
 
                                                             Case "<"
-                                                                dVal = Vval - sParamVal.Substring(1, sParamVal.Length - 1)
+                                                                dVal = Vval - Double.Parse(SqlNumber(sParamVal.Substring(1, sParamVal.Length - 1)), Globalization.CultureInfo.InvariantCulture)
                                                                 stemp = dVal.ToString.Replace(",", ".")
                                                                 sSQLCmd = "INSERT INTO ValueTab (SID, Parameter, Operator, ValPar, Edited) VALUES (LAST_INSERT_ID(), '" & MySqlHelper.EscapeString(CStr(rPRA(0)("Absolute"))) & "', '>', " & stemp & ", '" & CurrUserStr & "')$$"
                                                             Case ">"
-                                                                dVal = Vval - sParamVal.Substring(1, sParamVal.Length - 1)
+                                                                dVal = Vval - Double.Parse(SqlNumber(sParamVal.Substring(1, sParamVal.Length - 1)), Globalization.CultureInfo.InvariantCulture)
                                                                 stemp = dVal.ToString.Replace(",", ".")
                                                                 sSQLCmd = "INSERT INTO ValueTab (SID, Parameter, Operator, ValPar, Edited) VALUES (LAST_INSERT_ID(), '" & MySqlHelper.EscapeString(CStr(rPRA(0)("Absolute"))) & "', '<', " & stemp & ", '" & CurrUserStr & "')$$"
                                                             Case Else
-                                                                dVal = Vval - sParamVal
+                                                                dVal = Vval - Double.Parse(SqlNumber(sParamVal), Globalization.CultureInfo.InvariantCulture)
                                                                 Dim stemp2 As String = dVal.ToString.Replace(",", ".")
                                                                 sSQLCmd = "INSERT INTO ValueTab (SID, Parameter, Operator, ValPar, Edited) VALUES (LAST_INSERT_ID(), '" & MySqlHelper.EscapeString(CStr(rPRA(0)("Absolute"))) & "', '=', " & stemp2 & ", '" & CurrUserStr & "')$$"
 
@@ -957,6 +965,7 @@ Partial Public Class fHGEdit
 
                                                             MsgBox(LocRM.GetString("myObject") & " " & myShName & " " & LocRM.GetString("sMsg108_fHGEdit"), MsgBoxStyle.Exclamation, LocRM.GetString("sLbl1_fHGEdit"))
 
+                                                            SqlFile.Close()
                                                             Return False
 
                                                         End If
@@ -968,15 +977,15 @@ Partial Public Class fHGEdit
                                                         Select Case sParamVal(0)
 
                                                             Case "<"
-                                                                dVal = Vval - sParamVal.Substring(1, sParamVal.Length - 1)
+                                                                dVal = Vval - Double.Parse(SqlNumber(sParamVal.Substring(1, sParamVal.Length - 1)), Globalization.CultureInfo.InvariantCulture)
                                                                 stemp = dVal.ToString.Replace(",", ".")
                                                                 sSQLCmd = "INSERT INTO ValueTab (SID, Parameter, Operator, ValPar, Edited) VALUES (LAST_INSERT_ID(), '" & MySqlHelper.EscapeString(CStr(rPRA(0)("Absolute"))) & "', '>', " & stemp & ", '" & CurrUserStr & "')$$"
                                                             Case ">"
-                                                                dVal = Vval - sParamVal.Substring(1, sParamVal.Length - 1)
+                                                                dVal = Vval - Double.Parse(SqlNumber(sParamVal.Substring(1, sParamVal.Length - 1)), Globalization.CultureInfo.InvariantCulture)
                                                                 stemp = dVal.ToString.Replace(",", ".")
                                                                 sSQLCmd = "INSERT INTO ValueTab (SID, Parameter, Operator, ValPar, Edited) VALUES (LAST_INSERT_ID(), '" & MySqlHelper.EscapeString(CStr(rPRA(0)("Absolute"))) & "', '<', " & stemp & ", '" & CurrUserStr & "')$$"
                                                             Case Else
-                                                                dVal = Vval - sParamVal
+                                                                dVal = Vval - Double.Parse(SqlNumber(sParamVal), Globalization.CultureInfo.InvariantCulture)
                                                                 Dim stemp2 As String = dVal.ToString.Replace(",", ".")
                                                                 sSQLCmd = "INSERT INTO ValueTab (SID, Parameter, Operator, ValPar, Edited) VALUES (LAST_INSERT_ID(), '" & MySqlHelper.EscapeString(CStr(rPRA(0)("Absolute"))) & "', '=', " & stemp2 & ", '" & CurrUserStr & "')$$"
 
