@@ -38,6 +38,9 @@ Partial Public Class fHGEdit
         ' Repaint the strip now so the cleared progress bar shows at once.
         StatusStrip1.Refresh()
         Cursor.Current = Cursors.Default
+        If e.Error IsNot Nothing Then
+            MessageBox.Show(e.Error.Message)
+        End If
     End Sub
 
     Private Sub bWorker2_DoWork(sender As Object, e As DoWorkEventArgs) Handles bWorker2.DoWork
@@ -56,6 +59,10 @@ Partial Public Class fHGEdit
 
     Private Sub bWorker2_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles bWorker2.RunWorkerCompleted
 
+        If e.Error IsNot Nothing Then
+            MessageBox.Show(e.Error.Message)
+            Exit Sub
+        End If
         dtObjectLimits = New DataTable
         dtObjectLimits = e.Result
         ' With no table, the list is left as it was and the editing controls below are not enabled
@@ -137,6 +144,9 @@ Partial Public Class fHGEdit
         ProgressBar1.Value = 0
         StatusStrip1.Refresh()
         Cursor.Current = Cursors.Default
+        If e.Error IsNot Nothing Then
+            MessageBox.Show(e.Error.Message)
+        End If
 
     End Sub
 
