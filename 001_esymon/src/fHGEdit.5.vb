@@ -76,27 +76,38 @@ Partial Public Class fHGEdit
             ' SELECT must run on the same open session as the INSERT. Fill leaves an already open
             ' connection open.
             conn.Open()
-            cmd.ExecuteNonQuery()
-            sInsert = "INSERT INTO Objects_pnts ( OID, OrigID, Short_name, Area, Type, Lat_dec, Lon_dec, Tube, Mouth, Stope, MetricPoint, Depth, Description ) VALUES ( null, null, @Name, @Area, @Type, @Lat, @Lon, " & myObjDepth & ", " & myObjStat & ", " & myObjDesc & ", @MetricPoint, @Depth, @Description );"
-            cmd = New MySqlCommand(sInsert, conn)
-            cmd.Parameters.AddWithValue("@Name", myName)
-            cmd.Parameters.AddWithValue("@Area", myArea)
-            cmd.Parameters.AddWithValue("@Type", myMonit)
-            ' Y is stored as Lat_dec and X as Lon_dec.
-            cmd.Parameters.AddWithValue("@Lat", myY)
-            cmd.Parameters.AddWithValue("@Lon", myX)
-            cmd.Parameters.AddWithValue("@MetricPoint", myObjDepth1)
-            cmd.Parameters.AddWithValue("@Depth", myObjStat1)
-            cmd.Parameters.AddWithValue("@Description", myObjDesc1)
-            cmd.ExecuteNonQuery()
-            da = New MySqlDataAdapter("SELECT LAST_INSERT_ID() AS OID;", conn)
-            dt = New DataTable
-            dt.Clear()
-            da.Fill(dt)
-            ' This key of the new point links the OrderObjects and ObjectsRL rows below.
-            Dim intOID As Integer = dt.Rows(0).Item("OID")
-            cmd = New MySqlCommand("COMMIT;", conn)
-            cmd.ExecuteNonQuery()
+            Dim intOID As Integer
+            Try
+                cmd.ExecuteNonQuery()
+                sInsert = "INSERT INTO Objects_pnts ( OID, OrigID, Short_name, Area, Type, Lat_dec, Lon_dec, Tube, Mouth, Stope, MetricPoint, Depth, Description ) VALUES ( null, null, @Name, @Area, @Type, @Lat, @Lon, " & myObjDepth & ", " & myObjStat & ", " & myObjDesc & ", @MetricPoint, @Depth, @Description );"
+                cmd = New MySqlCommand(sInsert, conn)
+                cmd.Parameters.AddWithValue("@Name", myName)
+                cmd.Parameters.AddWithValue("@Area", myArea)
+                cmd.Parameters.AddWithValue("@Type", myMonit)
+                ' Y is stored as Lat_dec and X as Lon_dec.
+                cmd.Parameters.AddWithValue("@Lat", myY)
+                cmd.Parameters.AddWithValue("@Lon", myX)
+                cmd.Parameters.AddWithValue("@MetricPoint", myObjDepth1)
+                cmd.Parameters.AddWithValue("@Depth", myObjStat1)
+                cmd.Parameters.AddWithValue("@Description", myObjDesc1)
+                cmd.ExecuteNonQuery()
+                da = New MySqlDataAdapter("SELECT LAST_INSERT_ID() AS OID;", conn)
+                dt = New DataTable
+                dt.Clear()
+                da.Fill(dt)
+                ' This key of the new point links the OrderObjects and ObjectsRL rows below.
+                intOID = dt.Rows(0).Item("OID")
+                cmd = New MySqlCommand("COMMIT;", conn)
+                cmd.ExecuteNonQuery()
+            Catch
+                Try
+                    cmd = New MySqlCommand("ROLLBACK;", conn)
+                    cmd.ExecuteNonQuery()
+                Finally
+                    conn.Close()
+                End Try
+                Throw
+            End Try
             conn.Close()
 
             Dim myOrd As Integer
@@ -310,30 +321,41 @@ Partial Public Class fHGEdit
             Dim myInsert1 As String = "START TRANSACTION;"
             Dim cmd As New MySqlCommand(myInsert1, conn)
             conn.Open()
-            cmd.ExecuteNonQuery()
+            Dim intOID As Integer
+            Try
+                cmd.ExecuteNonQuery()
 
-            '' insert SQL
-            sInsert = "INSERT INTO Objects_pnts ( OID, OrigID, Short_name, Area, Type, Lat_dec, Lon_dec, MetricPoint, Depth, Description ) VALUES ( null, null, @Name, @Area, @Type, @Lat, @Lon, @MetricPoint, @Depth, @Description );"
-            cmd = New MySqlCommand(sInsert, conn)
-            cmd.Parameters.AddWithValue("@Name", myName)
-            cmd.Parameters.AddWithValue("@Area", oblast)
-            cmd.Parameters.AddWithValue("@Type", monitoring)
-            cmd.Parameters.AddWithValue("@Lat", myY)
-            cmd.Parameters.AddWithValue("@Lon", myX)
-            cmd.Parameters.AddWithValue("@MetricPoint", myObjStat)
-            cmd.Parameters.AddWithValue("@Depth", myObjDepth)
-            cmd.Parameters.AddWithValue("@Description", myObjDesc)
-            cmd.ExecuteNonQuery()
+                '' insert SQL
+                sInsert = "INSERT INTO Objects_pnts ( OID, OrigID, Short_name, Area, Type, Lat_dec, Lon_dec, MetricPoint, Depth, Description ) VALUES ( null, null, @Name, @Area, @Type, @Lat, @Lon, @MetricPoint, @Depth, @Description );"
+                cmd = New MySqlCommand(sInsert, conn)
+                cmd.Parameters.AddWithValue("@Name", myName)
+                cmd.Parameters.AddWithValue("@Area", oblast)
+                cmd.Parameters.AddWithValue("@Type", monitoring)
+                cmd.Parameters.AddWithValue("@Lat", myY)
+                cmd.Parameters.AddWithValue("@Lon", myX)
+                cmd.Parameters.AddWithValue("@MetricPoint", myObjStat)
+                cmd.Parameters.AddWithValue("@Depth", myObjDepth)
+                cmd.Parameters.AddWithValue("@Description", myObjDesc)
+                cmd.ExecuteNonQuery()
 
-            '' get last inserted lid
-            da = New MySqlDataAdapter("SELECT LAST_INSERT_ID() AS OID;", conn)
-            dt = New DataTable
-            dt.Clear()
-            da.Fill(dt)
-            Dim intOID As Integer = dt.Rows(0).Item("OID")
+                '' get last inserted lid
+                da = New MySqlDataAdapter("SELECT LAST_INSERT_ID() AS OID;", conn)
+                dt = New DataTable
+                dt.Clear()
+                da.Fill(dt)
+                intOID = dt.Rows(0).Item("OID")
 
-            cmd = New MySqlCommand("COMMIT;", conn)
-            cmd.ExecuteNonQuery()
+                cmd = New MySqlCommand("COMMIT;", conn)
+                cmd.ExecuteNonQuery()
+            Catch
+                Try
+                    cmd = New MySqlCommand("ROLLBACK;", conn)
+                    cmd.ExecuteNonQuery()
+                Finally
+                    conn.Close()
+                End Try
+                Throw
+            End Try
             conn.Close()
 
             '' insert into order table
