@@ -397,6 +397,12 @@ Partial Public Class fHGEdit
         ' header. Picking another type in the combo cell rebuilds the grid for that type the same
         ' way cbWeirType does, dropping the values entered so far.
         If e.ColumnIndex = 3 AndAlso e.RowIndex >= 0 AndAlso dgvWeir.Rows(e.RowIndex).Cells(2).Value = "FlowType" Then
+            ' The grid cannot be rebound while it is still committing the edit, so the rebuild is
+            ' posted to run after the current event has finished.
+            If sender IsNot Nothing Then
+                Me.BeginInvoke(New DataGridViewCellEventHandler(AddressOf dgvWeir_CellValueChanged), Nothing, e)
+                Exit Sub
+            End If
             Dim tType As String = CStr(dgvWeir.Rows(e.RowIndex).Cells(3).Value)
             Dim myType = dtWeir.Select("myType = '" & tType & "'")
 
