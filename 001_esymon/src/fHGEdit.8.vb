@@ -20,7 +20,7 @@ Partial Public Class fHGEdit
         Next
 
         ' All stored rows of the chosen limit type, one per object, depth and parameter.
-        Dim objectrows() As DataRow = dtLimitTypes.Select("Limit_type = '" & cbLimitType.SelectedItem & "'")
+        Dim objectrows() As DataRow = dtLimitTypes.Select("Limit_type = '" & FilterText(cbLimitType.SelectedItem) & "'")
         Dim pidrows As New List(Of Integer)
 
         If objectrows.Count > 0 Then
@@ -103,7 +103,7 @@ Partial Public Class fHGEdit
             ' The first list item is the first in Ord order, so its stored limits are shown right
             ' away.
             Dim pid As Integer = lvParamsLimitType.SelectedItems(0).SubItems(0).Text
-            objectrows = dtLimitTypes.Select("Limit_type = '" & cbLimitType.SelectedItem & "' AND PID = " & pid)
+            objectrows = dtLimitTypes.Select("Limit_type = '" & FilterText(cbLimitType.SelectedItem) & "' AND PID = " & pid)
             If objectrows.Count > 0 Then
                 Dim dtLimits As New DataTable
                 dtLimits.Clear()
@@ -310,7 +310,7 @@ Partial Public Class fHGEdit
         ' Column 0 holds the PID.
         Dim pid As Integer = lvParamsLimitType.SelectedItems(0).SubItems(0).Text
 
-        Dim objectrows() As DataRow = dtLimitTypes.Select("Limit_type = '" & cbLimitType.SelectedItem & "' AND PID = " & pid)
+        Dim objectrows() As DataRow = dtLimitTypes.Select("Limit_type = '" & FilterText(cbLimitType.SelectedItem) & "' AND PID = " & pid)
 
         If objectrows.Count > 0 Then
             Dim dtLimits As New DataTable
@@ -390,7 +390,13 @@ Partial Public Class fHGEdit
         fsq.WriteLine("START TRANSACTION$$")
         Dim nr As Integer = 1
 
-        Dim objectrows() As DataRow = dtLimitTypes.Select("Limit_type = '" & cbLimitType.SelectedItem & "'")
+        Dim objectrows() As DataRow = dtLimitTypes.Select("Limit_type = '" & FilterText(cbLimitType.SelectedItem) & "'")
+        If objectrows.Count = 0 Then
+            fsq.Close()
+            File.Delete(PublicSubsFcsVars.sAppLocalTemp & "\Limits.sql")
+            Cursor.Current = Cursors.Default
+            Exit Sub
+        End If
 
         ' Builds the LID list from the first column of each matching row. For example, rows with
         ' LIDs 5 and 7 give "In (5, " & "7, ", and the trim below turns that into "In (5, 7)".
@@ -489,4 +495,8 @@ Partial Public Class fHGEdit
         dgvLimits.Rows.Clear()
         dgvLimits.Columns.Clear()
     End Sub
+
+    Private Function FilterText(value As Object) As String
+        Return Convert.ToString(value).Replace("'", "''")
+    End Function
 End Class
