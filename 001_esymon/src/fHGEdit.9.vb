@@ -16,6 +16,7 @@ Partial Public Class fHGEdit
     ''' temporary file, and runs it on a background worker.
     ''' </summary>
     Private Sub btSaveLimits_Click(sender As Object, e As EventArgs) Handles btSaveLimits.Click
+        If bWorker3.IsBusy Then Exit Sub
         ' A new limit type needs a name that no existing limit type uses.
         If rbCreateNewLimitType.Checked = True Then
             If tbNewLimitType.Text = "" Then
@@ -188,10 +189,20 @@ Partial Public Class fHGEdit
                 sQueryList &= nts(i).Item(0) & ", "
             Next
             sQueryList = Microsoft.VisualBasic.Left(sQueryList, Len(sQueryList) - 2) & ")"
-            ' Editing replaces limits rather than updating them. Every row of this limit type for
-            ' the parameter is deleted first, and then the new rows are inserted inside the same
-            ' transaction.
-            sBatchSql = "DELETE FROM ParamObjectLimit WHERE LID " & sQueryList & " AND PID = " & iPID & "$$"
+            Dim sOidList As String = "In ("
+            For Each lvi As ListViewItem In lvObjectsLimitType.CheckedItems
+                sOidList &= lvi.SubItems(0).Text & ", "
+            Next
+            ' The objects of the limits table are rewritten from it, so their rows are deleted too.
+            For i = 0 To dgvLimits.Rows.Count - 1
+                sOidList &= CInt(dgvLimits.Rows(i).Cells(0).Value) & ", "
+            Next
+            sOidList = Microsoft.VisualBasic.Left(sOidList, Len(sOidList) - 2) & ")"
+            ' Editing replaces limits rather than updating them. The rows of this limit type for
+            ' the parameter and the checked objects or the objects of the limits table (all of
+            ' them when the limit is deleted) go first, and then the new rows are inserted inside
+            ' the same transaction.
+            sBatchSql = "DELETE FROM ParamObjectLimit WHERE LID " & sQueryList & " AND PID = " & iPID & If(bNullStaticLimit, "", " AND OID " & sOidList) & "$$"
             iInsertedBatch += 1
             sw.WriteLine(sBatchSql)
         Else
