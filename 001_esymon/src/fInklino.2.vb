@@ -212,6 +212,8 @@ Partial Public Class fInklino
                             .Cells(3).Value = sLocalFilePath
                         End With
 
+                        response.Close()
+
                         Dim request2 As System.Net.FtpWebRequest = System.Net.FtpWebRequest.Create(sRec)
 
                         request2.Credentials = New System.Net.NetworkCredential(sFTPUserName, sFTPPassword)
@@ -222,6 +224,8 @@ Partial Public Class fInklino
                         With dgvImages.Rows.Item(dgvRowNum)
                             .Cells(1).Value = response2.LastModified
                         End With
+
+                        response2.Close()
 
                     Next
 
