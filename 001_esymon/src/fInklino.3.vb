@@ -114,7 +114,7 @@ Partial Public Class fInklino
 
             If rowsInput.Count > 0 Then
                 Dim oPivot = New Pivot(rowsInput.CopyToDataTable)
-                dtProfileData = New DataTable
+                Dim dtProfileData As New DataTable
                 dtProfileData = oPivot.PivotData("Depth", "ValPar", AggregateFunction.First, {"myDate_str"})
 
                 ' Column 0 is Depth, so each click keeps Depth plus the first iKrokGraf - 1 date
