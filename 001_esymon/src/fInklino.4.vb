@@ -58,6 +58,7 @@ Partial Public Class fInklino
                                 .Cells(0).Value = sdownFile
                                 ' Size shown in kB using 1000: 2,500,000 bytes shows as 2500.
                                 .Cells(2).Value = Math.Round(response.ContentLength / 1000, 0)
+                                response.Close()
                                 .Cells(3).Value = sdownPath
                                 Dim requestD As FtpWebRequest = WebRequest.Create(sFtpFile)
 
@@ -66,6 +67,7 @@ Partial Public Class fInklino
                                 requestD.Method = WebRequestMethods.Ftp.GetDateTimestamp
                                 Dim responseD As FtpWebResponse = requestD.GetResponse()
                                 .Cells(1).Value = responseD.LastModified
+                                responseD.Close()
                             End With
 
                         Next
@@ -77,13 +79,14 @@ Partial Public Class fInklino
                         Dim oSftp As New SftpClient(sFTPLinq, iFTPPort, sFTPUserName, sFTPPassword)
                         Dim sFtpSubFolder As String = GetActualFTPFolderName("Dokumenty")
                         Dim sSourceDirectoryPath As String = "/" & sFTPSubDir & "/" & sFtpSubFolder & "/"
+                        Try
                         oSftp.Connect()
                         Dim sftpFiles As List(Of SftpFile) = oSftp.ListDirectory(sSourceDirectoryPath)
                         For Each sFtpFile In sftpFiles
                             ' The SFTP branch lists the whole folder and keeps only files whose
-                            ' bare name equals a Doc_link. The summed size covers only these
+                            ' stored link or bare name equals a Doc_link. The summed size covers only these
                             ' files.
-                            Dim oRows As DataRow() = dtDocumentsDB.Select("Doc_link = '" & Path.GetFileName(sFtpFile.FullName) & "'")
+                            Dim oRows As DataRow() = dtDocumentsDB.Select("Doc_link = '/" & sFtpSubFolder & "/" & sFtpFile.Name & "' OR Doc_link = '" & Path.GetFileName(sFtpFile.FullName) & "'")
                             If oRows.Count > 0 Then
                                 Dim iRow As Integer = dgvImages.Rows.Add()
                                 With dgvImages.Rows(iRow)
@@ -97,6 +100,9 @@ Partial Public Class fInklino
                         Next
 
                         oSftp.Disconnect()
+                        Finally
+                            oSftp.Dispose()
+                        End Try
 
                         Dim bgWork As New BGWorkerObject
                         bgWork.ResourceURIs = sFiles
@@ -313,6 +319,7 @@ Partial Public Class fInklino
 
     Private Sub dgvImages_DragDrop(sender As Object, e As DragEventArgs) Handles dgvImages.DragDrop
         If e.Data.GetDataPresent(DataFormats.FileDrop) Then
+            If sFTPType.ToLower = "ftp" AndAlso bWorker.IsBusy Then Exit Sub
             ' A negative iOID means no object is attached. Uploading then goes ahead only if the
             ' user confirms.
             If iOID < 0 Then
