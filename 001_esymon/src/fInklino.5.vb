@@ -63,6 +63,12 @@ Partial Public Class fInklino
             listDocNames.Add(System.IO.Path.GetFileNameWithoutExtension(row.Cells(0).Value))
             sString += row.Cells(0).Value & ", "
         Next
+        If listDocNames.Count = 0 Then
+            myStatusLabel.Text = LocRM.GetString("Ready")
+            StatusStrip1.Refresh()
+            Cursor.Current = Cursors.Default
+            Exit Sub
+        End If
         ' Cuts the trailing ", ", so "In (@doc0, @doc1, " becomes "In (@doc0, @doc1)".
         sSQL = Microsoft.VisualBasic.Left(sSQL, Len(sSQL) - 2) + ")"
         sString = Microsoft.VisualBasic.Left(sString, Len(sString) - 2)
@@ -122,6 +128,10 @@ Partial Public Class fInklino
                     fem.ShowDialog()
                 End Using
                 If conn.State = ConnectionState.Open Then conn.Close()
+                myStatusLabel.Text = LocRM.GetString("Ready")
+                StatusStrip1.Refresh()
+                Cursor.Current = Cursors.Default
+                Exit Sub
             End Try
             ' Save info about deleting to MySQL
             sSQLdata = "INSERT INTO Deleted_data ( myUser, Area, myTable, myColumn, Record, myDate ) VALUES ( @myUser, @Area, 'Documents', 'OID: " & iOID & "', @Record, '" & _
