@@ -86,6 +86,7 @@ Partial Public Class fInklino
                 If IsDBNull(dt.Rows(i).Item("Depth")) Then
                     MsgBox(LocRM.GetString("sMsg2_fInklino"), MsgBoxStyle.Critical, LocRM.GetString("sLbl35_fMap"))
                     Me.Close()
+                    Exit Sub
                 Else
                     myLvItem.SubItems.Add(dt.Rows(i).Item("Depth"))
                 End If
@@ -236,7 +237,7 @@ Partial Public Class fInklino
 
         ' Steps below 1 (0.2 or 0.4) are scaled by 10 so the Integer loop can step through them,
         ' and the labels are divided back by 10. For example, iMax 2 and iKrok 0.4 give iStep 4
-        ' and iLegMax 20, so i runs from 0 to 40 and yields 11 labels from 2 down to -2.
+        ' and iLegMax 20, so i runs from 0 to 40 and yields 11 labels per axis between 2 and -2.
         Dim iStep As Integer = iKrok
         If iKrok < 1 Then iStep = iKrok * 10
 
@@ -251,7 +252,9 @@ Partial Public Class fInklino
             Dim dKrok2 As Double = 0.69 / ((iLegMax) * 2)
             Dim dLabel As String = iLegMax - i
             If iKrok < 1 Then dLabel = (iLegMax - i) / 10
-            gr.DrawString(dLabel, myFont, Brushes.Black, pb.Width * (i * dKrok) + (pb.Width * 0.205), pb.Height * 0.9, sfFormat)
+            Dim dLabelX As String = i - iLegMax
+            If iKrok < 1 Then dLabelX = (i - iLegMax) / 10
+            gr.DrawString(dLabelX, myFont, Brushes.Black, pb.Width * (i * dKrok) + (pb.Width * 0.205), pb.Height * 0.9, sfFormat)
             gr.DrawString(dLabel, myFont, Brushes.Black, pb.Width * 0.1, pb.Height * (i * dKrok2) + (pb.Height * 0.12), sfFormat)
         Next
 
@@ -360,8 +363,8 @@ Partial Public Class fInklino
         Dim r2 As Integer = clrPolar.R
         Dim g2 As Integer = clrPolar.G
         Dim b2 As Integer = clrPolar.B
-        For i As Integer = 0 To iSteps - 1
-            Dim fT As Single = CSng(i) / iSteps
+        For i As Integer = 0 To iSteps
+            Dim fT As Single = If(iSteps > 0, CSng(i) / iSteps, 1.0F)
             Dim cRed As Integer = CInt(r1 + (r2 - r1) * fT)
             Dim cGreen As Integer = CInt(g1 + (g2 - g1) * fT)
             Dim cBlue As Integer = CInt(b1 + (b2 - b1) * fT)
@@ -390,7 +393,7 @@ Partial Public Class fInklino
             Dim fontVal As New Drawing.Font("Microsoft Sans Serif", CInt(7 + iPolarFontConst), FontStyle.Regular)
             For i As Integer = 0 To iSteps
 
-                Dim fT As Single = CSng(i) / iSteps
+                Dim fT As Single = If(iSteps > 0, CSng(i) / iSteps, 1.0F)
                 Dim cRed As Integer = CInt(r1 + (r2 - r1) * fT)
                 Dim cGreen As Integer = CInt(g1 + (g2 - g1) * fT)
                 Dim cBlue As Integer = CInt(b1 + (b2 - b1) * fT)
