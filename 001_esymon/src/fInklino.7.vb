@@ -27,6 +27,7 @@ Partial Public Class fInklino
         Else
             MsgBox(LocRM.GetString("sMsg3_fInklino"), MsgBoxStyle.Critical, LocRM.GetString("sLbl35_fMap"))
             Me.Close()
+            myList.Add("")
         End If
 
         Dim sql2 = "SELECT RL FROM ObjectsRL WHERE OID = " & iOID & " ORDER BY myDate DESC;"
@@ -35,7 +36,11 @@ Partial Public Class fInklino
         dt2.Clear()
         da2.Fill(dt2)
         ' The query sorts by myDate DESC, so the first row is the newest RL.
-        myList.Add(dt2.Rows(0).Item("RL"))
+        If dt2.Rows.Count > 0 Then
+            myList.Add(dt2.Rows(0).Item("RL"))
+        Else
+            myList.Add("")
+        End If
 
         Return myList
     End Function
