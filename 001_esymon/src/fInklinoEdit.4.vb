@@ -53,6 +53,7 @@ Partial Public Class fInklinoEdit
                 Dim sqlcom As New MySqlCommand(sSQLSt, conn)
                 ' Each delete and the log insert opens and closes the shared connection
                 ' separately, so they are not one transaction.
+                Try
                 conn.Open()
                 sqlcom.ExecuteNonQuery()
                 conn.Close()
@@ -76,6 +77,9 @@ Partial Public Class fInklinoEdit
                 conn.Open()
                 sqlcom.ExecuteNonQuery()
                 conn.Close()
+                Finally
+                    If conn.State = ConnectionState.Open Then conn.Close()
+                End Try
             End If
             ReadDates2Del(cbArea.SelectedItem, cbMonit.SelectedItem, cbObj2Del.SelectedItem)
         End If
@@ -226,6 +230,10 @@ Partial Public Class fInklinoEdit
                     myError.ShowDialog()
                 End Using
                 If conn.State = ConnectionState.Open Then conn.Close()
+                myStatusLabel.Text = LocRM.GetString("sMsg37_fInklinoEdit")
+                StatusStrip1.Refresh()
+                Cursor.Current = Cursors.Default
+                Exit Sub
             End Try
         End If
 
