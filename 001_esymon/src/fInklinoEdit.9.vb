@@ -60,6 +60,9 @@ Partial Public Class fInklinoEdit
         ProgressBar1.Value = 0
         StatusStrip1.Refresh()
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+        If e.Error IsNot Nothing Then
+            System.Windows.Forms.MessageBox.Show(e.Error.Message)
+        End If
     End Sub
 
     Private Sub bWorkerLimits_DoWork(sender As Object, e As DoWorkEventArgs) Handles bWorkerLimits.DoWork
@@ -74,6 +77,9 @@ Partial Public Class fInklinoEdit
         ProgressBar1.Value = 0
         StatusStrip1.Refresh()
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+        If e.Error IsNot Nothing Then
+            System.Windows.Forms.MessageBox.Show(e.Error.Message)
+        End If
     End Sub
     Public Shared Function getHtml(ByVal dt As DataTable) As String
         ' Any exception yields Nothing instead of partial HTML, so callers must handle Nothing.
