@@ -126,18 +126,20 @@ Public Class fInterpolation
                 For Each sField As String In sFields
                     cbField.Items.Add(sField)
                 Next
+                If sfSelected IsNot Nothing AndAlso (thGrid Is Nothing OrElse Not thGrid.IsAlive) Then sfSelected.Close()
                 sfSelected = New Shapefile
                 sfSelected.Open(dtInputTable.Rows(i)("Path").ToString, Nothing)
                 gProj = New GeoProjection
                 ' The projection is read from the .prj file next to the shapefile. Without one,
                 ' the user picks an EPSG code, and cancelling leaves the loop with the field list
-                ' filled but no table or grid size loaded.
+                ' emptied and no table or grid size loaded.
                 If Not gProj.ReadFromFile(IO.Path.Combine(IO.Path.GetDirectoryName(dtInputTable.Rows(i)("Path").ToString), IO.Path.GetFileNameWithoutExtension(dtInputTable.Rows(i)("Path").ToString) & ".prj")) Then
                     Dim fCRS As New fDef_CRS
                     Dim iEPSG As Integer
                     If fCRS.ShowDialog = DialogResult.OK Then
                         iEPSG = CInt(fCRS.iEPSG)
                     Else
+                        cbField.Items.Clear()
                         Exit For
                     End If
                     gProj.ImportFromEPSG(iEPSG)
@@ -605,7 +607,7 @@ Public Class fInterpolation
         Dim lTimeSort As Long = 0
         Dim lTimeSum As Long = 0
         Dim bMeters As Boolean
-        If sf.GeoProjection.LinearUnits = tkUnitsOfMeasure.umMeters Then
+        If gProj.LinearUnits = tkUnitsOfMeasure.umMeters Then
             bMeters = True
         Else
             bMeters = False
@@ -616,8 +618,8 @@ Public Class fInterpolation
         Dim dStep As Double
         Dim iStep As Integer
 
-        For iCol As Integer = 0 To iCols
-            For iRow As Integer = 0 To iRows
+        For iCol As Integer = 0 To iCols - 1
+            For iRow As Integer = 0 To iRows - 1
                 Dim lstIDW As New List(Of IDW)
                 Dim sw As Stopwatch = Stopwatch.StartNew
                 For iShape As Integer = 0 To sf.NumShapes - 1
@@ -627,15 +629,15 @@ Public Class fInterpolation
                         Dim pIDW As IDW
                         pIDW.index = iShape
                         If bMeters Then
-                            ' Grid node positions run from dXmin eastward by column and from dYmax
-                            ' southward by row, so row 0 is the top edge. With 100 columns over a
-                            ' 2-unit width, column 50 sits at dXmin + 1.
-                            pIDW.distance = Math.Sqrt(Math.Pow(sf.Shape(iShape).Center.x - ((dXmax - dXmin) / iCols * iCol + dXmin), 2) + Math.Pow(sf.Shape(iShape).Center.y - (dYmax - (dYmax - dYmin) / iRows * iRow), 2))
+                            ' Grid node positions run from dXmin eastward by column and from one row
+                            ' height below dYmax southward by row, so row 0 is the top row of cell
+                            ' centres. With 100 columns over a 2-unit width, column 50 sits at dXmin + 1.
+                            pIDW.distance = Math.Sqrt(Math.Pow(sf.Shape(iShape).Center.x - ((dXmax - dXmin) / iCols * iCol + dXmin), 2) + Math.Pow(sf.Shape(iShape).Center.y - (dYmax - (dYmax - dYmin) / iRows * (iRow + 1)), 2))
                         Else
                             ' Without metre units the node-to-point distance comes from
                             ' GetDistance in metres, so the fixed distance limit is in metres too,
                             ' matching the "m" label next to it.
-                            pIDW.distance = Math.Abs(GetDistance(Math.Min(sf.Shape(iShape).Center.x, (dXmax - dXmin) / iCols * iCol + dXmin), Math.Max(sf.Shape(iShape).Center.x, (dXmax - dXmin) / iCols * iCol + dXmin), Math.Min(sf.Shape(iShape).Center.y, dYmax - (dYmax - dYmin) / iRows * iRow), Math.Max(sf.Shape(iShape).Center.y, dYmax - (dYmax - dYmin) / iRows * iRow)))
+                            pIDW.distance = Math.Abs(GetDistance(Math.Min(sf.Shape(iShape).Center.x, (dXmax - dXmin) / iCols * iCol + dXmin), Math.Max(sf.Shape(iShape).Center.x, (dXmax - dXmin) / iCols * iCol + dXmin), Math.Min(sf.Shape(iShape).Center.y, dYmax - (dYmax - dYmin) / iRows * (iRow + 1)), Math.Max(sf.Shape(iShape).Center.y, dYmax - (dYmax - dYmin) / iRows * (iRow + 1))))
                         End If
                         pIDW.zvalue = CDbl(sf.CellValue(iField, iShape))
                         lstIDW.Add(pIDW)
@@ -687,6 +689,7 @@ Public Class fInterpolation
                     IncProgBar(tsProgress, 0)
                     ChaTeTSS(StatusStrip1, PublicSubsFcsVars.LocRM.GetString("sLbl25_fInterpolation"))
                     BtRunIDWEn(btRunIDW, True)
+                    grd.Close()
                     Return False
                 End If
             Next
@@ -698,7 +701,6 @@ Public Class fInterpolation
         Zmin = CDbl(grd.Minimum)
         Zmax = CDbl(grd.Maximum)
         grd.Close()
-        sf.Close()
 
         ' The scale grid is a colour legend placed beside the data. It has iRows/8 columns and the
         ' same rows and row height as the main grid, and it starts 1000 map units east of dXmax.
@@ -786,8 +788,8 @@ Public Class fInterpolation
         For iClass As Integer = 1 To iClasses
             Dim iFreq As Integer = 0
             ' Each class test excludes its lower edge, so the minimum value itself would fall in
-            ' no class; starting the first class at 1 counts it.
-            If iClass = 1 Then iFreq = 1
+            ' no class; the first class starts with the count of rows at the minimum.
+            If iClass = 1 Then iFreq = dtData.Rows.Cast(Of DataRow)().Count(Function(r As DataRow) CDbl(r(zField)) = dMin)
             For i As Integer = 0 To dtData.Rows.Count - 1
                 If dtData.Rows(i)(zField) > dMin + dWidth * (iClass - 1) And dtData.Rows(i)(zField) <= dMin + dWidth * iClass Then iFreq += 1
             Next
@@ -836,7 +838,7 @@ Public Class fInterpolation
         sFormat = "F0"
         ' Decimal places on the X axis depend on the magnitude of the smallest class centre; "F0"
         ' is the default.
-        If Math.Log10(Math.Abs(dMinClass)) <= 1 Then sFormat = "F" & CInt(Math.Log10(Math.Abs(dMinClass)))
+        If dMinClass <> 0 AndAlso Math.Log10(Math.Abs(dMinClass)) <= 1 Then sFormat = "F" & Math.Abs(CInt(Math.Log10(Math.Abs(dMinClass))))
         bar = myPane.AddBar(PublicSubsFcsVars.LocRM.GetString("Frequency") & ": " & dt.TableName, ppList, Color.Red)
         cBarColor = PublicSubsFcsVars.myColor(0)
         bar.Bar.Fill = New Fill(cBarColor)
