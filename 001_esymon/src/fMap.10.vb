@@ -21,8 +21,9 @@ Partial Public Class fMap
         'Check if Layer is an Shapefile
         shpLayer = TryCast(objLayer, Shapefile)
         ' Locking the map defers repainting until all property changes are applied. Every exit
-        ' path must unlock it again, as the early exit below and the final unlock do.
+        ' path must unlock it again, which the Finally block below does.
         AxMap1.LockWindow(tkLockMode.lmLock)
+        Try
         If shpLayer IsNot Nothing Then
             Dim strShpTypeDesc As String = ""
             ' Select Case True runs the first branch whose condition is True. Shapefile types not
@@ -39,7 +40,6 @@ Partial Public Class fMap
             ' released before leaving.
             If strShpTypeDesc = "" Then
                 MsgBox(LocRM.GetString("sMsg5_fMap"), vbExclamation, LocRM.GetString("sLbl1_fLayerProp"))
-                AxMap1.LockWindow(tkLockMode.lmUnlock)
                 Exit Sub
             End If
 
@@ -334,6 +334,7 @@ Partial Public Class fMap
 
                         Dim imgGrid As MapWinGIS.Image = AxMap1.Image(iLayer)
                         grid = imgGrid.OpenAsGrid()
+                        Try
 
                         ' The position must be read before RemoveLayer, because the old handle no
                         ' longer refers to a layer after removal.
@@ -350,11 +351,11 @@ Partial Public Class fMap
                         Dim proxy As New MapWinGIS.Image
                         proxy = grid.CreateImageProxy(gridColorScheme)
 
-                        shActParame = dtOutLyrProp.Select("Parameter = 'filltransparency'")
-                        proxy.TransparencyPercent = shActParame(0).Item("Value")
 
                         Dim [global] As New Utils()
                         If proxy IsNot Nothing Then
+                            shActParame = dtOutLyrProp.Select("Parameter = 'filltransparency'")
+                            proxy.TransparencyPercent = shActParame(0).Item("Value")
                             proxy.GeoProjection = geoprojection
                             proxy.AllowGridRendering = tkGridRendering.grForGridsOnly
                             ' AddLayer returns a new handle and adds the layer at a new position,
@@ -417,8 +418,10 @@ Partial Public Class fMap
                         Else
                             MessageBox.Show("Failed to create image representation for the grid: " & [global].ErrorMsgFromObject(grid))
                         End If
+                        Finally
                         ' The grid is closed after the proxy has been created from it.
                         grid.Close()
+                        End Try
 
                     Else
                         ' Handle image obtained from imgLayer
@@ -493,8 +496,10 @@ Partial Public Class fMap
                 End If
             End If
         End If
+        Finally
         ' All changes are drawn in one repaint after the single unlock.
         AxMap1.LockWindow(MapWinGIS.tkLockMode.lmUnlock)
+        End Try
         AxMap1.Redraw()
     End Sub
 End Class
