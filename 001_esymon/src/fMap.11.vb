@@ -29,11 +29,14 @@ Partial Public Class fMap
                 Dim iType As FieldType = lyr.Table.Field(i).Type
                 Dim dc As New DataColumn
                 dc.ColumnName = lyr.Table.Field(i).Name
-                ' Only string fields stay text. Every other field type becomes a Double column.
+                ' String fields stay text and numeric fields become Double columns. Other field
+                ' types keep their own values in an Object column.
                 If iType = FieldType.STRING_FIELD Then
                     dc.DataType = System.Type.GetType("System.String")
-                Else
+                ElseIf iType = FieldType.INTEGER_FIELD Or iType = FieldType.DOUBLE_FIELD Then
                     dc.DataType = System.Type.GetType("System.Double")
+                Else
+                    dc.DataType = System.Type.GetType("System.Object")
                 End If
                 dtAttr.Columns.Add(dc)
             Next
