@@ -48,6 +48,7 @@ Partial Public Class fMap
                 Else
                     drTypeSection = dtTypeSection.Select("myType = 'block'")
                 End If
+                If drTypeSection.Length = 0 Then Exit Sub
 
                 ' задаємо джерело даних  
                 fViewer.ReportViewer1.LocalReport.DataSources.Item(0).Value = dtGeoDok
