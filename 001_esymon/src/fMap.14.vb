@@ -169,7 +169,7 @@ Partial Public Class fMap
                     pGPrNew.ImportFromEPSG(3857)
 
                     Dim shpTemp As MapWinGIS.Shapefile = shp.Reproject(pGPrNew, iCount)
-                    Dim sNameSave = sAppLocalTemp & "\" & System.IO.Path.GetFileNameWithoutExtension(shp.Filename) & "_pm_" & Date.Now.ToString("yyyy-MM-dd_HH_ss")
+                    Dim sNameSave = sAppLocalTemp & "\" & System.IO.Path.GetFileNameWithoutExtension(shp.Filename) & "_pm_" & Date.Now.ToString("yyyy-MM-dd_HH_mm_ss")
                     shpTemp.SaveAs(sNameSave & ".shp")
                     pGPrNew.WriteToFile(sNameSave & ".prj")
 
@@ -309,11 +309,11 @@ Partial Public Class fMap
 
         Dim xBMin As Double
         Dim yBMin As Double
-        AxMap1.PixelToProj(AxMap1.Left, AxMap1.Top, xBMin, yBMin)
+        AxMap1.PixelToProj(0, 0, xBMin, yBMin)
 
         Dim xBMax As Double
         Dim yBMax As Double
-        AxMap1.PixelToProj(AxMap1.Left + AxMap1.Width, AxMap1.Top + AxMap1.Height, xBMax, yBMax)
+        AxMap1.PixelToProj(AxMap1.Width, AxMap1.Height, xBMax, yBMax)
 
         Dim imgSnap = AxMap1.SnapShot3(xBMin, xBMax, yBMin, yBMax, scalePX)
         Dim sFile As String = System.IO.Path.Combine(sAppLocalTemp, "Snap.png")
