@@ -243,20 +243,20 @@ Partial Public Class fMap
                     header.Projection = "+proj=longlat +ellps=WGS84 +datum=WGS84 +no_defs"
 
                     Dim grid As Grid = New Grid()
-                    grid.CreateNew("D:\Projekty\iSymon\tests\test_" & Now.ToString("yyyy_MM_dd_HH_mm_ss") & ".tif", header, GridDataType.DoubleDataType, 0, True, GridFileType.UseExtension)
+                    grid.CreateNew(System.IO.Path.Combine(System.IO.Path.GetTempPath(), "test_" & Now.ToString("yyyy_MM_dd_HH_mm_ss") & ".tif"), header, GridDataType.DoubleDataType, 0, True, GridFileType.UseExtension)
 
                     Dim index As Integer = shp.FieldIndexByName(sZField)
-                    For i As Integer = 0 To dx
-                        For j As Integer = 0 To dy
+                    For i As Integer = 0 To dx - 1
+                        For j As Integer = 0 To dy - 1
                             Dim aIDW As New List(Of IDW)
                             For k As Integer = 0 To shp.NumShapes - 1
                                 Dim idw1 As IDW
                                 idw1.index = k
-                                ' The cell x is xMin + i * dX and the cell y is yMax - j * dY, so
+                                ' The cell x is xMin + i * dX and the cell y is yMax - (j + 1) * dY, so
                                 ' row j counts down from the top. Min and max only order the
                                 ' arguments. Haversine squares the half-differences, so the order
                                 ' does not change the result.
-                                idw1.distance = Math.Abs(GetDistance(Math.Min(shp.Shape(k).Center.x, (xMax - xMin) / dx * i + xMin), Math.Max(shp.Shape(k).Center.x, (xMax - xMin) / dx * i + xMin), Math.Min(shp.Shape(k).Center.y, yMax - (yMax - yMin) / dy * j), Math.Max(shp.Shape(k).Center.y, yMax - (yMax - yMin) / dy * j)))
+                                idw1.distance = Math.Abs(GetDistance(Math.Min(shp.Shape(k).Center.x, (xMax - xMin) / dx * i + xMin), Math.Max(shp.Shape(k).Center.x, (xMax - xMin) / dx * i + xMin), Math.Min(shp.Shape(k).Center.y, yMax - (yMax - yMin) / dy * (j + 1)), Math.Max(shp.Shape(k).Center.y, yMax - (yMax - yMin) / dy * (j + 1))))
                                 idw1.zvalue = CDbl(shp.CellValue(index, k))
                                 aIDW.Add(idw1)
                             Next
@@ -301,6 +301,7 @@ Partial Public Class fMap
                 End If
             End If
         End If
+        shp.Close()
     End Sub
     Private Sub tsmiTest_Click(sender As Object, e As EventArgs) Handles tsmiTest.Click
         Dim sLIST As String = "2"
@@ -308,7 +309,7 @@ Partial Public Class fMap
         list = sLIST.Split(New Char() {"|"c}).ToList
 
 
-        MsgBox(list)
+        MsgBox(String.Join("|", list))
     End Sub
     ''' <summary>
     ''' Haversine great-circle distance in metres. X arguments are longitudes and Y arguments are
@@ -367,7 +368,7 @@ Partial Public Class fMap
         Dim sRet As String
         Dim swFile As String = System.IO.Path.GetFileName(filename)
         Dim sFileNameOnly As String = System.IO.Path.GetFileNameWithoutExtension(filename)
-        Dim sFileUrl As String = sFTPLinq & GetActualFTPFolderName("Dokumenty") & "/" & swFile
+        Dim sFileUrl As String = If(sFTPType.ToLower = "ftp", sFTPLinq, "/") & GetActualFTPFolderName("Dokumenty") & "/" & swFile
         Dim bCont As Boolean = True
         ' The loop body runs at most once. Exit While is only used to skip the upload when the
         ' name is taken by another record.
@@ -401,6 +402,7 @@ Partial Public Class fMap
                         End If
                     End If
                 End If
+                If sFTPType.ToLower = "ftp" Then
                 Dim reqFTP As FtpWebRequest
                 reqFTP = WebRequest.Create(sFileUrl)
                 reqFTP.Method = WebRequestMethods.Ftp.UploadFile
@@ -410,16 +412,22 @@ Partial Public Class fMap
                 ' ContentLength must be set before GetRequestStream is called. The whole file is
                 ' held in memory.
                 reqFTP.ContentLength = fileContents.Length
-                Dim rs As Stream = reqFTP.GetRequestStream()
-                rs.Write(fileContents, 0, fileContents.Length)
-                rs.Close()
-                rs.Dispose()
-                Dim response As FtpWebResponse
-                response = reqFTP.GetResponse()
-                Console.WriteLine("Upload File Complete, status {0}", response.StatusDescription)
-                response.Close()
-                response.Dispose()
+                Using rs As Stream = reqFTP.GetRequestStream()
+                    rs.Write(fileContents, 0, fileContents.Length)
+                End Using
+                Using response As FtpWebResponse = reqFTP.GetResponse()
+                    Console.WriteLine("Upload File Complete, status {0}", response.StatusDescription)
+                End Using
                 reqFTP.Abort()
+                Else
+                    Using sftp = New SftpClient(sFTPLinq, iFTPPort, sFTPUserName, sFTPPassword)
+                        sftp.Connect()
+                        Using fs As Stream = System.IO.File.OpenRead(filename)
+                            sftp.UploadFile(fs, "/" & sFTPSubDir & sFileUrl, True)
+                        End Using
+                        sftp.Disconnect()
+                    End Using
+                End If
                 sRet = sFileUrl
             Catch ex As Exception
                 ' Any exception, including from the existence check or delete, ends with "error"
