@@ -57,9 +57,9 @@ Partial Public Class fMap
 
             Next iCounter
 
-            ' vbNewLine is CR+LF, two characters, so this drops only the final line break. It
-            ' assumes at least one field was appended.
-            strTemp = Microsoft.VisualBasic.Left(strTemp, Len(strTemp) - 2) 'remove trailing newline characters, 2
+            ' vbNewLine is CR+LF, two characters, so this drops only the final line break. If
+            ' no field was appended, the text stays empty.
+            strTemp = Microsoft.VisualBasic.Left(strTemp, Math.Max(0, Len(strTemp) - 2)) 'remove trailing newline characters, 2
             ToolTip1.SetToolTip(AxMap1, strTemp)
         End If
     End Sub
