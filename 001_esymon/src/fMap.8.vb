@@ -58,10 +58,13 @@ Partial Public Class fMap
                             ' Vector layers are always reprojected to Web Mercator (EPSG 3857)
                             ' before display. The map projection is then set to match.
                             Dim shp3857 As Shapefile = shpPoule.Reproject(pr3857, ierror)
+                            If shp3857 Is Nothing Then
+                                MsgBox(PublicSubsFcsVars.LocRM.GetString("sMsg8_fMap") + " " + shpPoule.ErrorMsg(shpPoule.LastErrorCode), MsgBoxStyle.Exclamation, PublicSubsFcsVars.LocRM.GetString("sMsg6_fMap"))
+                            Else
                             ' The reprojected copy and its .prj are saved under the local temp
                             ' folder with "_pm_" and a timestamp added to the source file's base
                             ' name, so the source files are never overwritten.
-                            Dim npbase As String = sAppLocalTemp + "\" + Path.GetFileNameWithoutExtension(shpPoule.Filename) + "_pm_" + Now.ToString("yyyy-MM-dd_HH_ss")
+                            Dim npbase As String = sAppLocalTemp + "\" + Path.GetFileNameWithoutExtension(shpPoule.Filename) + "_pm_" + Now.ToString("yyyy-MM-dd_HH_mm_ss")
                             shp3857.SaveAs(npbase + ".shp")
                             pr3857.WriteToFile(npbase + ".prj")
                             ' AddLayer returns the layer handle, which is kept in legend column 2.
@@ -81,6 +84,7 @@ Partial Public Class fMap
                             lvItem1.SubItems.Add(CStr(0))
                             lvItem1.Checked = True
                             lvLegend.Items.Add(lvItem1)
+                            End If
 
 
                         End If
@@ -120,6 +124,7 @@ Partial Public Class fMap
                             lvItem1.SubItems.Add(CStr(0))
                             lvItem1.SubItems.Add(CStr(0))
                             If imGrid.DataType = GridDataType.DoubleDataType Or imGrid.DataType = GridDataType.FloatDataType Then lvItem1.SubItems.Add("FallLeaves")
+                            imGrid.Close()
                             lvItem1.Checked = True
                             lvLegend.Items.Add(lvItem1)
                         End If
