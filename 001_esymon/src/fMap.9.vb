@@ -66,9 +66,10 @@ Partial Public Class fMap
                             ' and the source file is left unchanged.
                             myProj3857.ImportFromEPSG(3857)
                             Dim sfPM As MapWinGIS.Shapefile = sf.Reproject(myProj3857, tmp)
-                            Dim sOut As String = PublicSubsFcsVars.sAppLocalTemp & "\" & Path.GetFileNameWithoutExtension(sf.Filename) & "_pm_" & Now.ToString("yyyy-MM-dd_HH_ss")
+                            Dim sOut As String = PublicSubsFcsVars.sAppLocalTemp & "\" & Path.GetFileNameWithoutExtension(sf.Filename) & "_pm_" & Now.ToString("yyyy-MM-dd_HH_mm_ss")
                             sfPM.SaveAs(sOut & ".shp")
                             myProj3857.WriteToFile(sOut & ".prj")
+                            sf.Close()
 
                             LayerIndex = AxMap1.AddLayer(sfPM, True)
                             ' The layer is fetched again by handle, so later changes apply to the
@@ -121,6 +122,7 @@ Partial Public Class fMap
                             ' Column 5 holds the colour scheme name and exists only for
                             ' floating-point grids.
                             If iGrid.DataType = GridDataType.DoubleDataType Or iGrid.DataType = GridDataType.FloatDataType Then lvItem.SubItems.Add("FallLeaves")
+                            iGrid.Close()
                             lvItem.Checked = True
                             lvLegend.Items.Add(lvItem)
                         End If
@@ -284,12 +286,12 @@ Partial Public Class fMap
                 End If
             End If
         Catch ex As Exception
-            ' Any failure while reading the legend item turns adjacent selection off.
+            ' Any failure while reading the legend item keeps adjacent selection on.
             bDisableAdjSel = True
         End Try
 
-        tsmiAdjSelect.Checked = True
-        PublicSubsFcsVars.blnAdjSelect = bDisableAdjSel Or tsmiAdjSelect.Checked
+        If bDisableAdjSel AndAlso lvLegend.SelectedItems.Count > 0 Then tsmiAdjSelect.Checked = True
+        PublicSubsFcsVars.blnAdjSelect = tsmiAdjSelect.Checked
     End Sub
 
     Private Sub tsmiOptions_Click(sender As Object, e As EventArgs) Handles tsmiOptions.Click
