@@ -2,6 +2,8 @@ Imports System.Text
 Imports System.Diagnostics
 
 Public Class fMap_about
+    Private ReadOnly hoverTip As New ToolTip()
+
     ''' <summary>
     ''' All captions are set here at load, so the designer placeholder texts never show.
     ''' </summary>
@@ -56,33 +58,37 @@ Public Class fMap_about
     End Sub
 
     Private Sub PictureBox1_MouseHover(sender As Object, e As EventArgs) Handles PictureBox1.MouseHover
-        Dim tip As New ToolTip()
+        Dim tip As ToolTip = hoverTip
         ' The tooltip shows the link target, not the visible caption.
         tip.SetToolTip(Me.PictureBox1, "http://www.product.example/")
     End Sub
 
     Private Sub PictureBox2_MouseHover(sender As Object, e As EventArgs) Handles PictureBox2.MouseHover
-        Dim tip As New ToolTip()
+        Dim tip As ToolTip = hoverTip
         tip.SetToolTip(Me.PictureBox2, "https://mapwingis.codeplex.com/")
     End Sub
 
     Private Sub LinkLabel1_MouseHover(sender As Object, e As EventArgs) Handles LinkLabel1.MouseHover
-        Dim tip As New ToolTip()
+        Dim tip As ToolTip = hoverTip
         tip.SetToolTip(Me.LinkLabel1, "mailto:contact@company-biz.example")
     End Sub
 
     Private Sub LinkLabel2_MouseHover(sender As Object, e As EventArgs) Handles LinkLabel2.MouseHover
-        Dim tip As New ToolTip()
+        Dim tip As ToolTip = hoverTip
         tip.SetToolTip(Me.LinkLabel2, "http://www.company.example/")
     End Sub
 
     Private Sub LinkLabel3_MouseHover(sender As Object, e As EventArgs) Handles LinkLabel3.MouseHover
-        Dim tip As New ToolTip()
+        Dim tip As ToolTip = hoverTip
         tip.SetToolTip(Me.LinkLabel3, "https://mapwingis.codeplex.com/")
     End Sub
 
     Private Sub btClose_Click(sender As Object, e As EventArgs) Handles btClose.Click
         Me.Close()
+    End Sub
+
+    Private Sub fMap_about_Disposed(sender As Object, e As EventArgs) Handles MyBase.Disposed
+        hoverTip.Dispose()
     End Sub
 
 End Class
