@@ -219,6 +219,7 @@ Partial Public Class fMeteo
 
             'aktualizace comboboxu po uzavreni formu
             Dim codeNow As String = fEFM.sOutputType
+            fEFM.Dispose()
             ' Authors are reloaded before reselecting so that a newly added author is already
             ' among the items.
             ReadAuthor()
@@ -235,6 +236,7 @@ Partial Public Class fMeteo
 
 
             fEFM.ShowDialog()
+            fEFM.Dispose()
         End If
 
 
@@ -328,7 +330,11 @@ Partial Public Class fMeteo
             dtImportTable = New DataTable 'vyprazdnit tabulku import dat
 
             ''nactu data
-            If System.IO.Path.GetExtension(OpenFileDialog1.FileName) = ".xls" Or System.IO.Path.GetExtension(OpenFileDialog1.FileName) = ".xlsx" Then
+            If System.IO.Path.GetExtension(OpenFileDialog1.FileName).ToLowerInvariant() = ".xls" Or System.IO.Path.GetExtension(OpenFileDialog1.FileName).ToLowerInvariant() = ".xlsx" Then
+                If System.IO.Path.GetExtension(OpenFileDialog1.FileName).ToLowerInvariant() = ".xls" And cbDataSource.SelectedItem.ToString.StartsWith("ZentraCloud") Then
+                    MsgBox("ZentraCloud data can be read only from .xlsx files.", MsgBoxStyle.Information, LocRM.GetString("sLbl1_fMeteo"))
+                    Exit Sub
+                End If
                 If cbDataSource.SelectedItem = "DataTrac" Then
                     dtImportTable = ReadXLS(OpenFileDialog1.FileName, "Processed$")
                     OrganizeDataTracTable()
@@ -420,7 +426,7 @@ Partial Public Class fMeteo
                 Me.Refresh()
 
                 'CSV
-            ElseIf System.IO.Path.GetExtension(OpenFileDialog1.FileName) = ".csv" Then
+            ElseIf System.IO.Path.GetExtension(OpenFileDialog1.FileName).ToLowerInvariant() = ".csv" Then
                 ' Every source is read as CSV, but only ZentraCloud ZL6 is reorganised afterwards.
                 ' If ReadCSV returns Nothing the grid keeps its previous contents.
                 dtImportTable = ReadCSV(OpenFileDialog1.FileName)
