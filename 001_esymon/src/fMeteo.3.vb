@@ -65,11 +65,11 @@ Partial Public Class fMeteo
     Private Function ReadCSV(fileName As String) As DataTable
 
         Dim rDatatable As New DataTable
-        ' The whole file is read into memory, and an empty file throws at First().
+        ' The whole file is read into memory, and an empty file throws at Max().
         Dim lines As String() = File.ReadAllLines(fileName)
-        ' The column count comes from the first line only, and that line is also added below as a
+        ' The column count comes from the widest line, and the first line is also added below as a
         ' data row, not as a header.
-        Dim n As Integer = lines.First().Split(","c).Length
+        Dim n As Integer = lines.Max(Function(l) l.Split(","c).Length)
         For i = 1 To n
             rDatatable.Columns.Add(New DataColumn("Column_" & i, GetType(String)))
         Next
@@ -97,8 +97,8 @@ Partial Public Class fMeteo
         Dim ds As New Data.DataTable
         Dim r As DataRow
         Dim iFields As Integer, iMaxFields As Integer = 0, iLine As Integer = 0
-        ' The first pass only sizes the table. Fields are counted on line iRow alone, so every
-        ' later line must have no more fields than that line.
+        ' The first pass only sizes the table. Fields are counted on line iRow and every later
+        ' line, and the widest of them sets the column count.
         Using sr As New StreamReader(sFile)
             sInString = sr.ReadLine
             iLine += 1
@@ -107,7 +107,7 @@ Partial Public Class fMeteo
                 For Each sField As String In sInString.Split(cSplit, SplitOption)
                     iFields += 1
                 Next
-                If iLine = iRow Then
+                If iLine >= iRow Then
                     If iFields > iMaxFields Then
                         iMaxFields = iFields
                     End If
@@ -130,7 +130,7 @@ Partial Public Class fMeteo
 
         ' The second pass starts again from the top and keeps line iRow and every line after it.
         ' Lines before iRow are skipped.
-        Using sr2 As New StreamReader(sFile)
+        Using sr2 As New StreamReader(sFile, Encoding.GetEncoding(iCodePage))
             Dim oEnc As Encoding = Encoding.GetEncoding(iCodePage)
             sInString = sr2.ReadLine
             iLine += 1
@@ -283,11 +283,12 @@ Partial Public Class fMeteo
             Next
 
             ' The import table is replaced only after every row has been copied. If any row
-            ' throws, the exception is ignored and the untransformed data stays in place.
+            ' throws, the error is shown and the untransformed data stays in place.
             dtImportTable = New DataTable
             dtImportTable.Clear()
             dtImportTable = dtTransformed
         Catch ex As Exception
+            ShowError(ex, "OrganizeDataTracTable")
         End Try
 
     End Sub
@@ -432,9 +433,9 @@ Partial Public Class fMeteo
             For i = 0 To dtImportTable.Rows.Count - 1
                 Dim dtmRainfall As Double = -999
                 ' Column 9 and column 15 are the two parts of the ratio stored in row(8).
-                Double.TryParse(dtImportTable.Rows(i)(9), dtmRainfall)
+                If Not Double.TryParse(dtImportTable.Rows(i)(9), dtmRainfall) Then dtmRainfall = -999
                 Dim dtmDryFluxCorrespondingRainfall As Double = -999
-                Double.TryParse(dtImportTable.Rows(i)(15), dtmDryFluxCorrespondingRainfall)
+                If Not Double.TryParse(dtImportTable.Rows(i)(15), dtmDryFluxCorrespondingRainfall) Then dtmDryFluxCorrespondingRainfall = -999
 
                 row = dtTransformed.NewRow
 
@@ -464,34 +465,35 @@ Partial Public Class fMeteo
                 End If
                 portSelection = dtObjectData.Select("Parameter = '2'")
                 If portSelection.Count > 0 Then
-                    row(11) = dtImportTable.Rows(i)(18)
-                    row(12) = dtImportTable.Rows(i)(19)
+                    row("Water Content m3/m3 TEROS 11 P3") = dtImportTable.Rows(i)(18)
+                    row("Soil Temperature °C TEROS 11 P3") = dtImportTable.Rows(i)(19)
                 End If
                 portSelection = dtObjectData.Select("Parameter = '3'")
                 If portSelection.Count > 0 Then
-                    row(13) = dtImportTable.Rows(i)(20)
-                    row(14) = dtImportTable.Rows(i)(21)
+                    row("Water Content m3/m3 TEROS 11 P4") = dtImportTable.Rows(i)(20)
+                    row("Soil Temperature °C TEROS 11 P4") = dtImportTable.Rows(i)(21)
                 End If
                 portSelection = dtObjectData.Select("Parameter = '4'")
                 If portSelection.Count > 0 Then
-                    row(15) = dtImportTable.Rows(i)(22)
-                    row(16) = dtImportTable.Rows(i)(23)
+                    row("Water Content m3/m3 TEROS 11 P5") = dtImportTable.Rows(i)(22)
+                    row("Soil Temperature °C TEROS 11 P5") = dtImportTable.Rows(i)(23)
                 End If
                 portSelection = dtObjectData.Select("Parameter = '5'")
                 If portSelection.Count > 0 Then
-                    row(17) = dtImportTable.Rows(i)(24)
-                    row(18) = dtImportTable.Rows(i)(25)
+                    row("Water Content m3/m3 TEROS 11 P6") = dtImportTable.Rows(i)(24)
+                    row("Soil Temperature °C TEROS 11 P6") = dtImportTable.Rows(i)(25)
                 End If
 
                 dtTransformed.Rows.Add(row)
             Next
 
             ' As in the DataTrac conversion, the import table is swapped only after all rows
-            ' succeed. If an exception occurs, it is ignored and the original table is kept.
+            ' succeed. If an exception occurs, it is shown and the original table is kept.
             dtImportTable = New DataTable
             dtImportTable.Clear()
             dtImportTable = dtTransformed
         Catch ex As Exception
+            ShowError(ex, "OrganizeZentraZL6CSVTable")
         End Try
 
     End Sub
