@@ -171,17 +171,17 @@ Partial Public Class fMeteo
             ' are dropped.
             For i As Integer = 0 To dtImportTable.Rows.Count - 1
 
-                ' -999 marks a missing value. When TryParse fails it sets the value to 0, not
-                ' -999, so a non-numeric cell enters the calculation as 0. Parsing uses the
+                ' -999 marks a missing value. When TryParse fails the value is set back to
+                ' -999, so a non-numeric cell is treated as missing. Parsing uses the
                 ' current culture's decimal separator.
                 dTemp = -999
                 If Not (IsDBNull(dtImportTable.Rows(i)(9))) Then
-                    Double.TryParse(dtImportTable.Rows(i)(9), dTemp)
+                    If Not Double.TryParse(dtImportTable.Rows(i)(9), dTemp) Then dTemp = -999
                 End If
 
                 dRh = -999
                 If Not (IsDBNull(dtImportTable.Rows(i)(15))) Then
-                    Double.TryParse(dtImportTable.Rows(i)(15), dRh)
+                    If Not Double.TryParse(dtImportTable.Rows(i)(15), dRh) Then dRh = -999
                 End If
 
                 drNew = dtTempTable.NewRow
@@ -227,50 +227,49 @@ Partial Public Class fMeteo
                     drNew(8) = (dTemp / (dTemp + dRh)) * 100.0
                 End If
 
-                ' Output indices 9 to 18 are fixed. They line up with the added columns only when
-                ' depths are configured from '1' upward with no gaps. Otherwise a write lands past
-                ' the last column and throws.
+                ' Output soil cells are addressed by column name, so they line up with the added
+                ' columns whatever depths are configured.
                 objectData = dtObjectData.Select("Parameter = " & "'1'")
                 If objectData.Count > 0 Then
                     If Not (IsDBNull(dtImportTable.Rows(i)(16))) Then
-                        drNew(9) = dtImportTable.Rows(i)(16)
+                        drNew("Water Content m3/m3 TEROS 11 P2") = dtImportTable.Rows(i)(16)
                     End If
 
                     If Not (IsDBNull(dtImportTable.Rows(i)(17))) Then
-                        drNew(10) = dtImportTable.Rows(i)(17)
+                        drNew("Soil Temperature °C TEROS 11 P2") = dtImportTable.Rows(i)(17)
                     End If
                 End If
 
                 objectData = dtObjectData.Select("Parameter = " & "'2'")
                 If objectData.Count > 0 Then
                     If Not (IsDBNull(dtImportTable.Rows(i)(18))) Then
-                        drNew(11) = dtImportTable.Rows(i)(18)
+                        drNew("Water Content m3/m3 TEROS 11 P3") = dtImportTable.Rows(i)(18)
                     End If
 
                     If Not (IsDBNull(dtImportTable.Rows(i)(19))) Then
-                        drNew(12) = dtImportTable.Rows(i)(19)
+                        drNew("Soil Temperature °C TEROS 11 P3") = dtImportTable.Rows(i)(19)
                     End If
                 End If
 
                 objectData = dtObjectData.Select("Parameter = " & "'3'")
                 If objectData.Count > 0 Then
                     If Not (IsDBNull(dtImportTable.Rows(i)(20))) Then
-                        drNew(13) = dtImportTable.Rows(i)(20)
+                        drNew("Water Content m3/m3 TEROS 11 P4") = dtImportTable.Rows(i)(20)
                     End If
 
                     If Not (IsDBNull(dtImportTable.Rows(i)(21))) Then
-                        drNew(14) = dtImportTable.Rows(i)(21)
+                        drNew("Soil Temperature °C TEROS 11 P4") = dtImportTable.Rows(i)(21)
                     End If
                 End If
 
                 objectData = dtObjectData.Select("Parameter = " & "'4'")
                 If objectData.Count > 0 Then
                     If Not (IsDBNull(dtImportTable.Rows(i)(22))) Then
-                        drNew(15) = dtImportTable.Rows(i)(22)
+                        drNew("Water Content m3/m3 TEROS 11 P5") = dtImportTable.Rows(i)(22)
                     End If
 
                     If Not (IsDBNull(dtImportTable.Rows(i)(23))) Then
-                        drNew(16) = dtImportTable.Rows(i)(23)
+                        drNew("Soil Temperature °C TEROS 11 P5") = dtImportTable.Rows(i)(23)
                     End If
                 End If
 
@@ -278,11 +277,11 @@ Partial Public Class fMeteo
                 objectData = dtObjectData.Select("Parameter = " & "'5'")
                 If objectData.Count > 0 Then
                     If Not (IsDBNull(dtImportTable.Rows(i)(24))) Then
-                        drNew(17) = dtImportTable.Rows(i)(24)
+                        drNew("Water Content m3/m3 TEROS 11 P6") = dtImportTable.Rows(i)(24)
                     End If
 
                     If Not (IsDBNull(dtImportTable.Rows(i)(25))) Then
-                        drNew(18) = dtImportTable.Rows(i)(25)
+                        drNew("Soil Temperature °C TEROS 11 P6") = dtImportTable.Rows(i)(25)
                     End If
                 End If
 
@@ -290,8 +289,8 @@ Partial Public Class fMeteo
 
             Next
 
-            ' This point is reached only if every row converted. Any exception is swallowed by the
-            ' Catch, so dtImportTable keeps the original import and the partial table is
+            ' This point is reached only if every row converted. Any exception is shown by the
+            ' Catch, and dtImportTable keeps the original import and the partial table is
             ' discarded.
             dtImportTable = New DataTable
             dtImportTable.Clear()
@@ -301,7 +300,7 @@ Partial Public Class fMeteo
 
 
         Catch ex As Exception
-
+            ShowError(ex, "OrganizeZentraZL6XLSXTable")
         End Try
     End Sub
 
@@ -385,20 +384,20 @@ Partial Public Class fMeteo
 
                 dTemp = -999
                 If Not (IsDBNull(dtImportTable.Rows(i)(1))) Then
-                    Double.TryParse(dtImportTable.Rows(i)(1), dTemp)
+                    If Not Double.TryParse(dtImportTable.Rows(i)(1), dTemp) Then dTemp = -999
                 End If
 
                 dRh = -999
                 If Not (IsDBNull(dtImportTable.Rows(i)(4))) Then
-                    Double.TryParse(dtImportTable.Rows(i)(4), dRh)
+                    If Not Double.TryParse(dtImportTable.Rows(i)(4), dRh) Then dRh = -999
                 End If
 
 
-                ' Same -999 rule as the inputs above. A non-parsable water content becomes 0 and
-                ' is written out as 0.
+                ' Same -999 rule as the inputs above. A non-parsable water content stays -999 and
+                ' is left empty.
                 Dim dR As Double = -999
                 If Not (IsDBNull(dtImportTable.Rows(i)(10))) Then
-                    Double.TryParse(dtImportTable.Rows(i)(10), dR)
+                    If Not Double.TryParse(dtImportTable.Rows(i)(10), dR) Then dR = -999
                 End If
 
                 Dim drNew As DataRow
@@ -453,7 +452,7 @@ Partial Public Class fMeteo
 
 
         Catch ex As Exception
-
+            ShowError(ex, "OrganizeZentraEm50GXLSXTable")
         End Try
     End Sub
 #End Region
