@@ -216,6 +216,7 @@ Partial Public Class fMeteo
                             ' The message carries the last statement built, so the failing INSERT
                             ' can be seen in the error form.
                             Dim sMess3 As String = "Class: fMeteo; Sub: UlozDataIntoDB, INSERT INTO ValueTab only, Additional: " + sSelect + ", Area: " & cbArea.SelectedItem & ", User: " & PublicSubsFcsVars.UserName & PublicSubsFcsVars.getMacAddressHostName()
+                            srSWriter.Close()
                             Using fChyba As New fErrorMessage(ex.Message, ex.ToString, sMess3)
                                 fChyba.ShowDialog()
                             End Using
@@ -287,6 +288,7 @@ Partial Public Class fMeteo
                     Catch ex As Exception
                         Dim _myEnvironment As New VersionHelper()
                         Dim sMess3 As String = "Class: fMeteo; Sub: UlozDataIntoDB, INSERT INTO SampleTab, ValueTab tabs, Additional: " + sSelect + ", Area: " & cbArea.SelectedItem & ", User: " & PublicSubsFcsVars.UserName & PublicSubsFcsVars.getMacAddressHostName() & ", " & System.Environment.UserName & ", Version: " & _myEnvironment.GetCurrentVersion()
+                        srSWriter.Close()
                         Using fChyba As New fErrorMessage(ex.Message, ex.ToString, sMess3)
                             fChyba.ShowDialog()
                         End Using
