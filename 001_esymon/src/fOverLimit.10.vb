@@ -53,6 +53,8 @@ Partial Public Class fOverLimit
         If dtTypMon.Rows.Count = 1 Then
             cbExtensoMonit.SelectedItem = dtTypMon.Rows(0).Item("myType")
             cbExtensoMonit.Enabled = False
+        Else
+            cbExtensoMonit.Enabled = True
         End If
 
     End Sub
@@ -127,10 +129,10 @@ Partial Public Class fOverLimit
         komLimits.Fill(dtExtensoLimits)
 
 
-        ' With no limits, the grid keeps its previous source and dtExtensoLimits stays empty.
+        ' With no limits, the grid shows the empty table and dtExtensoLimits stays empty.
+        dgv.DataSource = dtExtensoLimits
         If dtExtensoLimits.Rows.Count = 0 Then Exit Sub
 
-        dgv.DataSource = dtExtensoLimits
         dgv.Columns(1).HeaderText = LocRM.GetString("myObject")
         dgv.Columns(2).HeaderText = LocRM.GetString("LimitValue")
         dgv.ReadOnly = True
@@ -285,13 +287,12 @@ Partial Public Class fOverLimit
             ' zeroing and 15.1 now gives -2.7 mm.
             dr(3) = dx - dy
 
-            ' Precondition: every zeroed point needs a row in dtExtensoLimits.
-            ' ExtensoFillOverviewTable must therefore have run first for the same area and type,
-            ' or dr_x(0) throws.
+            ' ExtensoFillOverviewTable must have run first for the same area and type.
+            ' A point with no row in dtExtensoLimits gets no limit.
             dr_x = dtExtensoLimits.Select("OID =  '" & dtValSamples1.Rows(i).Item("OID") & "'")
             ' The Warn_status column holds the point's limit from ParamObjectLimit.Max. It stays
             ' DBNull when the point has no limit, and ExtensoColorAvalues then skips the row.
-            If IsDBNull(dr_x(0).Item("Max")) Then
+            If dr_x.Length = 0 OrElse IsDBNull(dr_x(0).Item("Max")) Then
                 dr(4) = DBNull.Value
             Else
                 dr(4) = dr_x(0).Item("Max")
@@ -366,17 +367,16 @@ Partial Public Class fOverLimit
     Private Sub ExtensoColorAvalues(dgv As DataGridView)
         ' A row with no limit is never flagged.
         For i = 0 To dgv.Rows.Count - 1
-            'If more than one point is out of Vmax in this object, color the corresponding row in red
-            'and exit sub
+            'If a point is out of Vmax in this object, color the corresponding row in red
+            'and go on with the next row
             If Not IsDBNull(dgv.Rows(i).Cells(4).Value) AndAlso ExtensocheckSituation(dgv.Rows(i).Cells(3).Value, ">", dgv.Rows(i).Cells(4).Value) Then
                 dgv.Rows(i).Cells(3).Style.BackColor = Color.Red
-                Exit For
             End If
         Next
 
     End Sub
 
-    Private Function ExtensocheckSituation(ByVal val1 As Integer, ByVal inputOperator As String, ByVal val2 As Integer) As Boolean
+    Private Function ExtensocheckSituation(ByVal val1 As Double, ByVal inputOperator As String, ByVal val2 As Double) As Boolean
 
         Select Case inputOperator
             Case ">"
