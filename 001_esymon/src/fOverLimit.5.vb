@@ -399,7 +399,7 @@ Partial Public Class fOverLimit
         'pokud probehly zmeny, tak se precte seznam adresatu znovu
         If fEditRecip.RecipientsEdited = True Then
             'nacte se aktualni seznam recipients do listview
-            ReadRecipients(cbExtensoArea.SelectedItem, cbExtensoMonit.SelectedItem)
+            ExtensoReadRecipients(cbExtensoArea.SelectedItem, cbExtensoMonit.SelectedItem)
         End If
     End Sub
     Private Sub chbExtensoSelectAll_CheckedChanged(sender As Object, e As EventArgs) Handles chbExtensoSelectAll.CheckedChanged
