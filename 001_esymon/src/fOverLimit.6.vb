@@ -278,6 +278,9 @@ Partial Public Class fOverLimit
                 Next
             End If
             lvObjekty.AutoResizeColumns(ColumnHeaderAutoResizeStyle.ColumnContent)
+        Else
+            dgvMinMax.DataSource = Nothing
+            lvObjekty.Items.Clear()
         End If
         myStatusLabel.Text = LocRM.GetString("Ready")
         StatusStrip1.Refresh()
