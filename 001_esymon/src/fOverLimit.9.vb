@@ -16,11 +16,11 @@ Partial Public Class fOverLimit
         dtSurveyLimits = New DataTable
         dtSurveyLimits.Clear()
         da.Fill(dtSurveyLimits)
-        ' On an empty result the grid keeps its previous data source, but dtSurveyLimits is
-        ' already the new empty table. The next calculation then treats every point as having no
-        ' limit.
-        If dtSurveyLimits.Rows.Count = 0 Then Exit Sub
+        ' The grid is bound before the empty check, so it always shows the table the calculation
+        ' uses. On an empty result the headers are left as generated, and the next calculation
+        ' treats every point as having no limit.
         dgv.DataSource = dtSurveyLimits
+        If dtSurveyLimits.Rows.Count = 0 Then Exit Sub
         dgv.Columns(1).HeaderText = LocRM.GetString("myObject")
         dgv.Columns(2).HeaderText = LocRM.GetString("LimitValue")
         dgv.ReadOnly = True
@@ -64,6 +64,10 @@ Partial Public Class fOverLimit
         Dim FirstDtblCopy As New DataTable
         FirstDtblCopy.Clear()
         da.Fill(FirstDtblCopy)
+        ' Sorted by object and OID, so the rows of one point are consecutive even when two points
+        ' share a name.
+        FirstDtblCopy.DefaultView.Sort = "Object, OID, myDate"
+        FirstDtblCopy = FirstDtblCopy.DefaultView.ToTable()
 
         strSQLcmd = "SELECT vSampleValue_" + UserName + ".SID, vSampleValue_" + UserName + ".OID, vSampleValue_" + UserName + ".Object, vSampleValue_" + UserName + ".myDate, vSampleValue_" + UserName + ".myType, vSampleValue_" + UserName + ".Area, " +
             "vSampleValue_" + UserName + ".Parameter, vSampleValue_" + UserName + ".ValPar, Objects_pnts.Tube, Objects_pnts.Mouth, Objects_pnts.MetricPoint " +
@@ -163,23 +167,24 @@ Partial Public Class fOverLimit
             .Columns.Add(column)
         End With
 
-        ' Each point is expected as three consecutive rows, one each for X, Y and Z, so the loop
-        ' steps by 3. A point with a missing coordinate, or two objects sharing a name, shifts
-        ' every later group. A count that is not a multiple of 3 indexes past the last row.
-        For i As Integer = 0 To FirstDtblCopy.Rows.Count - 1 Step 3
+        ' The rows of one point are consecutive. A point is handled at its first row, and its
+        ' remaining rows are skipped.
+        For i As Integer = 0 To FirstDtblCopy.Rows.Count - 1
+            If i > 0 AndAlso FirstDtblCopy.Rows(i).Item("OID").Equals(FirstDtblCopy.Rows(i - 1).Item("OID")) Then Continue For
             ' In VB, a Dim without an initializer inside a loop body keeps its value between
-            ' iterations. A coordinate missing from this group therefore silently reuses the
-            ' previous point's value.
-            Dim x1 As Double
-            Dim y1 As Double
-            Dim z1 As Double
+            ' iterations, so the coordinates start as NaN for each point. A coordinate missing
+            ' from the zero reading leaves NaN, and the displacements that need it are NaN.
+            Dim x1 As Double = Double.NaN
+            Dim y1 As Double = Double.NaN
+            Dim z1 As Double = Double.NaN
 
             Dim flagv As Boolean
             Dim flagType As Boolean
 
             ' Within one object and date the row order of X, Y and Z is not fixed by the ORDER BY,
             ' so rows are matched by parameter name rather than by position.
-            For j As Integer = 0 To 2 Step 1
+            For j As Integer = 0 To FirstDtblCopy.Rows.Count - 1 - i Step 1
+                If Not FirstDtblCopy.Rows(i + j).Item("OID").Equals(FirstDtblCopy.Rows(i).Item("OID")) Then Exit For
                 flagType = True
                 ' The first = assigns and the second compares. Because flagType is True, flagv is
                 ' simply whether this row's Parameter is the X name.
@@ -193,13 +198,13 @@ Partial Public Class fOverLimit
 
 
             rows = dtBlkLast.Select("OID = '" & FirstDtblCopy.Rows(i).Item("OID") & "' AND Parameter = '" & sXsurvey & "'")
-            Dim x2 As Double = rows(0)("ValPar")
+            Dim x2 As Double = If(rows.Length > 0, CDbl(rows(0)("ValPar")), Double.NaN)
 
             rows = dtBlkLast.Select("OID = '" & FirstDtblCopy.Rows(i).Item("OID") & "' AND Parameter = '" & sYsurvey & "'")
-            Dim y2 As Double = rows(0)("ValPar")
+            Dim y2 As Double = If(rows.Length > 0, CDbl(rows(0)("ValPar")), Double.NaN)
 
             rows = dtBlkLast.Select("OID = '" & FirstDtblCopy.Rows(i).Item("OID") & "' AND Parameter = '" & sZsurvey & "'")
-            Dim z2 As Double = rows(0)("ValPar")
+            Dim z2 As Double = If(rows.Length > 0, CDbl(rows(0)("ValPar")), Double.NaN)
 
             ' The differences are first minus last, with coordinates scaled by 1000 to
             ' millimetres. For example, dx = 0.003 and dy = 0.004 give deltaP = 5. Math.Round uses
@@ -213,7 +218,7 @@ Partial Public Class fOverLimit
             ' Azimuth of the vector (dx, dy) = first minus last, measured clockwise from the +Y
             ' axis. Examples: (1, 1) gives 45, (1, -1) gives 135, (-1, -1) gives 225 and (-1, 1)
             ' gives 315. No movement gives 0. The zero tests are exact double comparisons.
-            Dim azimuth As Double
+            Dim azimuth As Double = Double.NaN
             Select Case True
                 Case x1 - x2 = 0 And y1 - y2 > 0 : azimuth = 0
                 Case x1 - x2 = 0 And y1 - y2 < 0 : azimuth = 180
@@ -226,9 +231,11 @@ Partial Public Class fOverLimit
                 Case x1 - x2 < 0 And y1 - y2 < 0 : azimuth = 180 + Math.Abs(Math.Atan((x1 - x2) / (y1 - y2)) * 180 / Math.PI)
             End Select
 
-            ' All three rows of dtBlkLast for one point share the date Posledni, so the Z row's
-            ' date serves. It must be read here, before rows is reused for the limit lookup.
-            Dim LastDate As Date = rows(0)("myDate")
+            ' The rows of dtBlkLast for one point share the date Posledni. A coordinate missing on
+            ' that date leaves NaN in the displacements that need it. The date must be read here,
+            ' before rows is reused for the limit lookup.
+            rows = dtBlkLast.Select("OID = '" & FirstDtblCopy.Rows(i).Item("OID") & "'")
+            Dim LastDate As Object = If(rows.Length > 0, rows(0)("myDate"), DBNull.Value)
 
             rows = dtSurveyLimits.Select("OID =  '" & FirstDtblCopy.Rows(i).Item("OID") & "'")
 
@@ -263,7 +270,7 @@ Partial Public Class fOverLimit
                 dtOutput.Rows.Add(newRow)
             End If
 
-            ' The progress value is the row index of the first query, advancing by 3 per point.
+            ' The progress value is the row index of the first query, advancing by the rows of each point.
             SurveyIncProgBar(ProgressBar1, i)
 
         Next
@@ -337,17 +344,17 @@ Partial Public Class fOverLimit
 
     ''' <summary>
     ''' Only Δp (column 3) is checked, and a value equal to the limit is not coloured. Both values
-    ''' are converted to Integer when passed, so a fractional limit is rounded first.
+    ''' are compared as Double, so a fractional limit is not rounded.
     ''' </summary>
     Private Sub SurveyColorAvalues(ByVal dgv As DataGridView)
         For i As Integer = 0 To dgv.Rows.Count - 1
-            If SurveycheckSituation(dgv.Rows(i).Cells(3).Value, ">", dgv.Rows(i).Cells(7).Value) Then
+            If Not IsDBNull(dgv.Rows(i).Cells(7).Value) AndAlso SurveycheckSituation(dgv.Rows(i).Cells(3).Value, ">", dgv.Rows(i).Cells(7).Value) Then
                 dgv.Rows(i).Cells(3).Style.BackColor = Color.Red
             End If
         Next
     End Sub
 
-    Private Function SurveycheckSituation(ByVal val1 As Integer, ByVal inputOperator As String, ByVal val2 As Integer) As Boolean
+    Private Function SurveycheckSituation(ByVal val1 As Double, ByVal inputOperator As String, ByVal val2 As Double) As Boolean
         Select Case inputOperator
             Case ">"
                 Return val1 > val2
@@ -435,12 +442,13 @@ Partial Public Class fOverLimit
             SurveyColumnNamingDGV(dgvSurveyWarning)
             SurveyColorAvalues(dgvSurveyWarning)
 
-            ' An empty result stops here. The top-ten and missing grids are left as they were, and
-            ' UseWaitCursor is not reset.
-            If dtSurveyWarningTable Is Nothing OrElse dtSurveyWarningTable.Rows.Count = 0 Then
+            ' Only a missing table stops here. An empty result continues, so the top-ten grid is
+            ' emptied and the missing grid is prepared.
+            If dtSurveyWarningTable Is Nothing Then
                 myStatusLabel.Text = LocRM.GetString("Ready")
                 StatusStrip1.Refresh()
                 System.Windows.Forms.Cursor.Current = Cursors.Default
+                UseWaitCursor = False
                 bNacitani = False
                 Exit Sub
             End If
@@ -537,10 +545,11 @@ Partial Public Class fOverLimit
         dtExtensoArea.Clear()
         da.Fill(dtExtensoArea)
 
-        ' One entry is added per result row, and existing items are kept. An area with several
-        ' monitoring types, projections or languages is therefore listed once per combination.
+        ' Existing items are removed, and each area is added once even when it has several
+        ' monitoring types, projections or languages.
+        Me.cbExtensoArea.Items.Clear()
         For i As Integer = 0 To dtExtensoArea.Rows.Count - 1
-            Me.cbExtensoArea.Items.Add(dtExtensoArea.Rows(i).Item("Area").ToString)
+            If Not Me.cbExtensoArea.Items.Contains(dtExtensoArea.Rows(i).Item("Area").ToString) Then Me.cbExtensoArea.Items.Add(dtExtensoArea.Rows(i).Item("Area").ToString)
         Next
     End Sub
 
