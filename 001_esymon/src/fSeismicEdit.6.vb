@@ -43,7 +43,9 @@ Partial Public Class fSeismicEdit
         ProgressBar1.Value = 0
         StatusStrip1.Refresh()
         Cursor.Current = Cursors.Default
-
+        If e.Error IsNot Nothing Then
+            MessageBox.Show(e.Error.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End If
     End Sub
     Private Structure Zaznam
         Dim iRow As Integer
