@@ -68,6 +68,7 @@ Partial Public Class fSurveyEdit
         For i = 0 To dtObjekty.Rows.Count - 1
             sOidIn += "" & dtObjekty.Rows(i).Item("OID") & ", "
         Next
+        If dtObjekty.Rows.Count = 0 Then sOidIn += "NULL, "
         sOidIn = Microsoft.VisualBasic.Left(sOidIn, Len(sOidIn) - 2) & ")"
         'sOidIn obsahuje seznam OID ve tvaru In (OID1, OID2, ..., OIDn)
 
@@ -167,6 +168,7 @@ Partial Public Class fSurveyEdit
 
         Dim myViewTable As New fViewTable_mini(dtChybyData)
         myViewTable.ShowDialog()
+        myViewTable.Dispose()
 
     End Sub
 
@@ -177,9 +179,13 @@ Partial Public Class fSurveyEdit
     End Sub
 
     Private Sub bWorkerLimits_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bWorkerLimits.RunWorkerCompleted
-        bUploadLimits = True
-        ReadLimits()
-        bUploadLimits = False
+        If e.Error IsNot Nothing Then
+            MessageBox.Show(e.Error.Message)
+        Else
+            bUploadLimits = True
+            ReadLimits()
+            bUploadLimits = False
+        End If
         ProgressBar1.Value = 0
         StatusStrip1.Refresh()
         Cursor.Current = Cursors.Default
