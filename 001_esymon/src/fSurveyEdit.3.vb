@@ -354,41 +354,47 @@ Partial Public Class fSurveyEdit
                     strSQLCheck = Microsoft.VisualBasic.Left(strSQLCheck, Len(strSQLCheck) - 2)
                     strSQLCheck = strSQLCheck + ")"
 
-                    ' Each statement opens and closes the connection on its own, so the two
-                    ' deletes and the log insert are committed separately, in this order.
+                    ' The connection is opened once, and the two deletes and the log insert run
+                    ' in one transaction, in this order, and are committed together.
                     sSQLcommand = "DELETE FROM SampleTab WHERE SID " + strSQLCheck + ";"
                     Dim myCmd As MySqlCommand = New MySqlCommand(sSQLcommand, conn)
                     conn.Open()
-                    myCmd.ExecuteNonQuery()
-                    conn.Close()
+                    Dim myTrans As MySqlTransaction = Nothing
+                    Try
+                        myTrans = conn.BeginTransaction()
+                        myCmd.Transaction = myTrans
+                        myCmd.ExecuteNonQuery()
 
-                    sSQLcommand = "DELETE FROM ValueTab WHERE SID " + strSQLCheck + ";"
-                    myCmd = New MySqlCommand(sSQLcommand, conn)
-                    conn.Open()
-                    myCmd.ExecuteNonQuery()
-                    conn.Close()
+                        sSQLcommand = "DELETE FROM ValueTab WHERE SID " + strSQLCheck + ";"
+                        myCmd = New MySqlCommand(sSQLcommand, conn, myTrans)
+                        myCmd.ExecuteNonQuery()
 
-                    ' myTable and myColumn are fixed literals. Record holds the object and the
-                    ' date text exactly as shown in the combo box.
-                    sSQLcommand = "INSERT INTO Deleted_data ( myUser, Area, myTable, myColumn, Record, myDate " &
-                                " ) VALUES ( " &
-                                "@myUser, " &
-                                "@Area, " &
-                                "'" & "SampleTab,ValueTab" & "', " &
-                                "'" & "Survey data" & "', " &
-                                "@Record, " &
-                                "@myDate" &
-                                " );"
-                    myCmd = New MySqlCommand(sSQLcommand, conn)
-                    myCmd.Parameters.AddWithValue("@myUser", UserName)
-                    myCmd.Parameters.AddWithValue("@Area", CStr(cbArea.SelectedItem))
-                    myCmd.Parameters.AddWithValue("@Record", CStr(cbObj2Del.SelectedItem & ", " & cbDate2Del.SelectedItem))
-                    ' This is the time of the deletion on the local clock, not the date of the
-                    ' deleted measurements.
-                    myCmd.Parameters.AddWithValue("@myDate", Format(Now, "yyyy-MM-dd HH:mm:ss"))
-                    conn.Open()
-                    myCmd.ExecuteNonQuery()
-                    conn.Close()
+                        ' myTable and myColumn are fixed literals. Record holds the object and the
+                        ' date text exactly as shown in the combo box.
+                        sSQLcommand = "INSERT INTO Deleted_data ( myUser, Area, myTable, myColumn, Record, myDate " &
+                                    " ) VALUES ( " &
+                                    "@myUser, " &
+                                    "@Area, " &
+                                    "'" & "SampleTab,ValueTab" & "', " &
+                                    "'" & "Survey data" & "', " &
+                                    "@Record, " &
+                                    "@myDate" &
+                                    " );"
+                        myCmd = New MySqlCommand(sSQLcommand, conn, myTrans)
+                        myCmd.Parameters.AddWithValue("@myUser", UserName)
+                        myCmd.Parameters.AddWithValue("@Area", CStr(cbArea.SelectedItem))
+                        myCmd.Parameters.AddWithValue("@Record", CStr(cbObj2Del.SelectedItem & ", " & cbDate2Del.SelectedItem))
+                        ' This is the time of the deletion on the local clock, not the date of the
+                        ' deleted measurements.
+                        myCmd.Parameters.AddWithValue("@myDate", Format(Now, "yyyy-MM-dd HH:mm:ss"))
+                        myCmd.ExecuteNonQuery()
+                        myTrans.Commit()
+                    Catch
+                        If myTrans IsNot Nothing Then myTrans.Rollback()
+                        Throw
+                    Finally
+                        conn.Close()
+                    End Try
                 End If
 
                 ' The dates list is reloaded so a date whose data were just deleted no longer
