@@ -278,11 +278,13 @@ Partial Public Class fSurveyEdit
         dec = dc.NumberFormat.NumberDecimalSeparator
 
         For Each c As Char In str
-            ' Only digits and the first character of the current culture's decimal separator are
-            ' kept. With "," as the separator, "1 234,5 m" gives "1234,5". The minus sign is
-            ' dropped, so "-3,2" gives "3,2". Empty input gives "".
-            If (c >= "0"c AndAlso c <= "9"c) OrElse c = CChar(dec) Then
+            ' Only digits, the minus sign and a decimal separator are kept. A "." or "," is
+            ' written as the current culture's decimal separator. With "," as the separator,
+            ' "1 234,5 m" gives "1234,5" and "-3.2" gives "-3,2". Empty input gives "".
+            If (c >= "0"c AndAlso c <= "9"c) OrElse c = "-"c Then
                 sb.Append(c)
+            ElseIf c = CChar(dec) OrElse c = "."c OrElse c = ","c Then
+                sb.Append(CChar(dec))
             End If
         Next
 
