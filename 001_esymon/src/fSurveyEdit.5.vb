@@ -138,9 +138,9 @@ Partial Public Class fSurveyEdit
         MyDatum = New List(Of myObjDateTime)
 
         For ii As Integer = ObjRowIndex To dgv.Rows.Count() - 1
-            ' The combined date-time column is used only when it was found at an index above 0.
+            ' The combined date-time column is used whenever it was found.
             ' Otherwise the separate date and time columns are read.
-            If CntObj > 0 Then
+            If CntObj >= 0 Then
                 With CDate(dgv.Rows(ii).Cells(CntObj).Value)
                     ' Splits a combined date-time into a date at midnight and zero-padded time
                     ' text, so 9:05:03 becomes "09:05:03".
@@ -164,7 +164,7 @@ Partial Public Class fSurveyEdit
             MyDatum = MyDatum.OrderBy(Function(x) x.ObjData).ThenBy(Function(x) x.DateData).ThenBy(Function(x) x.TimeData).ToList()
             For i As Integer = 1 To MyDatum.Count - 1
 
-                If MyDatum(i).DateData = MyDatum(i - 1).DateData AndAlso MyDatum(i).TimeData = MyDatum(i - 1).TimeData Then
+                If MyDatum(i).ObjData = MyDatum(i - 1).ObjData AndAlso MyDatum(i).DateData = MyDatum(i - 1).DateData AndAlso MyDatum(i).TimeData = MyDatum(i - 1).TimeData Then
 
                     ' Every grid row that matches the repeated entry is marked, so all copies turn
                     ' red, not just the second.
@@ -172,7 +172,17 @@ Partial Public Class fSurveyEdit
                         ' An exception while comparing a row is ignored, and that row stays
                         ' unmarked.
                         Try
-                            If dgv.Rows(ii).Cells(CntName).Value = MyDatum(i).ObjData AndAlso dgv.Rows(ii).Cells(CntDatDatum).Value = MyDatum(i).DateData AndAlso dgv.Rows(ii).Cells(CntDatTime).Value = MyDatum(i).TimeData Then
+                            If CntObj >= 0 Then
+                                With CDate(dgv.Rows(ii).Cells(CntObj).Value)
+                                    If dgv.Rows(ii).Cells(CntName).Value = MyDatum(i).ObjData AndAlso CDate(.Date.ToString("yyyy-MM-dd")) = MyDatum(i).DateData AndAlso String.Format("{0:00}:{1:00}:{2:00}", .TimeOfDay.Hours, .TimeOfDay.Minutes, .TimeOfDay.Seconds) = MyDatum(i).TimeData Then
+                                        dgv.Rows(ii).Cells(CntName).Style.BackColor = Color.OrangeRed
+                                        dgv.Rows(ii).Cells(CntObj).Style.BackColor = Color.OrangeRed
+                                        dgv.Rows(ii).Cells(CntName).ToolTipText = LocRM.GetString("sMsg23_fConvergence")
+                                        dgv.Rows(ii).Cells(CntObj).ToolTipText = LocRM.GetString("sMsg23_fConvergence")
+                                        bIsValid = False
+                                    End If
+                                End With
+                            ElseIf dgv.Rows(ii).Cells(CntName).Value = MyDatum(i).ObjData AndAlso dgv.Rows(ii).Cells(CntDatDatum).Value = MyDatum(i).DateData AndAlso dgv.Rows(ii).Cells(CntDatTime).Value = MyDatum(i).TimeData Then
                                 dgv.Rows(ii).Cells(CntName).Style.BackColor = Color.OrangeRed
                                 dgv.Rows(ii).Cells(CntDatDatum).Style.BackColor = Color.OrangeRed
                                 dgv.Rows(ii).Cells(CntDatTime).Style.BackColor = Color.OrangeRed
