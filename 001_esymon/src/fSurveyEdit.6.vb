@@ -327,6 +327,7 @@ Partial Public Class fSurveyEdit
         Next
 
         Cursor.Current = Cursors.WaitCursor
+        Try
 
         ' dtInput is expected to have the Bod, OID and Datum_v_souboru columns built by
         ' KontrolaPocatecnihoData.
@@ -425,8 +426,10 @@ Partial Public Class fSurveyEdit
             cmd.ExecuteNonQuery()
             conn.Close()
         Next
-
-        Cursor.Current = Cursors.Default
+        Finally
+            conn.Close()
+            Cursor.Current = Cursors.Default
+        End Try
     End Sub
 
     ''' <summary>
