@@ -105,5 +105,8 @@ Partial Public Class fTiltEdit
         ProgressBar1.Value = 0
         StatusStrip1.Refresh()
         Cursor.Current = Cursors.Default
+        If e.Error IsNot Nothing Then
+            MessageBox.Show(e.Error.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End If
     End Sub
 End Class
