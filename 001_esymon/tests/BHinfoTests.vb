@@ -274,7 +274,7 @@ Public Class BHinfoTests
             Dim sLocal = IO.Path.Combine(KnownFolders.GetPath(KnownFolder.Downloads), "T_bhpdf.pdf")
             Try
                 Using f = Open(a, {"W1"}, iOIDs.Take(1).ToList)
-                    WaitFor(Function() f.ToolStripStatusLabel1.Text <> LocRM.GetString("sMsg35_fBHinfo"))   ' FTP downloads after the load
+                    Assert.True(WaitFor(Function() f.ToolStripStatusLabel1.Text = LocRM.GetString("sMsg5_fDocuments")))   ' FTP downloads after the load
                 End Using
                 Assert.Equal("%PDF-1.4 plan", IO.File.ReadAllText(sLocal))
             Finally
