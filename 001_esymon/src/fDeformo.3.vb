@@ -189,9 +189,9 @@ Partial Public Class fDeformo
     End Sub
 
     ''' <summary>
-    ''' Returns Short_name, Depth (an empty string when NULL) and the latest RL, in that order. The
-    ''' OID must have a row in Objects_pnts and at least one row in ObjectsRL, otherwise dt.Rows(0)
-    ''' fails.
+    ''' Returns Short_name, Depth (an empty string when NULL) and the latest RL (an empty string
+    ''' when the object has no row in ObjectsRL yet), in that order. The OID must have a row in
+    ''' Objects_pnts, otherwise dt.Rows(0) fails.
     ''' </summary>
     Private Function GetObjectInfo() As List(Of String)
 
@@ -227,7 +227,11 @@ Partial Public Class fDeformo
         da.Fill(dt)
 
         ' Rows are sorted by myDate descending, so row 0 is the most recent RL.
-        oInfo.Add(dt.Rows(0).Item("RL"))
+        If dt.Rows.Count > 0 Then
+            oInfo.Add(dt.Rows(0).Item("RL"))
+        Else
+            oInfo.Add("")
+        End If
 
         Return oInfo
 
