@@ -67,11 +67,13 @@ Public Class MapControlTests
             f.TabControl1.SelectedTab = f.tpIDW
             f.btRunIDW.PerformClick()
             Assert.True(WaitFor(Function() f.btRunIDW.Enabled))
+            f.btRunIDW.PerformClick()   ' a second run on the same layer
+            Assert.True(WaitFor(Function() f.btRunIDW.Enabled))
             f.Close()
             Dim g As New Grid
             Assert.True(g.Open(f.OutputGrid))
             Assert.Equal({100, 100}, {g.Header.NumberCols, g.Header.NumberRows})
-            Assert.Equal(30, g.Value(0, 0), 3)
+            Assert.Equal(10, g.Value(0, 99), 3)   ' the lower left cell's centre is the point (0, 0)
             Assert.InRange(g.Minimum, 10, 30)
             Assert.InRange(g.Maximum, 10, 30)
             Assert.Equal(g.Maximum, CDbl(f.Zmaximum), 6)
