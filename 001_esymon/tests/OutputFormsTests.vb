@@ -41,9 +41,37 @@ Public Class OutputFormsTests
                 ' The axes are black, grey and red; the path of the readings is drawn in blue.
                 Dim bmp = CType(f.pbGrafPolar.Image, Bitmap)
                 Assert.True(Enumerable.Range(0, bmp.Width * bmp.Height).Any(Function(k) CInt(bmp.GetPixel(k Mod bmp.Width, k \ bmp.Width).B) - bmp.GetPixel(k Mod bmp.Width, k \ bmp.Width).R > 40))
+                ' One step shows the first date; a date filter afterwards still sees both dates.
+                f.cbDate.SelectedItem = "" : f.cbParameter.SelectedItem = "CumA"
+                f.btStepByStep.PerformClick()
+                f.dtpFrom.Value = f.dtpFrom.Value.AddDays(-1)
+                Assert.Equal(3, CType(f.dgvProfile.DataSource, DataTable).Columns.Count)
             End Using
             Assert.Equal({LocRM.GetString("sMsg35_fInklinoEdit")}, d.Texts)
             IO.Directory.Delete(sDir, True)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BoreholeWithOneReadingAndNoReferenceLevelOpensAndDrawsItsPolarPlot()
+        Using a As New TestArea("T_inknorl", "fInklinoEdit"), d As New Dialogs
+            Dim iOID = a.AddObject("INK2", 1.5)
+            Exec("UPDATE Objects_pnts SET Azimuth = 30 WHERE OID = @O;", "@O", iOID)
+            For Each r In {({"CumA", 1.1}), ({"CumB", 2.1})}
+                Dim iSID = Exec("INSERT INTO SampleTab (Short_name, myDate, myType, Area, Staff, OID, Depth) VALUES ('INK2', '2024-03-01', @T, @A, 'Tester', @O, 0.5);", "@T", a.Type, "@A", a.Name, "@O", iOID)
+                Exec("INSERT INTO ValueTab (SID, Parameter, Operator, ValPar) VALUES (@S, @P, '=', @V);", "@S", iSID, "@P", r(0), "@V", r(1))
+            Next
+            Using f As New fInklino(iOID)
+                f.Show()
+                Assert.Equal({"1.5", ""}, {f.tbDepth.Text, f.tbRL.Text})
+                f.cbDepth.SelectedItem = "0.5"   ' values are shown
+                Assert.Equal(1, f.dgvPolar.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+            End Using
+            Using f As New fDeformo(iOID)
+                f.Show()
+                Assert.Equal({"1.5", ""}, {f.tbDepth.Text, f.tbRL.Text})
+            End Using
+            Assert.Empty(d.Texts)
         End Using
     End Sub
 
