@@ -242,6 +242,7 @@ Partial Public Class fInklino
                     ' and the folder name returned for "Dokumenty".
                     Dim sFTPDokDir As String = "/" & sFTPSubDir & "/" & sFTPFolder & "/"
 
+                    Try
                     sftp.Connect()
 
                     Dim files As List(Of SftpFile) = sftp.ListDirectory(sFTPDokDir).Cast(Of SftpFile)().ToList()
@@ -273,6 +274,9 @@ Partial Public Class fInklino
                     Next
 
                     sftp.Disconnect()
+                    Finally
+                        sftp.Dispose()
+                    End Try
 
                     ' The worker gets the whole distinct link list from the database, not only the
                     ' files matched in the listing above.
