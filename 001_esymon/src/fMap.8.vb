@@ -85,6 +85,7 @@ Partial Public Class fMap
                             lvItem1.Checked = True
                             lvLegend.Items.Add(lvItem1)
                             End If
+                            shpPoule.Close()
 
 
                         End If
