@@ -66,10 +66,12 @@ Partial Public Class fMap
                             ' and the source file is left unchanged.
                             myProj3857.ImportFromEPSG(3857)
                             Dim sfPM As MapWinGIS.Shapefile = sf.Reproject(myProj3857, tmp)
+                            If sfPM Is Nothing Then
+                                MsgBox(LocRM.GetString("sMsg8_fMap") & " " & sf.ErrorMsg(sf.LastErrorCode), MsgBoxStyle.Exclamation, LocRM.GetString("sMsg6_fMap"))
+                            Else
                             Dim sOut As String = PublicSubsFcsVars.sAppLocalTemp & "\" & Path.GetFileNameWithoutExtension(sf.Filename) & "_pm_" & Now.ToString("yyyy-MM-dd_HH_mm_ss")
                             sfPM.SaveAs(sOut & ".shp")
                             myProj3857.WriteToFile(sOut & ".prj")
-                            sf.Close()
 
                             LayerIndex = AxMap1.AddLayer(sfPM, True)
                             ' The layer is fetched again by handle, so later changes apply to the
@@ -89,6 +91,8 @@ Partial Public Class fMap
 
                             lvItem.Checked = True
                             lvLegend.Items.Add(lvItem)
+                            End If
+                            sf.Close()
                         End If
                     Else
                         Dim img As MapWinGIS.Image = TryCast(Obj, MapWinGIS.Image)
