@@ -172,6 +172,7 @@ Partial Public Class fMap
                     Dim sNameSave = sAppLocalTemp & "\" & System.IO.Path.GetFileNameWithoutExtension(shp.Filename) & "_pm_" & Date.Now.ToString("yyyy-MM-dd_HH_mm_ss")
                     shpTemp.SaveAs(sNameSave & ".shp")
                     pGPrNew.WriteToFile(sNameSave & ".prj")
+                    shp.Close()
 
                     iShp = AxMap1.AddLayer(shpTemp, True)
                     ' The layer is fetched back from the map after AddLayer so labels and symbols
