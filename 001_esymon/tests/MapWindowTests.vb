@@ -63,6 +63,65 @@ Public Class MapWindowTests
         Return m
     End Function
 
+    ''' <summary>A point layer P1 (2024-08-01, True) on the map, with a date and a logical field unless bNoFields, selected in the legend.</summary>
+    Private Shared Function PointLayer(m As fMap, Optional bNoFields As Boolean = False) As Integer
+        Dim sf As New MapWinGIS.Shapefile
+        sf.CreateNew("", MapWinGIS.ShpfileType.SHP_POINT)
+        Dim s As New MapWinGIS.Shape
+        s.Create(MapWinGIS.ShpfileType.SHP_POINT)
+        s.InsertPoint(New MapWinGIS.Point With {.x = 0, .y = 0}, 0)
+        Dim i = sf.EditAddShape(s)
+        If Not bNoFields Then
+            sf.EditAddField("Name", MapWinGIS.FieldType.STRING_FIELD, 0, 10)
+            sf.EditAddField("Measured", MapWinGIS.FieldType.DATE_FIELD, 0, 8)
+            sf.EditAddField("Active", MapWinGIS.FieldType.BOOLEAN_FIELD, 0, 1)
+            sf.EditCellValue(0, i, "P1") : sf.EditCellValue(1, i, #8/1/2024#) : sf.EditCellValue(2, i, True)
+        End If
+        Dim h = m.AxMap1.AddLayer(sf, True)
+        m.lvLegend.Items.Add(New ListViewItem({"0", "pts", CStr(h), "0", "0"})).Selected = True
+        Return h
+    End Function
+
+    <Fact>
+    Public Sub AttributeTableOfALayerWithDateAndLogicalFieldsOpens()
+        AreaName = ""
+        Using m = StartTests.OpenMap("esadmin", "Admin.123"), d As New Dialogs
+            PointLayer(m)
+            m.cmiAttrTab.PerformClick()
+            Assert.Equal({"fViewTable_mini: "}, d.Texts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TooltipOfAShapeOnALayerWithoutFieldsIsEmpty()
+        AreaName = ""
+        Using m = StartTests.OpenMap("esadmin", "Admin.123"), d As New Dialogs
+            Dim h = PointLayer(m, True)
+            Dim hl = CType(GetType(AxMapWinGIS.AxMap).GetField("ShapeHighlighted", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(m.AxMap1), AxMapWinGIS._DMapEvents_ShapeHighlightedEventHandler)
+            hl(m.AxMap1, New AxMapWinGIS._DMapEvents_ShapeHighlightedEvent(h, 0))
+            Assert.Equal("", m.ToolTip1.GetToolTip(m.AxMap1))
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
+    ''' <summary>The user unchecks Adjacent selection with a layer of the area selected; a layer read by fInklino keeps it on, as its legend selection turns it on.</summary>
+    <Theory>
+    <InlineData("fBHinfo", False)>
+    <InlineData("fInklino", True)>
+    Public Sub AdjacentSelectionUncheckedStaysOffUnlessTheLayerTypeNeedsIt(sFormRead As String, bOn As Boolean)
+        Using a As New TestArea("T_mapadj", sFormRead)
+            Exec("UPDATE Areas SET Proj = 4326 WHERE Area = @A;", "@A", a.Name)
+            Exec("UPDATE Objects_pnts SET Lon_dec = 14.4, Lat_dec = 50.1 WHERE OID = @O;", "@O", a.AddObject("P1"))
+            AreaName = ""
+            Using m = StartTests.OpenMap("esadmin", "Admin.123"), d As New Dialogs
+                m.tsComboArea.SelectedItem = a.Name
+                m.tsComboMonitor.SelectedItem = a.Type
+                m.tsmiAdjSelect.PerformClick()
+                Assert.Equal({bOn, bOn}, {m.tsmiAdjSelect.Checked, blnAdjSelect})
+            End Using
+        End Using
+    End Sub
+
     <Fact>
     Public Sub ServiceIsShownWithItsConfiguredTransparentColor()
         Using a As New TestArea("T_mapwmsc", "fBHinfo")
