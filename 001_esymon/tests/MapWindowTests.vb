@@ -63,14 +63,20 @@ Public Class MapWindowTests
         Return m
     End Function
 
-    ''' <summary>A point layer P1 (2024-08-01, True) on the map, with a date and a logical field unless bNoFields, selected in the legend.</summary>
-    Private Shared Function PointLayer(m As fMap, Optional bNoFields As Boolean = False) As Integer
+    ''' <summary>A shapefile of one point, without fields.</summary>
+    Private Shared Function OnePoint() As MapWinGIS.Shapefile
         Dim sf As New MapWinGIS.Shapefile
         sf.CreateNew("", MapWinGIS.ShpfileType.SHP_POINT)
         Dim s As New MapWinGIS.Shape
         s.Create(MapWinGIS.ShpfileType.SHP_POINT)
         s.InsertPoint(New MapWinGIS.Point With {.x = 0, .y = 0}, 0)
-        Dim i = sf.EditAddShape(s)
+        sf.EditAddShape(s)
+        Return sf
+    End Function
+
+    ''' <summary>A point layer P1 (2024-08-01, True) on the map, with a date and a logical field unless bNoFields, selected in the legend.</summary>
+    Private Shared Function PointLayer(m As fMap, Optional bNoFields As Boolean = False) As Integer
+        Dim sf = OnePoint(), i = 0
         If Not bNoFields Then
             sf.EditAddField("Name", MapWinGIS.FieldType.STRING_FIELD, 0, 10)
             sf.EditAddField("Measured", MapWinGIS.FieldType.DATE_FIELD, 0, 8)
@@ -119,6 +125,23 @@ Public Class MapWindowTests
                 m.tsmiAdjSelect.PerformClick()
                 Assert.Equal({bOn, bOn}, {m.tsmiAdjSelect.Checked, blnAdjSelect})
             End Using
+        End Using
+    End Sub
+
+    ''' <summary>A point shapefile whose .prj is in a projection that the map cannot transform to Web Mercator, added by the menu or the toolbar button.</summary>
+    <Theory>
+    <InlineData("tsmiAddLyr")>
+    <InlineData("tbtAddLyr")>
+    Public Sub LayerThatCannotBeReprojectedIsRefusedWithAMessage(sItem As String)
+        Dim sFile = IO.Path.Combine(NewDir(), "pts.shp")
+        OnePoint().SaveAs(sFile)
+        IO.File.WriteAllText(IO.Path.ChangeExtension(sFile, ".prj"), "PROJCS[""Sinusoidal"",GEOGCS[""WGS 84"",DATUM[""WGS_1984"",SPHEROID[""WGS 84"",6378137,298.257223563]],PRIMEM[""Greenwich"",0],UNIT[""degree"",0.0174532925199433]],PROJECTION[""Sinusoidal""],PARAMETER[""central_meridian"",0],PARAMETER[""false_easting"",0],PARAMETER[""false_northing"",0],UNIT[""metre"",1]]")
+        AreaName = ""
+        Using m = StartTests.OpenMap("esadmin", "Admin.123"), d As New Dialogs
+            d.Files.Enqueue(sFile)
+            Call If(sItem = "tsmiAddLyr", CType(m.tsmiAddLyr, ToolStripItem), m.tbtAddLyr).PerformClick()
+            Assert.StartsWith(LocRM.GetString("sMsg8_fMap"), d.Texts.Single)
+            Assert.Equal({0, 0}, {m.AxMap1.NumLayers, m.lvLegend.Items.Count})
         End Using
     End Sub
 
