@@ -685,6 +685,7 @@ Partial Public Class fMap
                                                     Else
                                                         rowsT = dtG.Select("myType = 'block'")
                                                     End If
+                                                    If rowsT.Length = 0 Then Exit Sub
 
                                                     ' This replaces the value of the report's first data
                                                     ' source, so the report definition must contain at
@@ -693,7 +694,7 @@ Partial Public Class fMap
 
                                                     ' The embedded resource name is "esymon." plus the
                                                     ' Form column. It must match a report embedded in
-                                                    ' the assembly, and rowsT must not be empty.
+                                                    ' the assembly.
                                                     reportViewer.ReportViewer1.LocalReport.ReportEmbeddedResource = "esymon." & rowsT(0)("Form")
                                                     reportViewer.ReportViewer1.LocalReport.EnableExternalImages = True
 
@@ -731,6 +732,7 @@ Partial Public Class fMap
                                                 Else
                                                     rowsT = dtG.Select("myType = 'block'")
                                                 End If
+                                                If rowsT.Length = 0 Then Exit Sub
 
                                                 reportViewer.ReportViewer1.LocalReport.DataSources(0).Value = dtblStamp
 
@@ -1341,6 +1343,7 @@ Partial Public Class fMap
                                                             Else
                                                                 rowsT = dtG.Select("myType = 'block'")
                                                             End If
+                                                            If rowsT.Length = 0 Then Exit Sub
 
                                                             reportViewer.ReportViewer1.LocalReport.DataSources(0).Value = dtblStamp
 
@@ -1381,6 +1384,7 @@ Partial Public Class fMap
                                                         Else
                                                             rowsT = dtG.Select("myType = 'block'")
                                                         End If
+                                                        If rowsT.Length = 0 Then Exit Sub
 
                                                         reportViewer.ReportViewer1.LocalReport.DataSources(0).Value = dtblStamp
 
