@@ -109,10 +109,10 @@ Partial Public Class fMap
                 Else
                     drr = dtForm.Select("myType = 'block'")
                 End If
+                If drr.Length = 0 Then Exit Sub
 
                 fRep.ReportViewer1.LocalReport.DataSources(0).Value = dt
-                ' This needs at least one AreaForms row of the chosen type; with none, drr(0)
-                ' throws. The Form column must name a report embedded under the esymon namespace.
+                ' The Form column must name a report embedded under the esymon namespace.
                 fRep.ReportViewer1.LocalReport.ReportEmbeddedResource = "esymon." & drr(0)("Form")
                 fRep.ReportViewer1.LocalReport.EnableExternalImages = True
                 fRep.Show()
