@@ -98,7 +98,7 @@ Partial Public Class fSurveyEdit
                 ' An object without a zero flag must already exist for this area and type,
                 ' otherwise it gets message 47.
                 If zero = False Then
-                    drParameters = TableDb.Select("Short_name = '" & listOfObjectDistinct(j) & "'")
+                    drParameters = TableDb.Select("Short_name = '" & FilterLiteral(listOfObjectDistinct(j)) & "'")
                     If drParameters.Count = 0 Then
                         For i As Integer = n_row To dgv.Rows.Count - 1
                             If listOfObjectDistinct(j) = dgv.Rows(i).Cells(idxObjc).Value Then
@@ -113,7 +113,7 @@ Partial Public Class fSurveyEdit
                 Else
                     If tt = 0 Then
                         If TableDb.Rows.Count > 0 Then
-                            drParameters = TableDb.Select("Short_name = '" & listOfObjectDistinct(j) & "'")
+                            drParameters = TableDb.Select("Short_name = '" & FilterLiteral(listOfObjectDistinct(j)) & "'")
                             If drParameters.Count = 0 Then
                                 For i As Integer = n_row To dgv.Rows.Count - 1
                                     If listOfObjectDistinct(j) = dgv.Rows(i).Cells(idxObjc).Value Then
@@ -201,6 +201,7 @@ Partial Public Class fSurveyEdit
         Next
         Dim listOfObjectDistinct As New List(Of String)
         listOfObjectDistinct = listOfObject.Distinct.ToList
+        If listOfObjectDistinct.Count = 0 Then Return nParam
         Dim listOfObjectAsString As String = "In ("
         For j As Integer = 0 To listOfObjectDistinct.Count - 1
             listOfObjectAsString = listOfObjectAsString & "@obj" & j & ", "
@@ -262,14 +263,14 @@ Partial Public Class fSurveyEdit
                                 myDateText = Format(CDate(dgv.Rows(i).Cells(idxDate).Value & " " & dgv.Rows(i).Cells(idxTime).Value), "yyyy-MM-dd HH:mm:ss")
                             End If
                             Dim myParamText As String = cc.Value
-                            Dim drParams() As DataRow = dtParameters.Select(LocRM.GetString("sLbl4_fSurveyEdit") & " = '" & cc.Value.ToString & "'")
+                            Dim drParams() As DataRow = dtParameters.Select(LocRM.GetString("sLbl4_fSurveyEdit") & " = '" & FilterLiteral(cc.Value.ToString) & "'")
                             ' The header is mapped to Param_name only on a single unambiguous
                             ' match. Otherwise the header text itself is used as the parameter
                             ' name.
                             If drParams.Count = 1 Then
                                 myParamText = drParams(0)("Param_name")
                             End If
-                            Dim drVals() As DataRow = TableDb.Select("Object = '" & dgv.Rows(i).Cells(idxObjc).Value & "' AND myDate = '" & myDateText & "' AND Parameter = '" & myParamText & "'")
+                            Dim drVals() As DataRow = TableDb.Select("Object = '" & FilterLiteral(dgv.Rows(i).Cells(idxObjc).Value) & "' AND myDate = '" & myDateText & "' AND Parameter = '" & FilterLiteral(myParamText) & "'")
                             If drVals.Count > 0 Then
                                 dgv.Rows(i).Cells(j).Style.BackColor = Color.LightYellow
                                 ' nParam counts cells, not rows. A row with several existing
