@@ -272,8 +272,7 @@ Partial Public Class fSurveyEdit
         Next
 
         ' Cuts the trailing ", " and closes the list. For example, three distinct names give "In
-        ' (@qv0, @qv1, @qv2)". With no data rows the text becomes "In)" and the query fails before
-        ' anything is written.
+        ' (@qv0, @qv1, @qv2)".
         strQV = Microsoft.VisualBasic.Left(strQV, Len(strQV) - 2) & ")"
 
         'start if points exists
@@ -287,7 +286,17 @@ Partial Public Class fSurveyEdit
         Dim dTb As New DataTable
 
         dTb.Clear()
-        dSD.Fill(dTb)
+        Try
+            dSD.Fill(dTb)
+        Catch ex As Exception
+            Dim ver As New VersionHelper
+            Using aError As New fErrorMessage(ex.Message, ex.ToString, "Class: fSurveyEdit; Sub: UlozDataIntoDB, SELECT Objects_pnts, Additional: " & sSQL & ", Area: " & cbArea.SelectedItem & ", User: " & UserName & getMacAddressHostName() & ", Version: " & ver.GetCurrentVersion)
+                aError.ShowDialog()
+            End Using
+
+            If conn.State = ConnectionState.Open Then conn.Close()
+            Return False
+        End Try
 
         Dim PointExists As Boolean = False
         If dTb.Rows.Count > 0 Then PointExists = True
@@ -329,8 +338,8 @@ Partial Public Class fSurveyEdit
             'For each New Point is inserted one row
             For n As Integer = PocatekDat To dgv.Rows.Count - 1
 
-                ' Only rows flagged 1 create points. The matching row supplies the coordinates,
-                ' height and date for the new point.
+                ' Only rows flagged 1 create points. The first matching row supplies the
+                ' coordinates, height and date for the new point.
                 If dgv.Rows.Item(n).Cells(SloupHeadeQvNazev).Value = NewPoints.Item(k) _
                     And dgv.Rows.Item(n).Cells(SloupHeadeQvFlg).Value = 1 Then
                     'So this point is new & is flaged by 1 in QV
@@ -423,6 +432,8 @@ Partial Public Class fSurveyEdit
                         Return False
 
                     End Try
+
+                    Exit For
 
                 End If
             Next
