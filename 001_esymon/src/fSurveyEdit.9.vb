@@ -92,22 +92,31 @@ Partial Public Class fSurveyEdit
             ' part way through leaves the earlier deletes in place.
             Dim comm As New MySqlCommand(sSQL, PublicSubsFcsVars.conn)
             PublicSubsFcsVars.conn.Open()
-            comm.ExecuteNonQuery()
-            PublicSubsFcsVars.conn.Close()
+            Try
+                comm.ExecuteNonQuery()
+            Finally
+                PublicSubsFcsVars.conn.Close()
+            End Try
 
             ' delete object from table OrderObjects
             sSQL = "DELETE FROM OrderObjects WHERE OID = " & iOID & ";"
             comm = New MySqlCommand(sSQL, PublicSubsFcsVars.conn)
             PublicSubsFcsVars.conn.Open()
-            comm.ExecuteNonQuery()
-            PublicSubsFcsVars.conn.Close()
+            Try
+                comm.ExecuteNonQuery()
+            Finally
+                PublicSubsFcsVars.conn.Close()
+            End Try
 
             ' delete object from table ObjectsRL
             sSQL = "DELETE FROM ObjectsRL WHERE OID = " & iOID & ";"
             comm = New MySqlCommand(sSQL, PublicSubsFcsVars.conn)
             PublicSubsFcsVars.conn.Open()
-            comm.ExecuteNonQuery()
-            PublicSubsFcsVars.conn.Close()
+            Try
+                comm.ExecuteNonQuery()
+            Finally
+                PublicSubsFcsVars.conn.Close()
+            End Try
 
             If bDeleteValues = True Then
                 ' delete values related to sample - if exist
@@ -190,8 +199,11 @@ Partial Public Class fSurveyEdit
                 sSQL = "DELETE FROM Objects_data WHERE ODID " & s & ";"
                 comm = New MySqlCommand(sSQL, PublicSubsFcsVars.conn)
                 PublicSubsFcsVars.conn.Open()
-                comm.ExecuteNonQuery()
-                PublicSubsFcsVars.conn.Close()
+                Try
+                    comm.ExecuteNonQuery()
+                Finally
+                    PublicSubsFcsVars.conn.Close()
+                End Try
             End If
 
             ' delete value limits of point
@@ -210,8 +222,11 @@ Partial Public Class fSurveyEdit
                 sSQL = "DELETE FROM ParamObjectLimit WHERE LID " & s & ";"
                 comm = New MySqlCommand(sSQL, PublicSubsFcsVars.conn)
                 PublicSubsFcsVars.conn.Open()
-                comm.ExecuteNonQuery()
-                PublicSubsFcsVars.conn.Close()
+                Try
+                    comm.ExecuteNonQuery()
+                Finally
+                    PublicSubsFcsVars.conn.Close()
+                End Try
             End If
 
             ' delete documents - if user wants to do it
@@ -294,8 +309,11 @@ Partial Public Class fSurveyEdit
             comm.Parameters.AddWithValue("@Record", sCurrentObject)
             comm.Parameters.AddWithValue("@myDate", Format(Now, "yyyy-MM-dd HH:mm:ss"))
             PublicSubsFcsVars.conn.Open()
-            comm.ExecuteNonQuery()
-            PublicSubsFcsVars.conn.Close()
+            Try
+                comm.ExecuteNonQuery()
+            Finally
+                PublicSubsFcsVars.conn.Close()
+            End Try
 
             ' An [area, type] pair is appended for each deleted object, so the same pair can
             ' appear more than once.
