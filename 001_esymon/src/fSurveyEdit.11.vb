@@ -199,6 +199,7 @@ Partial Public Class fSurveyEdit
         Cursor.Current = Cursors.Default
         Dim myViewTable As New fViewTable_mini(dtChyby)
         myViewTable.ShowDialog()
+        myViewTable.Dispose()
     End Sub
 
 End Class
