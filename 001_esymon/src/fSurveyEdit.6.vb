@@ -221,6 +221,7 @@ Partial Public Class fSurveyEdit
             If bShowTable Then
                 Dim fVT As New fViewTable_mini(dtOutput)
                 fVT.ShowDialog()
+                fVT.Dispose()
             End If 'zobraz tabulku'
         End If
         Return dtOutput
