@@ -107,6 +107,7 @@ Partial Public Class fSurveyEdit
         ' Each point name appears once, in order of its first appearance in the grid, so it gets
         ' one placeholder.
         todistinct = firstList.Distinct.ToList()
+        If todistinct.Count = 0 Then Return dtOutput
 
         Dim s1 As String
         s1 = "In ("
@@ -114,7 +115,7 @@ Partial Public Class fSurveyEdit
             s1 = s1 & "@name" & z & ", "
         Next
         ' The last two characters cut the trailing ", ". For example, two names give "In (@name0,
-        ' @name1)". At least one data row is needed for a valid list.
+        ' @name1)".
         s1 = Microsoft.VisualBasic.Left(s1, Len(s1) - 2) & ")"
         Dim dtObjects As New DataTable
         Dim dSQL As String = "SELECT OID, Short_name FROM Objects_pnts WHERE Short_name " & s1 & " AND Area = @area AND Type = @type;"
