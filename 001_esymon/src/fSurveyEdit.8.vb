@@ -590,7 +590,7 @@ Partial Public Class fSurveyEdit
                                 ' Maps the displayed header to the stored Param_name only when
                                 ' exactly one parameter matches. Otherwise the header text itself
                                 ' is stored as the parameter name.
-                                Dim dtrows() As DataRow = dtParameters.Select(LocRM.GetString("sLbl4_fSurveyEdit") & " = '" & HlavEbene.Value.ToString & "'")
+                                Dim dtrows() As DataRow = dtParameters.Select(LocRM.GetString("sLbl4_fSurveyEdit") & " = '" & FilterLiteral(HlavEbene.Value.ToString) & "'")
                                 If dtrows.Count = 1 Then
                                     myDataPar = dtrows(0).Item("Param_name")
                                 End If
