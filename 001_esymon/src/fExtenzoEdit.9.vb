@@ -31,7 +31,11 @@ Partial Public Class fExtenzoEdit
     Private Sub bWorkerLimits_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles bWorkerLimits.RunWorkerCompleted
         ProgressBar1.Value = 0
         StatusStrip1.Refresh()
-        ReadLimits()
+        If e.Error IsNot Nothing Then
+            MessageBox.Show(e.Error.Message)
+        Else
+            ReadLimits()
+        End If
         Cursor.Current = Cursors.Default
     End Sub
 
