@@ -175,12 +175,14 @@ Public Class EditForms2Tests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub SurveyImportRejectsTheBadRowAndSavesUnderTheParameterNames()
+    <Theory>
+    <InlineData("S2")>
+    <InlineData("S2'")>
+    Public Sub SurveyImportRejectsTheBadRowAndSavesUnderTheParameterNames(sObj As String)
         Using a As New TestArea("T_survey", "fSurveyEdit"), d As New Dialogs
-            a.AddObject("S1") : a.AddObject("S2")
+            a.AddObject("S1") : a.AddObject(sObj)
             Dim sHead = LocRM.GetString("myName") & "|" & LocRM.GetString("myDateTime") & "|X_survey|Y_survey|Z_survey|mx_survey|my_survey|mz_survey|Zero_flag"
-            Clipboard.SetText(Rows(sHead, "S1|2024-10-01 08:00|100|200|50|1|1|1|1", "S2|2024-10-01 08:00|300|400|60|1|1|1|1", "S2|2024-10-02 08:00|300,004|abc|60|1|1|1|0"))
+            Clipboard.SetText(Rows(sHead, "S1|2024-10-01 08:00|100|200|50|1|1|1|1", sObj & "|2024-10-01 08:00|300|400|60|1|1|1|1", sObj & "|2024-10-02 08:00|300,004|abc|60|1|1|1|0"))
             Using f As New fSurveyEdit
                 f.Show()
                 Reveal(f.btSaveNewData)
@@ -195,9 +197,49 @@ Public Class EditForms2Tests
                 Assert.Equal({a.Name & " " & a.Type}, f.AreasEdited.Select(Function(l) String.Join(" ", l)).Distinct)
             End Using
             Assert.Equal({LocRM.GetString("sMsg26_fConvergence")}, d.Texts)
-            Assert.Equal({"S1 10-01 08:00 X_survey 100", "S1 10-01 08:00 Zero_flag 1", "S2 10-01 08:00 X_survey 300", "S2 10-01 08:00 Zero_flag 1",
-                          "S2 10-02 08:00 X_survey 300.004", "S2 10-02 08:00 Zero_flag 0"}, Values(a, "AND Parameter IN ('X_survey', 'Zero_flag')"))
+            Assert.Equal({"S1 10-01 08:00 X_survey 100", "S1 10-01 08:00 Zero_flag 1", sObj & " 10-01 08:00 X_survey 300", sObj & " 10-01 08:00 Zero_flag 1",
+                          sObj & " 10-02 08:00 X_survey 300.004", sObj & " 10-02 08:00 Zero_flag 0"}, Values(a, "AND Parameter IN ('X_survey', 'Zero_flag')"))
             Assert.Equal(21, Values(a).Length)
+        End Using
+    End Sub
+
+    ''' <summary>Only the two rows of S1 at one time are marked, whether the date-time column comes first or second.</summary>
+    <Theory>
+    <InlineData("{0}|{1}")>
+    <InlineData("{1}|{0}")>
+    Public Sub SurveyCheckMarksTheRowsOfOneObjectAtOneTime(sOrder As String)
+        Using a As New TestArea("T_svdup", "fSurveyEdit"), d As New Dialogs
+            a.AddObject("S1") : a.AddObject("S2")
+            Dim sRow = Function(sObj As String) String.Format(sOrder, sObj, "2024-10-01 08:00") & "|100|200|50|1|1|1|1"
+            Clipboard.SetText(Rows(String.Format(sOrder, LocRM.GetString("myName"), LocRM.GetString("myDateTime")) & "|X_survey|Y_survey|Z_survey|mx_survey|my_survey|mz_survey|Zero_flag",
+                                   sRow("S1"), sRow("S1"), sRow("S2")))
+            Using f As New fSurveyEdit
+                f.Show()
+                Reveal(f.btCheckNewData)
+                f.cbAuthor.SelectedItem = "Tester"
+                f.btPasteNewData.PerformClick()
+                f.btCheckNewData.PerformClick()
+                Assert.Equal({"2,0 OrangeRed", "2,1 OrangeRed", "3,0 OrangeRed", "3,1 OrangeRed"}, Marks(f.dgvNewData))
+            End Using
+            Assert.Equal({LocRM.GetString("sMsg25_fConvergence")}, d.Texts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SurveyNewPointWithTwoZeroMeasurementsIsAddedOnce()
+        Using a As New TestArea("T_svnew", "fSurveyEdit"), d As New Dialogs
+            Clipboard.SetText(Rows(LocRM.GetString("myName") & "|" & LocRM.GetString("myDateTime") & "|X_survey|Y_survey|Z_survey|mx_survey|my_survey|mz_survey|Zero_flag",
+                                   "N1|2024-10-01 08:00|100|200|50|1|1|1|1", "N1|2024-10-02 08:00|101|201|51|1|1|1|1"))
+            Using f As New fSurveyEdit
+                f.Show()
+                Reveal(f.btSaveNewData)
+                f.cbAuthor.SelectedItem = "Tester"
+                f.btPasteNewData.PerformClick()
+                f.btSaveNewData.PerformClick()
+            End Using
+            Assert.Empty(d.Texts)
+            Assert.Equal({"N1 200 100 1 10-01 08:00 50"}, Lines(Table("SELECT o.Short_name, Lat_dec, Lon_dec, COUNT(DISTINCT OOID), DATE_FORMAT(r.myDate, '%m-%d %H:%i'), RL FROM Objects_pnts o JOIN OrderObjects USING (OID) JOIN ObjectsRL r USING (OID) WHERE o.Area = @A GROUP BY o.OID;", "@A", a.Name)))
+            Assert.Equal({"N1 10-01 08:00 Zero_flag 1", "N1 10-02 08:00 Zero_flag 1"}, Values(a, "AND Parameter = 'Zero_flag'"))
         End Using
     End Sub
 
