@@ -65,6 +65,7 @@ Partial Public Class fConvergence
         Dim sPosin As String
         Dim sAreaEdited As List(Of String)
 
+        Try
         For Each iOID As Integer In iOIDs
             ' The name and area start from the current combo selection on every pass; for a
             ' nonzero OID they are replaced by the stored values of that object below.
@@ -305,6 +306,9 @@ Partial Public Class fConvergence
             myStatusLabel.Text = LocRM.GetString("sMsg14_fHGEdit")
             StatusStrip1.Refresh()
         Next
+        Finally
+            If conn.State = ConnectionState.Open Then conn.Close()
+        End Try
 
     End Sub
 
