@@ -14,6 +14,7 @@ Partial Public Class fDeformoEdit
     ''' </summary>
     Private Sub DeleteObj(ByVal iOIDs As List(Of Integer))
         Dim i As Integer
+        Try
         For Each i In iOIDs  'izbrise vse podatke enega objekta
 
             ' The name and area are first read from the combo boxes. For a non-zero OID they are
@@ -294,6 +295,9 @@ Partial Public Class fDeformoEdit
             Refresh()
 
         Next
+        Finally
+            If conn.State = ConnectionState.Open Then conn.Close()
+        End Try
 
     End Sub
 
