@@ -29,6 +29,7 @@ Partial Public Class fDilatoEdit
     ''' refreshes the list.
     ''' </summary>
     Private Sub DeleteObj(iOIDs As List(Of Integer))
+        Try
         For Each iOID In iOIDs
             ' Name and area come from the combo boxes, and from the point itself when an OID is
             ' given. The list refresh uses the current selection.
@@ -299,6 +300,9 @@ Partial Public Class fDilatoEdit
             myStatusLabel.Text = LocRM.GetString("sMsg14_fHGEdit")
             StatusStrip1.Refresh()
         Next
+        Finally
+            If conn.State = ConnectionState.Open Then conn.Close()
+        End Try
     End Sub
 #End Region
 
