@@ -9,6 +9,7 @@ Partial Public Class fDocuLorralinEdit
     Inherits System.Windows.Forms.Form
 
     Private Sub DeleteObj(ByVal iOIDs As List(Of Integer))
+        Try
         For Each iOID In iOIDs
             ' The name and area come from the combo selection, and from the point itself when an
             ' OID is given. Status text, error details and the Deleted_data record all use them.
@@ -249,6 +250,9 @@ Partial Public Class fDocuLorralinEdit
             myStatusLabel.Text = PublicSubsFcsVars.LocRM.GetString("sMsg14_fHGEdit")
             Me.Refresh()
         Next
+        Finally
+            If PublicSubsFcsVars.conn.State = ConnectionState.Open Then PublicSubsFcsVars.conn.Close()
+        End Try
     End Sub
 
     ''' <summary>
