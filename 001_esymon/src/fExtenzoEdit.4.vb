@@ -120,30 +120,28 @@ Partial Public Class fExtenzoEdit
                 strIN = VB.Left(strIN, Len(strIN) - 2) & ")"
                 sSQL = "DELETE FROM SampleTab WHERE SID " & strIN & ";"
                 Dim myCommand As MySqlCommand = New MySqlCommand(sSQL, conn)
-                ' Each statement opens and closes the shared connection on its own. If one throws,
-                ' the statements after it do not run.
+                ' The two deletes and the log insert run in one transaction. If one throws, the
+                ' connection is closed without the commit and none of them is kept.
                 Try
                 conn.Open()
+                Dim myTrans As MySqlTransaction = conn.BeginTransaction()
+                myCommand.Transaction = myTrans
                 myCommand.ExecuteNonQuery()
-                conn.Close()
                 sSQL = "DELETE FROM ValueTab WHERE SID " & strIN & ";"
-                myCommand = New MySqlCommand(sSQL, conn)
-                conn.Open()
+                myCommand = New MySqlCommand(sSQL, conn, myTrans)
                 myCommand.ExecuteNonQuery()
-                conn.Close()
 
                 ' myTable and myColumn are fixed labels. Record holds the object and the date
                 ' text, and myDate holds the time of deletion, not the time of the readings.
                 sSQL = "INSERT INTO Deleted_data ( myUser, Area, myTable, myColumn, Record, myDate ) " &
                             "VALUES ( @User, @Area, 'SampleTab,ValueTab', 'Extensometric data', @Record, @Date );"
-                myCommand = New MySqlCommand(sSQL, conn)
+                myCommand = New MySqlCommand(sSQL, conn, myTrans)
                 myCommand.Parameters.AddWithValue("@User", UserName)
                 myCommand.Parameters.AddWithValue("@Area", CStr(cbArea.SelectedItem))
                 myCommand.Parameters.AddWithValue("@Record", CStr(cbObj2Del.SelectedItem & ", " & cbDate2Del.SelectedItem))
                 myCommand.Parameters.AddWithValue("@Date", Format(Now, "yyyy-MM-dd HH:mm:ss"))
-                conn.Open()
                 myCommand.ExecuteNonQuery()
-                conn.Close()
+                myTrans.Commit()
                 Finally
                     If conn.State <> ConnectionState.Closed Then conn.Close()
                 End Try
