@@ -188,6 +188,8 @@ Partial Public Class fSeismicEdit
                 ' The transaction covers only the Objects_pnts insert and the OID lookup; the
                 ' OrderObjects and ObjectsRL inserts below run after COMMIT, outside it.
                 Dim MyCMD As New MySqlCommand("START TRANSACTION;", conn)
+                Dim myOID As Integer
+                Try
                 conn.Open()
                 MyCMD.ExecuteNonQuery()
 
@@ -210,11 +212,15 @@ Partial Public Class fSeismicEdit
                 myDT = New DataTable
                 myDT.Clear()
                 myDA.Fill(myDT)
-                Dim myOID As Integer = myDT.Rows(0)("OID")
+                myOID = myDT.Rows(0)("OID")
 
                 MyCMD = New MySqlCommand("COMMIT;", conn)
                 MyCMD.ExecuteNonQuery()
                 conn.Close()
+                Catch
+                    RollbackOpenTransaction()
+                    Throw
+                End Try
 
                 mySQL = "SELECT Max(Ord) AS Maximum FROM OrderObjects;"
                 myDT = New DataTable
@@ -375,6 +381,8 @@ Partial Public Class fSeismicEdit
                     End If
 
                     Dim MyCMD As New MySqlCommand("START TRANSACTION;", conn)
+                    Dim myOID As Integer
+                    Try
                     conn.Open()
                     MyCMD.ExecuteNonQuery()
 
@@ -393,11 +401,15 @@ Partial Public Class fSeismicEdit
                     myDT = New DataTable
                     myDT.Clear()
                     myDA.Fill(myDT)
-                    Dim myOID As Integer = myDT.Rows(0)("OID")
+                    myOID = myDT.Rows(0)("OID")
 
                     MyCMD = New MySqlCommand("COMMIT;", conn)
                     MyCMD.ExecuteNonQuery()
                     conn.Close()
+                    Catch
+                        RollbackOpenTransaction()
+                        Throw
+                    End Try
 
                     ' Ord is myOrder plus the grid row index, and data starts at row 2; with
                     ' Max(Ord) = 40 the first pasted point gets Ord 43 and the next 44.
@@ -551,6 +563,17 @@ Partial Public Class fSeismicEdit
                     dgvObject.ContextMenuStrip = ContextMenuStrip1
                 End If
             End If
+        End If
+    End Sub
+
+    Private Sub RollbackOpenTransaction()
+        If conn.State = ConnectionState.Open Then
+            Try
+                Dim myRB As New MySqlCommand("ROLLBACK;", conn)
+                myRB.ExecuteNonQuery()
+            Finally
+                conn.Close()
+            End Try
         End If
     End Sub
 End Class
