@@ -74,9 +74,11 @@ Partial Public Class fSeismicEdit
                 End Select
             End If
 
+            Dim command As MySqlCommand
+            Try
             'delete object
             SQLStr = "DELETE FROM Objects_pnts WHERE OID = " & iOID & ";"
-            Dim command = New MySqlCommand(SQLStr, PublicSubsFcsVars.conn)
+            command = New MySqlCommand(SQLStr, PublicSubsFcsVars.conn)
             PublicSubsFcsVars.conn.Open()
             command.ExecuteNonQuery()
             PublicSubsFcsVars.conn.Close()
@@ -119,6 +121,21 @@ Partial Public Class fSeismicEdit
             PublicSubsFcsVars.conn.Open()
             command.ExecuteNonQuery()
             PublicSubsFcsVars.conn.Close()
+
+            Catch
+                If PublicSubsFcsVars.conn.State = ConnectionState.Open Then
+                    PublicSubsFcsVars.conn.Close()
+                End If
+                SQLStr = "SET SQL_SAFE_UPDATES = 1;"
+                command = New MySqlCommand(SQLStr, PublicSubsFcsVars.conn)
+                Try
+                    PublicSubsFcsVars.conn.Open()
+                    command.ExecuteNonQuery()
+                Finally
+                    PublicSubsFcsVars.conn.Close()
+                End Try
+                Throw
+            End Try
 
             ' This is only True after data2 had rows, so the IN list below is never empty.
             If bDeleteValueTab = True Then
