@@ -73,6 +73,8 @@ Partial Public Class fTiltEdit
             Me.Refresh()
 
             cmd = New MySqlCommand("START TRANSACTION;", conn)
+            Dim IdObject As Integer
+            Try
             conn.Open()
             cmd.ExecuteNonQuery()
             mySQL = "INSERT INTO Objects_pnts ( OID, OrigID, Short_name, Area, Type, Lat_dec, Lon_dec, MetricPoint, Depth, Description )" &
@@ -99,7 +101,7 @@ Partial Public Class fTiltEdit
 
             ' This OID links the new point to its rows in OrderObjects, ObjectsRL and
             ' Objects_data.
-            Dim IdObject As Integer = dtw.Rows(0)("OID")
+            IdObject = dtw.Rows(0)("OID")
 
             ' Only the Objects_pnts insert is inside this transaction. The OrderObjects, ObjectsRL
             ' and Objects_data inserts below each run on their own connection open.
@@ -107,6 +109,9 @@ Partial Public Class fTiltEdit
             cmd.ExecuteNonQuery()
 
             conn.Close()
+            Finally
+                If conn.State = ConnectionState.Open Then conn.Close()
+            End Try
 
             sSQL = "SELECT Max(Ord) AS Maximum FROM OrderObjects;"
             dtw = New DataTable
@@ -330,6 +335,8 @@ Partial Public Class fTiltEdit
             ' Each row gets its own transaction for the point insert, so rows committed before a
             ' failing row stay in the database.
             Dim cmd = New MySqlCommand("START TRANSACTION;", conn)
+            Dim IdObject As Integer
+            Try
             conn.Open()
             cmd.ExecuteNonQuery()
 
@@ -352,10 +359,13 @@ Partial Public Class fTiltEdit
             dtw.Clear()
             adptr.Fill(dtw)
 
-            Dim IdObject As Integer = dtw.Rows(0)("OID")
+            IdObject = dtw.Rows(0)("OID")
             cmd = New MySqlCommand("COMMIT;", conn)
             cmd.ExecuteNonQuery()
             conn.Close()
+            Finally
+                If conn.State = ConnectionState.Open Then conn.Close()
+            End Try
 
             mySQL = "INSERT INTO OrderObjects ( OID, Ord, Short_name, Area ) VALUES ( " & IdObject & ", " & Max + i & ", @name, @area );"
 
