@@ -70,23 +70,6 @@ Public Class EditForms1Tests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub SeismicPointThatTheDatabaseRefusesLeavesTheConnectionClosedForTheNext()
-        Using a As New TestArea("T_ef1_seisrb", "fSeismicEdit"), d As New Dialogs
-            a.OrderRow()
-            Using f As New fSeismicEdit
-                f.Show()
-                Reveal(f.btCreate)
-                f.tbName.Text = "S1" : f.tbX.Text = "1,234.5" : f.tbY.Text = "20"
-                Assert.Throws(Of MySqlException)(Sub() f.btCreate.PerformClick())
-                f.tbX.Text = "1234.5"
-                f.btCreate.PerformClick()
-            End Using
-            Assert.Empty(d.Texts)
-            Assert.Equal({"S1 1234.5"}, Lines(Table("SELECT Short_name, Lon_dec FROM Objects_pnts WHERE Area = @A;", "@A", a.Name)))
-        End Using
-    End Sub
-
     ''' <summary>Both forms add a pasted batch through CheckBatchGrid and their own btAddBHs.</summary>
     <Theory>
     <InlineData("fDilatoEdit")>

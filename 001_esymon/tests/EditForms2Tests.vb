@@ -140,6 +140,25 @@ Public Class EditForms2Tests
         End Using
     End Sub
 
+    <Theory>
+    <InlineData("fSeismicEdit")>
+    <InlineData("fTiltEdit")>
+    Public Sub PointThatTheDatabaseRefusesLeavesTheConnectionClosedForTheNext(sForm As String)
+        Using a As New TestArea("T_refused_" & sForm, sForm), d As New Dialogs
+            a.OrderRow()
+            Using f = NewForm(sForm)
+                f.Show()
+                Reveal(Ctl(Of Button)(f, "btCreate"))
+                Ctl(Of TextBox)(f, "tbName").Text = "P1" : Ctl(Of TextBox)(f, "tbX").Text = "1,234.5" : Ctl(Of TextBox)(f, "tbY").Text = "20"
+                Assert.Throws(Of MySqlException)(Sub() Ctl(Of Button)(f, "btCreate").PerformClick())
+                Ctl(Of TextBox)(f, "tbX").Text = "1234.5"
+                Ctl(Of Button)(f, "btCreate").PerformClick()
+            End Using
+            Assert.Empty(d.Texts)
+            Assert.Equal({"P1 1234.5"}, Lines(Table("SELECT Short_name, Lon_dec FROM Objects_pnts WHERE Area = @A;", "@A", a.Name)))
+        End Using
+    End Sub
+
     ''' <summary>The area's CRS label (and the value types, where the form has them) of an area whose name holds an apostrophe.</summary>
     <Theory>
     <InlineData("fDynamoEdit", "Label11")>
