@@ -71,9 +71,12 @@ Partial Public Class fTiltEdit
 
             End If
 
+            Dim source As String
+            Dim command As MySqlCommand
+            Try
             'Objects_pnts
-            Dim source As String = "DELETE FROM Objects_pnts WHERE OID = " & iOID & ";"
-            Dim command As New MySqlCommand(source, conn)
+            source = "DELETE FROM Objects_pnts WHERE OID = " & iOID & ";"
+            command = New MySqlCommand(source, conn)
             conn.Open()
             command.ExecuteNonQuery()
             conn.Close()
@@ -201,6 +204,9 @@ Partial Public Class fTiltEdit
                 conn.Close()
 
             End If
+            Finally
+                If conn.State = ConnectionState.Open Then conn.Close()
+            End Try
 
 
             'Documents
