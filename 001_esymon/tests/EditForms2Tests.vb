@@ -143,6 +143,7 @@ Public Class EditForms2Tests
     <Theory>
     <InlineData("fSeismicEdit")>
     <InlineData("fTiltEdit")>
+    <InlineData("fDilatoEdit")>
     Public Sub PointThatTheDatabaseRefusesLeavesTheConnectionClosedForTheNext(sForm As String)
         Using a As New TestArea("T_refused_" & sForm, sForm), d As New Dialogs
             a.OrderRow()
@@ -150,6 +151,7 @@ Public Class EditForms2Tests
                 f.Show()
                 Reveal(Ctl(Of Button)(f, "btCreate"))
                 Ctl(Of TextBox)(f, "tbName").Text = "P1" : Ctl(Of TextBox)(f, "tbX").Text = "1,234.5" : Ctl(Of TextBox)(f, "tbY").Text = "20"
+                If sForm = "fDilatoEdit" Then Ctl(Of TextBox)(f, "tbSerialNumber").Text = "SN1" : Ctl(Of TextBox)(f, "tbWarning").Text = "5" : Ctl(Of TextBox)(f, "tbRL").Text = "100" : Ctl(Of TextBox)(f, "tbDatRL").Text = "2024-01-01"
                 Assert.Throws(Of MySqlException)(Sub() Ctl(Of Button)(f, "btCreate").PerformClick())
                 Ctl(Of TextBox)(f, "tbX").Text = "1234.5"
                 Ctl(Of Button)(f, "btCreate").PerformClick()
