@@ -225,9 +225,8 @@ Partial Public Class fInklinoEdit
 
             'multiple areas
             Dim recipCheck As New List(Of String)
-            ' This branch takes every listed recipient, not only the checked ones, even though at
-            ' least one had to be checked above.
-            For Each item As ListViewItem In lvRecipients.Items
+            ' This branch takes only the checked recipients, the same as the other branch.
+            For Each item As ListViewItem In lvRecipients.CheckedItems
                 'recipients em
                 recipCheck.Add(item.SubItems(1).Text)
             Next
