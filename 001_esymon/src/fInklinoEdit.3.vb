@@ -80,6 +80,8 @@ Partial Public Class fInklinoEdit
                     ' before the Close that follows.
                     Dim cmmnd As New MySqlCommand("START TRANSACTION;", conn)      ' Připravé pro vložení do DB.
                     conn.Open()
+                    Dim iNewId As Integer
+                    Try
                     cmmnd.ExecuteNonQuery()
 
                     sSql = "INSERT INTO Objects_pnts ( OID, OrigID, Short_name, Area, Type, Lat_dec, Lon_dec, MetricPoint, Azimuth, Depth, Description ) " &
@@ -100,11 +102,17 @@ Partial Public Class fInklinoEdit
                     dt = New DataTable
                     dt.Clear()
                     da.Fill(dt)
-                    Dim iNewId As Integer = dt.Rows(0).Item("OID")                          ' Vrátí se ID nového objektu.
+                    iNewId = dt.Rows(0).Item("OID")                          ' Vrátí se ID nového objektu.
 
                     cmmnd = New MySqlCommand("COMMIT;", conn)
                     cmmnd.ExecuteNonQuery()
-                    conn.Close()
+                    Catch
+                        cmmnd = New MySqlCommand("ROLLBACK;", conn)
+                        cmmnd.ExecuteNonQuery()
+                        Throw
+                    Finally
+                        conn.Close()
+                    End Try
 
                     ' This insert and the ObjectsRL insert below run after the COMMIT, each on its
                     ' own open and close. A failure here leaves the Objects_pnts row already
@@ -114,6 +122,7 @@ Partial Public Class fInklinoEdit
                     cmmnd = New MySqlCommand(sSql, conn)
                     cmmnd.Parameters.AddWithValue("@Short_name", sShortName)
                     cmmnd.Parameters.AddWithValue("@Area", sArea)
+                    Try
                     conn.Open()
                     cmmnd.ExecuteNonQuery()
                     conn.Close()
@@ -129,6 +138,9 @@ Partial Public Class fInklinoEdit
                     conn.Open()
                     cmmnd.ExecuteNonQuery()
                     conn.Close()
+                    Finally
+                        If conn.State = ConnectionState.Open Then conn.Close()
+                    End Try
                 Next i      ' Další buňka v DGV.
 
                 ' Each successful batch appends one (area, monitoring type) pair. The same pair
