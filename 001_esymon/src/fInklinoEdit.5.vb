@@ -120,7 +120,8 @@ Partial Public Class fInklinoEdit
         TabControl1.SelectedTab = tpLimits
 
         ' The LEFT JOIN keeps points that have no limit row, with Max left null. Grouping on Min,
-        ' which is not selected, can produce more than one row per OID.
+        ' which is not selected, can give the same row more than once; those repeats are dropped
+        ' after the fill.
         Dim s1 = "SELECT Objects_pnts.OID, Objects_pnts.Short_name, ParamObjectLimit.Limit_type, ParamObjectLimit.Max FROM Objects_pnts" &
             " LEFT JOIN ParamObjectLimit ON Objects_pnts.OID = ParamObjectLimit.OID WHERE Objects_pnts.Area = @Area AND Objects_pnts.Type = @Type" &
             " GROUP BY Objects_pnts.OID, Objects_pnts.Short_name, Limit_type, ParamObjectLimit.Min, ParamObjectLimit.Max ORDER BY Objects_pnts.Short_name ASC;"
@@ -132,6 +133,7 @@ Partial Public Class fInklinoEdit
         dtLimits = New DataTable
         dtLimits.Clear()
         cmd1.Fill(dtLimits)
+        dtLimits = dtLimits.DefaultView.ToTable(True)
 
         Dim dtrow As DataRow = dtLimits.NewRow
         ' A blank row is put at index 0 as the "All" row. Indexed styling below and the loop
