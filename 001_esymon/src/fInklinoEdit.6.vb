@@ -27,6 +27,8 @@ Partial Public Class fInklinoEdit
         'Insert:: Deleted_data
         '--------------------------------------------------------------------------------------------
 
+        ' A statement that fails leaves no open connection behind.
+        Try
         For Each iOID In iOIDs
             ' Name and area are read from the combo boxes. For a given iOID the name is then
             ' taken from the object's own row.
@@ -283,6 +285,9 @@ Partial Public Class fInklinoEdit
             myStatusLabel.Text = PublicSubsFcsVars.LocRM.GetString("sMsg14_fHGEdit")
             Me.Refresh()
         Next
+        Finally
+            If conn.State = ConnectionState.Open Then conn.Close()
+        End Try
 
     End Sub
 
@@ -370,7 +375,12 @@ Partial Public Class fInklinoEdit
                 ' GetDirectoryName gives backslashes, which are turned into "/" for the server.
                 ' For example "/docs/a.pdf" lists "/" & sFTPSubDir & "/docs" and then looks for
                 ' "a.pdf".
-                Dim ftpFiles = client.ListDirectory("/" & PublicSubsFcsVars.sFTPSubDir & Path.GetDirectoryName(fileUri).Replace("\", "/"), Nothing)
+                Dim sDir As String = "/" & PublicSubsFcsVars.sFTPSubDir & Path.GetDirectoryName(fileUri).Replace("\", "/")
+                If Not client.Exists(sDir) Then
+                    client.Disconnect()
+                    Return False
+                End If
+                Dim ftpFiles = client.ListDirectory(sDir, Nothing)
                 Dim ftpFiles2 = ftpFiles.Cast(Of SftpFile).ToList
                 Dim ftpFiles3 As New List(Of String)
                 For Each foundFile As SftpFile In ftpFiles2
