@@ -1,4 +1,5 @@
 Imports System.ComponentModel
+Imports System.Globalization
 Imports MySql.Data.MySqlClient
 
 Partial Public Class fInklinoEdit
@@ -228,9 +229,9 @@ Partial Public Class fInklinoEdit
         For j As Integer = 0 To dgvNewData.Columns.Count - 1
             Dim cmb As New DataGridViewComboBoxCell
             cmb = dgvNewData.Rows(0).Cells(j)
-            ' Description and Geology columns may stay empty. Every other column must be filled in
-            ' each data row.
-            If cmb.Value = LocRM.GetString("Description") Or cmb.Value = LocRM.GetString("Geology") Then
+            ' Description, Geology and not-imported columns may stay empty. Every other column must
+            ' be filled in each data row.
+            If cmb.Value = LocRM.GetString("Description") Or cmb.Value = LocRM.GetString("Geology") Or cmb.Value = LocRM.GetString("sLbl13_fASCIIDataImportOption") Then
                 'non faccio controllo visto che non m'interessa su di esse
             Else
                 For i As Integer = Row To dgvNewData.Rows.Count - 1
@@ -688,18 +689,19 @@ Partial Public Class fInklinoEdit
                 Dim ControllAdd0 As Boolean = True
 
                 Dim row_ex5 As DataRow()
+                Dim depthTxt As String = CDbl(dgvNewData.Rows(i).Cells(colDepth).Value).ToString(CultureInfo.InvariantCulture)
 
                 Select Case ControllAdd0
                     Case Is = (chbObject.Checked And chbDate.Checked)
                         ' row_ex5 finds any stored value at this object, date and depth. Only when
                         ' one exists are the mapped columns checked one parameter at a time.
-                        row_ex5 = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value)
+                        row_ex5 = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & depthTxt)
                     Case Is = (Not chbObject.Checked And chbDate.Checked)
-                        row_ex5 = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value)
+                        row_ex5 = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & depthTxt)
                     Case Is = (chbObject.Checked And Not chbDate.Checked)
-                        row_ex5 = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value)
+                        row_ex5 = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & depthTxt)
                     Case Is = (Not chbObject.Checked And Not chbDate.Checked)
-                        row_ex5 = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value)
+                        row_ex5 = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & depthTxt)
                 End Select
 
                 If row_ex5.Count > 0 Then
@@ -719,13 +721,13 @@ Partial Public Class fInklinoEdit
                             Case Is = IncA
                                 Select Case ControllAdd0
                                     Case Is = (chbObject.Checked And chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & IncA & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & depthTxt & " AND Parameter = '" & IncA & "'")
                                     Case Is = (Not chbObject.Checked And chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & IncA & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & depthTxt & " AND Parameter = '" & IncA & "'")
                                     Case Is = (chbObject.Checked And Not chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & IncA & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & depthTxt & " AND Parameter = '" & IncA & "'")
                                     Case Is = (Not chbObject.Checked And Not chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & IncA & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & depthTxt & " AND Parameter = '" & IncA & "'")
                                 End Select
 
                                 ' LightYellow marks a value already stored for this object, date,
@@ -738,13 +740,13 @@ Partial Public Class fInklinoEdit
                             Case Is = IncB
                                 Select Case ControllAdd0
                                     Case Is = (chbObject.Checked And chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & IncB & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & depthTxt & " AND Parameter = '" & IncB & "'")
                                     Case Is = (Not chbObject.Checked And chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & IncB & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & depthTxt & " AND Parameter = '" & IncB & "'")
                                     Case Is = (chbObject.Checked And Not chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & IncB & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & depthTxt & " AND Parameter = '" & IncB & "'")
                                     Case Is = (Not chbObject.Checked And Not chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & IncB & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & depthTxt & " AND Parameter = '" & IncB & "'")
                                 End Select
 
                                 If row_ex_char.Count > 0 Then
@@ -754,13 +756,13 @@ Partial Public Class fInklinoEdit
                             Case Is = CumA
                                 Select Case ControllAdd0
                                     Case Is = (chbObject.Checked And chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & CumA & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & depthTxt & " AND Parameter = '" & CumA & "'")
                                     Case Is = (Not chbObject.Checked And chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & CumA & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & depthTxt & " AND Parameter = '" & CumA & "'")
                                     Case Is = (chbObject.Checked And Not chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & CumA & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & depthTxt & " AND Parameter = '" & CumA & "'")
                                     Case Is = (Not chbObject.Checked And Not chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & CumA & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & depthTxt & " AND Parameter = '" & CumA & "'")
                                 End Select
 
                                 If row_ex_char.Count > 0 Then
@@ -770,13 +772,13 @@ Partial Public Class fInklinoEdit
                             Case Is = CumB
                                 Select Case ControllAdd0
                                     Case Is = (chbObject.Checked And chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & CumB & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & depthTxt & " AND Parameter = '" & CumB & "'")
                                     Case Is = (Not chbObject.Checked And chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & CumB & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & depthTxt & " AND Parameter = '" & CumB & "'")
                                     Case Is = (chbObject.Checked And Not chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & CumB & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & depthTxt & " AND Parameter = '" & CumB & "'")
                                     Case Is = (Not chbObject.Checked And Not chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & CumB & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & depthTxt & " AND Parameter = '" & CumB & "'")
                                 End Select
 
                                 If row_ex_char.Count > 0 Then
@@ -786,13 +788,13 @@ Partial Public Class fInklinoEdit
                             Case Is = displacement_discrete
                                 Select Case ControllAdd0
                                     Case Is = (chbObject.Checked And chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & displacement_discrete & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & depthTxt & " AND Parameter = '" & displacement_discrete & "'")
                                     Case Is = (Not chbObject.Checked And chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & displacement_discrete & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & depthTxt & " AND Parameter = '" & displacement_discrete & "'")
                                     Case Is = (chbObject.Checked And Not chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & displacement_discrete & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & depthTxt & " AND Parameter = '" & displacement_discrete & "'")
                                     Case Is = (Not chbObject.Checked And Not chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & displacement_discrete & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & depthTxt & " AND Parameter = '" & displacement_discrete & "'")
                                 End Select
 
                                 If row_ex_char.Count > 0 Then
@@ -802,13 +804,13 @@ Partial Public Class fInklinoEdit
                             Case Is = displacement_cumulative
                                 Select Case ControllAdd0
                                     Case Is = (chbObject.Checked And chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & displacement_cumulative & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & depthTxt & " AND Parameter = '" & displacement_cumulative & "'")
                                     Case Is = (Not chbObject.Checked And chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & displacement_cumulative & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(dtpNewData.Value, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & depthTxt & " AND Parameter = '" & displacement_cumulative & "'")
                                     Case Is = (chbObject.Checked And Not chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & displacement_cumulative & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(cbObjectNewData.SelectedItem).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & depthTxt & " AND Parameter = '" & displacement_cumulative & "'")
                                     Case Is = (Not chbObject.Checked And Not chbDate.Checked)
-                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & dgvNewData.Rows(i).Cells(colDepth).Value & " AND Parameter = '" & displacement_cumulative & "'")
+                                        row_ex_char = dbDataSet.Select("Object = '" & Convert.ToString(dgvNewData.Rows(i).Cells(colObj).Value).Replace("'", "''") & "' AND myDate = '" & Format(CDate(dgvNewData.Rows(i).Cells(colData).Value), "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & depthTxt & " AND Parameter = '" & displacement_cumulative & "'")
                                 End Select
 
                                 If row_ex_char.Count > 0 Then
