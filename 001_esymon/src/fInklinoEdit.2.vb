@@ -456,6 +456,9 @@ Partial Public Class fInklinoEdit
 
         'first create new OID
         Dim mycmd As New MySqlCommand("START TRANSACTION;", conn)
+        ' A statement that fails leaves no open connection behind. Close rolls back an unfinished
+        ' transaction.
+        Try
         conn.Open()
         mycmd.ExecuteNonQuery()
         sSQL = "INSERT INTO Objects_pnts ( OID, OrigID, Short_name, Area, Type, Lat_dec, Lon_dec, Tube, Mouth, Stope, MetricPoint, Azimuth, Depth, Description ) VALUES ( null, null, @Short_name, @Area, @Type, @Lat_dec, @Lon_dec, '" + sTube + "', '" + sMouth + "', '" + sStope + "', " + sMetricPoint + ", " + sAzimuth + ", @Depth, " + sDesc + " );"
@@ -510,6 +513,9 @@ Partial Public Class fInklinoEdit
         conn.Open()
         mycmd.ExecuteNonQuery()
         conn.Close()
+        Finally
+            If conn.State = ConnectionState.Open Then conn.Close()
+        End Try
 
         ReadObject(sArea, sTypMon)
 
