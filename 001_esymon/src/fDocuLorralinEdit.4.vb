@@ -338,6 +338,7 @@ Partial Public Class fDocuLorralinEdit
                 client.Connect()
                 ' GetDirectoryName returns backslashes on Windows, so they are turned into "/".
                 ' For example, "Area/Object/test.doc" lists "/" + sFTPSubDir + "Area/Object".
+                If Not client.Exists("/" & PublicSubsFcsVars.sFTPSubDir & Path.GetDirectoryName(fileUri).Replace("\", "/")) Then Return False
                 Dim aFiles = client.ListDirectory("/" & PublicSubsFcsVars.sFTPSubDir & Path.GetDirectoryName(fileUri).Replace("\", "/"))
                 Dim dataList As List(Of SftpFile) = aFiles.Cast(Of SftpFile).ToList
                 Dim List As List(Of String) = New List(Of String)
