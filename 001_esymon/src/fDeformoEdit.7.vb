@@ -388,6 +388,7 @@ Partial Public Class fDeformoEdit
                 sftp.Connect()
                 ' Windows separators from Path.GetDirectoryName are turned into "/" for the SFTP
                 ' server, e.g. "O12\a.pdf" lists "/" + sFTPSubDir + "O12".
+                If Not sftp.Exists("/" + sFTPSubDir + Path.GetDirectoryName(fileUri).Replace("\", "/")) Then Return False
                 Dim files As List(Of SftpFile) = sftp.ListDirectory("/" + sFTPSubDir + Path.GetDirectoryName(fileUri).Replace("\", "/"), Nothing).Cast(Of SftpFile)().ToList()
                 Dim fileNames As New List(Of String)
                 For Each file As SftpFile In files
