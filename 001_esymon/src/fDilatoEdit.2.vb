@@ -231,6 +231,9 @@ Partial Public Class fDilatoEdit
                 Dim rTmpCmd As New MySqlCommand("START TRANSACTION;", conn)
                 ' The connection is opened by hand so that the adapter below reuses this session;
                 ' LAST_INSERT_ID is per session and would not return the new OID from another one.
+                ' A statement that fails leaves no open connection behind. Close rolls back an
+                ' unfinished transaction.
+                Try
                 conn.Open()
                 rTmpCmd.ExecuteNonQuery()
 
@@ -323,6 +326,9 @@ Partial Public Class fDilatoEdit
                 conn.Open()
                 rTmpCmd.ExecuteNonQuery()
                 conn.Close()
+                Finally
+                    If conn.State = ConnectionState.Open Then conn.Close()
+                End Try
 
                 '---------------------------------------------------------------------------------------------------
                 'fill the list of Areas and Monits edited
@@ -518,6 +524,7 @@ Partial Public Class fDilatoEdit
                     Dim rTmpCmd As New MySqlCommand("START TRANSACTION;", conn)
                     ' Opened by hand for the same reason as in the single insert: LAST_INSERT_ID
                     ' must be read on the session that did the insert.
+                    Try
                     conn.Open()
                     rTmpCmd.ExecuteNonQuery()
 
@@ -584,6 +591,9 @@ Partial Public Class fDilatoEdit
                     conn.Open()
                     rTmpCmd.ExecuteNonQuery()
                     conn.Close()
+                    Finally
+                        If conn.State = ConnectionState.Open Then conn.Close()
+                    End Try
 
                 Next
 
