@@ -59,4 +59,52 @@ Public Class InklinoEditTests
                          Lines(Table("SELECT p.Short_name, r.RL FROM Objects_pnts p JOIN ObjectsRL r ON r.OID = p.OID WHERE p.Area = @A ORDER BY p.Short_name;", "@A", a.Name)))
         End Using
     End Sub
+
+    ''' <summary>
+    ''' The check of a pasted set while a reading of the day is stored (at another depth): a column
+    ''' not imported may have empty cells, and a depth with the decimal comma of the culture is read
+    ''' as a number.
+    ''' </summary>
+    <Theory>
+    <InlineData("", "Cum. A|Cum. B|Inc. A|Inc. B|Note", "0.5|1.1|2.1|0.1|0.2|")>
+    <InlineData("cs-CZ", "Cum. A|Cum. B|Inc. A|Inc. B", "0,5|1,1|2,1|0,1|0,2")>
+    Public Sub PastedSetPassesTheCheck(sCulture As String, sHead As String, sValues As String)
+        Dim ci = Threading.Thread.CurrentThread.CurrentCulture
+        Using a As New TestArea("T_inkcheck", "fInklinoEdit"), d As New Dialogs
+            Exec("UPDATE SampleTab SET Depth = 1.5 WHERE SID = @S;", "@S", a.Sample(a.AddObject("INK1", 0.5), "2024-03-01", "CumA", "=", 1))
+            Clipboard.SetText(Rows(LocRM.GetString("myName") & "|" & LocRM.GetString("myDate") & "|Depth|" & sHead, "-|-|m" & String.Concat(sHead.Split("|"c).Select(Function(x) "|mm")),
+                                   "INK1|2024-03-01|" & sValues))
+            Try
+                If sCulture <> "" Then Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(sCulture)
+                Using f As New fInklinoEdit
+                    f.Show()
+                    f.TabControl1.SelectedTab = f.tpData
+                    f.cbAuthor.SelectedItem = "Tester"
+                    f.btPasteNewData.PerformClick()
+                    f.btCheckNewData.PerformClick()
+                    Assert.Equal(LocRM.GetString("sMsg14_fInklinoEdit"), f.myStatusLabel.Text)
+                End Using
+            Finally
+                Threading.Thread.CurrentThread.CurrentCulture = ci
+            End Try
+            Assert.Equal({LocRM.GetString("sMsg35_fInklinoEdit")}, d.Texts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BatchRowThatTheDatabaseRefusesLeavesTheConnectionClosed()
+        Using a As New TestArea("T_inkbatch2", "fInklinoEdit"), d As New Dialogs
+            a.OrderRow()
+            Clipboard.SetText(Rows(String.Join("|", {LocRM.GetString("myName"), "Longitude_X", "Latitude_Y", LocRM.GetString("sLbl6_fAdd_Object"), LocRM.GetString("myDate")}),
+                                   "B1|10|20|300|2024-01-05", "B2|11|1,234.5|301|2024-01-05"))
+            Using f As New fInklinoEdit
+                f.Show()
+                Reveal(f.btAddBHs)
+                f.btPaste.PerformClick()
+                Assert.ThrowsAny(Of MySqlException)(Sub() f.btAddBHs.PerformClick())
+            End Using
+            Assert.Equal(ConnectionState.Closed, conn.State)
+            Assert.Equal({"B1"}, Lines(Table("SELECT Short_name FROM Objects_pnts WHERE Area = @A;", "@A", a.Name)))
+        End Using
+    End Sub
 End Class
