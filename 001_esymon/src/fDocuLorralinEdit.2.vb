@@ -272,6 +272,8 @@ Partial Public Class fDocuLorralinEdit
         SQLCommand = New MySqlCommand(sql, conn)
         SQLCommand.Parameters.AddWithValue("@Name", newName)
         SQLCommand.Parameters.AddWithValue("@Area", newArea)
+        ' A statement that fails leaves no open connection behind.
+        Try
         conn.Open()
         SQLCommand.ExecuteNonQuery()
         conn.Close()
@@ -294,6 +296,9 @@ Partial Public Class fDocuLorralinEdit
             SQLCommand.ExecuteNonQuery()
             conn.Close()
         End If
+        Finally
+            If conn.State = ConnectionState.Open Then conn.Close()
+        End Try
 
         ' The list is reloaded for the area and type just written, so the new point shows up.
         ReadObject(newArea, newMonit)
@@ -504,6 +509,7 @@ Partial Public Class fDocuLorralinEdit
             SQLCommand = New MySqlCommand(sql, conn)
             SQLCommand.Parameters.AddWithValue("@Name", newName)
             SQLCommand.Parameters.AddWithValue("@Area", newArea)
+            Try
             conn.Open()
             SQLCommand.ExecuteNonQuery()
             conn.Close()
@@ -526,6 +532,9 @@ Partial Public Class fDocuLorralinEdit
                 SQLCommand.ExecuteNonQuery()
                 conn.Close()
             End If
+            Finally
+                If conn.State = ConnectionState.Open Then conn.Close()
+            End Try
 
         Next
 
