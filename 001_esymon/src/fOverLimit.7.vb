@@ -400,6 +400,8 @@ Partial Public Class fOverLimit
         If myTable.Rows.Count = 1 Then
             cbConvergMonit.SelectedItem = myTable.Rows(0).Item("myType")
             cbConvergMonit.Enabled = False
+        Else
+            cbConvergMonit.Enabled = True
         End If
 
     End Sub
