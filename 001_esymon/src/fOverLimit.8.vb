@@ -568,6 +568,8 @@ Partial Public Class fOverLimit
         If dtTypMon.Rows.Count = 1 Then
             cbSurveyMonit.SelectedItem = dtTypMon.Rows(0)("myType")
             cbSurveyMonit.Enabled = False
+        Else
+            cbSurveyMonit.Enabled = True
         End If
     End Sub
 
