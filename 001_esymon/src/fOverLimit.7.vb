@@ -362,7 +362,7 @@ Partial Public Class fOverLimit
 
         'And populate Combobox with areas
         For i = 0 To dtArea.Rows.Count - 1
-            cbConvergArea.Items.Add(dtArea.Rows(i).Item("Area").ToString)
+            If Not cbConvergArea.Items.Contains(dtArea.Rows(i).Item("Area").ToString) Then cbConvergArea.Items.Add(dtArea.Rows(i).Item("Area").ToString)
         Next
 
         If dtArea.Rows.Count = 1 Then
