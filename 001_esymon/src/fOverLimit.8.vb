@@ -526,7 +526,7 @@ Partial Public Class fOverLimit
         dtSurveyArea.Clear()
         daArea.Fill(dtSurveyArea)
         For i As Integer = 0 To dtSurveyArea.Rows.Count - 1
-            cbSurveyArea.Items.Add(dtSurveyArea.Rows(i)("Area").ToString)
+            If Not cbSurveyArea.Items.Contains(dtSurveyArea.Rows(i)("Area").ToString) Then cbSurveyArea.Items.Add(dtSurveyArea.Rows(i)("Area").ToString)
         Next
     End Sub
 
