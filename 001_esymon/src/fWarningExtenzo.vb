@@ -554,15 +554,15 @@ Public Class fWarningExtenzo
 
     Private Sub ColorAvalues(dgv As DataGridView)
         For i = 0 To dgv.Rows.Count - 1
-            ' Both cells are converted to Integer before comparing, so fractions are rounded away.
-            ' For example, Δp 2.4 against a limit of 2 is not painted. A row with no limit is never painted.
+            ' Both cells are compared as Double, so fractions count: Δp 2.4 against a limit of 2 is
+            ' painted. A row with no limit is never painted.
             If Not IsDBNull(dgv.Rows(i).Cells(4).Value) AndAlso checkSituation(dgv.Rows(i).Cells(3).Value, ">", dgv.Rows(i).Cells(4).Value) = True Then
                 dgv.Rows(i).Cells(3).Style.BackColor = Color.Red
             End If
         Next
     End Sub
 
-    Private Function checkSituation(val1 As Integer, inputOperator As String, val2 As Integer) As Boolean
+    Private Function checkSituation(val1 As Double, inputOperator As String, val2 As Double) As Boolean
         ' Any other operator returns False.
         Select Case inputOperator
             Case ">"
