@@ -476,9 +476,13 @@ Public Class fWarningSurvey
         Dim dtFirst As New DataTable
         dtFirst.Clear()
         da.Fill(dtFirst)
+        ' Sorted by object and OID, so the rows of one point are consecutive even when two points
+        ' share a name.
+        dtFirst.DefaultView.Sort = "Object, OID, myDate"
+        dtFirst = dtFirst.DefaultView.ToTable()
 
-        ' The LastDate subquery takes each OID's latest date for any parameter. X, Y and Z must
-        ' all exist on that date for the point to be complete.
+        ' The LastDate subquery takes each OID's latest date for any parameter. A coordinate
+        ' missing on that date stays NaN below, and so do the displacements that need it.
         sSQL = "SELECT vSampleValue_" & UserName & ".SID, vSampleValue_" & UserName & ".OID, vSampleValue_" &
         UserName & ".Object, vSampleValue_" & UserName & ".myDate, vSampleValue_" & UserName & ".myType, vSampleValue_" & UserName & ".Area, vSampleValue_" &
         UserName & ".Parameter, vSampleValue_" & UserName & ".ValPar, Objects_pnts.Tube, Objects_pnts.Mouth, Objects_pnts.MetricPoint FROM vSampleValue_" &
@@ -556,14 +560,15 @@ Public Class fWarningSurvey
         column.DataType = Type.GetType("System.String")
         dtSurveyMiss.Columns.Add(column)
 
-        ' Rows are taken three at a time as one point's X, Y and Z at its zero date. This relies
-        ' on the query returning exactly those three rows per point, ordered by Object, so that
-        ' row i of each group also supplies the OID, name and date.
-        For i As Integer = 0 To dtFirst.Rows.Count - 1 Step 3
-            ' These are declared inside the loop without an initializer, so in VB they keep the
-            ' previous point's values if a group lacks one of the three parameters.
-            Dim dX, dY, dZ As Double
-            For j As Integer = 0 To 2
+        ' The rows of one point at its zero date are consecutive. A point is handled at its first
+        ' row, which also supplies the OID, name and date.
+        For i As Integer = 0 To dtFirst.Rows.Count - 1
+            If i > 0 AndAlso dtFirst.Rows(i)("OID").Equals(dtFirst.Rows(i - 1)("OID")) Then Continue For
+            ' A coordinate missing from the zero reading stays NaN, and so do the displacements
+            ' that need it.
+            Dim dX As Double = Double.NaN, dY As Double = Double.NaN, dZ As Double = Double.NaN
+            For j As Integer = 0 To dtFirst.Rows.Count - 1 - i
+                If Not dtFirst.Rows(i + j)("OID").Equals(dtFirst.Rows(i)("OID")) Then Exit For
                 If CBool(dtFirst.Rows(i + j)("Parameter") = sColumnX) = True Then
                     dX = dtFirst.Rows(i + j)("ValPar")
                 ElseIf CBool(dtFirst.Rows(i + j)("Parameter") = sColumnY) = True Then
@@ -572,14 +577,12 @@ Public Class fWarningSurvey
                     dZ = dtFirst.Rows(i + j)("ValPar")
                 End If
             Next
-            ' Each point of the zero set must have X, Y and Z rows at its latest date. An empty
-            ' match makes the (0) index throw.
             Dim drDispFirstX() As DataRow = dtLast.Select("OID = '" & dtFirst.Rows(i)("OID") & "' AND Parameter = '" & sColumnX & "'")
-            Dim dXlast As Double = drDispFirstX(0)("ValPar")
+            Dim dXlast As Double = If(drDispFirstX.Length > 0, CDbl(drDispFirstX(0)("ValPar")), Double.NaN)
             Dim drDispFirstY() As DataRow = dtLast.Select("OID = '" & dtFirst.Rows(i)("OID") & "' AND Parameter = '" & sColumnY & "'")
-            Dim dYlast As Double = drDispFirstY(0)("ValPar")
+            Dim dYlast As Double = If(drDispFirstY.Length > 0, CDbl(drDispFirstY(0)("ValPar")), Double.NaN)
             Dim drDispFirstZ() As DataRow = dtLast.Select("OID = '" & dtFirst.Rows(i)("OID") & "' AND Parameter = '" & sColumnZ & "'")
-            Dim dZlast As Double = drDispFirstZ(0)("ValPar")
+            Dim dZlast As Double = If(drDispFirstZ.Length > 0, CDbl(drDispFirstZ(0)("ValPar")), Double.NaN)
             ' Differences are zero minus latest, scaled by 1000 and rounded to whole millimetres.
             ' Example: ΔX = 0.003 and ΔY = 0.004 give √0.000025 = 0.005, so Δp = 5.
             Dim dDeltaP As Double = Math.Round(((dX - dXlast) ^ 2 + (dY - dYlast) ^ 2) ^ 0.5 * 1000, 0)
@@ -594,8 +597,8 @@ Public Class fWarningSurvey
             ' degrees 0–360. Atan of the absolute ratio gives a first-quadrant angle, and each
             ' case shifts it into its quadrant: ΔX = 1, ΔY = 1 gives 45; ΔX = 1, ΔY = -1 gives
             ' 135; ΔX = -1, ΔY = -1 gives 225; ΔX = -1, ΔY = 1 gives 315. No movement reports 0,
-            ' the same as due +Y. Every sign combination is covered, so dAzimuth is always set.
-            Dim dAzimuth As Double
+            ' the same as due +Y. A NaN displacement matches no case and leaves dAzimuth NaN.
+            Dim dAzimuth As Double = Double.NaN
             Select Case True
                 Case (dX - dXlast) = 0 And (dY - dYlast) > 0
                     dAzimuth = 0
@@ -617,8 +620,9 @@ Public Class fWarningSurvey
                     dAzimuth = 180 + Math.Abs(Math.Atan((dX - dXlast) / (dY - dYlast))) * 180 / Math.PI
             End Select
 
-            ' The latest-measurement date is taken from the Z row.
-            Dim dLastMeas As Date = drDispFirstZ(0)("myDate")
+            ' The latest-measurement date is taken from any of the point's rows at that date.
+            Dim drLast() As DataRow = dtLast.Select("OID = '" & dtFirst.Rows(i)("OID") & "'")
+            Dim dLastMeas As Object = If(drLast.Length > 0, drLast(0)("myDate"), DBNull.Value)
             ' A point with no limit row goes to the missing-limits list instead of the warning
             ' table.
             Dim drLimits() As DataRow = dtLimits.Select("OID =  '" & dtFirst.Rows(i)("OID") & "'")
@@ -646,9 +650,9 @@ Public Class fWarningSurvey
                 dtWarnTable.Rows.Add(newRow)
             End If
 
-            ' The bar receives the row index, which grows by 3 per point. The Maximum of point
-            ' count × 3, set before the thread started, keeps it in range as long as each point
-            ' has its three rows.
+            ' The bar receives the row index, which grows by the rows of each point. The Maximum
+            ' of point count × 3, set before the thread started, keeps it in range as long as each
+            ' point has at most three rows.
             IncProgBar(tsProgress, i)
         Next
         dtWarnTable.AcceptChanges()
@@ -700,8 +704,8 @@ Public Class fWarningSurvey
         Dim dtTmp10 As DataTable = dtWarningTable.Clone
         ' The largest Δp comes first.
         Dim drTmp() As DataRow = dtWarningTable.Select("", "Delta_p DESC")
-        ' At most ten rows are taken: with 4 rows, X becomes 3 and all 4 are copied. This is only
-        ' called with at least one row, so X is never negative.
+        ' At most ten rows are taken: with 4 rows, X becomes 3 and all 4 are copied. With no rows
+        ' X is -1 and nothing is copied.
         Dim X As Integer = 9
         If X > dtTmp2.Rows.Count - 1 Then
             X = dtTmp2.Rows.Count - 1
@@ -724,10 +728,9 @@ Public Class fWarningSurvey
 
     Private Sub ColorAvalues(dgv As DataGridView)
         For i As Integer = 0 To dgv.Rows.Count - 1
-            ' Both values are converted to Integer before comparing, rounding to nearest with ties
-            ' to even. A limit of 4.6 becomes 5, and a Δp of 5 is then not above it. Only a
-            ' strictly greater value is marked red.
-            If checkSituation(dgv.Rows(i).Cells(3).Value, ">", dgv.Rows(i).Cells(7).Value) = True Then
+            ' Both values are compared as Double, so a Δp of 5 is above a limit of 4.6. Only a
+            ' strictly greater value is marked red, and a row with no limit never.
+            If Not IsDBNull(dgv.Rows(i).Cells(7).Value) AndAlso checkSituation(dgv.Rows(i).Cells(3).Value, ">", dgv.Rows(i).Cells(7).Value) = True Then
                 dgv.Rows(i).Cells(3).Style.BackColor = Color.Red
             End If
         Next
@@ -736,7 +739,7 @@ Public Class fWarningSurvey
     ''' <summary>
     ''' An unknown operator returns False.
     ''' </summary>
-    Private Function checkSituation(val1 As Integer, inputOperator As String, val2 As Integer) As Boolean
+    Private Function checkSituation(val1 As Double, inputOperator As String, val2 As Double) As Boolean
         Select Case inputOperator
             Case ">"
                 Return val1 > val2
@@ -889,7 +892,7 @@ Public Class fWarningSurvey
             ColorAvalues(dgvWarning)
             ' bNacitani is cleared only here, in both branches, so cbMonit changes are ignored
             ' until a calculation has finished.
-            If dtWarningTable Is Nothing OrElse dtWarningTable.Rows.Count = 0 Then
+            If dtWarningTable Is Nothing Then
                 myStatusLabel.Text = LocRM.GetString("Ready")
                 StatusStrip1.Refresh()
                 Cursor.Current = Cursors.Default
