@@ -76,6 +76,12 @@ Public Class ExportAdminTests
                 Assert.Equal({"P1 Cl 12 " & LocRM.GetString("Maximum"), "P1 Cl <0.5 " & LocRM.GetString("Minimum"), "P1 Cl 10 " & LocRM.GetString("Maximum")},
                              Grid(f.dgvMinMax, "Object", "Parameter", "Value", "Min_max"))
                 Assert.Equal({"P1"}, f.lvObjekty.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+                ' A day without values: the crossings listed before are gone.
+                f.chbDate.Checked = True
+                f.dtpFrom.Value = #2024-02-01# : f.dtpTo.Value = #2024-02-01#
+                f.btView.PerformClick()
+                Assert.Equal(0, f.dgvMinMax.Rows.Count)
+                Assert.Empty(f.lvObjekty.Items)
             End Using
             Assert.Empty(d.Texts)
         End Using
@@ -101,6 +107,50 @@ Public Class ExportAdminTests
                 f.btInclinoView.PerformClick()
                 Assert.Equal({"I1 T_ex_incl_type T_ex_incl 05/10/2024 00:00:00 5", "I1 T_ex_incl_type T_ex_incl 05/20/2024 00:00:00 5"},
                              Grid(f.dgvInclinoLimits, {"myObject", "TypMon", "Area", "myDate", "Movement"}.Select(Function(k) LocRM.GetString(k)).ToArray))
+            End Using
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SurveyTabPaintsAMovementOverAFractionalLimitFromALatestMeasurementWithoutZAndListsAPointWithoutMax()
+        Using a As New TestArea("T_ex_survey", "fSurveyEdit"), d As New Dialogs
+            Dim o1 = a.AddObject("S1"), o2 = a.AddObject("S2")
+            ' S1 moved 3 mm in X and 4 mm in Y by 5 October, and on 9 October only X and Y were measured again; S2 stayed.
+            For Each m In {({o1, "2024-10-01", 100, 200, 50, 1}), ({o1, "2024-10-05", 100.003, 200.004, 50, 0}), ({o2, "2024-10-01", 300, 400, 60, 1}), ({o2, "2024-10-05", 300, 400, 60, 0}), ({o1, "2024-10-09", 100.003, 200.004})}
+                Dim iSID = a.Sample(CInt(m(0)), CStr(m(1)))
+                For k = 2 To m.Length - 1
+                    Exec("INSERT INTO ValueTab (SID, Parameter, Operator, ValPar) VALUES (@S, @P, '=', @V);", "@S", iSID, "@P", {"X_survey", "Y_survey", "Z_survey", "Zero_flag"}(k - 2), "@V", m(k))
+                Next
+            Next
+            Exec("INSERT INTO ParamObjectLimit (PID, Param_name, OID, Short_name, Area, Limit_type, Max) VALUES (29, 'displacement', @O, 'S1', @A, @T, 4.6), (29, 'displacement', @P, 'S2', @A, @T, NULL);", "@O", o1, "@P", o2, "@A", a.Name, "@T", a.Type)
+            Using f As New fOverLimit(a.Name)
+                f.Show()
+                Reveal(f.btSurveyView)
+                f.btSurveyView.PerformClick()
+                Assert.True(WaitFor(Function() f.dgvSurveyWarning.Rows.Count > 0 AndAlso f.dgvSurveyWarning.Columns(3).HeaderText <> "Delta_p"))
+                Assert.Equal({"S1 5 4.6 Red", "S2 0  0"}, f.dgvSurveyWarning.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join(" ", r.Cells(0).Value, r.Cells(3).Value, r.Cells(7).Value, r.Cells(3).Style.BackColor.Name)))
+            End Using
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ExtensometerTabPaintsEveryMovementOverItsLimitAlsoByAFractionAndListsAPointWithoutLimit()
+        Using a As New TestArea("T_ex_extenso", "fExtenzoEdit"), d As New Dialogs
+            ' Movements (zero reading minus the last one) of 5, 3, 2.4 and 0 mm; X4 has no limit.
+            For Each p In {({"X1", 5}), ({"X2", 7}), ({"X3", 7.6}), ({"X4", 10})}
+                Dim o = a.AddObject(p(0))
+                Exec("INSERT INTO ValueTab (SID, Parameter, Operator, ValPar) VALUES (@S, 'displacement', '=', 10);", "@S", a.Sample(o, "2024-03-01", "Zero_flag", "=", 1))
+                Exec("INSERT INTO ValueTab (SID, Parameter, Operator, ValPar) VALUES (@S, 'displacement', '=', @V);", "@S", a.Sample(o, "2024-03-10", "Zero_flag", "=", 0), "@V", p(1))
+                If p(0) <> "X4" Then Exec("INSERT INTO ParamObjectLimit (PID, Param_name, OID, Short_name, Area, Limit_type, Max) VALUES (29, 'displacement', @O, @N, @A, @T, 2);", "@O", o, "@N", p(0), "@A", a.Name, "@T", a.Type)
+            Next
+            Using f As New fOverLimit(a.Name)
+                f.Show()
+                Reveal(f.btExtensoView)
+                f.btExtensoView.PerformClick()
+                Assert.True(WaitFor(Function() f.dgvExtensoTop10.DataSource IsNot Nothing))
+                Assert.Equal({"X1 Red", "X2 Red", "X3 Red", "X4 0"}, f.dgvExtensoWarning.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & " " & r.Cells(3).Style.BackColor.Name))
             End Using
             Assert.Empty(d.Texts)
         End Using
