@@ -10,11 +10,12 @@ Imports DocumentFormat.OpenXml.Spreadsheet
 Public Class MeteoDocsObjectsTests
     ''' <summary>
     ''' A ZENTRA ZL6 export as fMeteo reads it from row 3 on: row 3 headings in shared strings, then one
-    ''' row an hour from 2 June 10:00, the time in a custom date format, 15 numbers (air temperature in
-    ''' column I, pressure in K) with column C left out.
+    ''' row an hour from 2 June 10:00, the time in a custom date format, 19 numbers (air temperature in
+    ''' column I, pressure in K, the soil sensor of port 2 in S and T) with column C left out, and #N/A
+    ''' in column J at 11:00.
     ''' </summary>
     Private Shared Function Workbook() As String
-        Dim sFile = IO.Path.Combine(NewDir(), "T_meteo.xlsx"), sCols = "ABCDEFGHIJKLMNOP"
+        Dim sFile = IO.Path.Combine(NewDir(), "T_meteo.xlsx"), sCols = "ABCDEFGHIJKLMNOPQRST"
         Using oDoc = SpreadsheetDocument.Create(sFile, SpreadsheetDocumentType.Workbook)
             Dim wb = oDoc.AddWorkbookPart(), ws = wb.AddNewPart(Of WorksheetPart)(), oData As New SheetData
             ws.Worksheet = New Worksheet(oData)
@@ -22,13 +23,17 @@ Public Class MeteoDocsObjectsTests
             wb.AddNewPart(Of SharedStringTablePart)().SharedStringTable = New SharedStringTable(sCols.Select(Function(c) New SharedStringItem(New Text(If(c = "A"c, "Timestamp", "P" & c)))))
             wb.AddNewPart(Of WorkbookStylesPart)().Stylesheet = New Stylesheet(New NumberingFormats(New NumberingFormat With {.NumberFormatId = 164UI, .FormatCode = "dd.mm.yyyy hh:mm"}),
                                                                               New CellFormats(New CellFormat, New CellFormat With {.NumberFormatId = 164UI}))
-            oData.Append(New Row(Enumerable.Range(0, 16).Select(Function(k) New Cell With {.CellReference = sCols(k) & "3", .DataType = CellValues.SharedString, .CellValue = New CellValue(k.ToString)})) With {.RowIndex = 3UI})
+            oData.Append(New Row(Enumerable.Range(0, 20).Select(Function(k) New Cell With {.CellReference = sCols(k) & "3", .DataType = CellValues.SharedString, .CellValue = New CellValue(k.ToString)})) With {.RowIndex = 3UI})
             For h As Integer = 0 To 1
                 Dim r As New Row With {.RowIndex = CUInt(4 + h)}
                 r.Append(New Cell With {.CellReference = "A" & 4 + h, .StyleIndex = 1UI, .CellValue = New CellValue(New Date(2024, 6, 2, 10 + h, 0, 0).ToOADate.ToString(CultureInfo.InvariantCulture))})
-                For k As Integer = 1 To 15
+                For k As Integer = 1 To 19
                     Dim dVal As Double = If(k = 8, 21.5 + h, If(k = 10, 98.7 - h / 10, k))
-                    If k <> 2 Then r.Append(New Cell With {.CellReference = sCols(k) & 4 + h, .CellValue = New CellValue(dVal.ToString(CultureInfo.InvariantCulture))})
+                    If k = 9 AndAlso h = 1 Then
+                        r.Append(New Cell With {.CellReference = "J5", .DataType = CellValues.Error, .CellValue = New CellValue("#N/A")})
+                    ElseIf k <> 2 Then
+                        r.Append(New Cell With {.CellReference = sCols(k) & 4 + h, .CellValue = New CellValue(dVal.ToString(CultureInfo.InvariantCulture))})
+                    End If
                 Next
                 oData.Append(r)
             Next
@@ -39,7 +44,9 @@ Public Class MeteoDocsObjectsTests
     <Fact>
     Public Sub WeatherOfTwoStationsIsSavedWithoutTheBadRowAndNotTwice()
         Using a As New TestArea("T_meteo", "fMeteo"), d As New Dialogs With {.Yes = True}
-            a.AddObject("MS1") : a.AddObject("MS2")
+            a.AddObject("MS1")
+            ' MS2 has a soil sensor on port 2 only.
+            Exec("INSERT INTO Objects_data (OID, Short_name, Area, Parameter, ValPar) VALUES (@O, 'MS2', @A, '2', '0.3');", "@O", a.AddObject("MS2"), "@A", a.Name)
             Dim sFile = Workbook()
             d.Files.Enqueue(sFile)
             Using f As New fMeteo
@@ -62,6 +69,8 @@ Public Class MeteoDocsObjectsTests
                 f.cbDataSource.SelectedItem = "ZentraCloud - ZL6"
                 f.btImportData.PerformClick()
                 Assert.Equal({"Timestamp PB PC PF", "2024-06-02 10:00:00 1  5"}, {2, 3}.Select(Function(i) String.Join(" ", f.dgvImportData.Rows(i).Cells.Cast(Of DataGridViewCell).Take(4).Select(Function(c) c.Value))))
+                ' The calculated humidity (J of J plus P), empty beside #N/A, and port 2's water content and soil temperature (S, T).
+                Assert.Equal({"37.5 18 19", " 18 19"}, {3, 4}.Select(Function(i) String.Join(" ", f.dgvImportData.Rows(i).Cells.Cast(Of DataGridViewCell).Skip(8).Take(3).Select(Function(c) c.Value))))
                 f.dgvImportData.Rows(0).Cells(6).Value = "Temp" : f.dgvImportData.Rows(0).Cells(7).Value = "Pressure"
                 f.btAddData.PerformClick()
             End Using
