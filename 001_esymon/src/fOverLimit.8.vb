@@ -216,10 +216,10 @@ Partial Public Class fOverLimit
     End Function
 
     ''' <summary>
-    ''' Both values arrive as Integer, so fractional cell values and limits are rounded first, and
-    ''' 80.4 &gt; 80 is False. Any operator other than &gt;, &lt; or = never matches.
+    ''' Both values arrive as Double, so 80.4 &gt; 80 is True. Any operator other than &gt;, &lt; or =
+    ''' never matches.
     ''' </summary>
-    Private Function checkSituation(val1 As Integer, inputOperator As String, val2 As Integer) As Boolean
+    Private Function checkSituation(val1 As Double, inputOperator As String, val2 As Double) As Boolean
         Select Case inputOperator
             Case ">"
                 If val1 > val2 Then
