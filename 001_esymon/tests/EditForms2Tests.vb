@@ -276,6 +276,8 @@ Public Class EditForms2Tests
                     Exec("INSERT INTO ValueTab (SID, Parameter, Operator, ValPar) VALUES (@S, @P, '=', @V);", "@S", iSID, "@P", p(0), "@V", p(1))
                 Next
             Next
+            ' On 9 October only X and Y of S2 were measured: Δp comes from them and Δh stays empty.
+            Exec("INSERT INTO ValueTab (SID, Parameter, Operator, ValPar) VALUES (@S, 'X_survey', '=', 300.003), (@S, 'Y_survey', '=', 400.004);", "@S", a.Sample(o2, "2024-10-09"))
             Using f As New fSurveyEdit
                 f.Show()
                 Reveal(f.btSaveDatalog)
@@ -293,6 +295,7 @@ Public Class EditForms2Tests
                 Dim r = w.dgvWarning.Rows(0)
                 Assert.Equal({"S2", "5", "4"}, {r.Cells(0).Value, r.Cells(3).Value, r.Cells(7).Value}.Select(Function(o) CStr(o)))
                 Assert.Equal(Color.Red, r.Cells(3).Style.BackColor)
+                Assert.True(Double.IsNaN(CDbl(r.Cells(5).Value)))
                 Assert.Equal("S1", w.dgvSurveyMissing.Rows(0).Cells(1).Value)
             End Using
             Assert.Empty(d.Texts)
