@@ -3,6 +3,8 @@ Imports MySql.Data.MySqlClient
 Partial Public Class fHGEdit
     Inherits System.Windows.Forms.Form
 
+    Private fntExistingValue As Drawing.Font
+
     ''' <summary>
     ''' Every Exit Function returns False, because the function's own return value is never
     ''' assigned; only the last line returns result. A False result means the grid holds Salmon
@@ -389,7 +391,7 @@ Partial Public Class fHGEdit
                 If IsNumeric(cbChem3.Value) Then
 
                     ' These codes are not type-checked in this stage.
-                    If cbChem3.Value = 10001 Or cbChem3.Value = 10004 Or cbChem3.Value = 10005 Or cbChem3.Value = 10006 Or cbChem3.Value = 10007 Or cbChem3.Value = 10008 Or cbChem3.Value = 10000 Or cbChem3.Value = 10000 Or cbChem3.Value = 10011 Then
+                    If cbChem3.Value = 10001 Or cbChem3.Value = 10004 Or cbChem3.Value = 10005 Or cbChem3.Value = 10006 Or cbChem3.Value = 10007 Or cbChem3.Value = 10008 Or cbChem3.Value = 10000 Or cbChem3.Value = 10009 Or cbChem3.Value = 10011 Then
                         'nic se nekontroluje
                     ElseIf cbChem3.Value = 10003 Then
                         'Barva textu
@@ -871,20 +873,20 @@ Partial Public Class fHGEdit
             dtC.Clear()
             dra.Fill(dtC)
 
-            For i As Integer = 2 To dgvHGdata.Rows.Count - 1
+            For i As Integer = 2 To dgvChemData.Rows.Count - 1
                 Dim drT1() As DataRow
-                drT1 = dsa.Select("Short_name = '" & dgvHGdata.Rows(i).Cells(iMyName).Value.ToString & "'")
+                drT1 = dsa.Select("Short_name = '" & dgvChemData.Rows(i).Cells(iMyName).Value.ToString.Replace("'", "''") & "'")
                 Dim idLid As Integer = drT1.LastOrDefault.Item("OID")
 
                 Dim drT2() As DataRow
                 ' A row is flagged when ObjectsRL has no record for its object dated on or before
                 ' the sample date.
-                drT2 = dtC.Select("OID = " & idLid & " AND myDate <= '" & dgvHGdata.Rows(i).Cells(iDateTime).Value.ToString & "'", "myDate ASC")
+                drT2 = dtC.Select("OID = " & idLid & " AND myDate <= '" & dgvChemData.Rows(i).Cells(iDateTime).Value.ToString & "'", "myDate ASC")
 
                 'nemá načtené informace (zprůměrováno mi nezajímá)
                 If IsNothing(drT2.LastOrDefault) Then
-                    dgvHGdata.Rows(i).Cells(iMyName).Style.BackColor = Color.Salmon
-                    dgvHGdata.Rows(i).Cells(iMyName).ToolTipText = LocRM.GetString("sMsg107_fHGEdit")
+                    dgvChemData.Rows(i).Cells(iMyName).Style.BackColor = Color.Salmon
+                    dgvChemData.Rows(i).Cells(iMyName).ToolTipText = LocRM.GetString("sMsg107_fHGEdit")
                     result = False
                 End If
             Next
@@ -984,7 +986,7 @@ Partial Public Class fHGEdit
                                 ' The date is formatted to whole seconds to match the myDate text
                                 ' in the filter.
                                 Dim myCasSQL As String = Format(myCas, "yyyy-MM-dd HH:mm:ss")
-                                Dim myObj As String = dgvChemData.Rows(i).Cells(iMyName).Value.ToString
+                                Dim myObj As String = dgvChemData.Rows(i).Cells(iMyName).Value.ToString.Replace("'", "''")
 
                                 'Pokud je XLS nebo OD , DO
                                 arDataTable = dtParamTable.Select("PID = " & cbChem3.Value)
@@ -1008,8 +1010,8 @@ Partial Public Class fHGEdit
 
                                 If arDataTable.Count > 0 Then
                                     dgvChemData.Rows(i).Cells(j).Style.BackColor = Color.LightYellow
-                                    Dim newFont As Drawing.Font = New Drawing.Font(dgvChemData.Font, FontStyle.Italic)
-                                    dgvChemData.Rows(i).Cells(j).Style.Font = newFont
+                                    If fntExistingValue Is Nothing Then fntExistingValue = New Drawing.Font(dgvChemData.Font, FontStyle.Italic)
+                                    dgvChemData.Rows(i).Cells(j).Style.Font = fntExistingValue
                                 End If
 
                             End If
@@ -1019,7 +1021,7 @@ Partial Public Class fHGEdit
                                 Dim myCas As DateTime = DateTime.Parse(dgvChemData.Rows(i).Cells(iDateTime).Value.ToString)
                                 Dim myCasSQL As String = Format(myCas, "yyyy-MM-dd HH:mm:ss")
 
-                                Dim myObj As String = dgvChemData.Rows(i).Cells(iMyName).Value.ToString
+                                Dim myObj As String = dgvChemData.Rows(i).Cells(iMyName).Value.ToString.Replace("'", "''")
 
                                 'Pokud je XLS nebo OD , DO
                                 arDataTable = dtParamTable.Select("ParamUnitChem = '" & cbChem3.Value & "'")
@@ -1038,8 +1040,8 @@ Partial Public Class fHGEdit
 
                                 If arDataTable.Count > 0 Then
                                     dgvChemData.Rows(i).Cells(j).Style.BackColor = Color.LightYellow
-                                    Dim newFont As Drawing.Font = New Drawing.Font(dgvChemData.Font, FontStyle.Italic)
-                                    dgvChemData.Rows(i).Cells(j).Style.Font = newFont
+                                    If fntExistingValue Is Nothing Then fntExistingValue = New Drawing.Font(dgvChemData.Font, FontStyle.Italic)
+                                    dgvChemData.Rows(i).Cells(j).Style.Font = fntExistingValue
                                 End If
                             End If
 
