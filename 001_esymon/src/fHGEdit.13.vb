@@ -778,8 +778,8 @@ Partial Public Class fHGEdit
                             ' the import on their own.
                             If drCheck.Count > 0 Then
                                 dgvHGdata.Rows(xRow).Cells(xCol).Style.BackColor = Color.LightYellow
-                                Dim fontItalic As New System.Drawing.Font(Me.dgvHGdata.Font, FontStyle.Italic)
-                                dgvHGdata.Rows(xRow).Cells(xCol).Style.Font = fontItalic
+                                If fntExistingValue Is Nothing Then fntExistingValue = New System.Drawing.Font(Me.dgvHGdata.Font, FontStyle.Italic)
+                                dgvHGdata.Rows(xRow).Cells(xCol).Style.Font = fntExistingValue
                             End If
                         End If
                     End If
