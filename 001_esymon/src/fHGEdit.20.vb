@@ -210,6 +210,7 @@ Partial Public Class fHGEdit
     End Sub
 
     Private Sub btSaveHGdata_Click(sender As Object, e As EventArgs) Handles btSaveHGdata.Click
+        If bWorker.IsBusy Then Exit Sub
         If CheckImport(dgvHGdata, AddressOf CheckInputHG) Then SaveImport(UlozDataIntoDB_HG())
     End Sub
 
@@ -226,6 +227,7 @@ Partial Public Class fHGEdit
     End Sub
 
     Private Sub btSavChemData_Click(sender As Object, e As EventArgs) Handles btSavChemData.Click
+        If bWorker.IsBusy Then Exit Sub
         If CheckImport(dgvChemData, AddressOf CheckInputChem) Then SaveImport(UlozDataIntoDB_Chem())
     End Sub
 
