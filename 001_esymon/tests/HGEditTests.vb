@@ -64,6 +64,25 @@ Public Class HGEditTests
     End Sub
 
     <Fact>
+    Public Sub ChemicalValuesWithADescriptionAreAddedToTheStoredSampleOfTheirSecond()
+        Using a As New TestArea("T_hgchemsec", "fHGEdit"), d As New Dialogs
+            a.Sample(a.AddObject("C'1"), "2024-06-01 09:00:30", "Cl", "=", 12.5)
+            Using f = Open()
+                Reveal(f.btSavChemData)
+                f.cbMaterial.SelectedItem = LocRM.GetString("Water")
+                Clipboard.SetText(Rows(String.Join("|", {LocRM.GetString("myName"), LocRM.GetString("myDateTime"), LocRM.GetString("Staff"), LocRM.GetString("Method"),
+                                                         LocRM.GetString("Lab"), LocRM.GetString("LabNum"), LocRM.GetString("ValueType"), LocRM.GetString("Description"), "Cl (mg/l)", "NO3 (mg/l)"}),
+                                       "C'1|2024-06-01 09:00:30|Tester|ICP|LabX|17|1|clear|12.5|3.1", "C'1|2024-06-02 10:00|Tester|ICP|LabX|18|1||4|5"))
+                f.btPasChemData.PerformClick()
+                f.btSavChemData.PerformClick()
+                Assert.Equal(LocRM.GetString("sMsg5_fExtenzoEdit"), f.myStatusLabel.Text)
+            End Using
+            Assert.Empty(d.Texts)
+            Assert.Equal({"C'1 2024-06-01 09:00 Cl = 12.5", "C'1 2024-06-01 09:00 NO3 = 3.1", "C'1 2024-06-02 10:00 Cl = 4", "C'1 2024-06-02 10:00 NO3 = 5"}, Values(a))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub PastedDataWithAnEmptyFirstColumnKeepsItsColumns()
         Using a As New TestArea("T_hgpaste", "fHGEdit"), d As New Dialogs
             Using f = Open()
@@ -154,6 +173,44 @@ Public Class HGEditTests
             Assert.Equal({LocRM.GetString("sMsg97_fHGEdit") & vbCrLf & LocRM.GetString("sMsg106_fHGEdit")}, d.Texts)
             Assert.Equal({"L1 Alarm 1 Waterlevel 0.5 12", "L3 Alarm 1 Waterlevel 0.5 12"},
                          Lines(Table("SELECT Short_name, Limit_type, PID, Param_name, Min, Max FROM ParamObjectLimit WHERE Area = @A ORDER BY Short_name;", "@A", a.Name)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LimitsAddedToAStoredTypeKeepTheOtherObjectsLimitsAndEditedOnesReplaceTheStoredOnes()
+        Using a As New TestArea("T_hglimed", "fHGEdit"), d As New Dialogs
+            a.AddObject("L1") : a.AddObject("L2") : a.AddObject("L3")
+            Using f = Open()
+                Reveal(f.btSaveLimits)
+                Dim Check = Sub(s As String)
+                                For Each it As ListViewItem In f.lvObjectsLimitType.Items
+                                    it.Checked = it.SubItems(1).Text = s
+                                Next
+                            End Sub
+                Dim Waterlevel = Sub() f.lvParamsLimitType.Items.Cast(Of ListViewItem).Single(Function(it) it.SubItems(2).Text = "Waterlevel").Selected = True
+                f.rbCreateNewLimitType.Checked = True : f.tbNewLimitType.Text = "Owner's alarm"
+                Check("L1") : Waterlevel() : f.tbMinimumLimit.Text = "0,5" : f.tbMaximumLimit.Text = "12"
+                f.btSaveLimits.PerformClick()
+                ' L2 gets the limit too, through a table of the checked object.
+                f.rbEditExistingLimitType.Checked = True : f.cbLimitType.SelectedItem = "Owner's alarm"
+                Check("L2") : Waterlevel() : f.tbMinimumLimit.Text = "1" : f.tbMaximumLimit.Text = "5"
+                f.btCreateTable.PerformClick()
+                f.btSaveLimits.PerformClick()
+                ' The stored limits shown in the table are edited.
+                f.cbLimitType.SelectedItem = "Owner's alarm"
+                Check("L3") : Waterlevel()
+                f.dgvLimits.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(1).Value) = "L1").Cells(4).Value = 13
+                f.btSaveLimits.PerformClick()
+                Assert.Empty(d.Texts)
+                Assert.Equal({"L1 0.5 13", "L2 1 5"}, Lines(Table("SELECT Short_name, Min, Max FROM ParamObjectLimit WHERE Area = @A ORDER BY Short_name, Max;", "@A", a.Name)))
+                ' No limits entered: Yes to "Delete the limit?" deletes the type's limits of the parameter.
+                f.cbLimitType.SelectedItem = "Owner's alarm"
+                Check("L3") : Waterlevel() : f.btClearTableLimits.PerformClick()
+                f.tbMinimumLimit.Text = "" : f.tbMaximumLimit.Text = "" : d.Yes = True
+                f.btSaveLimits.PerformClick()
+            End Using
+            Assert.Equal({LocRM.GetString("sMsg98_fHGEdit")}, d.Texts)
+            Assert.Empty(Lines(Table("SELECT Short_name FROM ParamObjectLimit WHERE Area = @A;", "@A", a.Name)))
         End Using
     End Sub
 
