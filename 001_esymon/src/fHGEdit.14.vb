@@ -154,13 +154,13 @@ Partial Public Class fHGEdit
                     Dim foundSample As DataRow() = dt.Select("Short_name = '" & If(sSample, "").Replace("'", "''") & "'")
                     If foundSample.Length = 0 Then Exit Select
                     Dim iOID As Integer = foundSample(0)("OID")
-                    sSQL = "SELECT SID, OID, Object, myDate, Parameter FROM vSampleValue_" & PublicSubsFcsVars.UserName & " WHERE OID = " & iOID & " AND Area = '" & cbArea.SelectedItem & "' AND myType = '" & cbMonit.SelectedItem & "' AND myDate = '" & Format(tSampTime, "yyyy-MM-dd HH:mm") & "';"
+                    sSQL = "SELECT SID, OID, Object, myDate, Parameter FROM vSampleValue_" & PublicSubsFcsVars.UserName & " WHERE OID = " & iOID & " AND Area = '" & cbArea.SelectedItem & "' AND myType = '" & cbMonit.SelectedItem & "' AND myDate = '" & Format(tSampTime, "yyyy-MM-dd HH:mm:ss") & "';"
                     If iDepthcol >= 0 Then
                         If IsDBNull(dgvHGdata.Rows(iRVT).Cells(iDepthcol).Value) Then
                         ElseIf dgvHGdata.Rows(iRVT).Cells(iDepthcol).Value = "" Then
                         Else
                             Dim sDepth As String = CStr(dgvHGdata.Rows(iRVT).Cells(iDepthcol).Value)
-                            sSQL = "SELECT SID, OID, Object, myDate, Parameter, Depth FROM vSampleValue_" & PublicSubsFcsVars.UserName & " WHERE OID = " & iOID & " AND Area = '" & cbArea.SelectedItem & "' AND myType = '" & cbMonit.SelectedItem & "' AND myDate = '" & Format(tSampTime, "yyyy-MM-dd HH:mm") & "' AND Depth = " & SqlLiteral(sDepth.Replace(","c, "."c)) & ";"
+                            sSQL = "SELECT SID, OID, Object, myDate, Parameter, Depth FROM vSampleValue_" & PublicSubsFcsVars.UserName & " WHERE OID = " & iOID & " AND Area = '" & cbArea.SelectedItem & "' AND myType = '" & cbMonit.SelectedItem & "' AND myDate = '" & Format(tSampTime, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & SqlLiteral(sDepth.Replace(","c, "."c)) & ";"
                         End If
                     End If
                     adapter = New MySqlDataAdapter(sSQL, conn)
@@ -199,15 +199,15 @@ Partial Public Class fHGEdit
                                         Dim RelHL As Double
                                         Select Case sValue(0)
                                             Case "<"c
-                                                RelHL = RL - sValue.Substring(1, sValue.Length - 1)
+                                                RelHL = RL - Double.Parse(SqlNumber(sValue.Substring(1, sValue.Length - 1)), Globalization.CultureInfo.InvariantCulture)
                                                 Dim sRelHL = RelHL.ToString.Replace(","c, "."c)
                                                 sSQL = "INSERT INTO ValueTab (SID, Parameter, Operator, ValPar, Edited) VALUES (" & iSID & ", '" & foundRL_AL(0).Item("Absolute") & "', '>', " & sRelHL & ", '" & myEdited & "')$$"
                                             Case ">"c
-                                                RelHL = RL - sValue.Substring(1, sValue.Length - 1)
+                                                RelHL = RL - Double.Parse(SqlNumber(sValue.Substring(1, sValue.Length - 1)), Globalization.CultureInfo.InvariantCulture)
                                                 Dim sRelHL = RelHL.ToString.Replace(","c, "."c)
                                                 sSQL = "INSERT INTO ValueTab (SID, Parameter, Operator, ValPar, Edited) VALUES (" & iSID & ", '" & foundRL_AL(0).Item("Absolute") & "', '<', " & sRelHL & ", '" & myEdited & "')$$"
                                             Case Else
-                                                RelHL = RL - sValue
+                                                RelHL = RL - Double.Parse(SqlNumber(sValue), Globalization.CultureInfo.InvariantCulture)
                                                 Dim sRelHL = RelHL.ToString.Replace(","c, "."c)
                                                 sSQL = "INSERT INTO ValueTab (SID, Parameter, Operator, ValPar, Edited) VALUES (" & iSID & ", '" & foundRL_AL(0).Item("Absolute") & "', '=', " & sRelHL & ", '" & myEdited & "')$$"
                                         End Select
@@ -485,15 +485,15 @@ Partial Public Class fHGEdit
                                     Dim RelHL As Double
                                     Select Case sValue(0)
                                         Case "<"c
-                                            RelHL = RL - sValue.Substring(1, sValue.Length - 1)
+                                            RelHL = RL - Double.Parse(SqlNumber(sValue.Substring(1, sValue.Length - 1)), Globalization.CultureInfo.InvariantCulture)
                                             Dim sRelHL = RelHL.ToString.Replace(","c, "."c)
                                             sSQL = "INSERT INTO ValueTab (SID, Parameter, Operator, ValPar, Edited) VALUES (LAST_INSERT_ID(), '" & foundRL_AL(0).Item("Absolute") & "', '>', " & sRelHL & ", '" & myEdited & "')$$"
                                         Case ">"c
-                                            RelHL = RL - sValue.Substring(1, sValue.Length - 1)
+                                            RelHL = RL - Double.Parse(SqlNumber(sValue.Substring(1, sValue.Length - 1)), Globalization.CultureInfo.InvariantCulture)
                                             Dim sRelHL = RelHL.ToString.Replace(","c, "."c)
                                             sSQL = "INSERT INTO ValueTab (SID, Parameter, Operator, ValPar, Edited) VALUES (LAST_INSERT_ID(), '" & foundRL_AL(0).Item("Absolute") & "', '<', " & sRelHL & ", '" & myEdited & "')$$"
                                         Case Else
-                                            RelHL = RL - sValue
+                                            RelHL = RL - Double.Parse(SqlNumber(sValue), Globalization.CultureInfo.InvariantCulture)
                                             Dim sRelHL = RelHL.ToString.Replace(","c, "."c)
                                             sSQL = "INSERT INTO ValueTab (SID, Parameter, Operator, ValPar, Edited) VALUES (LAST_INSERT_ID(), '" & foundRL_AL(0).Item("Absolute") & "', '=', " & sRelHL & ", '" & myEdited & "')$$"
                                     End Select
