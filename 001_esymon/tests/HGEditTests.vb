@@ -64,21 +64,44 @@ Public Class HGEditTests
     End Sub
 
     <Fact>
-    Public Sub ChemicalValuesWithADescriptionAreAddedToTheStoredSampleOfTheirSecond()
+    Public Sub ChemistryWithADescriptionAndALevelIsAddedToTheStoredSampleOfItsSecond()
         Using a As New TestArea("T_hgchemsec", "fHGEdit"), d As New Dialogs
-            a.Sample(a.AddObject("C'1"), "2024-06-01 09:00:30", "Cl", "=", 12.5)
+            Dim o = a.AddObject("C'1")
+            a.Sample(o, "2024-06-01 09:00:30", "Cl", "=", 12.5)
+            Exec("INSERT INTO ObjectsRL (OID, myDate, RL) VALUES (@O, '2024-01-01', 300);", "@O", o)
             Using f = Open()
                 Reveal(f.btSavChemData)
                 f.cbMaterial.SelectedItem = LocRM.GetString("Water")
                 Clipboard.SetText(Rows(String.Join("|", {LocRM.GetString("myName"), LocRM.GetString("myDateTime"), LocRM.GetString("Staff"), LocRM.GetString("Method"),
-                                                         LocRM.GetString("Lab"), LocRM.GetString("LabNum"), LocRM.GetString("ValueType"), LocRM.GetString("Description"), "Cl (mg/l)", "NO3 (mg/l)"}),
-                                       "C'1|2024-06-01 09:00:30|Tester|ICP|LabX|17|1|clear|12.5|3.1", "C'1|2024-06-02 10:00|Tester|ICP|LabX|18|1||4|5"))
+                                                         LocRM.GetString("Lab"), LocRM.GetString("LabNum"), LocRM.GetString("ValueType"), LocRM.GetString("Description"), "Cl (mg/l)", "NO3 (mg/l)", "Waterlevel (m)"}),
+                                       "C'1|2024-06-01 09:00:30|Tester|ICP|LabX|17|1|clear|12.5|3.1|2,5", "C'1|2024-06-02 10:00|Tester|ICP|LabX|18|1||4|5|3,25"))
                 f.btPasChemData.PerformClick()
                 f.btSavChemData.PerformClick()
                 Assert.Equal(LocRM.GetString("sMsg5_fExtenzoEdit"), f.myStatusLabel.Text)
             End Using
             Assert.Empty(d.Texts)
-            Assert.Equal({"C'1 2024-06-01 09:00 Cl = 12.5", "C'1 2024-06-01 09:00 NO3 = 3.1", "C'1 2024-06-02 10:00 Cl = 4", "C'1 2024-06-02 10:00 NO3 = 5"}, Values(a))
+            Assert.Equal({"C'1 2024-06-01 09:00 Cl = 12.5", "C'1 2024-06-01 09:00 NO3 = 3.1", "C'1 2024-06-01 09:00 Waterlevel = 2.5", "C'1 2024-06-01 09:00 Waterlevel_abs = 297.5",
+                          "C'1 2024-06-02 10:00 Cl = 4", "C'1 2024-06-02 10:00 NO3 = 5", "C'1 2024-06-02 10:00 Waterlevel = 3.25", "C'1 2024-06-02 10:00 Waterlevel_abs = 296.75"}, Values(a))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LevelsWithADecimalCommaGetTheirAbsoluteLevelAlsoInAStoredSampleOfTheirSecond()
+        Using a As New TestArea("T_hgsec", "fHGEdit"), d As New Dialogs
+            Dim o = a.AddObject("H1")
+            a.Sample(o, "2024-05-01 10:00:30", "Temp_field", "=", 8)
+            Exec("INSERT INTO ObjectsRL (OID, myDate, RL) VALUES (@O, '2024-01-01', 300);", "@O", o)
+            Using f = Open()
+                Reveal(f.btSaveHGdata)
+                Clipboard.SetText(Rows(String.Join("|", {LocRM.GetString("myName"), LocRM.GetString("myDateTime"), LocRM.GetString("Method"), LocRM.GetString("ValueType"), "Temp_field (°C)", "Waterlevel (m)"}),
+                                       "H1|2024-05-01 10:00:30|GW|1|8|2,5", "H1|2024-05-02 10:00|GW|1|7|3,25"))
+                f.btPasHGdata.PerformClick()
+                f.btSaveHGdata.PerformClick()
+                Assert.Equal(LocRM.GetString("sMsg5_fExtenzoEdit"), f.myStatusLabel.Text)
+            End Using
+            Assert.Empty(d.Texts)
+            Assert.Equal({"H1 2024-05-01 10:00 Temp_field = 8", "H1 2024-05-01 10:00 Waterlevel = 2.5", "H1 2024-05-01 10:00 Waterlevel_abs = 297.5",
+                          "H1 2024-05-02 10:00 Temp_field = 7", "H1 2024-05-02 10:00 Waterlevel = 3.25", "H1 2024-05-02 10:00 Waterlevel_abs = 296.75"}, Values(a))
         End Using
     End Sub
 
