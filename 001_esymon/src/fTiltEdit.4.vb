@@ -86,10 +86,12 @@ Partial Public Class fTiltEdit
         da.Fill(dt)
 
         ' Exactly one matching point is required. With none or with duplicates, the limit boxes
-        ' and iOIDDatalogger keep their earlier values.
+        ' and iOIDDatalogger keep their earlier values, and the selection is cleared so that
+        ' saving asks for a logger first.
         If Not dt.Rows.Count = 1 Then
             Cursor.Current = Cursors.Default
             bUpload = False
+            cbObjectDatalog.SelectedIndex = -1
             Exit Sub
         End If
 
