@@ -98,7 +98,7 @@ Partial Public Class fTiltEdit
             Dim bStr As String = ""
             For k = 0 To dgwComboColumn.Items.Count - 1
                 ' Row 1 holds the first imported row, which is read as the column's header text.
-                Dim sCol As String = dgvImport.Rows(1).Cells(j).Value.ToString.ToLower
+                Dim sCol As String = If(dtImportTable.Rows.Count > 0, dgvImport.Rows(1).Cells(j).Value.ToString.ToLower, "")
                 ' Matching is a two-way substring test, and the first item in list order wins, so
                 ' reordering the items changes which parameter a header selects. An empty header
                 ' is contained in every item and picks item 0.
@@ -116,7 +116,7 @@ Partial Public Class fTiltEdit
             End If
         Next
         dgvImport.Rows(0).HeaderCell.Value = LocRM.GetString("Parameter")
-        dgvImport.Rows(1).HeaderCell.Value = LocRM.GetString("Header")
+        If dtImportTable.Rows.Count > 0 Then dgvImport.Rows(1).HeaderCell.Value = LocRM.GetString("Header")
 
         dgvImport.RowHeadersWidth = 80
         dgvImport.ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.DisableResizing
