@@ -413,10 +413,11 @@ Partial Public Class fDynamoEdit
             da.Fill(dt)
 
             ' Anything but exactly one matching point leaves the text box unchanged, because it is
-            ' cleared only after this check.
+            ' cleared only after this check, and clears the selection, so saving asks for a point.
             If dt.Rows.Count <> 1 Then
                 Cursor.Current = Cursors.Default
                 bUpload = False
+                cbObjectDatalog.SelectedIndex = -1
                 Exit Sub
             End If
 
