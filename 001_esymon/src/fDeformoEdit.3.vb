@@ -517,12 +517,13 @@ Partial Public Class fDeformoEdit
             dts.Clear()
             mda.Fill(dts)
             ' Exactly one matching point is required; with zero or several matches the grid is
-            ' left unchanged.
+            ' left unchanged and the selection is cleared, so that saving asks for a point.
             If Not dts.Rows.Count = 1 Then
 
                 Cursor.Current = Cursors.Default
 
                 bUpload = False
+                cbObjectDatalog.SelectedIndex = -1
                 Exit Sub
 
             End If
