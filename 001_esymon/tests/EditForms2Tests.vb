@@ -197,6 +197,26 @@ Public Class EditForms2Tests
     End Sub
 
     <Theory>
+    <InlineData("fTiltEdit", "limit_tilt")>
+    <InlineData("fDynamoEdit", "limit_anfor")>
+    <InlineData("fDeformoEdit", "deformo_depth")>
+    Public Sub LoggerNameOfTwoPointsIsNotSavedOverThePreviousLoggersLimits(sForm As String, sParam As String)
+        Using a As New TestArea("T_x1_log_" & sForm, sForm), d As New Dialogs
+            Exec("INSERT INTO Objects_data (OID, Short_name, Area, Parameter, ValPar) VALUES (@O, 'L1', @A, @P, '5');", "@O", a.AddObject("L1"), "@A", a.Name, "@P", sParam)
+            a.AddObject("P1") : a.AddObject("P1")
+            Using f = NewForm(sForm)
+                f.Show()
+                Reveal(Ctl(Of Button)(f, "btSaveDatalog"))
+                Ctl(Of ComboBox)(f, "cbObjectDatalog").SelectedItem = "L1"
+                Ctl(Of ComboBox)(f, "cbObjectDatalog").SelectedItem = "P1"
+                Ctl(Of Button)(f, "btSaveDatalog").PerformClick()
+            End Using
+            Assert.Equal({"L1 5"}, Lines(Table("SELECT Short_name, ValPar FROM Objects_data WHERE Area = @A;", "@A", a.Name)))
+            Assert.Equal({LocRM.GetString("sMsg29_fBHinfo")}, d.Texts)
+        End Using
+    End Sub
+
+    <Theory>
     <InlineData("S2")>
     <InlineData("S2'")>
     Public Sub SurveyImportRejectsTheBadRowAndSavesUnderTheParameterNames(sObj As String)
