@@ -114,9 +114,9 @@ Partial Public Class fTiltEdit
             dgvCmbCel = dgvBatchBHs.Rows(0).Cells(j)
             Dim checkthis As Boolean = False
             For k As Integer = 0 To dgvCmbCel.Items.Count - 1
-                ' A header text that exactly matches a meaning preselects it. This needs at least
-                ' one pasted row, or row 1 does not exist.
-                If dgvCmbCel.Items(k) = dgvBatchBHs.Rows(1).Cells(j).Value Then
+                ' A header text that exactly matches a meaning preselects it. With no pasted row
+                ' there is no header, and item 0 is used.
+                If dtInput.Rows.Count > 0 AndAlso dgvCmbCel.Items(k) = dgvBatchBHs.Rows(1).Cells(j).Value Then
                     checkthis = True
                     Exit For
                 End If
@@ -130,7 +130,7 @@ Partial Public Class fTiltEdit
 
         'Header
         dgvBatchBHs.Rows(0).HeaderCell.Value = PublicSubsFcsVars.LocRM.GetString("Parameter")
-        dgvBatchBHs.Rows(1).HeaderCell.Value = PublicSubsFcsVars.LocRM.GetString("Header")
+        If dtInput.Rows.Count > 0 Then dgvBatchBHs.Rows(1).HeaderCell.Value = PublicSubsFcsVars.LocRM.GetString("Header")
         dgvBatchBHs.RowHeadersWidth = 80
         dgvBatchBHs.ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.DisableResizing
         dgvBatchBHs.ColumnHeadersHeight = 12
