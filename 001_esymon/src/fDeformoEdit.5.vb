@@ -405,14 +405,14 @@ Partial Public Class fDeformoEdit
         Next row
 
         ' Row 1, the first pasted line, is treated as the header. If its text exactly matches a
-        ' field label, that field is preselected; otherwise the first item is used. This reads
-        ' Rows(1), so dtInput needs at least one row.
+        ' field label, that field is preselected; otherwise, and when nothing was pasted, the
+        ' first item is used.
         For j As Integer = 0 To dtInput.Columns.Count - 1
             Dim cb As New DataGridViewComboBoxCell
             cb = dgvBatchBHs.Rows(0).Cells(j)
             Dim bOK As Boolean = False
             For i = 0 To cb.Items.Count - 1
-                If cb.Items(i) = dgvBatchBHs.Rows(1).Cells(j).Value Then
+                If dtInput.Rows.Count > 0 AndAlso cb.Items(i) = dgvBatchBHs.Rows(1).Cells(j).Value Then
                     bOK = True
                     Exit For
                 End If
@@ -425,7 +425,7 @@ Partial Public Class fDeformoEdit
         Next
 
         dgvBatchBHs.Rows(0).HeaderCell.Value = LocRM.GetString("Parameter")
-        dgvBatchBHs.Rows(1).HeaderCell.Value = LocRM.GetString("Header")
+        If dtInput.Rows.Count > 0 Then dgvBatchBHs.Rows(1).HeaderCell.Value = LocRM.GetString("Header")
         dgvBatchBHs.RowHeadersWidth = 80
         dgvBatchBHs.ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.DisableResizing
         dgvBatchBHs.ColumnHeadersHeight = 12
