@@ -332,7 +332,7 @@ Partial Public Class fDynamoEdit
             For it As Integer = 0 To cmbCell.Items.Count - 1
                 ' If the pasted header text in row 1 equals one of the mapping choices exactly,
                 ' that choice is preselected. Otherwise the first item is chosen.
-                If cmbCell.Items(it) = dgvBatchBHs.Rows(1).Cells(chCo).Value Then
+                If dtInput.Rows.Count > 0 AndAlso cmbCell.Items(it) = dgvBatchBHs.Rows(1).Cells(chCo).Value Then
                     myResult = True
                     Exit For
                 End If
@@ -344,7 +344,7 @@ Partial Public Class fDynamoEdit
             End If
         Next chCo
         dgvBatchBHs.Rows(0).HeaderCell.Value = LocRM.GetString("Parameter")
-        dgvBatchBHs.Rows(1).HeaderCell.Value = LocRM.GetString("Header")
+        If dtInput.Rows.Count > 0 Then dgvBatchBHs.Rows(1).HeaderCell.Value = LocRM.GetString("Header")
         ' The row headers mark row 0 as the parameter row and row 1 as the header row, and they
         ' need extra width for those labels.
         dgvBatchBHs.RowHeadersWidth = 80
