@@ -386,7 +386,7 @@ Partial Public Class fExtenzoEdit
             For j = 0 To mycombo.Items.Count - 1
                 ' A column whose header text in row 1 equals one of the combo items is pre-mapped
                 ' to that item. Any other column falls back to the first item.
-                If mycombo.Items(j) = dgvBatchBHs.Rows(1).Cells(i).Value Then
+                If dtInput.Rows.Count > 0 AndAlso mycombo.Items(j) = dgvBatchBHs.Rows(1).Cells(i).Value Then
                     gotvalue = True
                     Exit For
                 End If
@@ -402,7 +402,7 @@ Partial Public Class fExtenzoEdit
         Next
 
         dgvBatchBHs.Rows(0).HeaderCell.Value = LocRM.GetString("Parameter")
-        dgvBatchBHs.Rows(1).HeaderCell.Value = LocRM.GetString("Header")
+        If dtInput.Rows.Count > 0 Then dgvBatchBHs.Rows(1).HeaderCell.Value = LocRM.GetString("Header")
 
         dgvBatchBHs.RowHeadersWidth = 80
         dgvBatchBHs.ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.DisableResizing
