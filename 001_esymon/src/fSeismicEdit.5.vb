@@ -90,9 +90,9 @@ Partial Public Class fSeismicEdit
             Dim isfind As Boolean = False
             Dim s1 As String = ""
             For i = 0 To comboBoxCell.Items.Count - 1
-                ' Row 1 is the first data row from the file, used as its header row. The table
-                ' must have at least one row, or Rows(1) does not exist.
-                Dim kstr As String = dgvImport.Rows(1).Cells(j).Value.ToString.ToLower
+                ' Row 1 is the first data row from the file, used as its header row. A table
+                ' without rows has no header and is read as an empty one.
+                Dim kstr As String = If(dtImportTable.Rows.Count > 0, dgvImport.Rows(1).Cells(j).Value.ToString.ToLower, "")
                 ' A match works in either direction, and the first item in list order wins. An
                 ' empty header cell matches item 0, because every string contains "".
                 If comboBoxCell.Items(i).ToString.ToLower.Contains(kstr) Or kstr.Contains(comboBoxCell.Items(i).ToString.ToLower) Or (comboBoxCell.Items(i).ToString.ToLower = kstr) Then
@@ -110,7 +110,7 @@ Partial Public Class fSeismicEdit
 
 
         dgvImport.Rows(0).HeaderCell.Value = LocRM.GetString("Parameter")
-        dgvImport.Rows(1).HeaderCell.Value = LocRM.GetString("Header")
+        If dtImportTable.Rows.Count > 0 Then dgvImport.Rows(1).HeaderCell.Value = LocRM.GetString("Header")
 
         dgvImport.RowHeadersWidth = 80
 
