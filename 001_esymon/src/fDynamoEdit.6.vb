@@ -560,11 +560,11 @@ Partial Public Class fDynamoEdit
             Dim sValue = ""
 
             For j As Integer = 0 To cellcombo.Items.Count - 1
-                ' Needs at least one data row, or Rows(1) throws. The match ignores case and
+                ' With no data row the header is read as empty. The match ignores case and
                 ' accepts containment in either direction, so a header "force" selects an item
                 ' such as "Anchor force (kN)". An empty header is contained in every item and so
                 ' selects item 0.
-                Dim sNext As String = dgvImport.Rows(1).Cells(i).Value.ToString.ToLower
+                Dim sNext As String = If(dtImportTable.Rows.Count > 0, dgvImport.Rows(1).Cells(i).Value.ToString.ToLower, "")
                 If cellcombo.Items(j).ToString.ToLower.Contains(sNext) Or sNext.Contains(cellcombo.Items(j).ToString.ToLower) Or cellcombo.Items(j).ToString.ToLower = sNext Then
                     sValue = cellcombo.Items(j).ToString
                     bExist = True
@@ -581,7 +581,7 @@ Partial Public Class fDynamoEdit
         Next
 
         dgvImport.Rows(0).HeaderCell.Value = LocRM.GetString("Parameter")
-        dgvImport.Rows(1).HeaderCell.Value = LocRM.GetString("Header")
+        If dtImportTable.Rows.Count > 0 Then dgvImport.Rows(1).HeaderCell.Value = LocRM.GetString("Header")
 
         dgvImport.RowHeadersWidth = 80
         dgvImport.ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.DisableResizing
