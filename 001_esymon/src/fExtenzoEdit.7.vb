@@ -546,7 +546,7 @@ Partial Public Class fExtenzoEdit
             Dim bFound As Boolean = False
             Dim sFoundValue As String = ""
             For i = 0 To cbCell.Items.Count - 1
-                Dim sCBValue As String = dgvImport.Rows(1).Cells(Col).Value.ToString.ToLower
+                Dim sCBValue As String = If(dtImportTable.Rows.Count > 0, dgvImport.Rows(1).Cells(Col).Value.ToString.ToLower, "")
                 ' Matching is case-insensitive and works in both directions, and the first
                 ' matching item wins. For example, the header "date" matches an item "Date and
                 ' time" before any later item.
@@ -562,7 +562,7 @@ Partial Public Class fExtenzoEdit
         Next
 
         dgvImport.Rows(0).HeaderCell.Value = PublicSubsFcsVars.LocRM.GetString("Parameter")
-        dgvImport.Rows(1).HeaderCell.Value = PublicSubsFcsVars.LocRM.GetString("Header")
+        If dtImportTable.Rows.Count > 0 Then dgvImport.Rows(1).HeaderCell.Value = PublicSubsFcsVars.LocRM.GetString("Header")
 
         dgvImport.RowHeadersWidth = 80
         dgvImport.ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.DisableResizing
