@@ -175,9 +175,9 @@ Partial Public Class fHGEdit
             Dim preselected As Boolean = False
             Dim value As String = ""
             For j = 0 To cColumn.Items.Count - 1
-                ' Needs at least one data row, since grid row 1 is the header. The ring sign is
-                ' mapped to the degree sign so headers match units written with °.
-                Dim str As String = dgvImport.Rows(1).Cells(i).Value.ToString.ToLower.Replace("˚"c, "°"c)
+                ' Grid row 1 is the header, read as empty when there is no data row. The ring sign
+                ' is mapped to the degree sign so headers match units written with °.
+                Dim str As String = If(dtImportTable.Rows.Count > 0, dgvImport.Rows(1).Cells(i).Value.ToString.ToLower.Replace("˚"c, "°"c), "")
                 ' Matches in either direction, and the first matching item wins, so item order
                 ' decides ties.
                 If cColumn.Items(j).ToString.ToLower.Contains(str) Or str.Contains(cColumn.Items(j).ToString.ToLower) Or cColumn.Items(j).ToString.ToLower = str Then
@@ -210,7 +210,7 @@ Partial Public Class fHGEdit
 
 
         dgvImport.Rows(0).HeaderCell.Value = LocRM.GetString("Parameter")
-        dgvImport.Rows(1).HeaderCell.Value = LocRM.GetString("Header")
+        If dtImportTable.Rows.Count > 0 Then dgvImport.Rows(1).HeaderCell.Value = LocRM.GetString("Header")
 
         dgvImport.RowHeadersWidth = 80
         dgvImport.ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.DisableResizing
