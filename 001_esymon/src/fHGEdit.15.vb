@@ -191,6 +191,7 @@ Partial Public Class fHGEdit
             Dim NameDef As String = LocRM.GetString("sLbl13_fASCIIDataImportOption")
             Dim PIDDef As Object = DirectCast(cb.Items(0), DataRowView)(0)
             dgvChemData.Rows(0).Cells(j).Value = DirectCast(cb.Items(1), DataRowView)(0).ToString
+            If dtImportTable.Rows.Count = 0 Then dgvChemData.Rows(0).Cells(j).Value = PIDDef : Continue For
 
             For k = 0 To cb.Items.Count - 1
                 ' The header cell is compared case-insensitively with the full display name, unit
@@ -280,7 +281,7 @@ Partial Public Class fHGEdit
         End If
         dgvImport.Rows(0).HeaderCell.Value = LocRM.GetString("Parameter")
         ' Row 1 holds the first import row, which carries the column headers.
-        dgvImport.Rows(1).HeaderCell.Value = LocRM.GetString("Header")
+        If dtImportTable.Rows.Count > 0 Then dgvImport.Rows(1).HeaderCell.Value = LocRM.GetString("Header")
         dgvImport.RowHeadersWidth = 80
         dgvImport.ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.DisableResizing
         dgvImport.ColumnHeadersHeight = 12
