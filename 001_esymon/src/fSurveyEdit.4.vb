@@ -95,11 +95,12 @@ Partial Public Class fSurveyEdit
             Dim cbParam As New DataGridViewComboBoxCell
             cbParam = TryCast(dgvNewData.Rows(0).Cells(i), DataGridViewComboBoxCell)
             If cbParam IsNot Nothing Then
+                If dt.Rows.Count = 0 Then cbParam.Value = cbParam.Items(0) : Continue For
                 Dim swtchvar As Boolean = True
                 Select Case swtchvar
                     ' Select Case True runs only the first Case whose header test is True, so the
                     ' order of these tests decides which one wins. Row 1 holds the first row of
-                    ' dt, used as header text, so dt must have at least one row.
+                    ' dt, used as header text.
                     Case dgvNewData.Rows(1).Cells(i).Value.ToString().ToLower().Contains("č. bodu")
                         ' Items(1) and Items(2) rely on the order of the Add calls above: name is
                         ' 1, date-time is 2.
@@ -204,7 +205,7 @@ Partial Public Class fSurveyEdit
         Next
 
         dgvNewData.Rows(0).HeaderCell.Value = LocRM.GetString("Parameter")
-        dgvNewData.Rows(1).HeaderCell.Value = LocRM.GetString("Header")
+        If dt.Rows.Count > 0 Then dgvNewData.Rows(1).HeaderCell.Value = LocRM.GetString("Header")
 
         dgvNewData.RowHeadersWidth = 80
         dgvNewData.ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.DisableResizing
