@@ -12,6 +12,7 @@ Partial Public Class fSurveyEdit
     ''' Sub naplni vnutorny DGV pre vkladanie novych merani a bodov. Nutny import dt parametrov s popisom podla logiky inych modulov progy
     ''' </summary>
     Private Sub FillDgvImport(ByVal dt As DataTable)
+        If dt.Columns.Count = 0 Then Exit Sub
 
         ' This stays True while the grid is rebuilt and is reset only at the end. An exception
         ' before then leaves it True.
