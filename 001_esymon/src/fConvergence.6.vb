@@ -303,6 +303,7 @@ Partial Public Class fConvergence
         Dim da As MySqlDataAdapter
         Dim iRow As Integer, iCol As Integer
         Dim ccol As System.Windows.Forms.DataGridViewComboBoxCell
+        If dtImportTable.Columns.Count = 0 Then Exit Sub
 
         ' The flag stays True while the grid is rebuilt and is cleared only at the very end.
         bUploadingFlag = True
