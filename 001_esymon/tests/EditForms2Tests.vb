@@ -117,6 +117,38 @@ Public Class EditForms2Tests
         Return CType(f.GetType.GetProperty(sName, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), T)
     End Function
 
+    ''' <summary>A paste of one copied empty cell (columns, no row) or an empty data file leaves the grid with its selector row only, or as it was.</summary>
+    <Theory>
+    <InlineData("fTiltEdit", "btPasteNewData", "dgvNewData")>
+    <InlineData("fTiltEdit", "btPaste", "dgvBatchBHs")>
+    <InlineData("fDeformoEdit", "btPaste", "dgvBatchBHs")>
+    <InlineData("fDynamoEdit", "btPaste", "dgvBatchBHs")>
+    <InlineData("fDynamoEdit", "btPasteNewData", "dgvNewData")>
+    <InlineData("fExtenzoEdit", "btPaste", "dgvBatchBHs")>
+    <InlineData("fExtenzoEdit", "btPasteNewData", "dgvNewData")>
+    <InlineData("fSeismicEdit", "btPasSeisData", "dgvSeisData")>
+    <InlineData("fSurveyEdit", "btPasteNewData", "dgvNewData")>
+    <InlineData("fHGEdit", "btPasHGdata", "dgvHGdata")>
+    <InlineData("fHGEdit", "btPasChemData", "dgvChemData")>
+    <InlineData("fSurveyEdit", "btOpenFile", "dgvNewData")>
+    <InlineData("fConvergence", "btImportData", "dgvImportData")>
+    Public Sub EmptyPasteOrDataFileDoesNotCrashTheImport(sForm As String, sButton As String, sGrid As String)
+        Using a As New TestArea("T_x2_empty_" & sForm & "_" & sButton, sForm), d As New Dialogs
+            Dim sFile = IO.Path.Combine(NewDir(), "empty.txt")
+            IO.File.WriteAllText(sFile, "")
+            If Not sButton.StartsWith("btPas") Then d.Files.Enqueue(sFile)
+            Clipboard.SetText(vbCrLf)
+            Using f = NewForm(sForm)
+                f.Show()
+                If sForm = "fHGEdit" Then WaitFor(Function() Ctl(Of ComboBox)(f, "cbObjectNewData").Enabled) : Ctl(Of ComboBox)(f, "cbMaterial").SelectedItem = LocRM.GetString("Water")
+                Reveal(Ctl(Of Button)(f, sButton))
+                Ctl(Of Button)(f, sButton).PerformClick()
+                Assert.Equal(If(sButton.StartsWith("btPas"), 1, 0), Ctl(Of DataGridView)(f, sGrid).Rows.Count)
+            End Using
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
     <Theory>
     <InlineData("fDynamoEdit")>
     <InlineData("fExtenzoEdit")>
