@@ -383,6 +383,7 @@ Partial Public Class fSeismicEdit
             Using sftp = New SftpClient(PublicSubsFcsVars.sFTPLinq, PublicSubsFcsVars.iFTPPort, PublicSubsFcsVars.sFTPUserName, PublicSubsFcsVars.sFTPPassword)
                 'check if file is in ftp server
                 sftp.Connect()
+                If Not sftp.Exists("/" & PublicSubsFcsVars.sFTPSubDir & Path.GetDirectoryName(fileUri).Replace("\", "/")) Then Return False
                 Dim fileList2 As IEnumerable(Of ISftpFile) = sftp.ListDirectory("/" & PublicSubsFcsVars.sFTPSubDir & Path.GetDirectoryName(fileUri).Replace("\", "/"), Nothing)
                 Dim files2 As List(Of SftpFile) = fileList2.Cast(Of SftpFile).ToList()
                 Dim sFiles = New List(Of String)
