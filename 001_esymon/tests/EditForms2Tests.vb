@@ -173,6 +173,30 @@ Public Class EditForms2Tests
     End Sub
 
     <Theory>
+    <InlineData("fTiltEdit")>
+    <InlineData("fSeismicEdit")>
+    <InlineData("fSurveyEdit")>
+    Public Sub DeletedObjectLosesTheDocumentRowsOfAFolderThatIsGoneFromTheSftpServer(sForm As String)
+        Using a As New TestArea("T_x3_nodir_" & sForm, sForm), d As New Dialogs With {.Yes = True}
+            Exec("INSERT INTO Documents (Doc_link, Doc_name, OID, Short_name, Area, Type) VALUES ('/T_x3_nodir/plan.pdf', 'Plan', @O, 'P1', @A, 'Plan');", "@O", a.AddObject("P1"), "@A", a.Name)
+            Dim sFtp = {sFTPType, sFTPLinq, CStr(iFTPPort)}
+            sFTPType = "sftp" : sFTPLinq = "files.example" : iFTPPort = 22
+            Try
+                Using f = NewForm(sForm)
+                    f.Show()
+                    Reveal(Ctl(Of Button)(f, "btDelete"))
+                    Ctl(Of ComboBox)(f, "cbObject").SelectedItem = "P1"
+                    Ctl(Of DataGridView)(f, "dgvObject").Columns(1).Selected = True
+                    Ctl(Of Button)(f, "btDelete").PerformClick()
+                End Using
+            Finally
+                sFTPType = sFtp(0) : sFTPLinq = sFtp(1) : iFTPPort = CInt(sFtp(2))
+            End Try
+            Assert.Empty(Table("SELECT DID FROM Documents WHERE Area = @A;", "@A", a.Name).Rows)
+        End Using
+    End Sub
+
+    <Theory>
     <InlineData("fSeismicEdit")>
     <InlineData("fTiltEdit")>
     <InlineData("fDilatoEdit")>
