@@ -308,6 +308,7 @@ Partial Public Class fBHinfo
                 ' case-sensitively. Path.GetDirectoryName returns backslashes, so they become
                 ' forward slashes for the server path. Connection and listing errors are not
                 ' caught here and reach the caller.
+                If Not sftp.Exists("/" & sFTPSubDir & Path.GetDirectoryName(fileUri).Replace("\", "/")) Then Return False
                 Dim files = sftp.ListDirectory("/" & sFTPSubDir & Path.GetDirectoryName(fileUri).Replace("\", "/"))
                 Dim list As List(Of SftpFile) = files.Cast(Of SftpFile).ToList()
                 Dim lNames As List(Of String) = New List(Of String)
