@@ -1252,6 +1252,7 @@ Public Class fDocuLorralin
                 objSftp.Connect()
                 ' GetDirectoryName returns backslashes on Windows: "/Dokumenty/plan.pdf" gives
                 ' "\Dokumenty", which becomes "/Dokumenty" and is appended to "/" & sFTPSubDir.
+                If Not objSftp.Exists("/" & sFTPSubDir & System.IO.Path.GetDirectoryName(fileUri).Replace("\", "/")) Then Return False
                 Dim oSFTPFiles As IEnumerable(Of Sftp.ISftpFile) = objSftp.ListDirectory("/" & sFTPSubDir & System.IO.Path.GetDirectoryName(fileUri).Replace("\", "/"))
                 Dim Files As List(Of Sftp.SftpFile) = oSFTPFiles.Cast(Of Sftp.SftpFile).ToList()
                 Dim sFiles As New List(Of String)
