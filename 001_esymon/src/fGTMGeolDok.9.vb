@@ -163,6 +163,7 @@ Partial Public Class fGTMGeolDok
                 ' Path.GetDirectoryName turns '/' into '\' on Windows, so the separators are
                 ' converted back. For example, "/docs/a.pdf" gives "\docs", then "/docs", and the
                 ' listing path is "/" & sFTPSubDir & "/docs".
+                If Not oClient.Exists("/" & sFTPSubDir & Path.GetDirectoryName(fileUri).Replace("\", "/")) Then Return False
                 Dim oFiles = oClient.ListDirectory("/" & sFTPSubDir & Path.GetDirectoryName(fileUri).Replace("\", "/"))
                 listing = oFiles.Cast(Of Sftp.SftpFile).ToList()
                 Dim oFileList As New List(Of String)
