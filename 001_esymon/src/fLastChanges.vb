@@ -967,6 +967,7 @@ Public Class fLastChanges
 
                 ' Path.GetDirectoryName returns backslashes, so they are turned back into slashes.
                 ' For example, "/Dokumenty/a.pdf" lists "/" + sFTPSubDir + "/Dokumenty".
+                If Not MySftp.Exists("/" + sFTPSubDir + Path.GetDirectoryName(fileUri).Replace("\", "/")) Then Return False
                 Dim dirList = MySftp.ListDirectory("/" + sFTPSubDir + Path.GetDirectoryName(fileUri).Replace("\", "/"))
 
                 Dim lFiles As List(Of SftpFile) = dirList.Cast(Of SftpFile).ToList
