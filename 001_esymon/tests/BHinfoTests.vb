@@ -266,6 +266,40 @@ Public Class BHinfoTests
     End Sub
 
     <Fact>
+    Public Sub DocumentInAFolderGoneFromTheSftpServerIsReportedAndDeletedWithTheFileListedAfterIt()
+        Dim iOIDs As List(Of Integer) = Nothing
+        Using a = NewArea("T_x4_bhsftp", iOIDs), d As New Dialogs
+            Dim o = (sFTPType, sFTPLinq, iFTPPort, sFTPSubDir)
+            sFTPType = "sftp" : sFTPLinq = "files.example" : iFTPPort = 22 : sFTPSubDir = "srv/esymon"
+            Try
+                Using srv As New FileServer
+                    For Each s In {"T_x4_gone/T_x4_bhsftp.pdf", "Documents/T_x4_bhsftp.txt"}
+                        Exec("INSERT INTO Documents (Doc_link, Doc_name, OID, Short_name, Area, Type) VALUES (@L, 'T_x4_bhsftp', @O, 'W1', @A, 'Plan');", "@L", srv.Link(s), "@O", iOIDs(0), "@A", a.Name)
+                    Next
+                    srv.WriteAllText("Documents/T_x4_bhsftp.txt", "plan")
+                    Try
+                        Using f = Open(a, {"W1"}, iOIDs.Take(1).ToList)
+                            Assert.Equal({"T_x4_bhsftp.txt"}, f.dgvImages.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)))
+                            Assert.Equal({LocRM.GetString("myFile") & " T_x4_bhsftp.pdf " & LocRM.GetString("sMsg43_fBHinfo")}, d.Texts)
+                            ' Deleting the listed file deletes both rows of its name.
+                            d.Yes = True
+                            f.dgvImages.Rows(0).Selected = True
+                            GetType(ContextMenuStrip).GetField("source_control", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(f.cmsDelFile, f.dgvImages)
+                            f.tsmiDelete.PerformClick()
+                        End Using
+                        Assert.Equal(0, Table("SELECT DID FROM Documents WHERE Area = @A;", "@A", a.Name).Rows.Count)
+                        Assert.False(srv.Exists("Documents/T_x4_bhsftp.txt"))
+                    Finally
+                        If srv.Exists("Documents/T_x4_bhsftp.txt") Then srv.DeleteFile("Documents/T_x4_bhsftp.txt")
+                    End Try
+                End Using
+            Finally
+                sFTPType = o.Item1 : sFTPLinq = o.Item2 : iFTPPort = o.Item3 : sFTPSubDir = o.Item4
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub DocumentThatIsNoPictureIsDownloadedWithoutAnError()
         Dim iOIDs As List(Of Integer) = Nothing
         Using a = NewArea("T_bhpdf", iOIDs), d As New Dialogs, srv As New FileServer
