@@ -1,7 +1,7 @@
 Imports ZedGraph
 
 ''' <summary>
-''' Identify on the map (issue 9): fBHinfo for the chosen objects, opened as fMap's btShowGraph_Click
+''' Identify on the map: fBHinfo for the chosen objects, opened as fMap's btShowGraph_Click
 ''' opens it — time series, geochemical diagrams, editing of values and the objects' documents.
 ''' </summary>
 <Collection("database")>

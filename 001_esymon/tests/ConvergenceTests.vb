@@ -1,5 +1,5 @@
 ''' <summary>
-''' Convergence (issue 12): the warning computed from the measured chords of the profiles and the
+''' Convergence: the warning computed from the measured chords of the profiles and the
 ''' protocol export. fConvergence and fConvergDemage are not in the build yet (both use fMap), so the
 ''' points and samples are written as fConvergence.UlozDataIntoDB writes them (InsertSample).
 ''' </summary>

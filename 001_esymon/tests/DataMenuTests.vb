@@ -1,5 +1,5 @@
 ''' <summary>
-''' The forms of the Data menu (issue 17): text import, absolute water levels, types and authors,
+''' The forms of the Data menu: text import, absolute water levels, types and authors,
 ''' documents.
 ''' </summary>
 <Collection("database")>

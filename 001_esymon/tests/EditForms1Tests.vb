@@ -1,5 +1,5 @@
 ''' <summary>
-''' Data menu forms of issue 13 (fMap.13.vb): seismic monitoring, dilatometry, documentation points and
+''' Data menu forms (fMap.13.vb): seismic monitoring, dilatometry, documentation points and
 ''' deformometry, with the deformometry results form that the map opens (fMap.6.vb).
 ''' </summary>
 <Collection("database")>

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Tilt, dynamometry, extensometry and survey forms (issue 14): measurement import (the shared
+''' Tilt, dynamometry, extensometry and survey forms: measurement import (the shared
 ''' CheckImportGrid/SaveImportGrid and the survey's own checks), survey limits and warnings, objects added.
 ''' </summary>
 <Collection("database")>

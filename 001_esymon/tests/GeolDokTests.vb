@@ -1,7 +1,7 @@
 Imports DocumentFormat.OpenXml.Packaging
 
 ''' <summary>
-''' Geological documentation (issue 16): a face record entered in fGTMGeolDok, saved and loaded back,
+''' Geological documentation: a face record entered in fGTMGeolDok, saved and loaded back,
 ''' kept in an XML file, shown as a report, and exported by fExportGeolDok and fExportDiscont.
 ''' </summary>
 <Collection("database")>

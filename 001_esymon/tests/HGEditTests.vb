@@ -1,5 +1,5 @@
 ''' <summary>
-''' HG monitoring (issue 10): single HG entries, chemical import, datalogger import and limits of fHGEdit.
+''' HG monitoring: single HG entries, chemical import, datalogger import and limits of fHGEdit.
 ''' </summary>
 <Collection("database")>
 Public Class HGEditTests

@@ -1,7 +1,7 @@
 Imports System.Globalization
 
 ''' <summary>
-''' The shared helpers of PublicSubsFcsVars that the import and edit forms rest on (issue 19).
+''' The shared helpers of PublicSubsFcsVars that the import and edit forms rest on.
 ''' </summary>
 <Collection("database")>
 Public Class HelperRulesTests

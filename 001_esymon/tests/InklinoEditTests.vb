@@ -1,5 +1,5 @@
 ''' <summary>
-''' Inclinometry (issue 11): a pasted measurement set is checked, saved once and read back.
+''' Inclinometry: a pasted measurement set is checked, saved once and read back.
 ''' </summary>
 <Collection("database")>
 Public Class InklinoEditTests

@@ -1,7 +1,7 @@
 Imports MapWinGIS
 
 ''' <summary>
-''' The map control as the program uses it (issue 5): the layer of an area's objects written by
+''' The map control as the program uses it: the layer of an area's objects written by
 ''' fMap, a grid written by fInterpolation, both read back, and a click on the control.
 ''' </summary>
 <Collection("database")>

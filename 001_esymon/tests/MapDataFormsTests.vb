@@ -1,5 +1,5 @@
 ''' <summary>
-''' Forms of the map's data menus (issue 20): general selection, last changes, reference levels,
+''' Forms of the map's data menus: general selection, last changes, reference levels,
 ''' data for a grid with its interpolation, the environmental export and the shape picker.
 ''' </summary>
 <Collection("database")>

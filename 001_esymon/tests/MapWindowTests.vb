@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 ''' <summary>
-''' The map window's tools (issue 24): Select by polygon round objects of a layer, and the WMS
+''' The map window's tools: Select by polygon round objects of a layer, and the WMS
 ''' services of an area, listed, added as a layer and removed.
 ''' </summary>
 <Collection("database")>

@@ -4,7 +4,7 @@ Imports DocumentFormat.OpenXml.Packaging
 Imports DocumentFormat.OpenXml.Spreadsheet
 
 ''' <summary>
-''' Issue 15: weather data (fMeteo), documents linked to objects (fAddDocs) and objects (fAdd_Object).
+''' Weather data (fMeteo), documents linked to objects (fAddDocs) and objects (fAdd_Object).
 ''' </summary>
 <Collection("database")>
 Public Class MeteoDocsObjectsTests

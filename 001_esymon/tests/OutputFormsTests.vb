@@ -1,6 +1,6 @@
 ''' <summary>
-''' Forms that show or export stored results: inclinometry output (fInklino, issue 11), convergence
-''' entry and damage notes (fConvergence, fConvergDemage, issue 12) and documentation points (fDocuLorralin).
+''' Forms that show or export stored results: inclinometry output (fInklino), convergence
+''' entry and damage notes (fConvergence, fConvergDemage) and documentation points (fDocuLorralin).
 ''' </summary>
 <Collection("database")>
 Public Class OutputFormsTests

@@ -1,6 +1,6 @@
 ''' <summary>
-''' The forms' texts come from WinFormStrings and the images from Resources (issue 3); the report
-''' viewer shows the report table the program builds (issue 6).
+''' The forms' texts come from WinFormStrings and the images from Resources; the report
+''' viewer shows the report table the program builds.
 ''' </summary>
 Public Class ResourceTests
     Private Shared Function AllControls(c As Control) As IEnumerable(Of Control)

@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports System.Reflection.Emit
 
 ''' <summary>
-''' The start (issue 8): the login that fMap_Load shows, online and offline, a refused password,
+''' The start: the login that fMap_Load shows, online and offline, a refused password,
 ''' and the area change of the map window down to the info form of a clicked object.
 ''' </summary>
 <Collection("database")>
