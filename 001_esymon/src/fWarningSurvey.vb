@@ -771,12 +771,9 @@ Public Class fWarningSurvey
     End Function
 
     Public Shared Function GetColorFrom(source As Color, azimuth As Double, elevation As Double, distance As Double) As Color
-        Dim azi = azimuth
-        Dim ele = elevation
-
-        Dim dr = distance * CDbl(Math.Cos(azi)) * CDbl(Math.Cos(ele))
-        Dim dg = distance * CDbl(Math.Sin(ele))
-        Dim db = distance * CDbl(Math.Sin(azi)) * CDbl(Math.Cos(ele))
+        Dim dr = distance * Math.Cos(azimuth) * Math.Cos(elevation)
+        Dim dg = distance * Math.Sin(elevation)
+        Dim db = distance * Math.Sin(azimuth) * Math.Cos(elevation)
 
         If Double.IsNaN(dr) Then dr = 0
         If Double.IsNaN(dg) Then dg = 0
@@ -810,7 +807,7 @@ Public Class fWarningSurvey
     Protected Shared Function GetElevationTo(source As Color, target As Color) As Double
         ' The G difference is set against 255, not against the R–B distance, so the elevation
         ' stays within ±45°.
-        Return WrapAngle(Math.Atan2(CDbl(target.G) - CDbl(source.G), CDbl(255)))
+        Return WrapAngle(Math.Atan2(CDbl(target.G) - CDbl(source.G), 255))
     End Function
 
     Protected Shared Function WrapAngle(radians As Double) As Double
