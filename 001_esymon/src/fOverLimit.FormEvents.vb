@@ -284,30 +284,23 @@ Partial Public Class fOverLimit
     ''' leaves ProgressBar1 unchanged.
     ''' </summary>
     Private Sub fOverLimit_SizeChanged(sender As Object, e As System.EventArgs) Handles Me.SizeChanged
-        Dim myHeight As Integer
-
         Select Case TabControl2.SelectedTab.Name
             Case "tpEnviro"
                 ' ProgressBar1 takes the right panel's width less 25. For example, Width 1000 and
                 ' SplitterDistance 300 give 675.
-                myHeight = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
-                ProgressBar1.Width = myHeight
+                ProgressBar1.Width = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
                 StatusStrip1.Refresh()
             Case "tpInclino"
-                myHeight = SplitContainer2.Width - SplitContainer2.SplitterDistance - 25
-                ProgressBar1.Width = myHeight
+                ProgressBar1.Width = SplitContainer2.Width - SplitContainer2.SplitterDistance - 25
                 StatusStrip1.Refresh()
             Case "tpConverg"
-                myHeight = SplitContainer3.Width - SplitContainer3.SplitterDistance - 25
-                ProgressBar1.Width = myHeight
+                ProgressBar1.Width = SplitContainer3.Width - SplitContainer3.SplitterDistance - 25
                 StatusStrip1.Refresh()
             Case "tpSurvey"
-                myHeight = SplitContainer4.Width - SplitContainer4.SplitterDistance - 25
-                ProgressBar1.Width = myHeight
+                ProgressBar1.Width = SplitContainer4.Width - SplitContainer4.SplitterDistance - 25
                 StatusStrip1.Refresh()
             Case "tpExtensometry"
-                myHeight = SplitContainer5.Width - SplitContainer5.SplitterDistance - 25
-                ProgressBar1.Width = myHeight
+                ProgressBar1.Width = SplitContainer5.Width - SplitContainer5.SplitterDistance - 25
                 StatusStrip1.Refresh()
         End Select
     End Sub
@@ -316,42 +309,27 @@ Partial Public Class fOverLimit
     ''' Uses the same width formula as fOverLimit_SizeChanged, applied to this splitter.
     ''' </summary>
     Private Sub SplitContainer1_SplitterMoved(ByVal sender As System.Object, ByVal e As System.Windows.Forms.SplitterEventArgs) Handles SplitContainer1.SplitterMoved
-        Dim myHeight As Integer
-
-        myHeight = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
-        ProgressBar1.Width = myHeight
+        ProgressBar1.Width = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
         StatusStrip1.Refresh()
     End Sub
 
     Private Sub SplitContainer2_SplitterMoved(ByVal sender As System.Object, ByVal e As System.Windows.Forms.SplitterEventArgs) Handles SplitContainer2.SplitterMoved
-        Dim myHeight As Integer
-
-        myHeight = SplitContainer2.Width - SplitContainer2.SplitterDistance - 25
-        ProgressBar1.Width = myHeight
+        ProgressBar1.Width = SplitContainer2.Width - SplitContainer2.SplitterDistance - 25
         StatusStrip1.Refresh()
     End Sub
 
     Private Sub SplitContainer3_SplitterMoved(ByVal sender As System.Object, ByVal e As System.Windows.Forms.SplitterEventArgs) Handles SplitContainer3.SplitterMoved
-        Dim myHeight As Integer
-
-        myHeight = SplitContainer3.Width - SplitContainer3.SplitterDistance - 25
-        ProgressBar1.Width = myHeight
+        ProgressBar1.Width = SplitContainer3.Width - SplitContainer3.SplitterDistance - 25
         StatusStrip1.Refresh()
     End Sub
 
     Private Sub SplitContainer4_SplitterMoved(ByVal sender As System.Object, ByVal e As System.Windows.Forms.SplitterEventArgs) Handles SplitContainer4.SplitterMoved
-        Dim myHeight As Integer
-
-        myHeight = SplitContainer4.Width - SplitContainer4.SplitterDistance - 25
-        ProgressBar1.Width = myHeight
+        ProgressBar1.Width = SplitContainer4.Width - SplitContainer4.SplitterDistance - 25
         StatusStrip1.Refresh()
     End Sub
 
     Private Sub SplitContainer5_SplitterMoved(ByVal sender As System.Object, ByVal e As System.Windows.Forms.SplitterEventArgs) Handles SplitContainer5.SplitterMoved
-        Dim myHeight As Integer
-
-        myHeight = SplitContainer5.Width - SplitContainer5.SplitterDistance - 25
-        ProgressBar1.Width = myHeight
+        ProgressBar1.Width = SplitContainer5.Width - SplitContainer5.SplitterDistance - 25
         StatusStrip1.Refresh()
     End Sub
 
