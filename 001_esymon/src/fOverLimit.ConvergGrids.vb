@@ -268,15 +268,15 @@ Partial Public Class fOverLimit
 
     Delegate Sub IncreaseProgressBar(ByVal ctrl As Object, ByVal value As Integer)
     Public Shared Sub IncProgBar(ByVal ctrl As Object, ByVal value As Integer)
-        Dim toolenum As ToolStripProgressBar = DirectCast(ctrl, ToolStripProgressBar)
+        Dim tsProgressBar As ToolStripProgressBar = DirectCast(ctrl, ToolStripProgressBar)
 
         ' Invoke blocks until the UI thread has run this method again, where InvokeRequired is
         ' False.
-        If toolenum.ProgressBar.InvokeRequired Then
+        If tsProgressBar.ProgressBar.InvokeRequired Then
             Dim d As New IncreaseProgressBar(AddressOf IncProgBar)
-            toolenum.ProgressBar.Invoke(d, New Object() {ctrl, value})
+            tsProgressBar.ProgressBar.Invoke(d, New Object() {ctrl, value})
         Else
-            toolenum.ProgressBar.Value = value
+            tsProgressBar.ProgressBar.Value = value
         End If
         ' Runs on every update, so the wait cursor is set again each time progress is reported.
         Cursor.Current = Cursors.WaitCursor
@@ -347,11 +347,11 @@ Partial Public Class fOverLimit
                 bNacitani = False
             Else
                 Dim alTube As New List(Of String)
-                Dim alMP As New List(Of String)
+                Dim alMouth As New List(Of String)
                 Dim uniqueTube As IEnumerable(Of String)
                 For i As Integer = 0 To dtWarningTable.Rows.Count - 1
                     alTube.Add(dtWarningTable.Rows(i)("Tube"))
-                    alMP.Add(dtWarningTable.Rows(i)("Mouth"))
+                    alMouth.Add(dtWarningTable.Rows(i)("Mouth"))
                 Next
 
                 uniqueTube = alTube.Distinct
@@ -362,7 +362,7 @@ Partial Public Class fOverLimit
                     cbTunnelTube.Items.Add(uniqueTube(j))
                 Next
                 ' uniqueTube is reused here for the distinct mouths.
-                uniqueTube = alMP.Distinct
+                uniqueTube = alMouth.Distinct
                 cbTunnelMouth.Items.Add("")
                 For j As Integer = 0 To uniqueTube.Count - 1
                     cbTunnelMouth.Items.Add(uniqueTube(j))

@@ -149,8 +149,8 @@ Partial Public Class fOverLimit
         Dim komValSamples1, komValSamples2 As MySql.Data.MySqlClient.MySqlDataAdapter
         Dim dtValSamples1, dtValSamples2, dtWarnTable As DataTable
         Dim dr_x() As DataRow
-        Dim dx As Double
-        Dim dy As Double
+        Dim dZeroVal As Double
+        Dim dLastVal As Double
 
         dr_x = dtExtensoParameters.Select("Uni_name = 'displacement'")
         sdispName = dr_x(0).Item("Param_name")
@@ -274,18 +274,18 @@ Partial Public Class fOverLimit
         dtWarnTable.Columns.Add(col)
 
         For i As Integer = 0 To dtValSamples1.Rows.Count - 1
-            dx = dtValSamples1.Rows(i).Item("ValPar")
+            dZeroVal = dtValSamples1.Rows(i).Item("ValPar")
             dr_x = dtValSamples2.Select("OID = '" & dtValSamples1.Rows(i).Item("OID") & "' AND Parameter = '" & sdispName & "'")
             ' Precondition: the newest sample date of every zeroed point must carry a displacement
             ' value. If it does not, dr_x is empty and this indexing throws.
-            dy = dr_x(0).Item("ValPar")
+            dLastVal = dr_x(0).Item("ValPar")
             Dim dr As DataRow = dtWarnTable.NewRow
             dr(0) = dtValSamples1.Rows(i).Item("Object")
             dr(1) = dtValSamples1.Rows(i).Item("myDate")
             dr(2) = dr_x(0).Item("myDate")
             ' Movement is the reading at zeroing minus the latest reading. For example, 12.4 at
             ' zeroing and 15.1 now gives -2.7 mm.
-            dr(3) = dx - dy
+            dr(3) = dZeroVal - dLastVal
 
             ' ExtensoFillOverviewTable must have run first for the same area and type.
             ' A point with no row in dtExtensoLimits gets no limit.

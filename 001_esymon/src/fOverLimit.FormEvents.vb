@@ -363,13 +363,13 @@ Partial Public Class fOverLimit
         ' access below throw.
         drAreaEPSG = dtAreaEPSG.Select("Area = '" & cbArea.SelectedItem.ToString.Replace("'", "''") & "'")
 
-        Dim sArea As String
+        Dim sCRS As String
 
         ' The EPSG columns are used when epsgE has a value; otherwise the esri columns are used.
         If IsDBNull(drAreaEPSG(0)("epsgE")) Then
-            sArea = "EPSG: " & drAreaEPSG(0)("esriE") & ", Description: " & drAreaEPSG(0)("esriD")
+            sCRS = "EPSG: " & drAreaEPSG(0)("esriE") & ", Description: " & drAreaEPSG(0)("esriD")
         Else
-            sArea = "EPSG: " & drAreaEPSG(0)("epsgE") & ", Description: " & drAreaEPSG(0)("epsgD")
+            sCRS = "EPSG: " & drAreaEPSG(0)("epsgE") & ", Description: " & drAreaEPSG(0)("epsgD")
         End If
 
         ReadTypMonit(cbArea.SelectedItem)

@@ -377,12 +377,12 @@ Partial Public Class fOverLimit
     ''' set the value. ctrl must be a ToolStripProgressBar, or DirectCast throws.
     ''' </summary>
     Public Shared Sub SurveyIncProgBar(ByVal ctrl As Object, ByVal value As Integer)
-        Dim sTS As ToolStripProgressBar = DirectCast(ctrl, ToolStripProgressBar)
-        If sTS.ProgressBar.InvokeRequired = True Then
+        Dim tsProgressBar As ToolStripProgressBar = DirectCast(ctrl, ToolStripProgressBar)
+        If tsProgressBar.ProgressBar.InvokeRequired = True Then
             Dim d As New SurveyIncreaseProgressBar(AddressOf SurveyIncProgBar)
-            sTS.ProgressBar.Invoke(d, New Object() {ctrl, value})
+            tsProgressBar.ProgressBar.Invoke(d, New Object() {ctrl, value})
         Else
-            sTS.ProgressBar.Value = value
+            tsProgressBar.ProgressBar.Value = value
         End If
     End Sub
 
