@@ -11,9 +11,7 @@ Partial Public Class fSurveyEdit
     ''' </summary>
     Public ReadOnly Property AreasEdited() As List(Of List(Of String))
         Get
-            Dim myDt As List(Of List(Of String))
-            myDt = sAreasEdited.Distinct.ToList
-            Return myDt
+            Return sAreasEdited.Distinct.ToList
         End Get
     End Property
 
@@ -86,20 +84,16 @@ Partial Public Class fSurveyEdit
     End Sub
 
     Private Sub fSurveying_SizeChanged(sender As Object, e As EventArgs) Handles Me.SizeChanged
-        Dim w As Integer
         ' The progress bar fills the space right of the splitter, less a 25 px margin. For
         ' example, 800 - 300 - 25 = 475.
-        w = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
-        ProgressBar1.Width = w
+        ProgressBar1.Width = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
         StatusStrip1.Refresh()
     End Sub
 
     Private Sub SplitContainer1_SplitterMoved(sender As Object, e As SplitterEventArgs) Handles SplitContainer1.SplitterMoved
-        Dim w As Integer
         ' Uses the same width rule as the resize handler, so moving the splitter keeps the bar in
         ' step.
-        w = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
-        ProgressBar1.Width = w
+        ProgressBar1.Width = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
         StatusStrip1.Refresh()
     End Sub
 

@@ -84,7 +84,6 @@ Partial Public Class fSurveyEdit
     End Function
     Private Function KontrolaMultiObjektDateTime(dgv As DataGridView) As Boolean
         ' vnutorny objekt typu: Datum a cas
-        Dim OK As Boolean
         Dim bIsValid As Boolean = True
         Dim CntObj, CntName, CntDatDatum, CntDatTime As Integer
         ' -1 marks a column type that is not present in row 0.
@@ -204,8 +203,7 @@ Partial Public Class fSurveyEdit
         If bIsValid = False Then
             MsgBox(LocRM.GetString("sMsg25_fConvergence"), MsgBoxStyle.Exclamation, LocRM.GetString("sLbl1_fSurveyEdit"))   '"Please correct empty or invaid Object, Date or Time  - highlighted in red !!"
         End If
-        OK = bIsValid
-        Return OK
+        Return bIsValid
     End Function
     Private Function KontrolaHodnot(sTyp As String, dgv As DataGridView) As Boolean
         ' iba pre nenumeric values

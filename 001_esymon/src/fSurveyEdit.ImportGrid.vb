@@ -97,8 +97,7 @@ Partial Public Class fSurveyEdit
             cbParam = TryCast(dgvNewData.Rows(0).Cells(i), DataGridViewComboBoxCell)
             If cbParam IsNot Nothing Then
                 If dt.Rows.Count = 0 Then cbParam.Value = cbParam.Items(0) : Continue For
-                Dim swtchvar As Boolean = True
-                Select Case swtchvar
+                Select Case True
                     ' Select Case True runs only the first Case whose header test is True, so the
                     ' order of these tests decides which one wins. Row 1 holds the first row of
                     ' dt, used as header text.
