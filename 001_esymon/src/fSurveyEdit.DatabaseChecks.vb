@@ -13,7 +13,7 @@ Partial Public Class fSurveyEdit
     ''' </summary>
     Private Function KontrolaObjektVsDB(ByVal dgv As DataGridView) As Boolean
         Dim idxObjc As Integer = -1
-        Dim idxTime As Integer = -1
+        Dim idxZeroFlag As Integer = -1
         Dim n_row As Integer = 2
         Dim bbl As Boolean = True
         ' The first column whose header contains the localized name text, ignoring case, wins.
@@ -37,7 +37,7 @@ Partial Public Class fSurveyEdit
             cc = dgv.Rows(0).Cells(i)
             If Not IsNothing(cc.Value) Then
                 If cc.Value.ToString.ToLower.Contains(drParameters(0)("Param_name").ToString.ToLower) Then
-                    idxTime = i
+                    idxZeroFlag = i
                     Exit For
                 End If
             End If
@@ -58,32 +58,32 @@ Partial Public Class fSurveyEdit
         listOfObjectAsString = Strings.Left(listOfObjectAsString, Len(listOfObjectAsString) - 2)
         listOfObjectAsString = listOfObjectAsString & ")"
 
-        ' tt counts the current object's rows whose Zero_flag cell equals 1. It is reset at the
+        ' iZeroCount counts the current object's rows whose Zero_flag cell equals 1. It is reset at the
         ' end of each pass.
-        Dim tt As Integer = 0
+        Dim iZeroCount As Integer = 0
         For j As Integer = 0 To listOfObjectDistinct.Count - 1
             Dim iRow As Integer = -1
             Dim zero As Boolean = False
 
-            ' zero reflects only the first row found for the object, while tt counts flags over
+            ' zero reflects only the first row found for the object, while iZeroCount counts flags over
             ' all of its rows.
             For iRowX As Integer = n_row To dgv.Rows.Count - 1
                 If listOfObjectDistinct(j) = dgv.Rows(iRowX).Cells(idxObjc).Value And iRow < 0 Then
-                    If dgv.Rows(iRowX).Cells(idxTime).Value = 1 Then
+                    If dgv.Rows(iRowX).Cells(idxZeroFlag).Value = 1 Then
                         zero = True
                     End If
                     iRow = iRowX
                 End If
                 If listOfObjectDistinct(j) = dgv.Rows(iRowX).Cells(idxObjc).Value Then
-                    If dgv.Rows(iRowX).Cells(idxTime).Value = 1 Then
-                        tt = tt + 1
+                    If dgv.Rows(iRowX).Cells(idxZeroFlag).Value = 1 Then
+                        iZeroCount = iZeroCount + 1
                     End If
                 End If
             Next
 
             ' With no data rows, listOfObjectDistinct is empty, so no query runs and the check
             ' passes.
-            If Not zero Or tt = 0 Then
+            If Not zero Or iZeroCount = 0 Then
                 Dim AdapterDb As New MySqlDataAdapter("SELECT Short_name FROM Objects_pnts WHERE Short_name " & listOfObjectAsString & " AND Area = @area AND Type = @type;", conn)
                 For iPar As Integer = 0 To listOfObjectDistinct.Count - 1
                     ' A blank object cell is sent as an empty string so that every placeholder
@@ -111,7 +111,7 @@ Partial Public Class fSurveyEdit
                         bbl = False
                     End If
                 Else
-                    If tt = 0 Then
+                    If iZeroCount = 0 Then
                         If TableDb.Rows.Count > 0 Then
                             drParameters = TableDb.Select("Short_name = '" & FilterLiteral(listOfObjectDistinct(j)) & "'")
                             If drParameters.Count = 0 Then
@@ -135,7 +135,7 @@ Partial Public Class fSurveyEdit
                     End If
                 End If
             End If
-            tt = 0
+            iZeroCount = 0
         Next
         If Not bbl Then
             MsgBox(LocRM.GetString("sMsg25_fConvergence"), MsgBoxStyle.Exclamation, LocRM.GetString("sLbl1_fSurveyEdit"))

@@ -424,8 +424,8 @@ Partial Public Class fSurveyEdit
                 ' Path.GetDirectoryName returns Windows separators. For "a/b/c.pdf" it gives
                 ' "a\b", which is turned back into "a/b" for the SFTP listing.
                 If Not sftpFTP.Exists("/" & PublicSubsFcsVars.sFTPSubDir & Path.GetDirectoryName(fileUri).Replace("\", "/")) Then Return False
-                Dim LF4 = sftpFTP.ListDirectory("/" & PublicSubsFcsVars.sFTPSubDir & Path.GetDirectoryName(fileUri).Replace("\", "/"), Nothing)
-                Dim files As List(Of SftpFile) = LF4.Cast(Of SftpFile)().ToList()
+                Dim sftpListing = sftpFTP.ListDirectory("/" & PublicSubsFcsVars.sFTPSubDir & Path.GetDirectoryName(fileUri).Replace("\", "/"), Nothing)
+                Dim files As List(Of SftpFile) = sftpListing.Cast(Of SftpFile)().ToList()
                 Dim fileNames = New List(Of String)
                 For Each fil As SftpFile In files
                     fileNames.Add(fil.Name)

@@ -10,7 +10,7 @@ Partial Public Class fSurveyEdit
         Dim ObjDataValues As New List(Of String)
 
         ' name
-        Dim NameIndex As Integer = 2
+        Dim ObjRowIndex As Integer = 2
         ' Row 0 holds the column type chosen in each combo cell. Data rows start at index 2.
         For C As Integer = 0 To dgv.Columns.Count - 1
             Dim cbc As DataGridViewComboBoxCell
@@ -20,7 +20,7 @@ Partial Public Class fSurveyEdit
                 ' A name column is matched by a case-insensitive substring, and only the first
                 ' match is checked because of Exit For.
                 If cbc.Value.ToString.ToLower.Contains(LocRM.GetString("myName").ToLower) Then
-                    For ii As Integer = NameIndex To dgv.Rows.Count - 1
+                    For ii As Integer = ObjRowIndex To dgv.Rows.Count - 1
                         ' Both Nothing and an empty string count as a missing object name.
                         If IsNothing(dgv.Rows(ii).Cells(C).Value) OrElse dgv.Rows(ii).Cells(C).Value = "" Then
                             dgv.Rows(ii).Cells(C).Style.BackColor = Color.OrangeRed
@@ -43,7 +43,7 @@ Partial Public Class fSurveyEdit
                 ' A column is checked as a date if its type contains either the date or the
                 ' date-time label.
                 If cbc.Value.ToString.ToLower.Contains(LocRM.GetString("myDate").ToLower) Or cbc.Value.ToString.ToLower.Contains(LocRM.GetString("myDateTime").ToLower) Then
-                    For ii As Integer = NameIndex To dgv.Rows.Count - 1
+                    For ii As Integer = ObjRowIndex To dgv.Rows.Count - 1
                         ' IsDate is False for an empty cell, so missing dates are flagged as well.
                         If Not IsDate(dgv.Rows(ii).Cells(C).Value) Then
                             dgv.Rows(ii).Cells(C).Style.BackColor = Color.OrangeRed
@@ -62,7 +62,7 @@ Partial Public Class fSurveyEdit
                 ' The time column must match its label exactly, ignoring case, unlike the
                 ' substring match used for name and date.
                 If cbc.Value.ToString.ToLower = LocRM.GetString("myTime").ToLower Then
-                    For ii As Integer = NameIndex To dgv.Rows.Count - 1
+                    For ii As Integer = ObjRowIndex To dgv.Rows.Count - 1
                         If Not IsValidTimeFormat(dgv.Rows(ii).Cells(C).Value) Then
                             dgv.Rows(ii).Cells(C).Style.BackColor = Color.OrangeRed
                             dgv.Rows(ii).Cells(C).ToolTipText = LocRM.GetString("sMsg29_fConvergence") ' "Time Data is not in proper formate 00:00:00 , FF:MM:ss, missing any of this part"
@@ -85,12 +85,12 @@ Partial Public Class fSurveyEdit
     Private Function KontrolaMultiObjektDateTime(dgv As DataGridView) As Boolean
         ' vnutorny objekt typu: Datum a cas
         Dim bIsValid As Boolean = True
-        Dim CntObj, CntName, CntDatDatum, CntDatTime As Integer
+        Dim CntDateTime, CntName, CntDatDatum, CntDatTime As Integer
         ' -1 marks a column type that is not present in row 0.
         CntName = -1
         CntDatDatum = -1
         CntDatTime = -1
-        CntObj = -1
+        CntDateTime = -1
         Dim ObjRowIndex As Integer = 2
         For C As Integer = 0 To dgv.Columns.Count - 1
             Dim cbc As New DataGridViewComboBoxCell
@@ -127,7 +127,7 @@ Partial Public Class fSurveyEdit
             cbc = dgv.Rows(0).Cells(C)
             If Not IsNothing(cbc.Value) Then
                 If cbc.Value.ToString.ToLower = LocRM.GetString("myDateTime").ToLower Then
-                    CntObj = C
+                    CntDateTime = C
                     Exit For
                 End If
             End If
@@ -139,8 +139,8 @@ Partial Public Class fSurveyEdit
         For ii As Integer = ObjRowIndex To dgv.Rows.Count() - 1
             ' The combined date-time column is used whenever it was found.
             ' Otherwise the separate date and time columns are read.
-            If CntObj >= 0 Then
-                With CDate(dgv.Rows(ii).Cells(CntObj).Value)
+            If CntDateTime >= 0 Then
+                With CDate(dgv.Rows(ii).Cells(CntDateTime).Value)
                     ' Splits a combined date-time into a date at midnight and zero-padded time
                     ' text, so 9:05:03 becomes "09:05:03".
                     MyDatum.Add(New myObjDateTime(CStr(dgv.Rows(ii).Cells(CntName).Value), CDate(.Date.ToString("yyyy-MM-dd")), String.Format("{0:00}:{1:00}:{2:00}", .TimeOfDay.Hours, .TimeOfDay.Minutes, .TimeOfDay.Seconds)))
@@ -171,13 +171,13 @@ Partial Public Class fSurveyEdit
                         ' An exception while comparing a row is ignored, and that row stays
                         ' unmarked.
                         Try
-                            If CntObj >= 0 Then
-                                With CDate(dgv.Rows(ii).Cells(CntObj).Value)
+                            If CntDateTime >= 0 Then
+                                With CDate(dgv.Rows(ii).Cells(CntDateTime).Value)
                                     If dgv.Rows(ii).Cells(CntName).Value = MyDatum(i).ObjData AndAlso CDate(.Date.ToString("yyyy-MM-dd")) = MyDatum(i).DateData AndAlso String.Format("{0:00}:{1:00}:{2:00}", .TimeOfDay.Hours, .TimeOfDay.Minutes, .TimeOfDay.Seconds) = MyDatum(i).TimeData Then
                                         dgv.Rows(ii).Cells(CntName).Style.BackColor = Color.OrangeRed
-                                        dgv.Rows(ii).Cells(CntObj).Style.BackColor = Color.OrangeRed
+                                        dgv.Rows(ii).Cells(CntDateTime).Style.BackColor = Color.OrangeRed
                                         dgv.Rows(ii).Cells(CntName).ToolTipText = LocRM.GetString("sMsg23_fConvergence")
-                                        dgv.Rows(ii).Cells(CntObj).ToolTipText = LocRM.GetString("sMsg23_fConvergence")
+                                        dgv.Rows(ii).Cells(CntDateTime).ToolTipText = LocRM.GetString("sMsg23_fConvergence")
                                         bIsValid = False
                                     End If
                                 End With

@@ -20,7 +20,7 @@ Partial Public Class fSurveyEdit
         ' Row 0 holds the combo cells that name each column's role, and data rows start at row 2,
         ' in both this function and FixPocatecniData.
         Dim iLine As Integer = 2           'U jakého řádku v Datagridview začínají data 
-        Dim iRL As Integer = -1
+        Dim iZeroFlag As Integer = -1
         Dim iDateTime As Integer = -1
         Dim foundRows As System.Data.DataRow() 'Výsledek vyhledávání sloupce
         For i = 0 To dgv.Columns.Count - 1
@@ -41,7 +41,7 @@ Partial Public Class fSurveyEdit
             cbcIDcolumn = dgv.Rows(0).Cells(i)
             If IsNothing(cbcIDcolumn.Value) = False Then 'jen aby byla tabulka inicializována
                 If cbcIDcolumn.Value.ToString.ToLower.Contains(foundRows(0)("Param_name").ToString.ToLower) Then
-                    iRL = i
+                    iZeroFlag = i
                     Exit For 'Dataload start from here
                 End If
             End If
