@@ -172,8 +172,8 @@ Partial Public Class fMap
             If sNom.Contains("WMS |") Then
                 If cbWMS.SelectedItem = sNom.Substring(6, sNom.Length - 6) Then cbWMS.SelectedItem = Nothing
                 ' SingleOrDefault throws if two entries share the same name.
-                Dim test As WMS_used = lWMS_used.SingleOrDefault(Function(w) w.sName = sNom.Substring(6, sNom.Length - 6))
-                If Not test.iWID = Nothing Then lWMS_used.Remove(test)
+                Dim wmsEntry As WMS_used = lWMS_used.SingleOrDefault(Function(w) w.sName = sNom.Substring(6, sNom.Length - 6))
+                If Not wmsEntry.iWID = Nothing Then lWMS_used.Remove(wmsEntry)
             End If
 
             SortLegend()
@@ -184,8 +184,8 @@ Partial Public Class fMap
             For Each pb As PictureBox In Controls.OfType(Of PictureBox)()
                 If pb.Name.Contains("scale") Then
                     If Not IsNothing(pb.Tag) Then
-                        Dim test As String = IO.Path.GetFileNameWithoutExtension(pb.Tag(0))
-                        If ReplaceLastOccurrence(test, "scale", "proxy") = objListItem.SubItems(1).Text Then
+                        Dim sScaleStem As String = IO.Path.GetFileNameWithoutExtension(pb.Tag(0))
+                        If ReplaceLastOccurrence(sScaleStem, "scale", "proxy") = objListItem.SubItems(1).Text Then
                             Controls.Remove(pb)
                             Exit For
                         End If

@@ -186,8 +186,8 @@ Partial Public Class fMap
             For Each pic As PictureBox In Me.Controls.OfType(Of PictureBox)()
                 If pic.Name.Contains("scale") Then
                     If Not IsNothing(pic.Tag) Then
-                        Dim ff As String = IO.Path.GetFileNameWithoutExtension(CStr(pic.Tag(0)))
-                        If ReplaceLastOccurrence(ff, "scale", "proxy") = iLvItem.SubItems(1).Text Then
+                        Dim sScaleStem As String = IO.Path.GetFileNameWithoutExtension(CStr(pic.Tag(0)))
+                        If ReplaceLastOccurrence(sScaleStem, "scale", "proxy") = iLvItem.SubItems(1).Text Then
                             Me.Controls.Remove(pic)
                             Exit For
                         End If

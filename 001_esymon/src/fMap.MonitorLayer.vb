@@ -245,8 +245,8 @@ Partial Public Class fMap
 
                         Dim iLon As Double
                         Dim iLat As Double
-                        Dim x4 As Integer = dTable1.Rows.Count - 1
-                        For ion As Integer = 0 To x4
+                        Dim iLastRow As Integer = dTable1.Rows.Count - 1
+                        For ion As Integer = 0 To iLastRow
                             iLon = dTable1.Rows(ion).Item("Lon_dec")
                             iLat = dTable1.Rows(ion).Item("Lat_dec")
 
@@ -278,14 +278,14 @@ Partial Public Class fMap
                         ' DateTime included, to a string field.
                         For icol As Integer = 0 To dTable1.Columns.Count - 1
                             Dim YYY As Boolean = True
-                            Dim XXX As FieldType
+                            Dim fldType As FieldType
                             Select Case YYY
-                                Case dTable1.Columns(icol).DataType.ToString.ToLower = "system.double" : XXX = FieldType.DOUBLE_FIELD
-                                Case dTable1.Columns(icol).DataType.ToString.ToLower Like "system.int*" : XXX = FieldType.INTEGER_FIELD
-                                Case Else : XXX = FieldType.STRING_FIELD
+                                Case dTable1.Columns(icol).DataType.ToString.ToLower = "system.double" : fldType = FieldType.DOUBLE_FIELD
+                                Case dTable1.Columns(icol).DataType.ToString.ToLower Like "system.int*" : fldType = FieldType.INTEGER_FIELD
+                                Case Else : fldType = FieldType.STRING_FIELD
                             End Select
                             ' Field width 10 with precision 6 for points. Polygons use width 15.
-                            FSPnto.EditAddField(dTable1.Columns(icol).ColumnName, XXX, 6, 10)
+                            FSPnto.EditAddField(dTable1.Columns(icol).ColumnName, fldType, 6, 10)
                         Next
                         For i As Integer = 0 To dTable1.Rows.Count - 1
                             If IsNumeric(dTable1.Rows(i).Item("Lon_dec")) And IsNumeric(dTable1.Rows(i).Item("Lat_dec")) Then
@@ -306,13 +306,13 @@ Partial Public Class fMap
                                     Dim prg2 As GeoProjection = New GeoProjection
                                     bResult = prg2.ImportFromEPSG(iProj2Conv)
                                     bResult = prg1.StartTransform(prg2)
-                                    Dim XXX As Double = dTable1.Rows(i).Item("Lon_dec")
-                                    Dim YYY As Double = dTable1.Rows(i).Item("Lat_dec")
-                                    bResult = prg1.Transform(XXX, YYY)
+                                    Dim dX As Double = dTable1.Rows(i).Item("Lon_dec")
+                                    Dim dY As Double = dTable1.Rows(i).Item("Lat_dec")
+                                    bResult = prg1.Transform(dX, dY)
                                     prg1.StopTransform()
                                     With LorralinO
-                                        .x = XXX
-                                        .y = YYY
+                                        .x = dX
+                                        .y = dY
                                         .Key = dTable1.Rows(i).Item("Object")
                                     End With
                                     iProj_myType = iProj2Conv
@@ -339,13 +339,13 @@ Partial Public Class fMap
 
                         For icol As Integer = 0 To dTable1.Columns.Count - 1
                             Dim YYY As Boolean = True
-                            Dim XXX As FieldType
+                            Dim fldType As FieldType
                             Select Case YYY
-                                Case dTable1.Columns(icol).DataType.ToString.ToLower = "system.double" : XXX = FieldType.DOUBLE_FIELD
-                                Case dTable1.Columns(icol).DataType.ToString.ToLower Like "system.int*" : XXX = FieldType.INTEGER_FIELD
-                                Case Else : XXX = FieldType.STRING_FIELD
+                                Case dTable1.Columns(icol).DataType.ToString.ToLower = "system.double" : fldType = FieldType.DOUBLE_FIELD
+                                Case dTable1.Columns(icol).DataType.ToString.ToLower Like "system.int*" : fldType = FieldType.INTEGER_FIELD
+                                Case Else : fldType = FieldType.STRING_FIELD
                             End Select
-                            FSPnto.EditAddField(dTable1.Columns(icol).ColumnName, XXX, 6, 15)
+                            FSPnto.EditAddField(dTable1.Columns(icol).ColumnName, fldType, 6, 15)
                         Next
 
                         'CoordLst
@@ -375,13 +375,13 @@ Partial Public Class fMap
                                 bResult = prg2.ImportFromEPSG(iProj2Conv)
                                 For j = 0 To XY.Count - 2 Step 2
                                     Dim lorralin1 As New Point
-                                    Dim XXX As Double = XY.Item(j)
-                                    Dim YYY As Double = XY.Item(j + 1)
+                                    Dim dX As Double = XY.Item(j)
+                                    Dim dY As Double = XY.Item(j + 1)
                                     bResult = prg1.StartTransform(prg2)
-                                    bResult = prg1.Transform(XXX, YYY)
+                                    bResult = prg1.Transform(dX, dY)
                                     prg1.StopTransform()
-                                    lorralin1.x = XXX
-                                    lorralin1.y = YYY
+                                    lorralin1.x = dX
+                                    lorralin1.y = dY
                                     iPoint += 1
                                     sh_temp.InsertPoint(lorralin1, iPoint)
                                 Next
@@ -566,10 +566,10 @@ Partial Public Class fMap
                         ' centroid, using field 1 ("Object"). amountLabels stays 0 for polygon
                         ' layers.
                         For i As Integer = 0 To sfOut.NumShapes - 1
-                            Dim XXX As Shape = sfOut.Shape(i)
-                            Dim nnn As String = (sfOut.CellValue(1, i)).ToString
-                            Dim ttt As Point = XXX.Centroid
-                            sfOut.Labels.AddLabel(nnn, ttt.x, ttt.y)
+                            Dim shpPolygon As Shape = sfOut.Shape(i)
+                            Dim sLabel As String = (sfOut.CellValue(1, i)).ToString
+                            Dim pntCentroid As Point = shpPolygon.Centroid
+                            sfOut.Labels.AddLabel(sLabel, pntCentroid.x, pntCentroid.y)
                         Next
                         sfOut.Labels.Synchronized = True
                     End If

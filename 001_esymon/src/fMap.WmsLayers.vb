@@ -108,12 +108,12 @@ Partial Public Class fMap
                 Else
                     img.UseTransparencyColor = True
                     aRows = dtWMS.Select("WMS_name = '" & sWMSName & "' AND Param_name = 'transparentcolor'")
-                    Dim sss As String() = aRows(0)("Param_value").ToString.Split(",")
+                    Dim sColorParts As String() = aRows(0)("Param_value").ToString.Split(",")
                     Dim colorTrans As System.Drawing.Color
-                    If sss.Length = 4 Then
-                        colorTrans = System.Drawing.Color.FromArgb(CInt(sss(0)), CInt(sss(1)), CInt(sss(2)), CInt(sss(3)))
+                    If sColorParts.Length = 4 Then
+                        colorTrans = System.Drawing.Color.FromArgb(CInt(sColorParts(0)), CInt(sColorParts(1)), CInt(sColorParts(2)), CInt(sColorParts(3)))
                     Else
-                        colorTrans = System.Drawing.Color.FromArgb(CInt(sss(0)), CInt(sss(1)), CInt(sss(2)))
+                        colorTrans = System.Drawing.Color.FromArgb(CInt(sColorParts(0)), CInt(sColorParts(1)), CInt(sColorParts(2)))
                     End If
                     ' Same conversion as below, for the configured color.
                     Dim bCOl As Byte() = BitConverter.GetBytes(colorTrans.ToArgb())
@@ -264,7 +264,7 @@ Partial Public Class fMap
                         Else
                             img.UseTransparencyColor = True
                             aRows = dtWMS.Select("WMS_name = '" & wmsRes.sName & "' AND Param_name = 'transparentcolor'")
-                            Dim sss As String() = aRows(0)("Param_value").ToString.Split(",")
+                            Dim sWmsColorParts As String() = aRows(0)("Param_value").ToString.Split(",")
                             Dim colorTrans As System.Drawing.Color = System.Drawing.Color.FromArgb(255, 255, 255, 255)
                             Dim bCOl As Byte() = BitConverter.GetBytes(colorTrans.ToArgb())
                             img.SetTransparentColor(BitConverter.ToUInt32(bCOl, 0))
