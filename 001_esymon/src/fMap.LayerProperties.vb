@@ -382,7 +382,7 @@ Partial Public Class fMap
                                             ' The remaining Tag items are passed to AddScale along
                                             ' with the new scheme, converted to Double, Double and
                                             ' String.
-                                            AddScale(att(0), CDbl(att(1)), CDbl(att(2)), CStr(att(3)), scheme, ctrl)
+                                            AddScale(att(0), CDbl(att(1)), CDbl(att(2)), att(3), scheme, ctrl)
                                         End If
                                     End If
                                 End If

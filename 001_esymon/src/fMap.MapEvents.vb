@@ -42,16 +42,16 @@ Partial Public Class fMap
                 ' ignores case and looks for the text anywhere in the field name.
                 Select Case True
                     Case SFile.Field(iCounter).Name.ToString.ToLower.Contains("descriptio") = True
-                        strTemp = strTemp & Convert.ToString("Description: ") & strTemp2 & vbNewLine
+                        strTemp = strTemp & "Description: " & strTemp2 & vbNewLine
 
                     Case SFile.Field(iCounter).Name.ToString.ToLower.Contains("monitoring") = True
-                        strTemp = strTemp & Convert.ToString("Monitoring point: ") & strTemp2 & vbNewLine
+                        strTemp = strTemp & "Monitoring point: " & strTemp2 & vbNewLine
 
                     Case SFile.Field(iCounter).Name.ToString.ToLower.Contains("type") = True
-                        strTemp = strTemp & Convert.ToString("Monitoring: ") & strTemp2 & vbNewLine
+                        strTemp = strTemp & "Monitoring: " & strTemp2 & vbNewLine
 
                     Case Else
-                        strTemp = strTemp & Convert.ToString(SFile.Table.Field(iCounter).Name & ": ") & strTemp2 & vbNewLine
+                        strTemp = strTemp & SFile.Table.Field(iCounter).Name & ": " & strTemp2 & vbNewLine
 
                 End Select
 

@@ -42,7 +42,7 @@ Partial Public Class fMap
                         AxMap1.LockWindow(tkLockMode.lmUnlock)
                         Return
                     End If
-                    myProjEsymon.ImportFromEPSG(CInt(iEPSG))
+                    myProjEsymon.ImportFromEPSG(iEPSG)
                     ' Writing the chosen system beside the source file means the same layer opens
                     ' without the prompt next time.
                     myProjEsymon.WriteToFile(Path.Combine(Path.GetDirectoryName(OpenFileDialog1.FileName), Path.GetFileNameWithoutExtension(OpenFileDialog1.FileName) & ".prj"))

@@ -551,23 +551,23 @@ Partial Public Class fMap
         grDummy = Graphics.FromImage(bmp)
 
         ' Title is centred horizontally, 4 px from the top.
-        grDummy.DrawString(sParameter, fontDummy, br2, CInt(((width_parameter) - tzDummy.Width) / 2), CInt(4))
+        grDummy.DrawString(sParameter, fontDummy, br2, CInt(((width_parameter) - tzDummy.Width) / 2), 4)
         Using grImage As New Bitmap(sGridScaleImageFileProxy)
             ' With width 78 and widest label 30, the bar's x is (78-46)/2 + 30 + 16 - 12 = 50. It
             ' spans y 26 to 126.
-            grDummy.DrawImage(grImage, CInt((width_parameter - (Math.Max(tz.Width, tzz.Width) + 16)) / 2) + Math.Max(tz.Width, tzz.Width) + 16 - 12, CInt(26), CInt(12), CInt(100))
+            grDummy.DrawImage(grImage, CInt((width_parameter - (Math.Max(tz.Width, tzz.Width) + 16)) / 2) + Math.Max(tz.Width, tzz.Width) + 16 - 12, 26, 12, 100)
         End Using
         If MyImageScale IsNot Nothing Then MyImageScale.Close()
         MyGridScale.Close()
 
         ' Six labels run from y 120 (min) up to y 20 (max) in steps of (max-min)/5. E.g. min 0,
         ' max 50 gives 0, 10, 20, 30, 40, 50. Values are rounded to whole numbers by CInt.
-        grDummy.DrawString(CInt(min), fontDummy, br2, CInt((width_parameter - (Math.Max(tz.Width, tzz.Width) + 16)) / 2) - 4, CInt(120))
-        grDummy.DrawString(CInt(min + (max - min) / 5), fontDummy, br2, CInt((width_parameter - (Math.Max(tz.Width, tzz.Width) + 16)) / 2) - 4, CInt(100))
-        grDummy.DrawString(CInt(min + 2 * ((max - min) / 5)), fontDummy, br2, CInt((width_parameter - (Math.Max(tz.Width, tzz.Width) + 16)) / 2) - 4, CInt(80))
-        grDummy.DrawString(CInt(min + 3 * ((max - min) / 5)), fontDummy, br2, CInt((width_parameter - (Math.Max(tz.Width, tzz.Width) + 16)) / 2) - 4, CInt(60))
-        grDummy.DrawString(CInt(min + 4 * ((max - min) / 5)), fontDummy, br2, CInt((width_parameter - (Math.Max(tz.Width, tzz.Width) + 16)) / 2) - 4, CInt(40))
-        grDummy.DrawString(CInt(max), fontDummy, br2, CInt((width_parameter - (Math.Max(tz.Width, tzz.Width) + 16)) / 2) - 4, CInt(20))
+        grDummy.DrawString(CInt(min), fontDummy, br2, CInt((width_parameter - (Math.Max(tz.Width, tzz.Width) + 16)) / 2) - 4, 120)
+        grDummy.DrawString(CInt(min + (max - min) / 5), fontDummy, br2, CInt((width_parameter - (Math.Max(tz.Width, tzz.Width) + 16)) / 2) - 4, 100)
+        grDummy.DrawString(CInt(min + 2 * ((max - min) / 5)), fontDummy, br2, CInt((width_parameter - (Math.Max(tz.Width, tzz.Width) + 16)) / 2) - 4, 80)
+        grDummy.DrawString(CInt(min + 3 * ((max - min) / 5)), fontDummy, br2, CInt((width_parameter - (Math.Max(tz.Width, tzz.Width) + 16)) / 2) - 4, 60)
+        grDummy.DrawString(CInt(min + 4 * ((max - min) / 5)), fontDummy, br2, CInt((width_parameter - (Math.Max(tz.Width, tzz.Width) + 16)) / 2) - 4, 40)
+        grDummy.DrawString(CInt(max), fontDummy, br2, CInt((width_parameter - (Math.Max(tz.Width, tzz.Width) + 16)) / 2) - 4, 20)
         grDummy.Dispose()
         fontDummy.Dispose()
         br2.Dispose()
