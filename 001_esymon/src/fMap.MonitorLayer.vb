@@ -277,9 +277,8 @@ Partial Public Class fMap
                         ' field, any System.Int* type to an integer field, and everything else,
                         ' DateTime included, to a string field.
                         For icol As Integer = 0 To dTable1.Columns.Count - 1
-                            Dim YYY As Boolean = True
                             Dim fldType As FieldType
-                            Select Case YYY
+                            Select Case True
                                 Case dTable1.Columns(icol).DataType.ToString.ToLower = "system.double" : fldType = FieldType.DOUBLE_FIELD
                                 Case dTable1.Columns(icol).DataType.ToString.ToLower Like "system.int*" : fldType = FieldType.INTEGER_FIELD
                                 Case Else : fldType = FieldType.STRING_FIELD
@@ -338,9 +337,8 @@ Partial Public Class fMap
                         End If
 
                         For icol As Integer = 0 To dTable1.Columns.Count - 1
-                            Dim YYY As Boolean = True
                             Dim fldType As FieldType
-                            Select Case YYY
+                            Select Case True
                                 Case dTable1.Columns(icol).DataType.ToString.ToLower = "system.double" : fldType = FieldType.DOUBLE_FIELD
                                 Case dTable1.Columns(icol).DataType.ToString.ToLower Like "system.int*" : fldType = FieldType.INTEGER_FIELD
                                 Case Else : fldType = FieldType.STRING_FIELD
@@ -649,8 +647,7 @@ Partial Public Class fMap
 
                 rowsMT = dtTypMon.Select("myType = '" & tsComboMonitor.SelectedItem & "'")
                 If rowsMT.Count > 0 Then
-                    Dim bQQQ As Boolean = True
-                    Select Case bQQQ
+                    Select Case True
                         ' Only point types whose FormRead is "fDocuLorralin" allow creating points. For
                         ' any other type, an active Create mode is switched back to Select mode.
                         Case rowsMT(0).Item("FormRead") = "fDocuLorralin"

@@ -93,8 +93,7 @@ Partial Public Class fMap
                                     ' relies on itm being the first selected legend item.
                                     itm.Selected = True
                                     AxMap1.RemoveLayer(lvLegend.SelectedItems(0).SubItems(2).Text)
-                                    Dim itt As ListViewItem = lvLegend.SelectedItems(0)
-                                    lvLegend.Items.Remove(itt)
+                                    lvLegend.Items.Remove(lvLegend.SelectedItems(0))
                                     sLastArea = ""
                                     sLastMonitoring = ""
 
@@ -996,8 +995,7 @@ Partial Public Class fMap
                                                 ' assumes itm is the first selected legend item.
                                                 itm.Selected = True
                                                 AxMap1.RemoveLayer(lvLegend.SelectedItems(0).SubItems(2).Text)
-                                                Dim itt As ListViewItem = lvLegend.SelectedItems(0)
-                                                lvLegend.Items.Remove(itt)
+                                                lvLegend.Items.Remove(lvLegend.SelectedItems(0))
                                                 sLastArea = Nothing
                                                 sLastMonitoring = Nothing
 
@@ -1628,8 +1626,7 @@ Partial Public Class fMap
                                                         ' both taken from SelectedItems(0).
                                                         itm.Selected = True
                                                         AxMap1.RemoveLayer(lvLegend.SelectedItems(0).SubItems(2).Text)
-                                                        Dim itt As ListViewItem = lvLegend.SelectedItems(0)
-                                                        lvLegend.Items.Remove(itt)
+                                                        lvLegend.Items.Remove(lvLegend.SelectedItems(0))
                                                         sLastArea = Nothing
                                                         sLastMonitoring = Nothing
 
