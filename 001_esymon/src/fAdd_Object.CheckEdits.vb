@@ -14,10 +14,10 @@ Partial Public Class fAdd_Object
         End If
 
         ' Starts True and is only ever set to False, so one failing cell anywhere blocks the save.
-        Dim GoBack As Boolean = True
+        Dim bAllValid As Boolean = True
 
         '//Überprüfung ob ein Messpunkt deaktiviert oder aktiviert werden soll
-        Dim HasSample As Boolean = False
+        Dim bPointChanged As Boolean = False
         Dim ObjChk As String = "In ("
         Dim OidParams As New List(Of Object)
         ' Grid column i + 1 belongs to point row i, because column 0 is skipped. A point counts as
@@ -27,7 +27,7 @@ Partial Public Class fAdd_Object
             If dtEditObjPnts.Rows(i).Item(3) <> dgvObjectEdit.Rows(3).Cells(i + 1).Value Then
                 ObjChk += "@oid" & OidParams.Count & ","
                 OidParams.Add(dtEditObjPnts.Rows(i).Item("OID"))
-                HasSample = True
+                bPointChanged = True
             End If
         Next
 
@@ -42,7 +42,7 @@ Partial Public Class fAdd_Object
         Dim dr() As DataRow
         ' The two flags are only set when some point changed. Otherwise both stay False, which
         ' relaxes the water column, sampling control and date/level checks below.
-        If HasSample Then
+        If bPointChanged Then
             ' Needs the selected monitor type to exist in dtTypMon, because dr(0) is read without
             ' a count check.
             dr = dtTypMon.Select("myType = '" & cbMonitor.SelectedItem & "'")
@@ -51,7 +51,7 @@ Partial Public Class fAdd_Object
         End If
 
         '//Insert DB-Check Script
-        If HasSample Then
+        If bPointChanged Then
             Dim SQLq As Object
             SQLq = "SELECT SID FROM SampleTab WHERE OID " & ObjChk & ";"
             Dim da As New MySqlDataAdapter(SQLq, conn)
@@ -109,7 +109,7 @@ Partial Public Class fAdd_Object
                         If dr1.Count = 0 Then
                             dgvObjectEdit.Rows(i).Cells(j).Style.BackColor = Color.Salmon
                             dgvObjectEdit.Rows(i).Cells(j).ToolTipText = LocRM.GetString("sMsg11_fAdd_Object")
-                            GoBack = False
+                            bAllValid = False
                         Else
                             dgvObjectEdit.Rows(i).Cells(j).Style.BackColor = Color.White
                             dgvObjectEdit.Rows(i).Cells(j).ToolTipText = ""
@@ -121,7 +121,7 @@ Partial Public Class fAdd_Object
                         If Not IsNumeric(dgvObjectEdit.Rows(i).Cells(j).Value) Then
                             dgvObjectEdit.Rows(i).Cells(j).Style.BackColor = Color.Salmon
                             dgvObjectEdit.Rows(i).Cells(j).ToolTipText = LocRM.GetString("sMsg40_fAdd_Object")
-                            GoBack = False
+                            bAllValid = False
                         Else
                             dgvObjectEdit.Rows(i).Cells(j).Style.BackColor = Color.White
                             dgvObjectEdit.Rows(i).Cells(j).ToolTipText = ""
@@ -138,7 +138,7 @@ Partial Public Class fAdd_Object
                             If dr2.Count = 0 Then
                                 dgvObjectEdit.Rows(i).Cells(j).Style.BackColor = Color.Salmon
                                 dgvObjectEdit.Rows(i).Cells(j).ToolTipText = LocRM.GetString("sMsg41_fAdd_Object")
-                                GoBack = False
+                                bAllValid = False
                             Else
                                 dgvObjectEdit.Rows(i).Cells(j).Style.BackColor = Color.White
                                 dgvObjectEdit.Rows(i).Cells(j).ToolTipText = ""
@@ -154,7 +154,7 @@ Partial Public Class fAdd_Object
                             If dr3.Count = 0 Then
                                 dgvObjectEdit.Rows(i).Cells(j).Style.BackColor = Color.Salmon
                                 dgvObjectEdit.Rows(i).Cells(j).ToolTipText = LocRM.GetString("sMsg42_fAdd_Object")
-                                GoBack = False
+                                bAllValid = False
                             Else
                                 dgvObjectEdit.Rows(i).Cells(j).Style.BackColor = Color.White
                                 dgvObjectEdit.Rows(i).Cells(j).ToolTipText = ""
@@ -170,7 +170,7 @@ Partial Public Class fAdd_Object
                             If dr4.Count = 0 Then
                                 dgvObjectEdit.Rows(i).Cells(j).Style.BackColor = Color.Salmon
                                 dgvObjectEdit.Rows(i).Cells(j).ToolTipText = LocRM.GetString("sMsg43_fAdd_Object")
-                                GoBack = False
+                                bAllValid = False
                             Else
                                 dgvObjectEdit.Rows(i).Cells(j).Style.BackColor = Color.White
                                 dgvObjectEdit.Rows(i).Cells(j).ToolTipText = ""
@@ -186,7 +186,7 @@ Partial Public Class fAdd_Object
                             If Not IsNumeric(dgvObjectEdit.Rows(i).Cells(j).Value) Then
                                 dgvObjectEdit.Rows(i).Cells(j).Style.BackColor = Color.Salmon
                                 dgvObjectEdit.Rows(i).Cells(j).ToolTipText = LocRM.GetString("sMsg49_fAdd_Object")
-                                GoBack = False
+                                bAllValid = False
                             Else
                                 dgvObjectEdit.Rows(i).Cells(j).Style.BackColor = Color.White
                                 dgvObjectEdit.Rows(i).Cells(j).ToolTipText = ""
@@ -205,14 +205,14 @@ Partial Public Class fAdd_Object
                                 If MsgBox(LocRM.GetString("sMsg51_fAdd_Object"), MsgBoxStyle.YesNo Or MsgBoxStyle.Exclamation, LocRM.GetString("sLbl1_fAdd_Object")) = MsgBoxResult.No Then
                                     dgvObjectEdit.Rows(i).Cells(j).Style.BackColor = Color.Salmon
                                     dgvObjectEdit.Rows(i).Cells(j).ToolTipText = LocRM.GetString("sMsg52_fAdd_Object")
-                                    GoBack = False
+                                    bAllValid = False
                                 End If
                             End If
                         Else
                             If Not IsNumeric(dgvObjectEdit.Rows(i).Cells(j).Value) Then
                                 dgvObjectEdit.Rows(i).Cells(j).Style.BackColor = Color.Salmon
                                 dgvObjectEdit.Rows(i).Cells(j).ToolTipText = LocRM.GetString("sMsg50_fAdd_Object")
-                                GoBack = False
+                                bAllValid = False
                             Else
                                 dgvObjectEdit.Rows(i).Cells(j).Style.BackColor = Color.White
                                 dgvObjectEdit.Rows(i).Cells(j).ToolTipText = ""
@@ -226,7 +226,7 @@ Partial Public Class fAdd_Object
                             If MustSampleControl = True Then
                                 dgvObjectEdit.Rows(i).Cells(j).Style.BackColor = Color.Salmon
                                 dgvObjectEdit.Rows(i).Cells(j).ToolTipText = LocRM.GetString("sMsg54_fAdd_Object")
-                                GoBack = False
+                                bAllValid = False
                             Else
                                 dgvObjectEdit.Rows(i).Cells(j).Style.BackColor = Color.White
                                 dgvObjectEdit.Rows(i).Cells(j).ToolTipText = ""
@@ -235,7 +235,7 @@ Partial Public Class fAdd_Object
                             If Not IsNumeric(dgvObjectEdit.Rows(i).Cells(j).Value) Then
                                 dgvObjectEdit.Rows(i).Cells(j).Style.BackColor = Color.Salmon
                                 dgvObjectEdit.Rows(i).Cells(j).ToolTipText = LocRM.GetString("sMsg53_fAdd_Object")
-                                GoBack = False
+                                bAllValid = False
                             Else
                                 dgvObjectEdit.Rows(i).Cells(j).Style.BackColor = Color.White
                                 dgvObjectEdit.Rows(i).Cells(j).ToolTipText = ""
@@ -265,7 +265,7 @@ Partial Public Class fAdd_Object
                                 g.Rows(k).Cells("myDate").ToolTipText = LocRM.GetString("sMsg55_fAdd_Object")
                                 g.Rows(k).Cells("RL").Style.BackColor = Color.Salmon
                                 g.Rows(k).Cells("RL").ToolTipText = LocRM.GetString("sMsg55_fAdd_Object")
-                                GoBack = False
+                                bAllValid = False
                             End If
                         Else
                             ' When only one of the two cells is filled, this branch flags the
@@ -273,7 +273,7 @@ Partial Public Class fAdd_Object
                             If Not IsDate(g.Rows(k).Cells("myDate").Value) Then
                                 g.Rows(k).Cells("myDate").Style.BackColor = Color.Salmon
                                 g.Rows(k).Cells("myDate").ToolTipText = LocRM.GetString("sMsg8_fASCIIDataImportOption")
-                                GoBack = False
+                                bAllValid = False
                             Else
                                 g.Rows(k).Cells("myDate").Style.BackColor = Color.White
                                 g.Rows(k).Cells("myDate").ToolTipText = ""
@@ -282,7 +282,7 @@ Partial Public Class fAdd_Object
                             If Not IsNumeric(g.Rows(k).Cells("RL").Value) Then
                                 g.Rows(k).Cells("RL").Style.BackColor = Color.Salmon
                                 g.Rows(k).Cells("RL").ToolTipText = LocRM.GetString("sMsg45_fAdd_Object")
-                                GoBack = False
+                                bAllValid = False
                             Else
                                 g.Rows(k).Cells("RL").Style.BackColor = Color.White
                                 g.Rows(k).Cells("RL").ToolTipText = ""
@@ -293,7 +293,7 @@ Partial Public Class fAdd_Object
             Next
         Next
 
-        Return GoBack
+        Return bAllValid
     End Function
 
 End Class

@@ -341,10 +341,10 @@ Partial Public Class fAdd_Object
         End If
         ' Setting the selection to Nothing and back guarantees the index changes. That reloads the
         ' point and reference-level grids from the database after saving.
-        Dim tmpObjOID As String = cbObjectEdit.SelectedItem
+        Dim sSelectedObject As String = cbObjectEdit.SelectedItem
         SaveEdits()
         cbObjectEdit.SelectedItem = Nothing
-        cbObjectEdit.SelectedItem = tmpObjOID
+        cbObjectEdit.SelectedItem = sSelectedObject
     End Sub
 #End Region
 

@@ -13,20 +13,20 @@ Partial Public Class fAdd_Object
         Dim trRL As MySqlTransaction = Nothing
 
         Try
-            Dim iAnyRecordChanges As Boolean = False
+            Dim bAnyRecordChanges As Boolean = False
             conn.Open()
 
             For i = 0 To dtEditObjPnts.Rows.Count - 1
                 sSQL = "UPDATE Objects_pnts SET "
                 Dim dbCmdUpdate As New MySqlCommand("", conn)
-                Dim dtRowChanges As Boolean = False
+                Dim bRowChanged As Boolean = False
                 For n = 3 To dtEditObjPnts.Columns.Count - 1
                     ' The grid is transposed: grid row n shows table column n, and grid column i+1
                     ' shows table row i. Columns 0 to 2 are never compared or written.
                     If IsDBNull(dtEditObjPnts.Rows(i).Item(n)) And IsDBNull(dgvObjectEdit.Rows(n).Cells(i + 1).Value) Then
                         Continue For
                     ElseIf IsDBNull(dtEditObjPnts.Rows(i).Item(n)) And Not IsDBNull(dgvObjectEdit.Rows(n).Cells(i + 1).Value) Then
-                        dtRowChanges = True
+                        bRowChanged = True
                         ' Commas are replaced with dots, so "12,5" is sent as "12.5".
                         If n = 4 Or n = 5 Or n = 9 Or n = 10 Or n = 11 Then 'numerics
                             sSQL = sSQL & dtEditObjPnts.Columns.Item(n).ColumnName & " = @p" & n & ", "
@@ -36,13 +36,13 @@ Partial Public Class fAdd_Object
                             dbCmdUpdate.Parameters.AddWithValue("@p" & n, dgvObjectEdit.Rows(n).Cells(i + 1).Value)
                         End If
                     ElseIf Not IsDBNull(dtEditObjPnts.Rows(i).Item(n)) And IsDBNull(dgvObjectEdit.Rows(n).Cells(i + 1).Value) Then
-                        dtRowChanges = True
+                        bRowChanged = True
                         ' A cleared cell is written as a literal null, so no parameter is added
                         ' for it.
                         sSQL = sSQL & dtEditObjPnts.Columns.Item(n).ColumnName & " = null, "
                     Else
                         If dtEditObjPnts.Rows(i).Item(n) <> dgvObjectEdit.Rows(n).Cells(i + 1).Value Then
-                            dtRowChanges = True
+                            bRowChanged = True
                             If n = 4 Or n = 5 Or n = 9 Or n = 10 Or n = 11 Then 'numerics
                                 sSQL = sSQL & dtEditObjPnts.Columns.Item(n).ColumnName & " = @p" & n & ", "
                                 dbCmdUpdate.Parameters.AddWithValue("@p" & n, dgvObjectEdit.Rows(n).Cells(i + 1).Value.ToString.Replace(",", "."))
@@ -53,7 +53,7 @@ Partial Public Class fAdd_Object
                         End If
                     End If
                 Next
-                If dtRowChanges Then
+                If bRowChanged Then
                     ' Drops the trailing ", " left by the last assignment. For example, "UPDATE
                     ' Objects_pnts SET a = @p4, " becomes "UPDATE Objects_pnts SET a = @p4 WHERE
                     ' OID = @OID;".
@@ -63,7 +63,7 @@ Partial Public Class fAdd_Object
                     dbCmdUpdate.CommandText = sSQL
                     dbCmdUpdate.ExecuteNonQuery()
 
-                    iAnyRecordChanges = True
+                    bAnyRecordChanges = True
                 End If
             Next
 
@@ -129,14 +129,14 @@ Partial Public Class fAdd_Object
                         trRL.Commit()
                         trRL = Nothing
 
-                        iAnyRecordChanges = True
+                        bAnyRecordChanges = True
                     End If
                 Next
             Next
 
 
             ' Shown only when neither a point field nor any reading history was written.
-            If Not iAnyRecordChanges Then
+            If Not bAnyRecordChanges Then
                 MsgBox(LocRM.GetString("sMsg46_fAdd_Object"), MsgBoxStyle.Information, LocRM.GetString("sLbl1_fAdd_Object"))
             Else
                 ' Each edited point's area and type are reported to the caller through AreasEdited.
