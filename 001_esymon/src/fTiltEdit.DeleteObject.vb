@@ -410,9 +410,7 @@ Partial Public Class fTiltEdit
                 ' On Windows GetDirectoryName returns backslashes, e.g. "/p/a.pdf" gives "\p", so
                 ' they are turned back into "/" for the SFTP path.
                 If Not client.Exists("/" & sFTPSubDir & System.IO.Path.GetDirectoryName(fileUri).Replace("\", "/")) Then Return False
-                Dim s = client.ListDirectory("/" & sFTPSubDir & System.IO.Path.GetDirectoryName(fileUri).Replace("\", "/"))
-
-                Dim listDirAll As List(Of Renci.SshNet.Sftp.SftpFile) = s.Cast(Of Renci.SshNet.Sftp.SftpFile).ToList()
+                Dim listDirAll As List(Of Renci.SshNet.Sftp.SftpFile) = client.ListDirectory("/" & sFTPSubDir & System.IO.Path.GetDirectoryName(fileUri).Replace("\", "/")).Cast(Of Renci.SshNet.Sftp.SftpFile).ToList()
                 Dim listDir As New List(Of String)
                 For Each sn In listDirAll
                     listDir.Add(sn.Name)

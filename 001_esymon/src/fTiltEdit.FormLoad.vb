@@ -14,8 +14,7 @@ Partial Public Class fTiltEdit
             ' Distinct compares the inner lists by reference, so only the same list instance added
             ' twice is dropped; two lists with equal contents both stay. Each call builds a new
             ' list.
-            Dim lAreas As List(Of List(Of String)) = sAreasEdited.Distinct().ToList()
-            Return lAreas
+            Return sAreasEdited.Distinct().ToList()
         End Get
     End Property
 
@@ -111,9 +110,7 @@ Partial Public Class fTiltEdit
 
         ' The progress bar fills the right pane minus a 25 px margin. For example, width 800 and
         ' splitter at 300 give 475.
-        Dim iSplitContInclo As Integer = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
-
-        ProgressBar1.Width = iSplitContInclo
+        ProgressBar1.Width = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
         StatusStrip1.Refresh()
 
     End Sub
@@ -124,9 +121,7 @@ Partial Public Class fTiltEdit
     Private Sub SplitContainer1_SplitterMoved(sender As Object, e As SplitterEventArgs) Handles SplitContainer1.SplitterMoved
 
         ' progressBar1 nastavení
-        Dim iSplitContInclo As Integer = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
-
-        ProgressBar1.Width = iSplitContInclo
+        ProgressBar1.Width = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
         StatusStrip1.Refresh()
 
     End Sub

@@ -55,9 +55,7 @@ Partial Public Class fTiltEdit
 
         Dim oPivot As New Pivot(dtSample)
 
-        Dim dtP As DataTable = oPivot.PivotData("Depth", "ValPar", AggregateFunction.First, "Parameter")
-
-        Return dtP
+        Return oPivot.PivotData("Depth", "ValPar", AggregateFunction.First, "Parameter")
     End Function
 
     ''' <summary>
