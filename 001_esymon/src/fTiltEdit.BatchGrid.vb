@@ -188,24 +188,24 @@ Partial Public Class fTiltEdit
         End If
 
         'PARAMETERS - nameId, longId, latId
-        Dim myPointID As Integer = 0
+        Dim iRequiredCols As Integer = 0
         For j As Integer = 0 To dgvBatchBHs.Columns.Count - 1
             Dim dgvCmbCel As New DataGridViewComboBoxCell
             dgvCmbCel = dgvBatchBHs.Rows(0).Cells(j)
             If Not dgvCmbCel.Value = PublicSubsFcsVars.LocRM.GetString("sLbl13_fASCIIDataImportOption") Then
                 Select Case dgvCmbCel.Value
                     Case PublicSubsFcsVars.LocRM.GetString("myName")
-                        myPointID += 1
+                        iRequiredCols += 1
                     Case "Longitude_X"
-                        myPointID += 1
+                        iRequiredCols += 1
                     Case "Latitude_Y"
-                        myPointID += 1
+                        iRequiredCols += 1
                 End Select
             End If
         Next
         ' Duplicate meanings were rejected above, so a count of 3 means the name, longitude and
         ' latitude columns are all assigned.
-        If myPointID < 3 Then
+        If iRequiredCols < 3 Then
             MsgBox(PublicSubsFcsVars.LocRM.GetString("sMsg3_fInklinoEdit"), MsgBoxStyle.Exclamation, PublicSubsFcsVars.LocRM.GetString("sLbl1_fTiltEdit")) : Return False
         End If
 
@@ -248,12 +248,12 @@ Partial Public Class fTiltEdit
             End If
         Next
         ' A name containing any of these characters is marked as invalid.
-        Dim AllowedChar() As Char = {"+"c, "?"c, ":"c, "*"c, "/"c, "\"c, "|"c, "¨"c, "@"c, "#"c, "$"c, "%"c, "^"c, "&"c, "("c, ")"c, "!"c, "¤"c, "="c,
+        Dim ForbiddenChars() As Char = {"+"c, "?"c, ":"c, "*"c, "/"c, "\"c, "|"c, "¨"c, "@"c, "#"c, "$"c, "%"c, "^"c, "&"c, "("c, ")"c, "!"c, "¤"c, "="c,
                                          "{"c, "}"c, "["c, "]"c, "°"c, "ˇ"c, "´"c, "'"c, ";"c, "."c, "<"c, ">"c, ","c}
 
         For j As Integer = 2 To dgvBatchBHs.Rows.Count - 1
             dgvBatchBHs.Rows(j).Cells(myPointNameID).Style.BackColor = Color.White
-            For Each c In AllowedChar
+            For Each c In ForbiddenChars
                 If dgvBatchBHs.Rows(j).Cells(myPointNameID).Value.ToString().Contains(c) Then
                     dgvBatchBHs.Rows(j).Cells(myPointNameID).Style.BackColor = Color.Salmon
                     dgvBatchBHs.Rows(j).Cells(myPointNameID).ToolTipText = PublicSubsFcsVars.LocRM.GetString("sMsg6_fAdd_Object")
@@ -309,12 +309,12 @@ Partial Public Class fTiltEdit
             dgvBatchBHs.Rows(j).Cells(myPointNameID).Style.BackColor = Color.White
             ' One query runs per row. A name already stored in the selected area marks the cell.
             Dim sql As String = "SELECT Short_name FROM Objects_pnts WHERE Area=@Area AND Short_name=@ShortName;"
-            Dim DAReachCyCom As New MySqlDataAdapter(sql, PublicSubsFcsVars.conn)
-            DAReachCyCom.SelectCommand.Parameters.AddWithValue("@Area", cbArea.SelectedItem)
-            DAReachCyCom.SelectCommand.Parameters.AddWithValue("@ShortName", dgvBatchBHs.Rows(j).Cells(myPointNameID).Value)
-            Dim DTReachCyCom As New DataTable
-            DAReachCyCom.Fill(DTReachCyCom)
-            If DTReachCyCom.Rows.Count > 0 Then
+            Dim daExisting As New MySqlDataAdapter(sql, PublicSubsFcsVars.conn)
+            daExisting.SelectCommand.Parameters.AddWithValue("@Area", cbArea.SelectedItem)
+            daExisting.SelectCommand.Parameters.AddWithValue("@ShortName", dgvBatchBHs.Rows(j).Cells(myPointNameID).Value)
+            Dim dtExisting As New DataTable
+            daExisting.Fill(dtExisting)
+            If dtExisting.Rows.Count > 0 Then
                 dgvBatchBHs.Rows(j).Cells(myPointNameID).Style.BackColor = Color.Salmon
                 dgvBatchBHs.Rows(j).Cells(myPointNameID).ToolTipText = PublicSubsFcsVars.LocRM.GetString("sMsg13_fAdd_Object")
                 checkit = False

@@ -110,8 +110,8 @@ Partial Public Class fTiltEdit
         End If
         ' The OIDs are listed in the confirmation so the user sees exactly which objects DeleteObj
         ' will remove.
-        Dim sNames As String = String.Join(Of Integer)(", ", OID2Del.ToArray)
-        If MsgBox(LocRM.GetString("sMsg39_fAdd_Object") & ": " & sNames & "." & vbCrLf & LocRM.GetString("GoOn"), MsgBoxStyle.YesNoCancel, LocRM.GetString("sLbl1_fTiltEdit")) = MsgBoxResult.Yes Then DeleteObj(OID2Del)
+        Dim sOIDs As String = String.Join(Of Integer)(", ", OID2Del.ToArray)
+        If MsgBox(LocRM.GetString("sMsg39_fAdd_Object") & ": " & sOIDs & "." & vbCrLf & LocRM.GetString("GoOn"), MsgBoxStyle.YesNoCancel, LocRM.GetString("sLbl1_fTiltEdit")) = MsgBoxResult.Yes Then DeleteObj(OID2Del)
     End Sub
 
     Private Sub ReadArea()
