@@ -10,8 +10,7 @@ Partial Public Class fExtenzoEdit
     ''' </summary>
     Public ReadOnly Property AreasEdited() As List(Of List(Of String))
         Get
-            Dim aep As List(Of List(Of String)) = sAreasEdited.GroupBy(Function(l) String.Join(vbTab, l)).Select(Function(g) g.First).ToList
-            Return aep
+            Return sAreasEdited.GroupBy(Function(l) String.Join(vbTab, l)).Select(Function(g) g.First).ToList
         End Get
     End Property
 
@@ -85,14 +84,12 @@ Partial Public Class fExtenzoEdit
     Private Sub fExtenzoEdit_SizeChanged(sender As Object, e As EventArgs) Handles Me.SizeChanged
         ' The progress bar fills the right panel less a 25-pixel margin, e.g. width 800 with
         ' splitter at 300 gives 475.
-        Dim w As Integer = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
-        ProgressBar1.Width = w
+        ProgressBar1.Width = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
         StatusStrip1.Refresh()
     End Sub
 
     Private Sub SplitContainer1_SplitterMoved(sender As Object, e As SplitterEventArgs) Handles SplitContainer1.SplitterMoved
-        Dim w As Integer = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
-        ProgressBar1.Width = w
+        ProgressBar1.Width = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
         StatusStrip1.Refresh()
     End Sub
 

@@ -26,8 +26,7 @@ Partial Public Class fExtenzoEdit
         End If
 
         VycistitDGV(dgvNewData)
-        Dim bOK = CheckNewData()
-        If bOK = False Then
+        If CheckNewData() = False Then
             myStatusLabel.Text = LocRM.GetString("sMsg15_fAdd_Object")
             StatusStrip1.Refresh()
         Else
@@ -49,15 +48,13 @@ Partial Public Class fExtenzoEdit
         End If
 
         VycistitDGV(dgvNewData)
-        Dim bOK = CheckNewData()    'for lOIDs necessary to update list of OIDs
-        If bOK = False Then
+        If CheckNewData() = False Then    'for lOIDs necessary to update list of OIDs
             myStatusLabel.Text = LocRM.GetString("sMsg15_fAdd_Object")
             StatusStrip1.Refresh()
         Else
             myStatusLabel.Text = LocRM.GetString("sMsg40_fConvergence")
             StatusStrip1.Refresh()
-            Dim bSvd = UlozDataIntoDB()
-            If bSvd = False Then
+            If UlozDataIntoDB() = False Then
                 myStatusLabel.Text = LocRM.GetString("sMsg4_fExtenzoEdit")
             Else
                 myStatusLabel.Text = LocRM.GetString("sMsg5_fExtenzoEdit")
@@ -92,8 +89,7 @@ Partial Public Class fExtenzoEdit
         If IsNothing(cbArea.SelectedItem) OrElse cbArea.SelectedItem = "" OrElse IsNothing(cbMonit.SelectedItem) OrElse cbMonit.SelectedItem = "" OrElse IsNothing(cbDate2Del.SelectedItem) OrElse cbDate2Del.SelectedItem = "" OrElse IsNothing(cbObj2Del.SelectedItem) OrElse cbObj2Del.SelectedItem = "" Then Exit Sub
 
         ' Only Yes deletes. No and Cancel both leave the data unchanged.
-        Dim iVolba = MsgBox(LocRM.GetString("sLbl6_fInklinoEdit") & ": " & cbObj2Del.SelectedItem & " " & LocRM.GetString("sLbl7_fInklinoEdit") & ": " & cbDate2Del.SelectedItem & "?", MsgBoxStyle.YesNoCancel, LocRM.GetString("sLbl1_fExtenzoEdit"))
-        If iVolba = MsgBoxResult.Yes Then
+        If MsgBox(LocRM.GetString("sLbl6_fInklinoEdit") & ": " & cbObj2Del.SelectedItem & " " & LocRM.GetString("sLbl7_fInklinoEdit") & ": " & cbDate2Del.SelectedItem & "?", MsgBoxStyle.YesNoCancel, LocRM.GetString("sLbl1_fExtenzoEdit")) = MsgBoxResult.Yes Then
             ' Grouping by SID returns each sample ID once, however many value rows it has for the
             ' chosen object and timestamp.
             Dim sSQL As String = "SELECT SID FROM vSampleValue_" & UserName & " WHERE Area = @Area AND myType = @Type AND Object = @Object AND myDate = @Date GROUP BY SID;"
