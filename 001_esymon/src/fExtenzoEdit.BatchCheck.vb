@@ -10,7 +10,7 @@ Partial Public Class fExtenzoEdit
     ''' </summary>
     Private Function CheckInputBatch() As Boolean
 
-        Dim a As Boolean = True
+        Dim bValid As Boolean = True
 
         Me.myStatusLabel.Text = LocRM.GetString("sMsg22_fASCIIDataImportOption")
         ' Refresh repaints the status text before the slower checks below run.
@@ -99,12 +99,12 @@ Partial Public Class fExtenzoEdit
                     If IsDBNull(Me.dgvBatchBHs.Rows(r).Cells(k).Value) OrElse Me.dgvBatchBHs.Rows(r).Cells(k).Value = "" Then
                         Me.dgvBatchBHs.Rows(r).Cells(k).Style.BackColor = Color.Salmon
                         Me.dgvBatchBHs.Rows(r).Cells(k).ToolTipText = LocRM.GetString("sMsg8_fAdd_Object")
-                        a = False
+                        bValid = False
                     End If
                 End If
             Next
         Next
-        If a = False Then
+        If bValid = False Then
             Return False
         End If
 
@@ -131,11 +131,11 @@ Partial Public Class fExtenzoEdit
                 If Me.dgvBatchBHs.Rows(k).Cells(k2).Value.ToString.Contains(aChar) = True Then
                     Me.dgvBatchBHs.Rows(k).Cells(k2).Style.BackColor = Color.Salmon
                     Me.dgvBatchBHs.Rows(k).Cells(k2).ToolTipText = LocRM.GetString("sMsg6_fAdd_Object") 'Oznaka vsebuje nedovoljene znake.
-                    a = False
+                    bValid = False
                 End If
             Next
         Next
-        If a = False Then
+        If bValid = False Then
             Return False
         End If
 
@@ -145,10 +145,10 @@ Partial Public Class fExtenzoEdit
             If PublicSubsFcsVars.sKeyWords.Contains(Me.dgvBatchBHs.Rows(i).Cells(k2).Value.ToString.ToUpper) = True Then
                 Me.dgvBatchBHs.Rows(i).Cells(k2).Style.BackColor = Color.Salmon
                 Me.dgvBatchBHs.Rows(i).Cells(k2).ToolTipText = LocRM.GetString("sMsg4_fAdd_Object") 'Oznaka ne sme vsebovati preslovnih izrazov !
-                a = False
+                bValid = False
             End If
         Next
-        If a = False Then
+        If bValid = False Then
             Return False
         End If
 
@@ -169,12 +169,12 @@ Partial Public Class fExtenzoEdit
                     If aList2(j).ToString.ToLower = Me.dgvBatchBHs.Rows(k).Cells(k2).Value.ToString.ToLower Then
                         Me.dgvBatchBHs.Rows(k).Cells(k2).Style.BackColor = Color.Salmon
                         Me.dgvBatchBHs.Rows(k).Cells(k2).ToolTipText = LocRM.GetString("sMsg12_fAdd_Object")
-                        a = False
+                        bValid = False
                     End If
                 Next
             End If
         Next
-        If a = False Then
+        If bValid = False Then
             Return False
         End If
 
@@ -199,11 +199,11 @@ Partial Public Class fExtenzoEdit
             If dt22.Rows.Count > 0 Then
                 Me.dgvBatchBHs.Rows(i).Cells(k2).Style.BackColor = Color.Salmon
                 Me.dgvBatchBHs.Rows(i).Cells(k2).ToolTipText = LocRM.GetString("sMsg13_fAdd_Object")
-                a = False
+                bValid = False
             End If
         Next
         Cursor.Current = Cursors.Default
-        If a = False Then
+        If bValid = False Then
             Return False
         End If
 
@@ -227,7 +227,7 @@ Partial Public Class fExtenzoEdit
                         If IsDate(Me.dgvBatchBHs.Rows(i).Cells(ii).Value) = False Then
                             Me.dgvBatchBHs.Rows(i).Cells(ii).Style.BackColor = Color.Salmon
                             Me.dgvBatchBHs.Rows(i).Cells(ii).ToolTipText = LocRM.GetString("sMsg8_fBHinfo")
-                            a = False
+                            bValid = False
                         End If
                     Next
                 Case "Longitude_X", "Latitude_Y" 'PREVERJA ALI NUMBER
@@ -238,7 +238,7 @@ Partial Public Class fExtenzoEdit
                         If IsNumeric(Me.dgvBatchBHs.Rows(i).Cells(ii).Value) = False Then
                             Me.dgvBatchBHs.Rows(i).Cells(ii).Style.BackColor = Color.Salmon
                             Me.dgvBatchBHs.Rows(i).Cells(ii).ToolTipText = LocRM.GetString("sMsg26_fInklinoEdit") + "."
-                            a = False
+                            bValid = False
                         End If
                     Next
                 Case LocRM.GetString("Depth"), LocRM.GetString("Stationing"), LocRM.GetString("LimitValue") + " - " + dr(0).Item("Param_orig").ToString, LocRM.GetString("sLbl6_fAdd_Object")
@@ -252,16 +252,16 @@ Partial Public Class fExtenzoEdit
                         If IsNumeric(Me.dgvBatchBHs.Rows(i).Cells(ii).Value) = False Then
                             Me.dgvBatchBHs.Rows(i).Cells(ii).Style.BackColor = Color.Salmon
                             Me.dgvBatchBHs.Rows(i).Cells(ii).ToolTipText = LocRM.GetString("sMsg26_fInklinoEdit") + "."
-                            a = False
+                            bValid = False
                         End If
                     Next
             End Select
         Next
 
-        If a = False Then
+        If bValid = False Then
             Return False
         Else
-            Return a
+            Return bValid
         End If
 
 

@@ -21,8 +21,8 @@ Partial Public Class fExtenzoEdit
         Dim sSQL = "SELECT ParamObjectLimit.LID, Objects_pnts.OID, Objects_pnts.Short_name, Objects_pnts.Area, Objects_pnts.Type, ParamObjectLimit.PID, ParamObjectLimit.Param_name, ParamObjectLimit.Max FROM Objects_pnts LEFT JOIN ParamObjectLimit ON Objects_pnts.OID = ParamObjectLimit.OID" _
             & " WHERE Objects_pnts.Area = @Area AND Objects_pnts.Type = @Type ORDER BY Objects_pnts.OID"
 
-        Dim mySqlCommand As String = sSQL & ";"
-        Dim myDA As New MySqlDataAdapter(mySqlCommand, conn)
+        Dim sQuery As String = sSQL & ";"
+        Dim myDA As New MySqlDataAdapter(sQuery, conn)
         ' The area and type are passed as parameters, so whatever text the combo boxes hold goes
         ' in as a value.
         myDA.SelectCommand.Parameters.AddWithValue("@Area", Convert.ToString(cbArea.SelectedItem))
@@ -49,15 +49,15 @@ Partial Public Class fExtenzoEdit
 
         ' Lang picks the Parameter_ table; only parameters whose Uni_name is 'displacement' are
         ' loaded.
-        mySqlCommand = sSQL
-        myDA = New MySqlDataAdapter(mySqlCommand, conn)
-        Dim dtParameters As New DataTable
-        dtParameters.Clear()
-        myDA.Fill(dtParameters)
+        sQuery = sSQL
+        myDA = New MySqlDataAdapter(sQuery, conn)
+        Dim dtDisplacement As New DataTable
+        dtDisplacement.Clear()
+        myDA.Fill(dtDisplacement)
 
         ' Without a displacement parameter, points without a limit cannot be given one, so the
         ' grid is left empty.
-        If dtParameters.Rows.Count = 0 Then
+        If dtDisplacement.Rows.Count = 0 Then
             'jsou nastaveny nějaké limity, které nemaj vazbu na e-kyblík - nelze z řádku import zjistit limity
             MsgBox(LocRM.GetString("sMsg2_fExtenzoEdit") & ".", vbExclamation + vbOKOnly, LocRM.GetString("sLbl1_fExtenzoEdit"))
             Exit Sub
@@ -69,8 +69,8 @@ Partial Public Class fExtenzoEdit
             ' null. Such rows get the first displacement parameter so every point shows a
             ' parameter to set a limit for.
             If IsDBNull(dtMonObjectLim.Rows(i)("Param_name")) OrElse dtMonObjectLim.Rows(i)("Param_name") = "" Then
-                dtMonObjectLim.Rows(i)("PID") = dtParameters.Rows(0)("PID")
-                dtMonObjectLim.Rows(i)("Param_name") = dtParameters.Rows(0)("Param_name")
+                dtMonObjectLim.Rows(i)("PID") = dtDisplacement.Rows(0)("PID")
+                dtMonObjectLim.Rows(i)("Param_name") = dtDisplacement.Rows(0)("Param_name")
             End If
         Next
 
@@ -87,7 +87,7 @@ Partial Public Class fExtenzoEdit
         Dim units As String = "-"
         ' The unit comes from the first displacement parameter and "-" is used when it is null.
         ' For example, Unit_soil "mm" gives the header LimitValue text followed by "(mm)".
-        If Not IsDBNull(dtParameters.Rows(0)("Unit_soil")) Then units = dtParameters.Rows(0)("Unit_soil")
+        If Not IsDBNull(dtDisplacement.Rows(0)("Unit_soil")) Then units = dtDisplacement.Rows(0)("Unit_soil")
 
         ' These indices follow the SELECT order: 0 LID, 1 OID, 2 Short_name, 3 Area, 4 Type, 5
         ' PID, 6 Param_name, 7 Max.

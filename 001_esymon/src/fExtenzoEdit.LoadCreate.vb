@@ -266,12 +266,12 @@ Partial Public Class fExtenzoEdit
             ' parsed with CDate and written as yyyy-MM-dd.
             If tbRL.Text <> "" Then
                 Dim datRL As String = Format(CDate(tbDatRL.Text), "yyyy-MM-dd")
-                Dim RLRL As String = tbRL.Text.Replace(",", ".")
+                Dim sRL As String = tbRL.Text.Replace(",", ".")
                 sSQL = "INSERT INTO ObjectsRL ( OID, Short_name, myDate, RL ) VALUES ( " & OID & ", @Name, @Date, @RL );"
                 cmd = New MySqlCommand(sSQL, conn)
                 cmd.Parameters.AddWithValue("@Name", OName)
                 cmd.Parameters.AddWithValue("@Date", datRL)
-                cmd.Parameters.AddWithValue("@RL", RLRL)
+                cmd.Parameters.AddWithValue("@RL", sRL)
                 conn.Open()
                 cmd.ExecuteNonQuery()
                 conn.Close()

@@ -47,7 +47,7 @@ Partial Public Class fExtenzoEdit
                 If drs.Count > 0 AndAlso LocRM.GetString("LimitValue") & " - " & drs(0)("Param_name").ToString = cmb.Value Then sVary = q
             Next
 
-            Dim insertQuery, strError, sArea, sMonit As String
+            Dim insertQuery, sLimitSQL, sArea, sMonit As String
             Dim iLastRow As Integer
             Dim dt As DataTable
             insertQuery = "SELECT Max(Ord) AS Maximum FROM OrderObjects;"
@@ -183,10 +183,10 @@ Partial Public Class fExtenzoEdit
                     Dim PID As Integer = dtParameters.Select("Uni_name = 'displacement'")(0).Item("PID")
                     Dim Param_name As String = dtParameters.Select("Uni_name = 'displacement'")(0).Item("Param_name")
 
-                    strError = "INSERT INTO ParamObjectLimit (PID, Param_name, OID, Short_name, Area, Limit_type, Max) VALUES" _
+                    sLimitSQL = "INSERT INTO ParamObjectLimit (PID, Param_name, OID, Short_name, Area, Limit_type, Max) VALUES" _
                              & " (" & PID & ", @Param_name, " & iOID & ", @Short_name, @Area, @Limit_type, @Max);"
 
-                    MyConnection2 = New MySql.Data.MySqlClient.MySqlCommand(strError, conn)
+                    MyConnection2 = New MySql.Data.MySqlClient.MySqlCommand(sLimitSQL, conn)
                     MyConnection2.Parameters.AddWithValue("@Param_name", Param_name)
                     MyConnection2.Parameters.AddWithValue("@Short_name", BH)
                     MyConnection2.Parameters.AddWithValue("@Area", sArea)
@@ -329,7 +329,7 @@ Partial Public Class fExtenzoEdit
         End If
 
         Dim ListObjects As New List(Of Integer)
-        Dim stroind As String
+        Dim sOIDs As String
 
         If dgvObject.Columns.GetColumnCount(DataGridViewElementStates.None) = 2 Then
             ' Row 0 of the transposed grid holds the first field of Objects_pnts, so the delete
@@ -344,9 +344,9 @@ Partial Public Class fExtenzoEdit
             Next
         End If
 
-        stroind = String.Join(", ", ListObjects.ToArray())
+        sOIDs = String.Join(", ", ListObjects.ToArray())
 
-        Dim result = MsgBox(LocRM.GetString("sMsg39_fAdd_Object") & ": " & stroind & "." & vbCrLf & LocRM.GetString("GoOn"), vbYesNoCancel, LocRM.GetString("sLbl1_fExtenzoEdit"))
+        Dim result = MsgBox(LocRM.GetString("sMsg39_fAdd_Object") & ": " & sOIDs & "." & vbCrLf & LocRM.GetString("GoOn"), vbYesNoCancel, LocRM.GetString("sLbl1_fExtenzoEdit"))
         ' Only Yes deletes. No and Cancel both leave the data as it is.
         If result = MsgBoxResult.Yes Then DeleteObj(ListObjects)
     End Sub
