@@ -273,7 +273,7 @@ Partial Public Class fDynamoEdit
                 If tbLimitValueAnFor.Text <> "" Then
                     ' The limit value is stored as parameter 'limit_anfor' with no depth.
                     sSQL = "INSERT INTO Objects_data (OID, Short_name, Area, Parameter, Depth, ValPar) VALUES (" & iOID & ", @Name, @Area, 'limit_anfor', null, @ValPar);"
-                    cmd = New MySqlCommand(CStr(sSQL), conn)
+                    cmd = New MySqlCommand(sSQL, conn)
                     cmd.Parameters.AddWithValue("@Name", sName)
                     cmd.Parameters.AddWithValue("@Area", sArea)
                     cmd.Parameters.AddWithValue("@ValPar", tbLimitValueAnFor.Text.Replace(","c, "."c))
