@@ -6,8 +6,7 @@ Partial Public Class fDynamoEdit
     Public ReadOnly Property AreasEdited() As List(Of List(Of String))
         Get
             'Return rows if row is not duplicate of another row (remove duplicate names)
-            Dim lRowsFixed = sAreasEdited.GroupBy(Function(row) String.Join(vbTab, row)).Select(Function(g) g.First()).ToList
-            Return lRowsFixed
+            Return sAreasEdited.GroupBy(Function(row) String.Join(vbTab, row)).Select(Function(g) g.First()).ToList
         End Get
     End Property
 
@@ -83,15 +82,13 @@ Partial Public Class fDynamoEdit
 
     Private Sub fDynamoEdit_SizeChanged(sender As Object, e As EventArgs) Handles Me.SizeChanged
         'Setting progress bar width
-        Dim progrWidth As Integer = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
-        ProgressBar1.Width = progrWidth
+        ProgressBar1.Width = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
         StatusStrip1.Refresh()
     End Sub
 
     Private Sub SplitContainer1_SplitterMoved(sender As Object, e As SplitterEventArgs) Handles SplitContainer1.SplitterMoved
         'Setting progress bar width
-        Dim progrWidth As Integer = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
-        ProgressBar1.Width = progrWidth
+        ProgressBar1.Width = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
         StatusStrip1.Refresh()
     End Sub
 
