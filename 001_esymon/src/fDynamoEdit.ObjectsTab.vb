@@ -32,7 +32,7 @@ Partial Public Class fDynamoEdit
         End If
 
         Dim iColName As Integer
-        Dim iColXY As Integer
+        Dim iColX As Integer
         Dim iColY As Integer    'Latitude_Y
         Dim iColSheetRL As Integer
         Dim iColDate As Integer
@@ -59,7 +59,7 @@ Partial Public Class fDynamoEdit
             End If
 
             If rCell.Value = "Longitude_X" Then
-                iColXY = i
+                iColX = i
             End If
 
             If rCell.Value = "Latitude_Y" Then
@@ -118,7 +118,7 @@ Partial Public Class fDynamoEdit
             Refresh()
 
             Dim sB As String = dgvBatchBHs.Rows(r).Cells(iColName).Value.ToString
-            Dim X1 As String = dgvBatchBHs.Rows(r).Cells(iColXY).Value.ToString.Replace(",", ".")
+            Dim X1 As String = dgvBatchBHs.Rows(r).Cells(iColX).Value.ToString.Replace(",", ".")
             ' Numbers are sent as text with '.' as the decimal separator, whatever the grid
             ' showed.
             Dim Y1 As String = dgvBatchBHs.Rows(r).Cells(iColY).Value.ToString.Replace(",", ".") 'funguje jen na US-kulturu v .config
@@ -232,10 +232,10 @@ Partial Public Class fDynamoEdit
 
         ' This adds one area/type pair per click, so repeated imports into the same area add
         ' duplicates.
-        Dim sArea As New List(Of String)
-        sArea.Add(cboArea)
-        sArea.Add(cboMonit)
-        sAreasEdited.Add(sArea)
+        Dim lAreaType As New List(Of String)
+        lAreaType.Add(cboArea)
+        lAreaType.Add(cboMonit)
+        sAreasEdited.Add(lAreaType)
 
         If Not IsNothing(cbArea.SelectedItem) Then ReadObject(cbArea.SelectedItem.ToString, cbMonit.SelectedItem)
 
@@ -359,24 +359,24 @@ Partial Public Class fDynamoEdit
             Exit Sub
         End If
 
-        Dim sDataTable As New List(Of Integer)
+        Dim iOIDs As New List(Of Integer)
 
         ' Exactly 2 columns means one record, which is taken without any selection. Row 0 holds
         ' the first column of Objects_pnts, and that value is what DeleteObj receives.
         If dgvObject.Columns.GetColumnCount(DataGridViewElementStates.None) = 2 Then
-            sDataTable.Add(CType(dgvObject.Rows(0).Cells(1).Value, Integer))
+            iOIDs.Add(CType(dgvObject.Rows(0).Cells(1).Value, Integer))
         Else
             For Each column As DataGridViewColumn In dgvObject.SelectedColumns
                 ' Selected columns whose row 0 value is not numeric are skipped silently.
-                If IsNumeric(dgvObject.Rows(0).Cells(column.Index).Value) Then sDataTable.Add(dgvObject.Rows(0).Cells(column.Index).Value)
+                If IsNumeric(dgvObject.Rows(0).Cells(column.Index).Value) Then iOIDs.Add(dgvObject.Rows(0).Cells(column.Index).Value)
             Next
 
         End If
 
-        Dim sString As String = String.Join(", ", (sDataTable.ToArray))
+        Dim sOIDs As String = String.Join(", ", (iOIDs.ToArray))
 
         ' Only Yes deletes. No and Cancel both leave the data unchanged.
-        If MsgBox(LocRM.GetString("sMsg39_fAdd_Object") & ": " & sString & "." & vbNewLine & LocRM.GetString("GoOn"), MsgBoxStyle.YesNoCancel, LocRM.GetString("sLbl1_fDynamoEdit")) = vbYes Then DeleteObj(sDataTable)
+        If MsgBox(LocRM.GetString("sMsg39_fAdd_Object") & ": " & sOIDs & "." & vbNewLine & LocRM.GetString("GoOn"), MsgBoxStyle.YesNoCancel, LocRM.GetString("sLbl1_fDynamoEdit")) = vbYes Then DeleteObj(iOIDs)
     End Sub
 
 #Region "Objects Datalogger-upload"

@@ -219,7 +219,7 @@ Partial Public Class fDynamoEdit
         Dim tblReturn As New DataTable
 
         Try
-            Dim [cType] As Boolean = True
+            Dim bFirstRow As Boolean = True
 
             'dissect text
             Dim sClipboard As String = Clipboard.GetText()
@@ -237,14 +237,14 @@ Partial Public Class fDynamoEdit
                 Dim sCells As String() = sRowTrimmed.Split(New Char() {ControlChars.Tab})
 
                 'add columns (first line)
-                If [cType] Then
+                If bFirstRow Then
                     For i As Integer = 0 To sCells.GetLength(0) - 1
                         Dim tblColumn As New DataColumn
                         tblColumn.ColumnName = LocRM.GetString("Column") & i
                         tblColumn.DataType = Type.GetType("System.String")
                         tblReturn.Columns.Add(tblColumn)
                     Next
-                    [cType] = False
+                    bFirstRow = False
                 End If
 
                 'add rows

@@ -273,25 +273,25 @@ Partial Public Class fDynamoEdit
         End If
 
         'nalezeni vybraných polí
-        Dim sColumnsToDelete As New List(Of Integer)
+        Dim iOIDs As New List(Of Integer)
         ' With exactly two columns there is one object, and its ID in row 0, cell 1 is taken
         ' without any selection.
         If dgvObject.Columns.GetColumnCount(DataGridViewElementStates.None) = 2 Then
-            sColumnsToDelete.Add(dgvObject.Rows(0).Cells(1).Value)
+            iOIDs.Add(dgvObject.Rows(0).Cells(1).Value)
         Else
             For Each column As DataGridViewColumn In dgvObject.SelectedColumns()
                 ' Row 0 holds the object IDs. Selected columns whose row 0 value is not numeric
                 ' are skipped.
                 If IsNumeric(dgvObject.Rows(0).Cells(column.Index).Value) Then
-                    sColumnsToDelete.Add(dgvObject.Rows(0).Cells(column.Index).Value)
+                    iOIDs.Add(dgvObject.Rows(0).Cells(column.Index).Value)
                 End If
             Next
         End If
         ' The IDs are listed for confirmation, e.g. "12, 15". If no selected column is numeric,
         ' the list is empty and DeleteObj still runs on Yes.
-        Dim sNamesList As String = String.Join(", ", sColumnsToDelete.ToArray)
-        If MsgBox(LocRM.GetString("sMsg39_fAdd_Object") & ": " & sNamesList & "." & vbCrLf & LocRM.GetString("GoOn"), MsgBoxStyle.YesNoCancel, LocRM.GetString("sLbl1_fDynamoEdit")) = MsgBoxResult.Yes Then
-            DeleteObj(sColumnsToDelete)
+        Dim sOIDs As String = String.Join(", ", iOIDs.ToArray)
+        If MsgBox(LocRM.GetString("sMsg39_fAdd_Object") & ": " & sOIDs & "." & vbCrLf & LocRM.GetString("GoOn"), MsgBoxStyle.YesNoCancel, LocRM.GetString("sLbl1_fDynamoEdit")) = MsgBoxResult.Yes Then
+            DeleteObj(iOIDs)
         End If
     End Sub
 
