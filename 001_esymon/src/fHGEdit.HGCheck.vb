@@ -23,15 +23,15 @@ Partial Public Class fHGEdit
 
         ' Area and monitoring type feed the @area and @type query parameters below.
         If IsNothing(cbArea.SelectedItem) Then
-            MsgBox(LocRM.GetString("sLbl2_fAdd_TypMon") & ".", 48, LocRM.GetString("sLbl1_fHGEdit"))
+            MsgBox(LocRM.GetString("sLbl2_fAdd_TypMon") & ".", MsgBoxStyle.Exclamation, LocRM.GetString("sLbl1_fHGEdit"))
             Return False
         End If
         If IsNothing(cbMonit.SelectedItem) Then
-            MsgBox(LocRM.GetString("sMsg5_fAdd_Object") & ".", 48, LocRM.GetString("sLbl1_fHGEdit"))
+            MsgBox(LocRM.GetString("sMsg5_fAdd_Object") & ".", MsgBoxStyle.Exclamation, LocRM.GetString("sLbl1_fHGEdit"))
             Return False
         End If
         If cbAuthor.SelectedItem Is Nothing = True Then
-            MsgBox(LocRM.GetString("sMsg7_fMeteo"), 48, LocRM.GetString("sLbl1_fHGEdit"))
+            MsgBox(LocRM.GetString("sMsg7_fMeteo"), MsgBoxStyle.Exclamation, LocRM.GetString("sLbl1_fHGEdit"))
             Return False
         End If
 
@@ -62,7 +62,7 @@ Partial Public Class fHGEdit
         ' those columns may appear. Every other header may appear only once. For example, headers
         ' A, B, A give 3 > 2 and are rejected.
         If slParamList.Count > slParamList.Distinct().Count Then
-            MsgBox(LocRM.GetString("sMsg2_fInklinoEdit"), 48, LocRM.GetString("sLbl1_fHGEdit"))
+            MsgBox(LocRM.GetString("sMsg2_fInklinoEdit"), MsgBoxStyle.Exclamation, LocRM.GetString("sLbl1_fHGEdit"))
             Return False
         End If
 
@@ -86,7 +86,7 @@ Partial Public Class fHGEdit
         ' Description, Geology and the depth, counts toward iParamHD, so one such column is enough
         ' to pass here.
         If iParamHG < 4 Or iParamHD < 1 Then
-            MsgBox(LocRM.GetString("sMsg3_fInklinoEdit"), 48, LocRM.GetString("sLbl1_fHGEdit"))
+            MsgBox(LocRM.GetString("sMsg3_fInklinoEdit"), MsgBoxStyle.Exclamation, LocRM.GetString("sLbl1_fHGEdit"))
             Return False
         End If
 
@@ -598,7 +598,7 @@ Partial Public Class fHGEdit
         ' Every distinct name must match exactly one object of the selected area and type. A
         ' missing name, or a name stored twice, makes the counts differ and stops the check.
         If dtObjects.Rows.Count <> slObjektyDistinct.Count Then
-            MsgBox(LocRM.GetString("sMsg12_fInklinoEdit"), 48, LocRM.GetString("sLbl1_fHGEdit"))
+            MsgBox(LocRM.GetString("sMsg12_fInklinoEdit"), MsgBoxStyle.Exclamation, LocRM.GetString("sLbl1_fHGEdit"))
             Return False
         End If
 
