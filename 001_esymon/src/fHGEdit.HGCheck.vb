@@ -569,7 +569,7 @@ Partial Public Class fHGEdit
         Dim slDataObjekty As New List(Of String)
         For xRow As Integer = 2 To dgvHGdata.Rows.Count - 1
             slDataDatumy.Add(DateTime.Parse(dgvHGdata.Rows(xRow).Cells(iColDate).Value.ToString))
-            slDataObjekty.Add(CType(dgvHGdata.Rows(xRow).Cells(iColName).Value.ToString, String))
+            slDataObjekty.Add(dgvHGdata.Rows(xRow).Cells(iColName).Value.ToString)
         Next
         Dim slObjektyDistinct As List(Of String) = slDataObjekty.Distinct.ToList
         ' With three distinct names this gives "In (@obj0, @obj1, @obj2)". Left drops the trailing

@@ -445,7 +445,7 @@ Partial Public Class fHGEdit
                     ' first column is set to null and the other fields keep their own columns.
                     ' For example, LF, tab, "5", tab, "7" gives
                     ' null, "5", "7".
-                    If Convert.ToChar(myRecord.Chars(0)) = vbLf And Convert.ToChar(myRecord.Chars(1)) = vbTab Then
+                    If myRecord.Chars(0) = vbLf And myRecord.Chars(1) = vbTab Then
                         myRow.Item(0) = DBNull.Value
                         shift = 1
                     End If

@@ -369,7 +369,7 @@ Partial Public Class fHGEdit
 
             '' insert value into table
             Dim sDate As String
-            sDate = Format(CDate(myDate), "yyyy-MM-dd")
+            sDate = Format(myDate, "yyyy-MM-dd")
             sInsert = "INSERT INTO ObjectsRL ( OID, Short_name, myDate, RL ) VALUES ( " & intOID & ", @Name, '" & sDate & "', @RL );"
             cmd = New MySqlCommand(sInsert, conn)
             cmd.Parameters.AddWithValue("@Name", myName)
