@@ -323,17 +323,15 @@ Partial Public Class fHGEdit
     ''' SplitContainer1_SplitterMoved, and the two must stay identical.
     ''' </summary>
     Private Sub fHGEdit_SizeChanged(sender As Object, e As EventArgs) Handles Me.SizeChanged
-        Dim piNewWidth As Integer = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
+        ProgressBar1.Width = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
 
-        ProgressBar1.Width = piNewWidth
         ' Refreshing repaints the status strip, so the new bar width shows at once.
         StatusStrip1.Refresh()
     End Sub
 
     Private Sub SplitContainer1_SplitterMoved(ByVal sender As System.Object, ByVal e As System.Windows.Forms.SplitterEventArgs) Handles SplitContainer1.SplitterMoved
-        Dim piNewWidth As Integer = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
+        ProgressBar1.Width = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
 
-        ProgressBar1.Width = piNewWidth
         StatusStrip1.Refresh()
     End Sub
 

@@ -70,8 +70,7 @@ Partial Public Class fHGEdit
                 myObjDesc1 = tbDesc.Text
             End If
 
-            Dim myInsert1 As String = "START TRANSACTION;"
-            Dim cmd As New MySqlCommand(myInsert1, conn)
+            Dim cmd As New MySqlCommand("START TRANSACTION;", conn)
             ' The connection stays open from here to COMMIT. LAST_INSERT_ID is per session, so the
             ' SELECT must run on the same open session as the INSERT. Fill leaves an already open
             ' connection open.
@@ -318,8 +317,7 @@ Partial Public Class fHGEdit
                 End If
             End If
 
-            Dim myInsert1 As String = "START TRANSACTION;"
-            Dim cmd As New MySqlCommand(myInsert1, conn)
+            Dim cmd As New MySqlCommand("START TRANSACTION;", conn)
             conn.Open()
             Dim intOID As Integer
             Try
