@@ -158,10 +158,10 @@ Partial Public Class fHGEdit
 
         ' Area and type are escaped once here and reused in every lookup and insert below.
         Dim sArea As String = MySqlHelper.EscapeString(If(CStr(cbArea.SelectedItem), ""))
-        Dim sObject As String = MySqlHelper.EscapeString(If(CStr(cbMonit.SelectedItem), ""))
+        Dim sType As String = MySqlHelper.EscapeString(If(CStr(cbMonit.SelectedItem), ""))
 
         'vybereme data ze vsech objektu abychom meli parovano short name ktery vyplnuje user a cislo objektu z databaze
-        sSQLCmd = "SELECT * FROM Objects_pnts WHERE Short_name " & sWHERE_cond & " AND Area = '" & sArea & "' AND Type = '" & sObject & "';"
+        sSQLCmd = "SELECT * FROM Objects_pnts WHERE Short_name " & sWHERE_cond & " AND Area = '" & sArea & "' AND Type = '" & sType & "';"
 
         ' dr maps each short name in the chosen area and type to its OID. Every row's short name
         ' is later expected to be found here.
@@ -326,7 +326,7 @@ Partial Public Class fHGEdit
                     ' The lookup uses a view named after the current user. The date is compared
                     ' to the second, the same format new samples are inserted with.
                     sSQLCmd = "SELECT SID, OID, Object, myDate, Parameter" & " FROM vSampleValue_" & PublicSubsFcsVars.UserName & " WHERE OID = " &
-                        iOID & " AND Area = '" & sArea & "' AND myType = '" & sObject & "' AND myDate = '" & Format(myDateTime, "yyyy-MM-dd HH:mm:ss") & "';"
+                        iOID & " AND Area = '" & sArea & "' AND myType = '" & sType & "' AND myDate = '" & Format(myDateTime, "yyyy-MM-dd HH:mm:ss") & "';"
 
                     ' With a depth column and a depth value, this replaces the command above with
                     ' one that also matches Depth.
@@ -345,7 +345,7 @@ Partial Public Class fHGEdit
                             Dim sDepth As String = dgvChemData.Rows(iRow).Cells(iDepth).Value
 
                             sSQLCmd = "SELECT SID, OID, Object, myDate, Parameter, Depth" & " FROM vSampleValue_" & PublicSubsFcsVars.UserName & " WHERE OID = " &
-                                iOID & " AND Area = '" & sArea & "' AND myType = '" & sObject & "' AND myDate = '" & Format(myDateTime, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & SqlNumber(sDepth) & ";"
+                                iOID & " AND Area = '" & sArea & "' AND myType = '" & sType & "' AND myDate = '" & Format(myDateTime, "yyyy-MM-dd HH:mm:ss") & "' AND Depth = " & SqlNumber(sDepth) & ";"
 
                         End If
 
@@ -453,13 +453,13 @@ Partial Public Class fHGEdit
                                                             'a ke vsem vztahum ve smyste duvodu <, >, =
 
                                                             'datove pole pro relativni leveli (tady vztahuje se k parametru LAT)
-                                                            Dim iMinvierti As String = Format(myDateTime, "yyyy-MM-dd HH:mm:ss")
+                                                            Dim sSampleDate As String = Format(myDateTime, "yyyy-MM-dd HH:mm:ss")
 
                                                             ' Sorting ascending and taking the last row picks
                                                             ' the newest reference level not later than the
                                                             ' sample time. With RL rows at T1 < T2 <= sample
                                                             ' time, T2 is used.
-                                                            Dim MinVval As DataRow = dt.Select("OID = " & iOID & " AND myDate <= '" & iMinvierti & "'", "myDate ASC").LastOrDefault
+                                                            Dim MinVval As DataRow = dt.Select("OID = " & iOID & " AND myDate <= '" & sSampleDate & "'", "myDate ASC").LastOrDefault
 
                                                             If MinVval Is Nothing Then
 
@@ -575,9 +575,9 @@ Partial Public Class fHGEdit
                                                             'a ke vsem vztahum ve smyste duvodu <, >, =
 
                                                             'datove pole pro relativni leveli (tady vztahuje se k parametru LAT)
-                                                            Dim iMinvierti As String = Format(myDateTime, "yyyy-MM-dd HH:mm:ss")
+                                                            Dim sSampleDate As String = Format(myDateTime, "yyyy-MM-dd HH:mm:ss")
 
-                                                            Dim MinVval As DataRow = dt.Select("OID = " & iOID & " AND myDate <= '" & iMinvierti & "'", "myDate ASC").LastOrDefault
+                                                            Dim MinVval As DataRow = dt.Select("OID = " & iOID & " AND myDate <= '" & sSampleDate & "'", "myDate ASC").LastOrDefault
 
                                                             If MinVval Is Nothing Then
 
@@ -728,18 +728,18 @@ Partial Public Class fHGEdit
 
                                         ' SID is null so the database assigns it. The value rows
                                         ' below pick it up through LAST_INSERT_ID().
-                                        sSQLCmd = "INSERT INTO SampleTab (SID, Short_name, myDate, myType, Area, Staff, Method, Lab, LabNum, Material, myComment, Edited, OID, EditedDate, ValueType) VALUES (null, '" & sShNameSql & "', '" & sDate & "', '" & sObject & "', '" & sArea & "', " & sStaff & ", '" & sMethod & "', '" & sLab & "', '" & sLabNum & "', '" & sMaterial & "', " & sDescription & ", '" & CurrUserStr & "', " & iOID & ", '" & Now.ToString("yyyy-MM-dd HH:mm:ss") & "', " & bValType & ")$$"
+                                        sSQLCmd = "INSERT INTO SampleTab (SID, Short_name, myDate, myType, Area, Staff, Method, Lab, LabNum, Material, myComment, Edited, OID, EditedDate, ValueType) VALUES (null, '" & sShNameSql & "', '" & sDate & "', '" & sType & "', '" & sArea & "', " & sStaff & ", '" & sMethod & "', '" & sLab & "', '" & sLabNum & "', '" & sMaterial & "', " & sDescription & ", '" & CurrUserStr & "', " & iOID & ", '" & Now.ToString("yyyy-MM-dd HH:mm:ss") & "', " & bValType & ")$$"
 
                                     Else
 
                                         Dim sGeol As String = MySqlHelper.EscapeString(CStr(dgvChemData.Rows(iRow).Cells(iGeol).Value))
-                                        sSQLCmd = "INSERT INTO SampleTab (SID, Short_name, myDate, myType, Area, Staff, Method, Lab, LabNum, Material, myComment, Edited, OID, EditedDate, ValueType, Geology) VALUES (null, '" & sShNameSql & "', '" & sDate & "', '" & sObject & "', '" & sArea & "', " & sStaff & ", '" & sMethod & "', '" & sLab & "', '" & sLabNum & "', '" & sMaterial & "', " & sDescription & ", '" & CurrUserStr & "', " & iOID & ", '" & Now.ToString("yyyy-MM-dd HH:mm:ss") & "', " & bValType & ", '" & sGeol & "')$$"
+                                        sSQLCmd = "INSERT INTO SampleTab (SID, Short_name, myDate, myType, Area, Staff, Method, Lab, LabNum, Material, myComment, Edited, OID, EditedDate, ValueType, Geology) VALUES (null, '" & sShNameSql & "', '" & sDate & "', '" & sType & "', '" & sArea & "', " & sStaff & ", '" & sMethod & "', '" & sLab & "', '" & sLabNum & "', '" & sMaterial & "', " & sDescription & ", '" & CurrUserStr & "', " & iOID & ", '" & Now.ToString("yyyy-MM-dd HH:mm:ss") & "', " & bValType & ", '" & sGeol & "')$$"
 
                                     End If
 
                                 Else
 
-                                    sSQLCmd = "INSERT INTO SampleTab (SID, Short_name, myDate, myType, Area, Staff, Method, Lab, LabNum, Material, myComment, Edited, OID, EditedDate, ValueType) VALUES (null, '" & sShNameSql & "', '" & sDate & "', '" & sObject & "', '" & sArea & "', " & sStaff & ", '" & sMethod & "', '" & sLab & "', '" & sLabNum & "', '" & sMaterial & "', " & sDescription & ", '" & CurrUserStr & "', " & iOID & ", '" & Now.ToString("yyyy-MM-dd HH:mm:ss") & "', " & bValType & ")$$"
+                                    sSQLCmd = "INSERT INTO SampleTab (SID, Short_name, myDate, myType, Area, Staff, Method, Lab, LabNum, Material, myComment, Edited, OID, EditedDate, ValueType) VALUES (null, '" & sShNameSql & "', '" & sDate & "', '" & sType & "', '" & sArea & "', " & sStaff & ", '" & sMethod & "', '" & sLab & "', '" & sLabNum & "', '" & sMaterial & "', " & sDescription & ", '" & CurrUserStr & "', " & iOID & ", '" & Now.ToString("yyyy-MM-dd HH:mm:ss") & "', " & bValType & ")$$"
 
                                 End If
 
@@ -752,18 +752,18 @@ Partial Public Class fHGEdit
 
                                     If IsDBNull(dgvChemData.Rows(iRow).Cells(iGeol).Value) = True OrElse dgvChemData.Rows(iRow).Cells(iGeol).Value = "" Then
 
-                                        sSQLCmd = "INSERT INTO SampleTab (SID, Short_name, myDate, myType, Area, Staff, Method, Lab, LabNum, Material, myComment, Edited, OID, EditedDate, ValueType, Depth) VALUES (null, '" & sShNameSql & "', '" & sDate & "', '" & sObject & "', '" & sArea & "', " & sStaff & ", '" & sMethod & "', '" & sLab & "', '" & sLabNum & "', '" & sMaterial & "', " & sDescription & ", '" & CurrUserStr & "', " & iOID & ", '" & Now.ToString("yyyy-MM-dd HH:mm:ss") & "', " & bValType & ", " & sDepth & ")$$"
+                                        sSQLCmd = "INSERT INTO SampleTab (SID, Short_name, myDate, myType, Area, Staff, Method, Lab, LabNum, Material, myComment, Edited, OID, EditedDate, ValueType, Depth) VALUES (null, '" & sShNameSql & "', '" & sDate & "', '" & sType & "', '" & sArea & "', " & sStaff & ", '" & sMethod & "', '" & sLab & "', '" & sLabNum & "', '" & sMaterial & "', " & sDescription & ", '" & CurrUserStr & "', " & iOID & ", '" & Now.ToString("yyyy-MM-dd HH:mm:ss") & "', " & bValType & ", " & sDepth & ")$$"
 
                                     Else
 
                                         Dim sGeol As String = MySqlHelper.EscapeString(CStr(dgvChemData.Rows(iRow).Cells(iGeol).Value))
-                                        sSQLCmd = "INSERT INTO SampleTab (SID, Short_name, myDate, myType, Area, Staff, Method, Lab, LabNum, Material, myComment, Edited, OID, EditedDate, ValueType, Geology, Depth) VALUES (null, '" & sShNameSql & "', '" & sDate & "', '" & sObject & "', '" & sArea & "', " & sStaff & ", '" & sMethod & "', '" & sLab & "', '" & sLabNum & "', '" & sMaterial & "', " & sDescription & ", '" & CurrUserStr & "', " & iOID & ", '" & Now.ToString("yyyy-MM-dd HH:mm:ss") & "', " & bValType & ", '" & sGeol & "', " & sDepth & ")$$"
+                                        sSQLCmd = "INSERT INTO SampleTab (SID, Short_name, myDate, myType, Area, Staff, Method, Lab, LabNum, Material, myComment, Edited, OID, EditedDate, ValueType, Geology, Depth) VALUES (null, '" & sShNameSql & "', '" & sDate & "', '" & sType & "', '" & sArea & "', " & sStaff & ", '" & sMethod & "', '" & sLab & "', '" & sLabNum & "', '" & sMaterial & "', " & sDescription & ", '" & CurrUserStr & "', " & iOID & ", '" & Now.ToString("yyyy-MM-dd HH:mm:ss") & "', " & bValType & ", '" & sGeol & "', " & sDepth & ")$$"
 
                                     End If
 
                                 Else
 
-                                    sSQLCmd = "INSERT INTO SampleTab (SID, Short_name, myDate, myType, Area, Staff, Method, Lab, LabNum, Material, myComment, Edited, OID, EditedDate, ValueType, Depth) VALUES (null, '" & sShNameSql & "', '" & sDate & "', '" & sObject & "', '" & sArea & "', " & sStaff & ", '" & sMethod & "', '" & sLab & "', '" & sLabNum & "', '" & sMaterial & "', " & sDescription & ", '" & CurrUserStr & "', " & iOID & ", '" & Now.ToString("yyyy-MM-dd HH:mm:ss") & "', " & bValType & ", " & sDepth & ")$$"
+                                    sSQLCmd = "INSERT INTO SampleTab (SID, Short_name, myDate, myType, Area, Staff, Method, Lab, LabNum, Material, myComment, Edited, OID, EditedDate, ValueType, Depth) VALUES (null, '" & sShNameSql & "', '" & sDate & "', '" & sType & "', '" & sArea & "', " & sStaff & ", '" & sMethod & "', '" & sLab & "', '" & sLabNum & "', '" & sMaterial & "', " & sDescription & ", '" & CurrUserStr & "', " & iOID & ", '" & Now.ToString("yyyy-MM-dd HH:mm:ss") & "', " & bValType & ", " & sDepth & ")$$"
 
                                 End If
 
@@ -775,18 +775,18 @@ Partial Public Class fHGEdit
 
                                 If IsDBNull(dgvChemData.Rows(iRow).Cells(iGeol).Value) = True OrElse dgvChemData.Rows(iRow).Cells(iGeol).Value = "" Then
 
-                                    sSQLCmd = "INSERT INTO SampleTab (SID, Short_name, myDate, myType, Area, Staff, Method, Lab, LabNum, Material, myComment, Edited, OID, EditedDate, ValueType) VALUES (null, '" & sShNameSql & "', '" & sDate & "', '" & sObject & "', '" & sArea & "', " & sStaff & ", '" & sMethod & "', '" & sLab & "', '" & sLabNum & "', '" & sMaterial & "', " & sDescription & ", '" & CurrUserStr & "', " & iOID & ", '" & Now.ToString("yyyy-MM-dd HH:mm:ss") & "', " & bValType & ")$$"
+                                    sSQLCmd = "INSERT INTO SampleTab (SID, Short_name, myDate, myType, Area, Staff, Method, Lab, LabNum, Material, myComment, Edited, OID, EditedDate, ValueType) VALUES (null, '" & sShNameSql & "', '" & sDate & "', '" & sType & "', '" & sArea & "', " & sStaff & ", '" & sMethod & "', '" & sLab & "', '" & sLabNum & "', '" & sMaterial & "', " & sDescription & ", '" & CurrUserStr & "', " & iOID & ", '" & Now.ToString("yyyy-MM-dd HH:mm:ss") & "', " & bValType & ")$$"
 
                                 Else
 
                                     Dim sGeol As String = MySqlHelper.EscapeString(CStr(dgvChemData.Rows(iRow).Cells(iGeol).Value))
-                                    sSQLCmd = "INSERT INTO SampleTab (SID, Short_name, myDate, myType, Area, Staff, Method, Lab, LabNum, Material, myComment, Edited, OID, EditedDate, ValueType, Geology) VALUES (null, '" & sShNameSql & "', '" & sDate & "', '" & sObject & "', '" & sArea & "', " & sStaff & ", '" & sMethod & "', '" & sLab & "', '" & sLabNum & "', '" & sMaterial & "', " & sDescription & ", '" & CurrUserStr & "', " & iOID & ", '" & Now.ToString("yyyy-MM-dd HH:mm:ss") & "', " & bValType & ", '" & sGeol & "')$$"
+                                    sSQLCmd = "INSERT INTO SampleTab (SID, Short_name, myDate, myType, Area, Staff, Method, Lab, LabNum, Material, myComment, Edited, OID, EditedDate, ValueType, Geology) VALUES (null, '" & sShNameSql & "', '" & sDate & "', '" & sType & "', '" & sArea & "', " & sStaff & ", '" & sMethod & "', '" & sLab & "', '" & sLabNum & "', '" & sMaterial & "', " & sDescription & ", '" & CurrUserStr & "', " & iOID & ", '" & Now.ToString("yyyy-MM-dd HH:mm:ss") & "', " & bValType & ", '" & sGeol & "')$$"
 
                                 End If
 
                             Else
 
-                                sSQLCmd = "INSERT INTO SampleTab (SID, Short_name, myDate, myType, Area, Staff, Method, Lab, LabNum, Material, myComment, Edited, OID, EditedDate, ValueType) VALUES (null, '" & sShNameSql & "', '" & sDate & "', '" & sObject & "', '" & sArea & "', " & sStaff & ", '" & sMethod & "', '" & sLab & "', '" & sLabNum & "', '" & sMaterial & "', " & sDescription & ", '" & CurrUserStr & "', " & iOID & ", '" & Now.ToString("yyyy-MM-dd HH:mm:ss") & "', " & bValType & ")$$"
+                                sSQLCmd = "INSERT INTO SampleTab (SID, Short_name, myDate, myType, Area, Staff, Method, Lab, LabNum, Material, myComment, Edited, OID, EditedDate, ValueType) VALUES (null, '" & sShNameSql & "', '" & sDate & "', '" & sType & "', '" & sArea & "', " & sStaff & ", '" & sMethod & "', '" & sLab & "', '" & sLabNum & "', '" & sMaterial & "', " & sDescription & ", '" & CurrUserStr & "', " & iOID & ", '" & Now.ToString("yyyy-MM-dd HH:mm:ss") & "', " & bValType & ")$$"
 
                             End If
 

@@ -13,7 +13,7 @@ Partial Public Class fHGEdit
     Private Function UlozDataIntoDB_HG() As Boolean
         Dim IsEditedDGV As Boolean = False
         Dim iNumRowInsQueries As Integer = 0 'pocet radek SQL dotazu pro BackgroundWorker
-        Dim iOIDcol As Integer = -1 'Short_name
+        Dim iNameCol As Integer = -1 'Short_name
         Dim iMTScol As Integer = -1 'Datum a cas
         Dim iDepthcol As Integer = -1 'Hloubka
         Dim iWaterlcol As Integer = -1 'Hladina
@@ -25,7 +25,7 @@ Partial Public Class fHGEdit
         Dim iDisOxPiptemp_field As Integer = -1
         Dim iPressure As Integer = -1
         Dim iMethP As Integer = -1
-        Dim iAlReadP As Integer = -1
+        Dim iDescP As Integer = -1
         Dim iValueTypeP As Integer = -1
         Dim iTDSPiptemp_field As Integer = -1
         Dim iGeolP As Integer = -1
@@ -40,7 +40,7 @@ Partial Public Class fHGEdit
             If IsNothing(comboBoxCell.Value) = False Then
                 Select Case True
                     Case comboBoxCell.Value.ToString.ToLower.Contains(LocRM.GetString("myName").ToLower)
-                        iOIDcol = iPrCo
+                        iNameCol = iPrCo
                     Case comboBoxCell.Value.ToString.ToLower.Contains(LocRM.GetString("myDateTime").ToLower)
                         iMTScol = iPrCo
                     Case comboBoxCell.Value.ToString.ToLower.Contains(LocRM.GetString("Depth_piezo").ToLower)
@@ -66,7 +66,7 @@ Partial Public Class fHGEdit
                     Case comboBoxCell.Value.ToString.ToLower.Contains(LocRM.GetString("Method").ToLower)
                         iMethP = iPrCo
                     Case comboBoxCell.Value.ToString.ToLower.Contains(LocRM.GetString("Description").ToLower)
-                        iAlReadP = iPrCo
+                        iDescP = iPrCo
                     Case comboBoxCell.Value.ToString.ToLower.Contains(LocRM.GetString("ValueType").ToLower)
                         iValueTypeP = iPrCo
                     Case comboBoxCell.Value.ToString.ToLower.Contains(LocRM.GetString("Geology").ToLower)
@@ -77,7 +77,7 @@ Partial Public Class fHGEdit
         '----------------------ZALOZENI FILTROVANEHO VYBERU PRO DB------------------------------------------
         Dim myList As New List(Of String)
         For iRadk = 2 To dgvHGdata.Rows.Count - 1
-            myList.Add(CStr(dgvHGdata.Rows(iRadk).Cells(iOIDcol).Value)) 'iOIDcol obsahuje Short_name
+            myList.Add(CStr(dgvHGdata.Rows(iRadk).Cells(iNameCol).Value)) 'iNameCol obsahuje Short_name
         Next
         Dim uniqueList As List(Of String) = myList.Distinct.ToList()
         'Compose Query
@@ -150,7 +150,7 @@ Partial Public Class fHGEdit
                 Case bRowComplSep = True And bRowUncompl = True
                     'Zaznam uz v DB existuje, doplni se jen hodnoty do ValueTab
                     Dim tSampTime As DateTime = DateTime.Parse(dgvHGdata.Rows(iRVT).Cells(iMTScol).Value.ToString)
-                    Dim sSample As String = CStr(dgvHGdata.Rows(iRVT).Cells(iOIDcol).Value) 'iOIDcol obsahuje Short_name
+                    Dim sSample As String = CStr(dgvHGdata.Rows(iRVT).Cells(iNameCol).Value) 'iNameCol obsahuje Short_name
                     Dim foundSample As DataRow() = dt.Select("Short_name = '" & If(sSample, "").Replace("'", "''") & "'")
                     If foundSample.Length = 0 Then Exit Select
                     Dim iOID As Integer = foundSample(0)("OID")
@@ -409,10 +409,10 @@ Partial Public Class fHGEdit
                         Dim sMaterial As String = "Water"
                         Dim myEdited As String = PublicSubsFcsVars.UserName & ", " & Now.ToString
                         Dim sComment As String = "null"
-                        If iAlReadP >= 0 Then sComment = "'" & MySqlHelper.EscapeString(dgvHGdata.Rows(iRVT).Cells(iAlReadP).Value.ToString) & "'"
+                        If iDescP >= 0 Then sComment = "'" & MySqlHelper.EscapeString(dgvHGdata.Rows(iRVT).Cells(iDescP).Value.ToString) & "'"
                         Dim tSampTime As DateTime = DateTime.Parse(dgvHGdata.Rows(iRVT).Cells(iMTScol).Value.ToString)
                         Dim sDTE As String = Format(tSampTime, "yyyy-MM-dd HH:mm:ss")
-                        Dim sObjName As String = CStr(dgvHGdata.Rows(iRVT).Cells(iOIDcol).Value) 'iOIDcol obsahuje Short_name
+                        Dim sObjName As String = CStr(dgvHGdata.Rows(iRVT).Cells(iNameCol).Value) 'iNameCol obsahuje Short_name
                         Dim sShortName As String = MySqlHelper.EscapeString(If(sObjName, ""))
                         Dim orNames As DataRow() = dt.Select("Short_name = '" & If(sObjName, "").Replace("'", "''") & "'")
                         Dim iOID As Integer = orNames(0)("OID")

@@ -427,11 +427,11 @@ Partial Public Class fHGEdit
                     'Add column in the datatable
                     For NumColTable As Integer = 0 To SubRecords.GetLength(0) - 1
                         'aggiunge colonne nella tabella
-                        Dim NumColCharts1 As New DataColumn
+                        Dim newColumn As New DataColumn
                         'nome colonna
-                        NumColCharts1.ColumnName = LocRM.GetString("Column") & CStr(NumColTable)
-                        NumColCharts1.DataType = System.Type.GetType("System.String")
-                        dtImportTableHG.Columns.Add(NumColCharts1)
+                        newColumn.ColumnName = LocRM.GetString("Column") & CStr(NumColTable)
+                        newColumn.DataType = System.Type.GetType("System.String")
+                        dtImportTableHG.Columns.Add(newColumn)
                     Next
                     FirstLine = False
                 End If
