@@ -310,7 +310,7 @@ Partial Public Class fBHinfo
 
                         If sAggregate = "" Then
                             ' The per-date pass labels the diagram with the date of that pass.
-                            dt = CreateTab4GeochemVrt(WellCollection(I - 1), sAggregate, CDate(dDatesGeochem(Artt4)))
+                            dt = CreateTab4GeochemVrt(WellCollection(I - 1), sAggregate, dDatesGeochem(Artt4))
                             strDateStiff = dDatesGeochem(Artt4).ToString(CultureInfo.CurrentCulture.DateTimeFormat.ShortDatePattern)
                         Else
                             ' Date.MinValue is passed in aggregate mode. The label then comes from

@@ -75,8 +75,8 @@ Partial Public Class fBHinfo
 
         ' The max rounds up to the next multiple of its decade: 870 has exponent 2, so it
         ' becomes 9 × 100 = 900. Variables named with i here hold Doubles.
-        Dim iTDSmaxOrder As Double = CType(Math.Ceiling(TDSmax / CType(Math.Pow(10, iTDSmaxlg), Double)) * CType(Math.Pow(10, iTDSmaxlg), Double), Double)
-        Dim iTDSminOrder As Double = CType(Math.Floor(TDSmin / CType(Math.Pow(10, iTDSminlg), Double)) * CType(Math.Pow(10, iTDSminlg), Double), Double)
+        Dim iTDSmaxOrder As Double = Math.Ceiling(TDSmax / Math.Pow(10, iTDSmaxlg)) * Math.Pow(10, iTDSmaxlg)
+        Dim iTDSminOrder As Double = Math.Floor(TDSmin / Math.Pow(10, iTDSminlg)) * Math.Pow(10, iTDSminlg)
         Dim TDSstep As Double
 
         ' Same decade: 230 to 870 gives 200 to 900 in ten steps of 70.
