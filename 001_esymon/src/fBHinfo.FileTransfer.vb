@@ -356,7 +356,7 @@ Partial Public Class fBHinfo
             reqFTP = DirectCast(System.Net.WebRequest.Create(ftp), FtpWebRequest)
             reqFTP.Method = System.Net.WebRequestMethods.Ftp.UploadFile
             ' -1 means no timeout, so a long upload is never cut off by the client.
-            reqFTP.Timeout = -1
+            reqFTP.Timeout = Threading.Timeout.Infinite
             reqFTP.Credentials = New NetworkCredential(PublicSubsFcsVars.sFTPUserName, PublicSubsFcsVars.sFTPPassword)
             reqFTP.UsePassive = True
             ' Each file gets its own control connection, which is closed after the request.

@@ -173,7 +173,7 @@ Partial Public Class fBHinfo
 
                 ' -1 means no timeout, so a large download is never cut off, but a stalled
                 ' transfer waits indefinitely.
-                request.Timeout = -1       ' Threading.Timeout.Infinite
+                request.Timeout = Threading.Timeout.Infinite
                 Using stream As Stream = request.GetResponse().GetResponseStream()
                     Using fileStream As Stream = File.Create(NewFilePath)
                         'download file to file stream

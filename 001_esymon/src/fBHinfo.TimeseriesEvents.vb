@@ -52,7 +52,7 @@ Partial Public Class fBHinfo
         ' The prompt appears only while bEditSave is True. Yes lets the form close and No cancels
         ' closing.
         If bEditSave = True Then
-            If MsgBox(LocRM.GetString("sMsg3_fBHinfo"), 4, LocRM.GetString("sMsgTitle_fBHinfo")) = MsgBoxResult.Yes Then
+            If MsgBox(LocRM.GetString("sMsg3_fBHinfo"), MsgBoxStyle.YesNo, LocRM.GetString("sMsgTitle_fBHinfo")) = MsgBoxResult.Yes Then
                 MyBase.Dispose()
                 e.Cancel = False
                 Exit Sub
@@ -382,7 +382,7 @@ Partial Public Class fBHinfo
         ' Any date change unchecks chbDatum, which runs chbDatum_CheckedChanged; while
         ' bUserFixDate is True, that deletes the saved TimeFrom and TimeTo rows, so a stored date
         ' range never disagrees with the shown one.
-        chbDatum.CheckState = 0
+        chbDatum.CheckState = CheckState.Unchecked
         With dtpFrom.Value 'Bez milisekund
             ' Setting Value here raises ValueChanged again, but the second pass sets the same
             ' value, so the chain stops there. A pick of 14:37:12.345 becomes 00:00:00 on that
@@ -393,7 +393,7 @@ Partial Public Class fBHinfo
     End Sub
 
     Private Sub dtpTo_ValueChanged(sender As Object, e As EventArgs) Handles dtpTo.ValueChanged
-        chbDatum.CheckState = 0
+        chbDatum.CheckState = CheckState.Unchecked
         With dtpTo.Value 'Bez milisekund
             ' The end of the range is moved to 23:59:59, so together with From at 00:00:00 the
             ' range covers whole days; 08:15 becomes 23:59:59 on the same day.
