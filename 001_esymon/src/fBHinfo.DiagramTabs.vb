@@ -516,9 +516,9 @@ Partial Public Class fBHinfo
         ' editing are switched back on after the dialog closes.
         zg1.IsShowContextMenu = False
         ' The point's Z value holds the row's SID and the curve Tag names the column being edited.
-        ' A row with that SID must exist, or drPressure(0) fails.
-        Dim drPressure() As DataRow = dtEditTable.Select("SID = " & curve(iPt).Z)
-        Dim fEdit As New fChartEditValue(CLng(curve(iPt).Z), curve.Tag.ToString, CStr(drPressure(0).Item(curve.Tag.ToString)), strArea)
+        ' A row with that SID must exist, or drEditRows(0) fails.
+        Dim drEditRows() As DataRow = dtEditTable.Select("SID = " & curve(iPt).Z)
+        Dim fEdit As New fChartEditValue(CLng(curve(iPt).Z), curve.Tag.ToString, CStr(drEditRows(0).Item(curve.Tag.ToString)), strArea)
 
         fEdit.ShowDialog()
         ' The table is reloaded only when the dialog reports that a value changed.

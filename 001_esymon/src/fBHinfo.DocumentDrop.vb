@@ -312,9 +312,9 @@ Partial Public Class fBHinfo
 
             ' Documents are matched by name across all boreholes. If any match belongs to a
             ' borehole outside this form, nothing is deleted.
-            Dim MySest As List(Of Integer) = SetIntOIDs.Except(intOIDs).ToList
+            Dim lForeignOIDs As List(Of Integer) = SetIntOIDs.Except(intOIDs).ToList
 
-            If MySest.Count > 0 Then
+            If lForeignOIDs.Count > 0 Then
                 MsgBox(LocRM.GetString("sMsg41_fBHinfo"), vbExclamation, LocRM.GetString("sMsgTitle_fBHinfo"))
                 ToolStripStatusLabel1.Text = LocRM.GetString("Ready")
                 StatusStrip1.Refresh()

@@ -278,9 +278,9 @@ Partial Public Class fBHinfo
             If rowMinMax.Count > 0 Then
             ' Labels fall by one step per column, from the right edge leftwards. Unlike pH, the
             ' value is not clamped at 0 and is printed with ToString, without a format.
-            Dim pHLimInt As Double() = TDSMinMaxInt(CDbl(rowMinMax(0).Item("MinValPar")), CDbl(rowMinMax(0).Item("MaxValPar")))
+            Dim TDSLimInt As Double() = TDSMinMaxInt(CDbl(rowMinMax(0).Item("MinValPar")), CDbl(rowMinMax(0).Item("MaxValPar")))
             For k = 0 To 9
-                Dim nVal As Double = pHLimInt(1) - (k * pHLimInt(2))
+                Dim nVal As Double = TDSLimInt(1) - (k * TDSLimInt(2))
                 ' A separate Graphics per label keeps this label's translation and rotation from
                 ' carrying over to the next label or to g.
                 Using gr = Graphics.FromImage(bmpDurov)

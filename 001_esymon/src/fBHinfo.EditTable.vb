@@ -67,10 +67,10 @@ Partial Public Class fBHinfo
         Dim iParNum As Integer = 0
 
         Dim strObjs As String = "In ("
-        For Each but As String In strBHs
+        For Each sBH As String In strBHs
             strObjs &= "@obj" & iParNum & ","
             ' iParNum is shared by @obj and @par names, so every parameter name stays unique.
-            mySQLCmd.Parameters.AddWithValue("@obj" & iParNum, but)
+            mySQLCmd.Parameters.AddWithValue("@obj" & iParNum, sBH)
             iParNum += 1
         Next
         ' Cuts the trailing comma. If no BH is selected the list becomes "In)", so at least one BH

@@ -195,7 +195,7 @@ Partial Public Class fBHinfo
             System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
             Me.ToolStripStatusLabel1.Text = LocRM.GetString("Processing")
 
-            Dim Artt As Integer = 0
+            Dim iDate As Integer = 0
             Dim strSelectedDates As String = ""
             Dim strTitleDate As String = ""
 
@@ -204,21 +204,21 @@ Partial Public Class fBHinfo
             Dim Date1 As Date = Me.lvDates.CheckedItems.Item(0).Text
             Dim Date2 As Date = Me.lvDates.CheckedItems.Item(0).Text
 
-            For Each step4 As ListViewItem In Me.lvDates.CheckedItems
+            For Each itmDate As ListViewItem In Me.lvDates.CheckedItems
                 ' The last ReDim sets the final size, so after the loop the array holds exactly
                 ' the checked dates. Nothing is left over from an earlier click.
-                ReDim Preserve Me.dDatesGeochem(Artt)
-                Me.dDatesGeochem(Artt) = CDate(step4.SubItems(0).Text)
-                Artt += 1
+                ReDim Preserve Me.dDatesGeochem(iDate)
+                Me.dDatesGeochem(iDate) = CDate(itmDate.SubItems(0).Text)
+                iDate += 1
 
-                If Date1 > CDate(step4.SubItems(0).Text) Then
-                    Date1 = CDate(step4.SubItems(0).Text)
+                If Date1 > CDate(itmDate.SubItems(0).Text) Then
+                    Date1 = CDate(itmDate.SubItems(0).Text)
                 End If
-                If Date2 < CDate(step4.SubItems(0).Text) Then
-                    Date2 = CDate(step4.SubItems(0).Text)
+                If Date2 < CDate(itmDate.SubItems(0).Text) Then
+                    Date2 = CDate(itmDate.SubItems(0).Text)
                 End If
 
-                strSelectedDates &= Format(CDate(step4.SubItems(0).Text), CultureInfo.CurrentCulture.DateTimeFormat.ShortDatePattern) & ", "
+                strSelectedDates &= Format(CDate(itmDate.SubItems(0).Text), CultureInfo.CurrentCulture.DateTimeFormat.ShortDatePattern) & ", "
             Next
             ' Removes the trailing ", ". At least one date is checked at this point, so the string
             ' is never shorter than two characters.
@@ -303,15 +303,15 @@ Partial Public Class fBHinfo
                 ' therefore gets the next legend marker and number, and numbering carries on
                 ' across dates.
                 iShape = 1
-                For Artt4 As Integer = 0 To Loop_End
+                For iPass As Integer = 0 To Loop_End
                     For I As Integer = 1 To WellCollection.Length
                         Dim dt As New DataTable
                         dt.Clear()
 
                         If sAggregate = "" Then
                             ' The per-date pass labels the diagram with the date of that pass.
-                            dt = CreateTab4GeochemVrt(WellCollection(I - 1), sAggregate, dDatesGeochem(Artt4))
-                            strDateStiff = dDatesGeochem(Artt4).ToString(CultureInfo.CurrentCulture.DateTimeFormat.ShortDatePattern)
+                            dt = CreateTab4GeochemVrt(WellCollection(I - 1), sAggregate, dDatesGeochem(iPass))
+                            strDateStiff = dDatesGeochem(iPass).ToString(CultureInfo.CurrentCulture.DateTimeFormat.ShortDatePattern)
                         Else
                             ' Date.MinValue is passed in aggregate mode. The label then comes from
                             ' MinOfDate and MaxOfDate of the result, and shows a single date when
@@ -390,7 +390,7 @@ Partial Public Class fBHinfo
                                     ' myDate holds a Date in the per-date pass. In aggregate mode
                                     ' it holds the comma-joined list of checked dates.
                                     If sAggregate = "" Then
-                                        drTag("Value") = dDatesGeochem(Artt4)
+                                        drTag("Value") = dDatesGeochem(iPass)
                                     Else
                                         drTag("Value") = strSelectedDates
                                     End If

@@ -175,21 +175,21 @@ Partial Class fBHinfo
                 iTemp4ObjDepPar.sParameter = vSampleValue_DATA.Rows(i).Item("Parameter")
                 ' Every returned parameter must exist in dtParametry, as its first match supplies
                 ' PID and unit.
-                Dim dynastyRows() As DataRow = dtParametry.Select("Param_name = '" & CStr(vSampleValue_DATA.Rows(i).Item("Parameter")).Replace("'", "''") & "'")
-                iTemp4ObjDepPar.iPID = dynastyRows(0).Item("PID")
-                Dim tmptmpPIDParamName As PIDParamName
-                tmptmpPIDParamName = Nothing
-                tmptmpPIDParamName.iPID = dynastyRows(0).Item("PID")
-                tmptmpPIDParamName.sParamName = vSampleValue_DATA.Rows(i).Item("Parameter")
-                lPIDParamName.Add(tmptmpPIDParamName)
+                Dim drParamRows() As DataRow = dtParametry.Select("Param_name = '" & CStr(vSampleValue_DATA.Rows(i).Item("Parameter")).Replace("'", "''") & "'")
+                iTemp4ObjDepPar.iPID = drParamRows(0).Item("PID")
+                Dim oPIDParamName As PIDParamName
+                oPIDParamName = Nothing
+                oPIDParamName.iPID = drParamRows(0).Item("PID")
+                oPIDParamName.sParamName = vSampleValue_DATA.Rows(i).Item("Parameter")
+                lPIDParamName.Add(oPIDParamName)
                 Dim iMaterial As String
                 iMaterial = vSampleValue_DATA.Rows(i).Item("Material")
                 ' The unit column is chosen by material, e.g. Material "Soil" reads Unit_soil. A
                 ' null unit gives an empty string.
-                If IsDBNull(dynastyRows(0).Item("Unit_" & iMaterial.ToLower())) Then
+                If IsDBNull(drParamRows(0).Item("Unit_" & iMaterial.ToLower())) Then
                     iTemp4ObjDepPar.sUnit = ""
                 Else
-                    iTemp4ObjDepPar.sUnit = dynastyRows(0).Item("Unit_" & iMaterial.ToLower())
+                    iTemp4ObjDepPar.sUnit = drParamRows(0).Item("Unit_" & iMaterial.ToLower())
                 End If
                 iTemp4ObjDepPar.sMaterial = iMaterial.ToLower()
 
