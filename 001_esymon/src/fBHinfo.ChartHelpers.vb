@@ -194,14 +194,10 @@ Partial Public Class fBHinfo
     '----------------specialni fce pro formulář fBHinfo
     '--- funkce nastaví velikost zg na velikost okna
     Private Sub SetSize(ByVal zgc As ZedGraph.ZedGraphControl)
-        Dim Nulus As New Point(10, 10)
-
-        zgc.Location = Nulus
+        zgc.Location = New Point(10, 10)
         ' This leaves a 10-pixel margin on each side. For example, a 800x600 client area gives a
         ' 780x580 chart.
-        Dim velikost As New Size(Me.ClientRectangle.Width - 20, Me.ClientRectangle.Height - 20)
-
-        zgc.Size = velikost
+        zgc.Size = New Size(Me.ClientRectangle.Width - 20, Me.ClientRectangle.Height - 20)
         'kontrola velikosti
         If zgc.GraphPane.Chart.Rect.Width < 0F Then
             With zgc.MasterPane

@@ -15,8 +15,7 @@ Partial Public Class fBHinfo
         ' every record is read.
         sFilterDate = CheckDate("`vSampleValue_" & UserName & "`")
         If sFilterDate = "" Then
-            Dim db As MsgBoxResult = MsgBox(LocRM.GetString("sMsg9_fBHinfo") & vbNewLine & LocRM.GetString("sMsg30_fBHinfo"), MsgBoxStyle.YesNo, LocRM.GetString("sMsgTitle_fBHinfo"))
-            If db = vbNo Then Return Nothing
+            If MsgBox(LocRM.GetString("sMsg9_fBHinfo") & vbNewLine & LocRM.GetString("sMsg30_fBHinfo"), MsgBoxStyle.YesNo, LocRM.GetString("sMsgTitle_fBHinfo")) = vbNo Then Return Nothing
         End If
 
         Cursor.Current = Cursors.WaitCursor
