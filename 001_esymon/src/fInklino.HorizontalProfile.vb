@@ -282,7 +282,7 @@ Partial Public Class fInklino
                     ' exception, so atan yields 90 and this branch returns 90°.
                     Case dXa1 <= dXa2 And dYa1 < dYa2
                         Try
-                            dAzimut = Atan(Abs(dYa1 - dYa2) / Abs(dXa1 - dXa2)) * 180 / 3.141592653589793
+                            dAzimut = Atan(Abs(dYa1 - dYa2) / Abs(dXa1 - dXa2)) * 180 / Math.PI
                         Catch ex As Exception
                             dAzimut = 0
                         End Try
@@ -291,15 +291,15 @@ Partial Public Class fInklino
                         ' Y) between two readings, using the quadrant. For example, A going 1 to 3
                         ' and B going 2 to 4 gives atan(2/2) = 45°. With a groove azimuth of 330
                         ' that sums to 375, so 15 is written.
-                        dAzimut = Atan(Abs(dYa1 - dYa2) / Abs(dXa1 - dXa2)) * 180 / 3.141592653589793 + 90
+                        dAzimut = Atan(Abs(dYa1 - dYa2) / Abs(dXa1 - dXa2)) * 180 / Math.PI + 90
                     Case dXa1 >= dXa2 And dYa1 > dYa2
                         Try
-                            dAzimut = Atan(Abs(dYa1 - dYa2) / Abs(dXa1 - dXa2)) * 180 / 3.141592653589793 + 180
+                            dAzimut = Atan(Abs(dYa1 - dYa2) / Abs(dXa1 - dXa2)) * 180 / Math.PI + 180
                         Catch ex As Exception
                             dAzimut = 180
                         End Try
                     Case dXa1 > dXa2 And dYa1 <= dYa2
-                        dAzimut = Atan(Abs(dYa1 - dYa2) / Abs(dXa1 - dXa2)) * 180 / 3.141592653589793 + 270
+                        dAzimut = Atan(Abs(dYa1 - dYa2) / Abs(dXa1 - dXa2)) * 180 / Math.PI + 270
                     ' Only reached when both A and B are unchanged, so an unmoved point reports 0
                     ' before the groove correction.
                     Case Else
@@ -371,20 +371,20 @@ Partial Public Class fInklino
             Select Case True
                 Case dXa1 <= dXa2 And dYa1 < dYa2
                     Try
-                        dAzimut = Atan(Abs(dYa1 - dYa2) / Abs(dXa1 - dXa2)) * 180 / 3.141592653589793
+                        dAzimut = Atan(Abs(dYa1 - dYa2) / Abs(dXa1 - dXa2)) * 180 / Math.PI
                     Catch ex As Exception
                         dAzimut = 0
                     End Try
                 Case dXa1 < dXa2 And dYa1 >= dYa2
-                    dAzimut = Atan(Abs(dYa1 - dYa2) / Abs(dXa1 - dXa2)) * 180 / 3.141592653589793 + 90
+                    dAzimut = Atan(Abs(dYa1 - dYa2) / Abs(dXa1 - dXa2)) * 180 / Math.PI + 90
                 Case dXa1 >= dXa2 And dYa1 > dYa2
                     Try
-                        dAzimut = Atan(Abs(dYa1 - dYa2) / Abs(dXa1 - dXa2)) * 180 / 3.141592653589793 + 180
+                        dAzimut = Atan(Abs(dYa1 - dYa2) / Abs(dXa1 - dXa2)) * 180 / Math.PI + 180
                     Catch ex As Exception
                         dAzimut = 180
                     End Try
                 Case dXa1 > dXa2 And dYa1 <= dYa2
-                    dAzimut = Atan(Abs(dYa1 - dYa2) / Abs(dXa1 - dXa2)) * 180 / 3.141592653589793 + 270
+                    dAzimut = Atan(Abs(dYa1 - dYa2) / Abs(dXa1 - dXa2)) * 180 / Math.PI + 270
                 Case Else
                     dAzimut = 0
             End Select
