@@ -94,26 +94,26 @@ Partial Public Class fInklino
 
             Cursor.Current = Cursors.WaitCursor
 
-            Dim necoList As List(Of String)
+            Dim objInfo As List(Of String)
 
-            necoList = GetObjectInfo()
+            objInfo = GetObjectInfo()
 
             ' GetObjectInfo returns name, azimuth, depth and reduced level at indexes 0 to 3.
-            tbRL.Text = necoList(3)
-            tbAzimuth.Text = necoList(1)
-            tbDepth.Text = necoList(2)
+            tbRL.Text = objInfo(3)
+            tbAzimuth.Text = objInfo(1)
+            tbDepth.Text = objInfo(2)
 
-            sBoreholeName = necoList(0)
+            sBoreholeName = objInfo(0)
 
-            Me.Text = LocRM.GetString("sLbl35_fMap") + ": " + necoList(0)
+            Me.Text = LocRM.GetString("sLbl35_fMap") + ": " + objInfo(0)
 
             gbDates.Enabled = False
             gbLastMonths.Enabled = False
 
             Call ReadParameters(LangName)
 
-            If IsNumeric(necoList(2)) Then
-                dDepth = CDbl(necoList(2))
+            If IsNumeric(objInfo(2)) Then
+                dDepth = CDbl(objInfo(2))
             Else
                 dDepth = 0.0
             End If
@@ -143,11 +143,11 @@ Partial Public Class fInklino
             ' draws with 330°. Here the azimuth must be numeric, unlike the depth, which falls
             ' back to 0.
             If sTypInklino = "Vertical" Then
-                NakresliPodkladOsy(pbGrafPolar, 5, 1, 360.0 - CDbl(necoList(1)))
+                NakresliPodkladOsy(pbGrafPolar, 5, 1, 360.0 - CDbl(objInfo(1)))
 
-                AzimuthPartial(CDbl(necoList(1)))
+                AzimuthPartial(CDbl(objInfo(1)))
 
-                AzimuthResulting(CDbl(necoList(1)))
+                AzimuthResulting(CDbl(objInfo(1)))
 
             Else
 
