@@ -77,8 +77,7 @@ Partial Public Class fInklino
         Get
             ' The inner lists are compared by their strings, so two separate lists holding the
             ' same strings give one entry.
-            Dim LstOutput As List(Of List(Of String)) = sAreasEdited.GroupBy(Function(l) String.Join(vbTab, l)).Select(Function(g) g.First).ToList
-            Return LstOutput
+            Return sAreasEdited.GroupBy(Function(l) String.Join(vbTab, l)).Select(Function(g) g.First).ToList
         End Get
     End Property
 
