@@ -54,7 +54,7 @@ Partial Public Class fInklino
             myPane.Y2AxisList.Add(newY2Axis)
             zgc.Refresh()
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
         ' Column 0 holds the depth, used as X. By default every later column is plotted as its own
         ' curve.
@@ -138,7 +138,7 @@ Partial Public Class fInklino
                 Icurve.Line.Color = LocColor
                 Icurve.Symbol.Border.Color = LocColor
             Catch ex As Exception
-                MsgBox(ex.Message.ToString)
+                MsgBox(ex.Message)
             End Try
             Icurve.Line.Width = 1.0F
             Icurve.Symbol.Size = 4.0F

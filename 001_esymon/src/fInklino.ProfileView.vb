@@ -215,7 +215,7 @@ Partial Public Class fInklino
             Dim lstToRemove As New List(Of String)
             ' The loop starts at 1 so the Depth column is never parsed or removed.
             For i = 1 To dt.Columns.Count - 1
-                Dim s As String = dt.Columns(i).ColumnName.ToString.Replace("_"c, " "c)
+                Dim s As String = dt.Columns(i).ColumnName.Replace("_"c, " "c)
                 ' Pivot column names encode the date with "_" and "-". For example,
                 ' 2021-03-15_10-30-00 becomes 2021-03-15 10:30:00. The first 11 characters keep
                 ' the date hyphens, and only the time part gets colons. CDate then parses it with
@@ -253,7 +253,7 @@ Partial Public Class fInklino
             dt = dtProfileData.Copy
             Dim lstToRemove As New List(Of String)
             For i = 1 To dt.Columns.Count - 1
-                Dim s As String = dt.Columns(i).ColumnName.ToString.Replace("_"c, " "c)
+                Dim s As String = dt.Columns(i).ColumnName.Replace("_"c, " "c)
                 Dim sDate As New System.Text.StringBuilder(s.Substring(0, 11))
                 sDate.Append(s.Substring(11).Replace("-"c, ":"c))
                 Dim d As Date = CDate(sDate.ToString)
@@ -286,7 +286,7 @@ Partial Public Class fInklino
             dt = dtProfileData.Copy
             Dim lstToRemove As New List(Of String)
             For i = 1 To dt.Columns.Count - 1
-                Dim s As String = dt.Columns(i).ColumnName.ToString.Replace("_"c, " "c)
+                Dim s As String = dt.Columns(i).ColumnName.Replace("_"c, " "c)
                 Dim sDate As New System.Text.StringBuilder(s.Substring(0, 11))
                 sDate.Append(s.Substring(11).Replace("-"c, ":"c))
                 Dim d As Date = CDate(sDate.ToString)
@@ -327,7 +327,7 @@ Partial Public Class fInklino
                     dt = dtProfileData.Copy
                     Dim lstToRemove As New List(Of String)
                     For i = 1 To dt.Columns.Count - 1
-                        Dim s As String = dt.Columns(i).ColumnName.ToString.Replace("_"c, " "c)
+                        Dim s As String = dt.Columns(i).ColumnName.Replace("_"c, " "c)
                         Dim sDate As New System.Text.StringBuilder(s.Substring(0, 11))
                         sDate.Append(s.Substring(11).Replace("-"c, ":"c))
                         Dim d As Date = CDate(sDate.ToString)
@@ -357,7 +357,7 @@ Partial Public Class fInklino
                     dt = dtProfileData.Copy
                     Dim lstToRemove As New List(Of String)
                     For i = 1 To dt.Columns.Count - 1
-                        Dim s As String = dt.Columns(i).ColumnName.ToString.Replace("_"c, " "c)
+                        Dim s As String = dt.Columns(i).ColumnName.Replace("_"c, " "c)
                         Dim sDate As New System.Text.StringBuilder(s.Substring(0, 11))
                         sDate.Append(s.Substring(11).Replace("-"c, ":"c))
                         Dim d As Date = CDate(sDate.ToString)
