@@ -31,18 +31,18 @@ Partial Public Class fInklinoEdit
             ' The date is parsed in the current UI culture and sent as "yyyy-MM-dd HH:mm:ss" text
             ' to match the stored format.
             dasql.SelectCommand.Parameters.AddWithValue("@myDate", DateTime.Parse(cbDate2Del.SelectedItem).ToString("yyyy-MM-dd HH:mm:ss"))
-            Dim dtOblaky As New DataTable
-            dtOblaky.Clear()
+            Dim dtSIDs As New DataTable
+            dtSIDs.Clear()
 
-            dasql.Fill(dtOblaky)
+            dasql.Fill(dtSIDs)
 
             ' With no matching SIDs nothing is deleted or logged, but the date list is still
             ' reloaded.
-            If dtOblaky.Rows.Count > 0 Then
+            If dtSIDs.Rows.Count > 0 Then
                 Dim sListSID As String = "In ("
 
-                For l = 0 To dtOblaky.Rows.Count - 1
-                    sListSID += dtOblaky.Rows(l).Item("SID") & ", "
+                For l = 0 To dtSIDs.Rows.Count - 1
+                    sListSID += dtSIDs.Rows(l).Item("SID") & ", "
                 Next
                 ' The trailing ", " is cut before closing the list. For example, SIDs 7 and 9 give
                 ' "In (7, 9)".
@@ -157,15 +157,15 @@ Partial Public Class fInklinoEdit
             StatusStrip1.Refresh()
             Exit Sub
         End If
-        Dim bNevalidni As Boolean = False
+        Dim bAnyMax As Boolean = False
         For i As Integer = 1 To dgvLimits.Rows.Count - 1
             If Not IsDBNull(dgvLimits.Rows(i).Cells("Max").Value) Then
-                bNevalidni = True
+                bAnyMax = True
                 Exit For
             End If
         Next
 
-        If bNevalidni = False Then
+        If bAnyMax = False Then
             If MsgBox(LocRM.GetString(""), MsgBoxStyle.YesNo, LocRM.GetString("sLbl1_fInklinoEdit")) = vbNo Then
                 myStatusLabel.Text = LocRM.GetString("sMsg37_fInklinoEdit")
                 StatusStrip1.Refresh()
