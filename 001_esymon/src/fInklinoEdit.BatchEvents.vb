@@ -399,8 +399,7 @@ Partial Public Class fInklinoEdit
                             ' in the list.
                             sRecipiens = sRecipiens.Distinct.ToList
 
-                            Dim sHtmlList As String = getHtml(dtAboveLimit)
-                            Dim fWarningMessage As New fWarningMessage(sRecipiens, sHtmlList, True)
+                            Dim fWarningMessage As New fWarningMessage(sRecipiens, getHtml(dtAboveLimit), True)
                             fWarningMessage.ShowDialog()
                         End If
                     Else

@@ -57,8 +57,7 @@ Partial Class fInklinoEdit
 
     Public ReadOnly Property AreasEdited As List(Of List(Of String))
         Get
-            Dim areas As List(Of List(Of String)) = sAreasEdited.GroupBy(Function(l) String.Join(vbTab, l)).Select(Function(g) g.First()).ToList()
-            Return areas
+            Return sAreasEdited.GroupBy(Function(l) String.Join(vbTab, l)).Select(Function(g) g.First()).ToList()
         End Get
     End Property
 End Class

@@ -113,8 +113,7 @@ Partial Public Class fInklinoEdit
         cbHorVert_batch.SelectedItem = LocRM.GetString("Vertical")
 
         ' This is today at midnight, so no time of day is carried into new data.
-        Dim dat As Date = New Date(Now.Year, Now.Month, Now.Day, 0, 0, 0)
-        dtpNewData.Value = dat
+        dtpNewData.Value = New Date(Now.Year, Now.Month, Now.Day, 0, 0, 0)
 
     End Sub
 
@@ -247,10 +246,8 @@ Partial Public Class fInklinoEdit
             recipCheck = recipCheck.Distinct().ToList
 
             'zobraz fWarningMessage
-            Dim sHtml As String
-            sHtml = getHtml(dtAboveLimit)
             'subject can be find in handler
-            Dim fWM As New fWarningMessage(recipCheck, sHtml, True)
+            Dim fWM As New fWarningMessage(recipCheck, getHtml(dtAboveLimit), True)
             fWM.ShowDialog()
             'subject, body
         Else

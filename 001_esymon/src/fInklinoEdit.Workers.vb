@@ -34,8 +34,7 @@ Partial Public Class fInklinoEdit
         dA.Fill(dt)
 
         Dim p As New Pivot(dt)
-        Dim result As DataTable = p.PivotData("Depth", "ValPar", AggregateFunction.First, "Parameter")
-        Return result
+        Return p.PivotData("Depth", "ValPar", AggregateFunction.First, "Parameter")
 
     End Function
 
