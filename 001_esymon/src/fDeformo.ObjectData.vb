@@ -436,10 +436,10 @@ Partial Public Class fDeformo
         Dim iysr As Integer = 1
         Dim iysl As Integer = dt.Columns.Count - 1
         Dim DblMinXosa As New List(Of Double)
-        Dim zz As SymbolType
+        Dim curveSymbol As SymbolType
         For adresal As Integer = iysr To iysl
-            Dim things As New PointPairList
-            Dim myStars As New PointPair
+            Dim pointList As New PointPairList
+            Dim curvePoint As New PointPair
             Dim bVisible As Boolean
 
             ' For the first 210 curves, each block of 21 reuses myColor(0) to myColor(20) with its
@@ -448,37 +448,37 @@ Partial Public Class fDeformo
             Select Case True
                 Case i <= 20
                     colx = myColor(i)
-                    zz = SymbolType.Square
+                    curveSymbol = SymbolType.Square
                 Case i > 20 And i <= 41
                     colx = myColor(i - 21)
-                    zz = SymbolType.Diamond
+                    curveSymbol = SymbolType.Diamond
                 Case i > 41 And i <= 62
                     colx = myColor(i - 42)
-                    zz = SymbolType.Triangle
+                    curveSymbol = SymbolType.Triangle
                 Case i > 62 And i <= 83
                     colx = myColor(i - 63)
-                    zz = SymbolType.Circle
+                    curveSymbol = SymbolType.Circle
                 Case i > 83 And i <= 104
                     colx = myColor(i - 84)
-                    zz = SymbolType.XCross
+                    curveSymbol = SymbolType.XCross
                 Case i > 104 And i <= 125
                     colx = myColor(i - 105)
-                    zz = SymbolType.Plus
+                    curveSymbol = SymbolType.Plus
                 Case i > 125 And i <= 146
                     colx = myColor(i - 126)
-                    zz = SymbolType.Star
+                    curveSymbol = SymbolType.Star
                 Case i > 146 And i <= 167
                     colx = myColor(i - 147)
-                    zz = SymbolType.TriangleDown
+                    curveSymbol = SymbolType.TriangleDown
                 Case i > 167 And i <= 188
                     colx = myColor(i - 168)
-                    zz = SymbolType.HDash
+                    curveSymbol = SymbolType.HDash
                 Case i > 188 And i <= 209
                     colx = myColor(i - 189)
-                    zz = SymbolType.VDash
+                    curveSymbol = SymbolType.VDash
                 Case Else
                     colx = System.Drawing.Color.Red
-                    zz = SymbolType.Diamond
+                    curveSymbol = SymbolType.Diamond
             End Select
             i += 1
 
@@ -490,27 +490,27 @@ Partial Public Class fDeformo
                 ' Double.MaxValue is the ZedGraph missing-point value, so a NULL reading leaves a
                 ' gap in the curve instead of a point.
                 If IsDBNull(dt.Rows(iy).Item(adresal)) Then
-                    myStars.X = Double.MaxValue
+                    curvePoint.X = Double.MaxValue
                 Else
-                    myStars.X = CDbl(dt.Rows(iy).Item(adresal))
+                    curvePoint.X = CDbl(dt.Rows(iy).Item(adresal))
                     ' Non-null X values are collected across all curves. At least one must exist,
                     ' or Min below fails.
                     DblMinXosa.Add(CDbl(dt.Rows(iy).Item(adresal)))
                 End If
 
                 If IsDBNull(dt.Rows(iy).Item(0)) Then
-                    myStars.Y = Double.MaxValue
+                    curvePoint.Y = Double.MaxValue
                 Else
-                    myStars.Y = CDbl(dt.Rows(iy).Item(0))
+                    curvePoint.Y = CDbl(dt.Rows(iy).Item(0))
                 End If
 
-                things.Add(myStars)
+                pointList.Add(curvePoint)
             Next
 
-            Dim yAxis2CurveItem As LineItem = myPane.AddCurve(dt.Columns(adresal).ColumnName, things, colx, zz)
+            Dim yAxis2CurveItem As LineItem = myPane.AddCurve(dt.Columns(adresal).ColumnName, pointList, colx, curveSymbol)
             yAxis2CurveItem.Tag = dt.Columns(adresal).ColumnName
 
-            yAxis2CurveItem.Symbol.Type = zz
+            yAxis2CurveItem.Symbol.Type = curveSymbol
             yAxis2CurveItem.Symbol.Fill = New Fill(Color.White)
 
             Try

@@ -326,13 +326,13 @@ Partial Public Class fDeformo
     ''' was.
     ''' </summary>
     Protected Sub SetRangeZedGraphControl(ByVal sender As Object, ByVal e As EventArgs)
-        Dim obj As Double
+        Dim dRange As Double
         Dim myPane As GraphPane = zgProfile.GraphPane
         Try
-            obj = InputBox("Set new range (abs. value): ", "ZedGraphControl")
+            dRange = InputBox("Set new range (abs. value): ", "ZedGraphControl")
 
-            myPane.XAxis.Scale.Min = -1 * Math.Abs(obj)
-            myPane.XAxis.Scale.Max = Math.Abs(obj)
+            myPane.XAxis.Scale.Min = -1 * Math.Abs(dRange)
+            myPane.XAxis.Scale.Max = Math.Abs(dRange)
         Catch ex As Exception
         End Try
         zgProfile.Refresh()
@@ -353,7 +353,7 @@ Partial Public Class fDeformo
 
 
         Dim lTop = 5
-        Dim lLeft = 9
+        Dim lLabelTop = 9
 
         For i = 0 To zgcTOP.GraphPane.CurveList.Count - 1
             Dim bt As New Button
@@ -371,7 +371,7 @@ Partial Public Class fDeformo
             lab.Text = zgcTOP.GraphPane.CurveList(i).Label.Text
             ' Label rows sit 4 pixels lower than their buttons (9 against 5) so the text lines up
             ' with the button face.
-            lab.Top = lLeft
+            lab.Top = lLabelTop
             lab.Left = 100
             lab.AutoSize = True
             fColor.Controls.Add(lab)
@@ -386,7 +386,7 @@ Partial Public Class fDeformo
 
             ' Rows are 25 pixels apart.
             lTop = (i + 1) * 25 + 5
-            lLeft = (i + 1) * 25 + 9
+            lLabelTop = (i + 1) * 25 + 9
         Next
         ' The dialog width is the widest label (at least 100) plus 120 for the button column and
         ' margins. Cancel sits 100 in from that right edge.
@@ -535,7 +535,7 @@ Partial Public Class fDeformo
     ''' </summary>
     Private Function DownloadFile(ByVal fileuri As String, ByVal filepath As String) As String
 
-        Dim safeFilePath As String
+        Dim sStatus As String
         Dim counter As Integer = 1
         Dim currentFilePath As String = filepath
 
@@ -570,7 +570,7 @@ Partial Public Class fDeformo
                     End Using
                 End Using
                 request.Abort()
-                safeFilePath = "ok"
+                sStatus = "ok"
 
             Catch ex As Exception
                 ' A locked local file gets a short notice. Every other failure opens the full
@@ -587,7 +587,7 @@ Partial Public Class fDeformo
                 End If
 
                 request.Abort()
-                safeFilePath = "error"
+                sStatus = "error"
             End Try
         Else
 
@@ -600,7 +600,7 @@ Partial Public Class fDeformo
                     sftp.Disconnect()
                 End Using
 
-                safeFilePath = "ok"
+                sStatus = "ok"
             Catch ex As Exception
                 If TypeOf ex Is IOException AndAlso IsFileLocked(ex) Then
                     MsgBox(LocRM.GetString("myFile") & ": " & Path.GetFileName(currentFilePath) & " " & LocRM.GetString("sMsg1_fSelectFile"), MsgBoxStyle.Exclamation, LocRM.GetString("sLbl1_fDeformoEdit"))
@@ -611,10 +611,10 @@ Partial Public Class fDeformo
                         fError.ShowDialog()
                     End Using
                 End If
-                safeFilePath = "error"
+                sStatus = "error"
             End Try
         End If
-        Return safeFilePath
+        Return sStatus
     End Function
 
     Private Shared Function IsFileLocked(ByVal exception As Exception) As Boolean
