@@ -12,9 +12,7 @@ Partial Public Class fDeformo
     ''' </summary>
     Public ReadOnly Property AreasEdited() As List(Of List(Of String))
         Get
-            Dim sAreasEdited_unique As List(Of List(Of String))
-            sAreasEdited_unique = sAreasEdited.GroupBy(Function(l) String.Join(vbTab, l)).Select(Function(g) g.First()).ToList
-            Return sAreasEdited_unique
+            Return sAreasEdited.GroupBy(Function(l) String.Join(vbTab, l)).Select(Function(g) g.First()).ToList
         End Get
     End Property
     Public sFileNamesUploaded As New List(Of String)

@@ -26,9 +26,7 @@ Partial Public Class fDeformo
 
         sMsg += "?"
 
-        Dim sAnswer As MsgBoxResult
-        sAnswer = MsgBox(sMsg, MsgBoxStyle.YesNo, LocRM.GetString("sLbl1_fDeformoEdit"))
-        If sAnswer = MsgBoxResult.No Then Exit Sub
+        If MsgBox(sMsg, MsgBoxStyle.YesNo, LocRM.GetString("sLbl1_fDeformoEdit")) = MsgBoxResult.No Then Exit Sub
 
         Dim sSQL As String
         Dim objCommand As MySqlCommand

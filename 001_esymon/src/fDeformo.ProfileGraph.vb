@@ -457,10 +457,8 @@ Partial Public Class fDeformo
     End Sub
     Protected Sub SetHeaderText(ByVal sender As Object, ByVal e As EventArgs)
         Dim zgcTOP As ZedGraphControl = DirectCast(DirectCast(DirectCast(sender, System.Windows.Forms.ToolStripMenuItem).GetCurrentParent(), System.Windows.Forms.ContextMenuStrip).SourceControl, ZedGraphControl)
-        Dim ObjectText = zgcTOP.GraphPane.Title.Text
         ' Cancel returns an empty string, which then becomes the title.
-        Dim obj As String = InputBox("Set Header Text:", "Header Text", ObjectText)
-        zgcTOP.GraphPane.Title.Text = obj
+        zgcTOP.GraphPane.Title.Text = InputBox("Set Header Text:", "Header Text", zgcTOP.GraphPane.Title.Text)
         zgcTOP.Refresh()
     End Sub
     ''' <summary>
@@ -469,8 +467,7 @@ Partial Public Class fDeformo
     ''' </summary>
     Private Shared Sub ClickHandler(ByVal sender As Object, ByVal e As EventArgs)
         Dim clickedButton As Control = DirectCast(sender, Control)
-        Dim ClickedButtonText = clickedButton.Tag.ToString
-        If (ClickedButtonText.Contains("graf")) Then
+        If (clickedButton.Tag.ToString.Contains("graf")) Then
             Dim diaColor As New ColorDialog()
             If diaColor.ShowDialog() = DialogResult.OK Then
                 clickedButton.BackColor = diaColor.Color
