@@ -427,7 +427,7 @@ Partial Public Class fDeformo
             ZGC.Refresh()
 
         Catch exES As Exception
-            MsgBox(exES.Message.ToString)
+            MsgBox(exES.Message)
 
         End Try
 
@@ -516,7 +516,7 @@ Partial Public Class fDeformo
                 yAxis2CurveItem.Symbol.Border.Color = colx
 
             Catch Esch As Exception
-                MsgBox(Esch.Message.ToString)
+                MsgBox(Esch.Message)
             End Try
 
             yAxis2CurveItem.Line.Width = 1.0F

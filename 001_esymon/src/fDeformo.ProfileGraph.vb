@@ -47,7 +47,7 @@ Partial Public Class fDeformo
 
             zgc.Refresh()
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
 
         Dim vMyValue As New List(Of Double)
@@ -139,7 +139,7 @@ Partial Public Class fDeformo
                 curvei.Line.Color = myColor
                 curvei.Symbol.Border.Color = myColor
             Catch ex As Exception
-                MsgBox(ex.Message.ToString)
+                MsgBox(ex.Message)
             End Try
 
 
