@@ -248,7 +248,7 @@ Partial Public Class fConvergence
             ' The SIZE command succeeds only for an existing file. A missing file is answered with
             ' status 550, which is handled in the Catch block.
             request.Method = "SIZE"
-            TryCast(request, FtpWebRequest).UsePassive = True
+            request.UsePassive = True
 
             Try
                 Dim response As FtpWebResponse = request.GetResponse()
