@@ -132,12 +132,12 @@ Partial Public Class fConvergence
             If clipboardText.Length = 0 Then Beep() : Return Nothing
 
             'ABSTAND AUS ZELLE LÖSCHEN VOM PROGRAM; NICHT VOM USER
-            Dim rows As String() = clipboardText.Split(Chr(13)) 'new row
+            Dim rows As String() = clipboardText.Split(ControlChars.Cr) 'new row
 
             ' The first row sets the column count; any later row with a different number of cells
             ' is dropped without notice, and the first row itself is kept as data.
             For Each row As String In rows
-                Dim cols As String() = row.TrimStart(Chr(10)).Split(Chr(9)) 'columns (tab sep.)
+                Dim cols As String() = row.TrimStart(ControlChars.Lf).Split(ControlChars.Tab) 'columns (tab sep.)
                 If blnHeader Then
                     For i = 0 To cols.GetLength(0) - 1
                         Dim col As System.Data.DataColumn = New System.Data.DataColumn
