@@ -136,14 +136,12 @@ Partial Public Class fConvergence
     Private Sub fConvergence_SizeChanged(sender As Object, e As EventArgs) Handles Me.SizeChanged
         ' The bar fills the right panel less a 25 px margin, e.g. width 1000 and splitter 300 give
         ' 675.
-        Dim nw = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
-        ToolStripProgressBar1.Width = nw
+        ToolStripProgressBar1.Width = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
         StatusStrip1.Refresh()
     End Sub
 
     Private Sub SplitContainer1_SplitterMoved(sender As Object, e As SplitterEventArgs) Handles SplitContainer1.SplitterMoved
-        Dim nw = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
-        ToolStripProgressBar1.Width = nw
+        ToolStripProgressBar1.Width = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
         StatusStrip1.Refresh()
     End Sub
 

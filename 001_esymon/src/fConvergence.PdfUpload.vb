@@ -325,8 +325,7 @@ Partial Public Class fConvergence
                     If (bufferLength > 1024) Then
                         bufferLength = 1024
                     End If
-                    Dim fileContent = urFileToUpl
-                    requestStream.Write(fileContent, i, bufferLength)
+                    requestStream.Write(urFileToUpl, i, bufferLength)
                 Next
 
                 requestStream.Close()
