@@ -233,9 +233,9 @@ Partial Public Class fConvergence
         If Not IsNothing(cbArea.SelectedItem) Then
             ' Authors are edited in the shared fAdd_TypMon dialog; sOutputType holds the value it
             ' returns.
-            Dim aggbmon As New fAdd_TypMon(cbArea.SelectedItem.ToString(), "Authors")
-            aggbmon.ShowDialog()
-            Dim typ As String = aggbmon.sOutputType
+            Dim fAuthors As New fAdd_TypMon(cbArea.SelectedItem.ToString(), "Authors")
+            fAuthors.ShowDialog()
+            Dim typ As String = fAuthors.sOutputType
             ReadAuthor()
 
             ' The selection is applied after ReadAuthor. An empty result clears it.
@@ -246,8 +246,8 @@ Partial Public Class fConvergence
             End If
 
         Else
-            Dim aggbmon As New fAdd_TypMon("", "Authors")
-            aggbmon.ShowDialog()
+            Dim fAuthors As New fAdd_TypMon("", "Authors")
+            fAuthors.ShowDialog()
         End If
     End Sub
 

@@ -154,10 +154,10 @@ Partial Public Class fConvergence
     ''' </summary>
     Public Shared Function RemoveSpecialCharactersFromNumber(str As String) As String
         Dim cleanvalue As New Text.StringBuilder
-        Dim enUS As Globalization.CultureInfo = New Globalization.CultureInfo(System.Threading.Thread.CurrentThread.CurrentCulture.Name)
-        ' The separator comes from the current thread culture, whatever the variable is named.
+        Dim threadCulture As Globalization.CultureInfo = New Globalization.CultureInfo(System.Threading.Thread.CurrentThread.CurrentCulture.Name)
+        ' The separator comes from the current thread culture.
         ' CChar keeps only its first character.
-        Dim sep As String = enUS.NumberFormat.NumberDecimalSeparator
+        Dim sep As String = threadCulture.NumberFormat.NumberDecimalSeparator
 
         For Each c As Char In str
             If (c >= "0"c AndAlso c <= "9"c) OrElse c = CChar(sep) Then
@@ -250,19 +250,19 @@ Partial Public Class fConvergence
         '*****************************************************************************************
         'Check if in two or more columns is double values
 
-        Dim CurrentRowValue
+        Dim CurrentColumn
 
-        CurrentRowValue = 0
-        ' CurrentRowValue rises in step with myColumn. Each pair of columns is compared once, and
+        CurrentColumn = 0
+        ' CurrentColumn rises in step with myColumn. Each pair of columns is compared once, and
         ' the last column has no later partner.
-        For myColumn As Integer = CurrentRowValue To dgvImportData.Columns.Count - 1
+        For myColumn As Integer = CurrentColumn To dgvImportData.Columns.Count - 1
             'First cell - for column
             Dim cbCellFirst As New DataGridViewComboBoxCell
             cbCellFirst = dgvImportData.Rows(0).Cells(myColumn)
 
             'Second compare cell - for column
-            If CurrentRowValue < dgvImportData.Columns.Count - 1 Then
-                For myColumnSecond As Integer = CurrentRowValue + 1 To dgvImportData.Columns.Count - 1
+            If CurrentColumn < dgvImportData.Columns.Count - 1 Then
+                For myColumnSecond As Integer = CurrentColumn + 1 To dgvImportData.Columns.Count - 1
                     Dim cbCellSecond As New DataGridViewComboBoxCell
                     cbCellSecond = dgvImportData.Rows(0).Cells(myColumnSecond)
 
@@ -274,7 +274,7 @@ Partial Public Class fConvergence
                     End If
                 Next
 
-                CurrentRowValue += 1
+                CurrentColumn += 1
             End If
         Next
 

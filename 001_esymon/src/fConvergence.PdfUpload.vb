@@ -129,30 +129,30 @@ Partial Public Class fConvergence
                     ' already yields distinct values. Example: points {5, 7, 9} with the document
                     ' on {7} inserts rows for 5 and 9 only, so re-running a file adds no
                     ' duplicates.
-                    Dim intersect As IEnumerable(Of Integer) = lOIDOri.Except(lOIDdocDist)
-                    Dim intersectcount As Integer = intersect.Count
-                    If intersectcount > 0 Then
-                        For i As Integer = 0 To intersectcount - 1
+                    Dim lOIDsWithoutDoc As IEnumerable(Of Integer) = lOIDOri.Except(lOIDdocDist)
+                    Dim iWithoutDocCount As Integer = lOIDsWithoutDoc.Count
+                    If iWithoutDocCount > 0 Then
+                        For i As Integer = 0 To iWithoutDocCount - 1
                             ' A match always exists because NewOID was taken from the OIDs read
                             ' into dt.
-                            Dim r As DataRow() = dt.Select("OID = " & intersect(i))
-                            Dim NewOID As Integer = intersect(i)
+                            Dim r As DataRow() = dt.Select("OID = " & lOIDsWithoutDoc(i))
+                            Dim NewOID As Integer = lOIDsWithoutDoc(i)
                             strSQL = "INSERT INTO Documents (DID, Doc_link, Doc_name, OID, Short_name, Area, Type, EditedDate) VALUES (null, @DocLink, @DocName, @OID, @ShortName, @Area, @Type, @EditedDate);"
-                            Dim m99 As New MySqlCommand(strSQL, conn)
-                            m99.Parameters.AddWithValue("@DocLink", sDocLink)
-                            m99.Parameters.AddWithValue("@DocName", sFileNameClean)
-                            m99.Parameters.AddWithValue("@OID", NewOID)
-                            m99.Parameters.AddWithValue("@ShortName", r(0).Item("Short_name"))
-                            m99.Parameters.AddWithValue("@Area", cbArea.SelectedItem.ToString)
-                            m99.Parameters.AddWithValue("@Type", cbMonit.SelectedItem.ToString)
+                            Dim cmdInsert As New MySqlCommand(strSQL, conn)
+                            cmdInsert.Parameters.AddWithValue("@DocLink", sDocLink)
+                            cmdInsert.Parameters.AddWithValue("@DocName", sFileNameClean)
+                            cmdInsert.Parameters.AddWithValue("@OID", NewOID)
+                            cmdInsert.Parameters.AddWithValue("@ShortName", r(0).Item("Short_name"))
+                            cmdInsert.Parameters.AddWithValue("@Area", cbArea.SelectedItem.ToString)
+                            cmdInsert.Parameters.AddWithValue("@Type", cbMonit.SelectedItem.ToString)
                             ' Insert time only. WriteDateOfDoc later replaces it with the server's
                             ' modification time.
-                            m99.Parameters.AddWithValue("@EditedDate", Now.ToString("yyyy-MM-dd HH:mm:ss"))
+                            cmdInsert.Parameters.AddWithValue("@EditedDate", Now.ToString("yyyy-MM-dd HH:mm:ss"))
                             ' The shared connection is opened just for this command and closed
                             ' right after. The catch block closes it if an exception leaves it
                             ' open.
                             conn.Open()
-                            m99.ExecuteNonQuery()
+                            cmdInsert.ExecuteNonQuery()
                             conn.Close()
                         Next
                     End If
