@@ -142,7 +142,7 @@ Partial Public Class fGTMGeolDok
         Dim sOldGeolDok As String = ""
         ' This is the default stamp for a new object: the user name plus the local time in the
         ' current culture's format. The edit path replaces it with the stored stamp.
-        Dim sEdited As String = UserName & ", " & CStr(Now.ToString)
+        Dim sEdited As String = UserName & ", " & Now.ToString
 
         If dtOldSample.Rows.Count > 0 Then
             ' Both columns are read with CStr, which throws on DBNull, so the view must return
@@ -412,7 +412,7 @@ Partial Public Class fGTMGeolDok
                         sOld += CStr("| Orig User: " & dtOldSample.Rows(0).Item("EditedSample") & ", Orig values: " & sDiffValues)
                     End If
 
-                    sEdited = UserName & ", " & CStr(Now.ToString)
+                    sEdited = UserName & ", " & Now.ToString
                 Else
                     ' When nothing changed, the previous stamp stays, so a save without changes
                     ' does not show up as a new edit.
@@ -520,7 +520,7 @@ Partial Public Class fGTMGeolDok
                             sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig Sheet_num: " & drOpravy(0).Item("Value")
                         End If
 
-                        sEdited = UserName & ", " & CStr(Now.ToString)
+                        sEdited = UserName & ", " & Now.ToString
                     Else
                         sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -567,7 +567,7 @@ Partial Public Class fGTMGeolDok
                             sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig MP_face: " & drOpravy(0).Item("Value")
                         End If
 
-                        sEdited = UserName & ", " & CStr(Now.ToString)
+                        sEdited = UserName & ", " & Now.ToString
                     Else
                         sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -608,7 +608,7 @@ Partial Public Class fGTMGeolDok
                             sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig Tech_class: " & drOpravy(0).Item("Value")
                         End If
 
-                        sEdited = UserName & ", " & CStr(Now.ToString)
+                        sEdited = UserName & ", " & Now.ToString
                     Else
                         sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -649,7 +649,7 @@ Partial Public Class fGTMGeolDok
                             sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig Stroke_length: " & drOpravy(0).Item("Value")
                         End If
 
-                        sEdited = UserName & ", " & CStr(Now.ToString)
+                        sEdited = UserName & ", " & Now.ToString
                     Else
                         sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -690,7 +690,7 @@ Partial Public Class fGTMGeolDok
                             sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig Geol_desc: " & drOpravy(0).Item("Value")
                         End If
 
-                        sEdited = UserName & ", " & CStr(Now.ToString)
+                        sEdited = UserName & ", " & Now.ToString
                     Else
                         sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -731,7 +731,7 @@ Partial Public Class fGTMGeolDok
                             sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig Comments: " & drOpravy(0).Item("Value")
                         End If
 
-                        sEdited = UserName & ", " & CStr(Now.ToString)
+                        sEdited = UserName & ", " & Now.ToString
                     Else
                         sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -779,7 +779,7 @@ Partial Public Class fGTMGeolDok
                             sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig Tunnelmeter: " & drOpravy(0).Item("Value")
                         End If
 
-                        sEdited = UserName & ", " & CStr(Now.ToString)
+                        sEdited = UserName & ", " & Now.ToString
                     Else
                         sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -821,7 +821,7 @@ Partial Public Class fGTMGeolDok
                             sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig ProfileID: " & drOpravy(0).Item("Value")
                         End If
 
-                        sEdited = UserName & ", " & CStr(Now.ToString)
+                        sEdited = UserName & ", " & Now.ToString
                     Else
                         sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -863,7 +863,7 @@ Partial Public Class fGTMGeolDok
                             sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig AverageDistance: " & drOpravy(0).Item("Value")
                         End If
 
-                        sEdited = UserName & ", " & CStr(Now.ToString)
+                        sEdited = UserName & ", " & Now.ToString
                     Else
                         sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -905,7 +905,7 @@ Partial Public Class fGTMGeolDok
                             sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig Azimuth: " & drOpravy(0).Item("Value")
                         End If
 
-                        sEdited = UserName & ", " & CStr(Now.ToString)
+                        sEdited = UserName & ", " & Now.ToString
                     Else
                         sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -991,7 +991,7 @@ Partial Public Class fGTMGeolDok
                                     sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig Sketch: " & drOpravy(0).Item("Value")
                                 End If
 
-                                sEdited = UserName & ", " & CStr(Now.ToString)
+                                sEdited = UserName & ", " & Now.ToString
                             Else
                                 sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -1028,7 +1028,7 @@ Partial Public Class fGTMGeolDok
                                     sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig Photo_doc_1: " & drOpravy(0).Item("Value")
                                 End If
 
-                                sEdited = UserName & ", " & CStr(Now.ToString)
+                                sEdited = UserName & ", " & Now.ToString
                             Else
                                 sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -1065,7 +1065,7 @@ Partial Public Class fGTMGeolDok
                                     sOldGeolDok = drOpravy(0).Item("OldGeolDok") & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig Photo_doc_" & iPhotoC & ": " & drOpravy(0).Item("Value")
                                 End If
 
-                                sEdited = UserName & ", " & CStr(Now.ToString)
+                                sEdited = UserName & ", " & Now.ToString
                             Else
                                 sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -1110,7 +1110,7 @@ Partial Public Class fGTMGeolDok
                                     sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig Final_pdf: " & drOpravy(0).Item("Value")
                                 End If
 
-                                sEdited = UserName & ", " & CStr(Now.ToString)
+                                sEdited = UserName & ", " & Now.ToString
                             Else
                                 sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -1149,7 +1149,7 @@ Partial Public Class fGTMGeolDok
                                     sOldGeolDok = drOpravy(0).Item("OldGeolDok") & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig 3D_model_" & iPhotoE & ": " & drOpravy(0).Item("Value")
                                 End If
 
-                                sEdited = UserName & ", " & CStr(Now.ToString)
+                                sEdited = UserName & ", " & Now.ToString
                             Else
                                 sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -1190,7 +1190,7 @@ Partial Public Class fGTMGeolDok
                                     sOldGeolDok = drOpravy(0).Item("OldGeolDok") & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig Other_doc_" & iPhotoF & ": " & drOpravy(0).Item("Value")
                                 End If
 
-                                sEdited = UserName & ", " & CStr(Now.ToString)
+                                sEdited = UserName & ", " & Now.ToString
                             Else
                                 sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -1231,7 +1231,7 @@ Partial Public Class fGTMGeolDok
                                     sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig Outflow_doc: " & drOpravy(0).Item("Value")
                                 End If
 
-                                sEdited = UserName & ", " & CStr(Now.ToString)
+                                sEdited = UserName & ", " & Now.ToString
                             Else
                                 sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -1303,7 +1303,7 @@ Partial Public Class fGTMGeolDok
                 Dim TotalMB As Long = CLng(SumFileLength / 1048576)
 
                 bWorkerSFTP.WorkerReportsProgress = True
-                bWorkerSFTP.RunWorkerAsync(CStr("upload"))
+                bWorkerSFTP.RunWorkerAsync("upload")
 
                 ' The UI thread waits here. Each pass sleeps TotalMB times dSleepFatorSFTP
                 ' milliseconds: with 4 MB and a factor of 25 that is 100 ms. DoEvents keeps the
@@ -1336,7 +1336,7 @@ Partial Public Class fGTMGeolDok
             For i As Integer = 0 To dt.Rows.Count - 1
 
                 'Entity
-                Dim sEnt As String = CStr("")
+                Dim sEnt As String = ""
                 'Entity
                 sOldGeolDok = ""
 
@@ -1362,7 +1362,7 @@ Partial Public Class fGTMGeolDok
                                 sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig Entity: " & drOpravy(0).Item("Entity") & " at Priority " & CStr(i + 1)
                             End If
 
-                            sEdited = UserName & ", " & CStr(Now.ToString)
+                            sEdited = UserName & ", " & Now.ToString
                         Else
                             sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -1431,7 +1431,7 @@ Partial Public Class fGTMGeolDok
                                     sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig Entity: " & sEnt & " at " & dt.Columns(j).ColumnName & " of " & drOpravy(0).Item("Value")
                                 End If
 
-                                sEdited = UserName & ", " & CStr(Now.ToString)
+                                sEdited = UserName & ", " & Now.ToString
                             Else
                                 sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -1483,7 +1483,7 @@ Partial Public Class fGTMGeolDok
                                 sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig Stability: " & drOpravy(0).Item("Value")
                             End If
 
-                            sEdited = UserName & ", " & CStr(Now.ToString)
+                            sEdited = UserName & ", " & Now.ToString
                         Else
                             sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -1532,7 +1532,7 @@ Partial Public Class fGTMGeolDok
                                 sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig Schmidt_Hammer: " & drOpravy(0).Item("Value")
                             End If
 
-                            sEdited = UserName & ", " & CStr(Now.ToString)
+                            sEdited = UserName & ", " & Now.ToString
                         Else
                             sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -1575,7 +1575,7 @@ Partial Public Class fGTMGeolDok
                                 sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig Geol_Overbreak: " & drOpravy(0).Item("Value")
                             End If
 
-                            sEdited = UserName & ", " & CStr(Now.ToString)
+                            sEdited = UserName & ", " & Now.ToString
                         Else
                             sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -1627,7 +1627,7 @@ Partial Public Class fGTMGeolDok
                                 sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig Free_length: " & drOpravy(0).Item("Value")
                             End If
 
-                            sEdited = UserName & ", " & CStr(Now.ToString)
+                            sEdited = UserName & ", " & Now.ToString
                         Else
                             sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -1669,7 +1669,7 @@ Partial Public Class fGTMGeolDok
                                 sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig Thick_hang_wall: " & drOpravy(0).Item("Value")
                             End If
 
-                            sEdited = UserName & ", " & CStr(Now.ToString)
+                            sEdited = UserName & ", " & Now.ToString
                         Else
                             sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -1718,7 +1718,7 @@ Partial Public Class fGTMGeolDok
                                 sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig Blasting_number: " & drOpravy(0).Item("Value")
                             End If
 
-                            sEdited = UserName & ", " & CStr(Now.ToString)
+                            sEdited = UserName & ", " & Now.ToString
                         Else
                             sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -1761,7 +1761,7 @@ Partial Public Class fGTMGeolDok
                                 sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig Blasting_datetime: " & Format(CDate(drOpravy(0).Item("Value")), "yyyy-MM-dd HH:mm:ss")
                             End If
 
-                            sEdited = UserName & ", " & CStr(Now.ToString)
+                            sEdited = UserName & ", " & Now.ToString
                         Else
                             sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -1801,7 +1801,7 @@ Partial Public Class fGTMGeolDok
                                 sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig Max_weight_explosives: " & drOpravy(0).Item("Value")
                             End If
 
-                            sEdited = UserName & ", " & CStr(Now.ToString)
+                            sEdited = UserName & ", " & Now.ToString
                         Else
                             sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -1845,7 +1845,7 @@ Partial Public Class fGTMGeolDok
                                 sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig Outflow: " & drOpravy(0).Item("Value")
                             End If
 
-                            sEdited = UserName & ", " & CStr(Now.ToString)
+                            sEdited = UserName & ", " & Now.ToString
                         Else
                             sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -1889,7 +1889,7 @@ Partial Public Class fGTMGeolDok
                             sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig RMR_system: " & drOpravy(0).Item("Value")
                         End If
 
-                        sEdited = UserName & ", " & CStr(Now.ToString)
+                        sEdited = UserName & ", " & Now.ToString
                     Else
                         sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -1928,7 +1928,7 @@ Partial Public Class fGTMGeolDok
                             sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig RMR_basic: " & drOpravy(0).Item("Value")
                         End If
 
-                        sEdited = UserName & ", " & CStr(Now.ToString)
+                        sEdited = UserName & ", " & Now.ToString
                     Else
                         sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -1967,7 +1967,7 @@ Partial Public Class fGTMGeolDok
                             sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig GSI: " & drOpravy(0).Item("Value")
                         End If
 
-                        sEdited = UserName & ", " & CStr(Now.ToString)
+                        sEdited = UserName & ", " & Now.ToString
                     Else
                         sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -2059,7 +2059,7 @@ Partial Public Class fGTMGeolDok
                             sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig R1_Rating: " & drOpravy(0).Item("Value")
                         End If
 
-                        sEdited = UserName & ", " & CStr(Now.ToString)
+                        sEdited = UserName & ", " & Now.ToString
                     Else
                         sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -2127,7 +2127,7 @@ Partial Public Class fGTMGeolDok
                             sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig R2_Rating: " & drOpravy(0).Item("Value")
                         End If
 
-                        sEdited = UserName & ", " & CStr(Now.ToString)
+                        sEdited = UserName & ", " & Now.ToString
                     Else
                         sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -2197,7 +2197,7 @@ Partial Public Class fGTMGeolDok
                             sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig R3_Rating: " & drOpravy(0).Item("Value")
                         End If
 
-                        sEdited = UserName & ", " & CStr(Now.ToString)
+                        sEdited = UserName & ", " & Now.ToString
                     Else
                         sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -2269,7 +2269,7 @@ Partial Public Class fGTMGeolDok
                             sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig R4_Rating_disc: " & drOpravy(0).Item("Value")
                         End If
 
-                        sEdited = UserName & ", " & CStr(Now.ToString)
+                        sEdited = UserName & ", " & Now.ToString
                     Else
                         sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -2339,7 +2339,7 @@ Partial Public Class fGTMGeolDok
                             sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig R4_Rating_sep: " & drOpravy(0).Item("Value")
                         End If
 
-                        sEdited = UserName & ", " & CStr(Now.ToString)
+                        sEdited = UserName & ", " & Now.ToString
                     Else
                         sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -2409,7 +2409,7 @@ Partial Public Class fGTMGeolDok
                             sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig R4_Rating_roug: " & drOpravy(0).Item("Value")
                         End If
 
-                        sEdited = UserName & ", " & CStr(Now.ToString)
+                        sEdited = UserName & ", " & Now.ToString
                     Else
                         sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -2480,7 +2480,7 @@ Partial Public Class fGTMGeolDok
                             sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig R4_Rating_inf: " & drOpravy(0).Item("Value")
                         End If
 
-                        sEdited = UserName & ", " & CStr(Now.ToString)
+                        sEdited = UserName & ", " & Now.ToString
                     Else
                         sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -2550,7 +2550,7 @@ Partial Public Class fGTMGeolDok
                             sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig R4_Rating_wea: " & drOpravy(0).Item("Value")
                         End If
 
-                        sEdited = UserName & ", " & CStr(Now.ToString)
+                        sEdited = UserName & ", " & Now.ToString
                     Else
                         sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -2618,7 +2618,7 @@ Partial Public Class fGTMGeolDok
                             sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig R5_Rating: " & drOpravy(0).Item("Value")
                         End If
 
-                        sEdited = UserName & ", " & CStr(Now.ToString)
+                        sEdited = UserName & ", " & Now.ToString
                     Else
                         sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
@@ -2695,7 +2695,7 @@ Partial Public Class fGTMGeolDok
                             sOldGeolDok = CStr(drOpravy(0).Item("OldGeolDok")) & "| Orig User: " & drOpravy(0).Item("EditedGeolDok") & ", Orig R6_Rating: " & drOpravy(0).Item("Value")
                         End If
 
-                        sEdited = UserName & ", " & CStr(Now.ToString)
+                        sEdited = UserName & ", " & Now.ToString
                     Else
                         sEdited = CStr(drOpravy(0).Item("EditedGeolDok"))
 
