@@ -252,14 +252,12 @@ Partial Public Class fGTMGeolDok
     Private Sub fGTMGeolDok_SizeChanged(sender As Object, e As EventArgs) Handles Me.SizeChanged
         ' Progress bar fills the right pane minus 25 px. Example: width 1200 and splitter at 400
         ' give 775 px.
-        Dim delka As Integer = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
-        pBar.Width = delka
+        pBar.Width = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
         StatusStrip1.Refresh()
     End Sub
 
     Private Sub SplitContainer1_SplitterMoved(sender As Object, e As SplitterEventArgs) Handles SplitContainer1.SplitterMoved
-        Dim delka As Integer = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
-        pBar.Width = delka
+        pBar.Width = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
         StatusStrip1.Refresh()
     End Sub
 

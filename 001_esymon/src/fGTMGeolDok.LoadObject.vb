@@ -232,8 +232,7 @@ Partial Public Class fGTMGeolDok
             If rows.Count > 0 Then
                 ' The stored English value is passed through TranslateParamENtoLocal before being
                 ' matched against the combo's items.
-                Dim stability As String = TranslateParamENtoLocal(rows(0)("Value"))
-                cbStability.SelectedItem = stability
+                cbStability.SelectedItem = TranslateParamENtoLocal(rows(0)("Value"))
             End If
             rows = dt.Select("Param_name = 'Schmidt_Hammer'")
             If rows.Count > 0 Then
