@@ -1,4 +1,0 @@
-Partial Class fAddDocs
-    Inherits System.Windows.Forms.Form
-
-End Class
