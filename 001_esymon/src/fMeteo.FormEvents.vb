@@ -7,8 +7,7 @@ Partial Public Class fMeteo
 
     Public ReadOnly Property AreasEdited As List(Of List(Of String))
         Get
-            Dim trimmedList As List(Of List(Of String)) = sAreasEdited.GroupBy(Function(l) String.Join(vbTab, l)).Select(Function(g) g.First()).ToList()
-            Return trimmedList
+            Return sAreasEdited.GroupBy(Function(l) String.Join(vbTab, l)).Select(Function(g) g.First()).ToList()
         End Get
     End Property
 
@@ -109,18 +108,14 @@ Partial Public Class fMeteo
     End Sub
 
     Private Sub fMeteo_SizeChanged(sender As System.Object, e As System.EventArgs) Handles Me.SizeChanged
-        Dim progWidth As Integer
         ' The bar fills the right pane minus a 25 pixel margin, e.g. 800 - 300 - 25 = 475 pixels.
-        progWidth = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
-        ProgressBar1.Width = progWidth
+        ProgressBar1.Width = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
         StatusStrip1.Refresh()
     End Sub
 
     Private Sub SplitContainer1_SplitterMoved(sender As Object, e As SplitterEventArgs) Handles SplitContainer1.SplitterMoved
-        Dim progWidth As Integer
         ' Same width rule as on resize, so the bar follows the splitter.
-        progWidth = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
-        ProgressBar1.Width = progWidth
+        ProgressBar1.Width = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
         StatusStrip1.Refresh()
     End Sub
 
@@ -267,10 +262,8 @@ Partial Public Class fMeteo
     '---------------------------------------------------------------------------------------
     'vloz data z clipboardu
     Private Sub btPaste_Click(sender As System.Object, e As System.EventArgs) Handles btPaste.Click
-        Dim ReadCl = PasteClipboard()
-
         ' When PasteClipboard reports failure, the grid and source label are left unchanged.
-        If Not ReadCl Then
+        If Not PasteClipboard() Then
             Exit Sub
         End If
 
