@@ -88,7 +88,7 @@ Partial Public Class fMeteo
         btKontrola.Enabled = False
         btAddData.Enabled = False
 
-        Dim LastRecord As Integer = 0
+        Dim iDateCol As Integer = 0
         Dim iFirstRow As Integer = 1                                'Default is 1, The reason is that some datalogers have set header on line no. 2,3, ...
         Dim iRecordsCount As Integer = 0
 
@@ -111,7 +111,7 @@ Partial Public Class fMeteo
 
             If Not IsNothing(Dtype.Value) Then      'If column is without header, it is Nothing
                 If Dtype.Value.ToString.ToLower.Contains(PublicSubsFcsVars.LocRM.GetString("myDateTime").ToLower()) Then            'We have a date and time data
-                    LastRecord = icol
+                    iDateCol = icol
                     Exit For
                 End If
             End If
@@ -165,7 +165,7 @@ Partial Public Class fMeteo
                     ' The lookup matches the sample time to the minute ("yyyy-MM-dd HH:mm"), while
                     ' new samples are stored with seconds. Two readings inside the same minute
                     ' find the same sample.
-                    Dim dDateAndTime As Date = Date.Parse(dgvImportData.Rows(iR).Cells(LastRecord).Value.ToString)
+                    Dim dDateAndTime As Date = Date.Parse(dgvImportData.Rows(iR).Cells(iDateCol).Value.ToString)
                     ' The view name is built from the user name; area, type and date are passed as
                     ' parameters.
                     sSelect = "SELECT SID, OID, Object, myDate, Parameter FROM vSampleValue_" + PublicSubsFcsVars.UserName + " WHERE OID = " & iSID & " AND Area = @Area AND myType = @myType AND myDate = @myDate;"       'Checking the new date and time
@@ -251,7 +251,7 @@ Partial Public Class fMeteo
                         Dim Material As String = "Air"
                         Dim sModifiedByUser As String = PublicSubsFcsVars.UserName + ", " + Now.ToString
                         Dim sComment As String = ""
-                        Dim MyDate As Date = Date.Parse(dgvImportData.Rows(iR).Cells(LastRecord).Value.ToString)
+                        Dim MyDate As Date = Date.Parse(dgvImportData.Rows(iR).Cells(iDateCol).Value.ToString)
                         ' Meteo dates are parsed as date strings with the current culture, not as
                         ' decimal day numbers.
                         Dim DatumCasMeasoffset As String = Format(MyDate, "yyyy-MM-dd HH:mm:ss")              'In meteo data are not the dates in the form of decimal numbers

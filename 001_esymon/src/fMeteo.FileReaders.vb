@@ -431,11 +431,11 @@ Partial Public Class fMeteo
 
         Try
             For i = 0 To dtImportTable.Rows.Count - 1
-                Dim dtmRainfall As Double = -999
+                Dim dTemp As Double = -999
                 ' Column 9 and column 15 are the two parts of the ratio stored in row(8).
-                If Not Double.TryParse(dtImportTable.Rows(i)(9), dtmRainfall) Then dtmRainfall = -999
-                Dim dtmDryFluxCorrespondingRainfall As Double = -999
-                If Not Double.TryParse(dtImportTable.Rows(i)(15), dtmDryFluxCorrespondingRainfall) Then dtmDryFluxCorrespondingRainfall = -999
+                If Not Double.TryParse(dtImportTable.Rows(i)(9), dTemp) Then dTemp = -999
+                Dim dRh As Double = -999
+                If Not Double.TryParse(dtImportTable.Rows(i)(15), dRh) Then dRh = -999
 
                 row = dtTransformed.NewRow
 
@@ -449,11 +449,11 @@ Partial Public Class fMeteo
                 row(7) = dtImportTable.Rows(i)(10)
 
                 ' The ratio is left empty when either value equals -999.
-                If dtmRainfall = -999 Or dtmDryFluxCorrespondingRainfall = -999 Then
+                If dTemp = -999 Or dRh = -999 Then
                 Else
                     ' This gives the column 9 share of the sum as a percentage. For example, 1.2
                     ' and 1.8 give 1.2 / 3.0 * 100 = 40.
-                    row(8) = (dtmRainfall / (dtmRainfall + dtmDryFluxCorrespondingRainfall)) * 100
+                    row(8) = (dTemp / (dTemp + dRh)) * 100
                 End If
 
                 ' Keep water content and soil temperature only for those ports with teros 11, which at this moment is the only soil sensor used
