@@ -69,15 +69,13 @@ Partial Public Class fSeismicEdit
     Private Sub fSeismicEdit_SizeChanged(sender As Object, e As EventArgs) Handles Me.SizeChanged
         ' The progress bar fills the status strip to the right of the splitter, minus a 25 pixel
         ' margin; 800 - 300 - 25 gives 475.
-        Dim iw As Integer = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
-        ProgressBar1.Width = iw
+        ProgressBar1.Width = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
         StatusStrip1.Refresh()
     End Sub
 
     Private Sub SplitContainer1_SplitterMoved(sender As Object, e As SplitterEventArgs) Handles SplitContainer1.SplitterMoved
         ' Same width rule as on resize, so the bar follows the splitter.
-        Dim iw As Integer = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
-        ProgressBar1.Width = iw
+        ProgressBar1.Width = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
         StatusStrip1.Refresh()
     End Sub
 

@@ -139,9 +139,7 @@ Partial Public Class fSeismicEdit
 
         If IsNothing(dtParamTable) Then MsgBox(LocRM.GetString("sLbl17_fASCIIDataImportOption"), MsgBoxStyle.Exclamation, LocRM.GetString("sLbl1_fSeismicEdit")) : Exit Sub
 
-        Dim isPast As Boolean
-        isPast = PasteClipboardSeis()
-        If isPast = False Then Exit Sub
+        If PasteClipboardSeis() = False Then Exit Sub
         If Not IsNothing(dtImportTableSeis) Then
             FillDgvImportSeis(dgvSeisData, dtImportTableSeis)
             dgvSeisData.Refresh()
@@ -163,10 +161,7 @@ Partial Public Class fSeismicEdit
     ''' This only validates and never writes to the database.
     ''' </summary>
     Private Sub btCheckSeisData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btCheckSeisData.Click
-        Dim vypis As Boolean
-
-        vypis = CheckInputSeis()
-        If vypis = False Then
+        If CheckInputSeis() = False Then
             myStatusLabel.Text = LocRM.GetString("sMsg15_fAdd_Object")
             StatusStrip1.Refresh()
         Else
@@ -180,10 +175,7 @@ Partial Public Class fSeismicEdit
     ''' restored on every exit path.
     ''' </summary>
     Private Sub btSaveSeisData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btSaveSeisData.Click
-        Dim vypis As Boolean
-
-        vypis = CheckInputSeis()
-        If vypis = False Then
+        If CheckInputSeis() = False Then
             myStatusLabel.Text = LocRM.GetString("sMsg15_fAdd_Object")
             StatusStrip1.Refresh()
             Cursor.Current = Cursors.Default
@@ -193,10 +185,8 @@ Partial Public Class fSeismicEdit
         myStatusLabel.Text = LocRM.GetString("sMsg2_fSeismicEdit") : StatusStrip1.Refresh()
         Cursor.Current = Cursors.WaitCursor
 
-        Dim isUlozen As Boolean
-        isUlozen = UlozDataIntoDB_Seis()
         ' On a failed save the status shows the error and the cursor is reset before leaving.
-        If Not isUlozen Then myStatusLabel.Text = LocRM.GetString("sMsg3_fSeismicEdit") : StatusStrip1.Refresh() : Cursor.Current = Cursors.Default : Exit Sub
+        If Not UlozDataIntoDB_Seis() Then myStatusLabel.Text = LocRM.GetString("sMsg3_fSeismicEdit") : StatusStrip1.Refresh() : Cursor.Current = Cursors.Default : Exit Sub
 
         myStatusLabel.Text = LocRM.GetString("sMsg4_fSeismicEdit") : StatusStrip1.Refresh()
         Cursor.Current = Cursors.Default
