@@ -17,14 +17,14 @@ Partial Public Class fDeformoEdit
     Private Sub btSaveDatalog_Click(sender As Object, e As EventArgs) Handles btSaveDatalog.Click
 
         If IsNothing(cbObjectDatalog.SelectedItem) Then
-            MsgBox(LocRM.GetString("sMsg29_fBHinfo"), 48, LocRM.GetString("sLbl1_fDeformoEdit"))
+            MsgBox(LocRM.GetString("sMsg29_fBHinfo"), MsgBoxStyle.Exclamation, LocRM.GetString("sLbl1_fDeformoEdit"))
             Return
         End If
 
         ' With fewer than two rows and a non-numeric first cell, there is nothing to save. Later
         ' empty cases are caught again after filtering.
         If dgvObjectDatalog.Rows.Count < 2 AndAlso Not IsNumeric(dgvObjectDatalog.Rows(0).Cells(0).Value) Then
-            MsgBox(LocRM.GetString("sMsg18_fASCIIDataImportOption"), 48, LocRM.GetString("sLbl1_fDeformoEdit"))
+            MsgBox(LocRM.GetString("sMsg18_fASCIIDataImportOption"), MsgBoxStyle.Exclamation, LocRM.GetString("sLbl1_fDeformoEdit"))
             Return
         End If
 
@@ -38,7 +38,7 @@ Partial Public Class fDeformoEdit
         ' 1.5 become 0.5 and 1.5.
         dValues = dValues.Distinct().ToList
         If dValues.Count = 0 Then
-            MsgBox(LocRM.GetString("sMsg18_fASCIIDataImportOption"), 48, LocRM.GetString("sLbl1_fDeformoEdit"))
+            MsgBox(LocRM.GetString("sMsg18_fASCIIDataImportOption"), MsgBoxStyle.Exclamation, LocRM.GetString("sLbl1_fDeformoEdit"))
             Return
         End If
         dValues.Sort()
@@ -168,7 +168,7 @@ Partial Public Class fDeformoEdit
             ' The pasted data must be one column with exactly as many rows as the grid. A 20-row
             ' grid needs 20 pasted lines, which go into column 1 in order.
             If myTab.Columns.Count <> 1 Or myTab.Rows.Count <> dgvNewData.Rows.Count Then
-                MsgBox(LocRM.GetString("sMsg32_fInklinoEdit"), 48, LocRM.GetString("sLbl1_fDeformoEdit"))
+                MsgBox(LocRM.GetString("sMsg32_fInklinoEdit"), MsgBoxStyle.Exclamation, LocRM.GetString("sLbl1_fDeformoEdit"))
                 Exit Sub
             End If
             'vlozit data do DGV
@@ -200,7 +200,7 @@ Partial Public Class fDeformoEdit
         StatusStrip1.Refresh()
 
         If dgvNewData.Rows.Count = 0 Then
-            MsgBox(LocRM.GetString("sMsg7_fAdd_Object"), 48, LocRM.GetString("sLbl1_fDeformoEdit"))
+            MsgBox(LocRM.GetString("sMsg7_fAdd_Object"), MsgBoxStyle.Exclamation, LocRM.GetString("sLbl1_fDeformoEdit"))
             myStatusLabel.Text = LocRM.GetString("sMsg15_fAdd_Object")
             StatusStrip1.Refresh()
             Exit Sub
@@ -211,7 +211,7 @@ Partial Public Class fDeformoEdit
 
         'kontrola
         If CheckNewData() = False Then
-            MsgBox(LocRM.GetString("sMsg9_fAdd_Object") & ".", 48, LocRM.GetString("sLbl1_fDeformoEdit"))
+            MsgBox(LocRM.GetString("sMsg9_fAdd_Object") & ".", MsgBoxStyle.Exclamation, LocRM.GetString("sLbl1_fDeformoEdit"))
             myStatusLabel.Text = LocRM.GetString("sMsg15_fAdd_Object")
             StatusStrip1.Refresh()
             Exit Sub
@@ -230,7 +230,7 @@ Partial Public Class fDeformoEdit
         StatusStrip1.Refresh()
 
         If dgvNewData.Rows.Count = 0 Then
-            MsgBox(LocRM.GetString("sMsg7_fAdd_Object"), 48, LocRM.GetString("sLbl1_fDeformoEdit"))
+            MsgBox(LocRM.GetString("sMsg7_fAdd_Object"), MsgBoxStyle.Exclamation, LocRM.GetString("sLbl1_fDeformoEdit"))
             myStatusLabel.Text = LocRM.GetString("sMsg15_fAdd_Object")
             StatusStrip1.Refresh()
             Exit Sub
@@ -246,7 +246,7 @@ Partial Public Class fDeformoEdit
         Cursor.Current = Cursors.WaitCursor
         ' Nothing is written unless the check passes.
         If CheckNewData() = False Then
-            MsgBox(LocRM.GetString("sMsg9_fAdd_Object") & ".", 48, LocRM.GetString("sLbl1_fDeformoEdit"))
+            MsgBox(LocRM.GetString("sMsg9_fAdd_Object") & ".", MsgBoxStyle.Exclamation, LocRM.GetString("sLbl1_fDeformoEdit"))
             myStatusLabel.Text = LocRM.GetString("sMsg15_fAdd_Object")
             StatusStrip1.Refresh()
             Exit Sub
@@ -375,18 +375,18 @@ Partial Public Class fDeformoEdit
         myStatusLabel.Text = LocRM.GetString("sMsg16_fAdd_Object")
         Me.Refresh()
         If IsNothing(cbArea.SelectedItem) Then
-            MsgBox(LocRM.GetString("sLbl2_fAdd_TypMon") & ".", 48, LocRM.GetString("sLbl1_fDeformoEdit"))
+            MsgBox(LocRM.GetString("sLbl2_fAdd_TypMon") & ".", MsgBoxStyle.Exclamation, LocRM.GetString("sLbl1_fDeformoEdit"))
             myStatusLabel.Text = LocRM.GetString("sMsg15_fAdd_Object")
             Me.Refresh()
             Exit Sub
         End If
         If IsNothing(cbMonit.SelectedItem) Then
-            MsgBox(LocRM.GetString("sMsg5_fAdd_Object") & ".", 48, LocRM.GetString("sLbl1_fDeformoEdit"))
+            MsgBox(LocRM.GetString("sMsg5_fAdd_Object") & ".", MsgBoxStyle.Exclamation, LocRM.GetString("sLbl1_fDeformoEdit"))
             myStatusLabel.Text = LocRM.GetString("sMsg15_fAdd_Object")
             Exit Sub
         End If
         If IsNothing(cbObject.SelectedItem) Then
-            MsgBox(LocRM.GetString("sMsg36_fAdd_Object") & ".", 48, LocRM.GetString("sLbl1_fDeformoEdit"))
+            MsgBox(LocRM.GetString("sMsg36_fAdd_Object") & ".", MsgBoxStyle.Exclamation, LocRM.GetString("sLbl1_fDeformoEdit"))
             myStatusLabel.Text = LocRM.GetString("sMsg15_fAdd_Object")
             Me.Refresh()
             Exit Sub
@@ -394,7 +394,7 @@ Partial Public Class fDeformoEdit
         ' With more than two columns, the user must pick columns. With exactly two, the single
         ' object is taken without any selection.
         If dgvObject.Columns.GetColumnCount(DataGridViewElementStates.None) > 2 AndAlso dgvObject.Columns.GetColumnCount(DataGridViewElementStates.Selected) = 0 Then
-            MsgBox(LocRM.GetString("sMsg35_fAdd_Object") & ".", 48, LocRM.GetString("sLbl1_fDeformoEdit"))
+            MsgBox(LocRM.GetString("sMsg35_fAdd_Object") & ".", MsgBoxStyle.Exclamation, LocRM.GetString("sLbl1_fDeformoEdit"))
             myStatusLabel.Text = LocRM.GetString("sMsg15_fAdd_Object")
             Me.Refresh()
             Exit Sub
