@@ -3,8 +3,7 @@ Partial Public Class fDeformoEdit
 
     Public ReadOnly Property AreasEdited As List(Of List(Of String))
         Get
-            Dim myList As List(Of List(Of String)) = sAreasEdited.GroupBy(Function(l) String.Join(vbTab, l)).Select(Function(g) g.First()).ToList()
-            Return myList
+            Return sAreasEdited.GroupBy(Function(l) String.Join(vbTab, l)).Select(Function(g) g.First()).ToList()
         End Get
     End Property
 
@@ -86,9 +85,7 @@ Partial Public Class fDeformoEdit
 
         ' Today's date with the time part set to 00:00:00, so the new-data date carries no time of
         ' day.
-        Dim myNow As New Date(Now.Year, Now.Month, Now.Day, 0, 0, 0)
-
-        dtpNewData.Value = myNow
+        dtpNewData.Value = New Date(Now.Year, Now.Month, Now.Day, 0, 0, 0)
 
         btPasteNewData.Enabled = False
         btClearNewData.Enabled = False
@@ -101,9 +98,7 @@ Partial Public Class fDeformoEdit
         ' Sizes the progress bar to the right-hand panel less a 25 px margin. For example, a width
         ' of 1000 with the splitter at 300 gives 675. SplitContainer1_SplitterMoved uses the same
         ' formula, and the two must stay in step.
-        Dim myWidth As Integer = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
-
-        ProgressBar1.Width = myWidth
+        ProgressBar1.Width = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
 
         StatusStrip1.Refresh()
 
@@ -111,9 +106,7 @@ Partial Public Class fDeformoEdit
 
 
     Private Sub SplitContainer1_SplitterMoved(sender As Object, e As SplitterEventArgs) Handles SplitContainer1.SplitterMoved
-        Dim myWidth As Integer = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
-
-        ProgressBar1.Width = myWidth
+        ProgressBar1.Width = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
 
         StatusStrip1.Refresh()
 

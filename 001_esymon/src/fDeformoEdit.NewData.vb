@@ -447,9 +447,7 @@ Partial Public Class fDeformoEdit
         Dim myPivot As Pivot = New Pivot(m_di)
         ' Pivots stored readings into one row per Depth with one column per Parameter, keeping the
         ' first ValPar found.
-        Dim oReturnTab As DataTable = myPivot.PivotData("Depth", "ValPar", AggregateFunction.First, {"Parameter"})
-
-        Return oReturnTab
+        Return myPivot.PivotData("Depth", "ValPar", AggregateFunction.First, {"Parameter"})
 
     End Function
 
