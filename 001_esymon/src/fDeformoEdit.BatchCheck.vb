@@ -22,7 +22,7 @@ Partial Public Class fDeformoEdit
     Private Function CheckInputBatch() As Boolean
         CheckInputBatch = True
         Dim sqlStmt As String
-        Dim mydidapter As MySqlDataAdapter
+        Dim myAdapter As MySqlDataAdapter
         Dim mydt As DataTable
 
         myStatusLabel.Text = LocRM.GetString("sMsg22_fASCIIDataImportOption")
@@ -177,23 +177,23 @@ Partial Public Class fDeformoEdit
         myStatusLabel.Text = LocRM.GetString("sMsg22_fAdd_Object")
         Me.Refresh()
         Dim myList As New List(Of String)
-        For iCol As Integer = 2 To dgvBatchBHs.Rows.Count - 1
-            dgvBatchBHs.Rows(iCol).Cells(myNameIndex).Style.BackColor = Color.White
-            myList.Add(dgvBatchBHs.Rows(iCol).Cells(myNameIndex).Value.ToString)
+        For iRow As Integer = 2 To dgvBatchBHs.Rows.Count - 1
+            dgvBatchBHs.Rows(iRow).Cells(myNameIndex).Style.BackColor = Color.White
+            myList.Add(dgvBatchBHs.Rows(iRow).Cells(myNameIndex).Value.ToString)
         Next
 
         'sorting list of objects
         myList.Sort()
 
         'checking neighbor items in sorted list for equality
-        For iCol As Integer = 1 To myList.Count - 1
-            If myList(iCol).ToString.ToLower = myList(iCol - 1).ToString.ToLower Then
+        For iItem As Integer = 1 To myList.Count - 1
+            If myList(iItem).ToString.ToLower = myList(iItem - 1).ToString.ToLower Then
                 ' Every grid row that carries the repeated name is marked, so all copies are
                 ' shown, not just the second one.
-                For jCol As Integer = 0 To dgvBatchBHs.Rows.Count - 1
-                    If myList(iCol).ToString.ToLower = dgvBatchBHs.Rows(jCol).Cells(myNameIndex).Value.ToString.ToLower Then
-                        dgvBatchBHs.Rows(jCol).Cells(myNameIndex).Style.BackColor = Color.Salmon
-                        dgvBatchBHs.Rows(jCol).Cells(myNameIndex).ToolTipText = LocRM.GetString("sMsg12_fAdd_Object")
+                For iRow As Integer = 0 To dgvBatchBHs.Rows.Count - 1
+                    If myList(iItem).ToString.ToLower = dgvBatchBHs.Rows(iRow).Cells(myNameIndex).Value.ToString.ToLower Then
+                        dgvBatchBHs.Rows(iRow).Cells(myNameIndex).Style.BackColor = Color.Salmon
+                        dgvBatchBHs.Rows(iRow).Cells(myNameIndex).ToolTipText = LocRM.GetString("sMsg12_fAdd_Object")
                         CheckInputBatch = False
                     End If
                 Next
@@ -208,18 +208,18 @@ Partial Public Class fDeformoEdit
         Cursor.Current = Cursors.WaitCursor
         ' One query runs per row, limited to the selected area, so a name that exists only in
         ' another area is accepted.
-        For iCol As Integer = 2 To dgvBatchBHs.Rows.Count - 1
-            dgvBatchBHs.Rows(iCol).Cells(myNameIndex).Style.BackColor = Color.White
+        For iRow As Integer = 2 To dgvBatchBHs.Rows.Count - 1
+            dgvBatchBHs.Rows(iRow).Cells(myNameIndex).Style.BackColor = Color.White
             sqlStmt = "SELECT Short_name FROM Objects_pnts " &
                               "WHERE Area=@Area AND Short_name=@ShortName;"
-            mydidapter = New MySqlDataAdapter(sqlStmt, conn)
-            mydidapter.SelectCommand.Parameters.AddWithValue("@Area", cbArea.SelectedItem)
-            mydidapter.SelectCommand.Parameters.AddWithValue("@ShortName", dgvBatchBHs.Rows(iCol).Cells(myNameIndex).Value)
+            myAdapter = New MySqlDataAdapter(sqlStmt, conn)
+            myAdapter.SelectCommand.Parameters.AddWithValue("@Area", cbArea.SelectedItem)
+            myAdapter.SelectCommand.Parameters.AddWithValue("@ShortName", dgvBatchBHs.Rows(iRow).Cells(myNameIndex).Value)
             mydt = New DataTable
-            mydidapter.Fill(mydt)
+            myAdapter.Fill(mydt)
             If mydt.Rows.Count > 0 Then
-                dgvBatchBHs.Rows(iCol).Cells(myNameIndex).Style.BackColor = Color.Salmon
-                dgvBatchBHs.Rows(iCol).Cells(myNameIndex).ToolTipText = LocRM.GetString("sMsg13_fAdd_Object")
+                dgvBatchBHs.Rows(iRow).Cells(myNameIndex).Style.BackColor = Color.Salmon
+                dgvBatchBHs.Rows(iRow).Cells(myNameIndex).ToolTipText = LocRM.GetString("sMsg13_fAdd_Object")
                 CheckInputBatch = False
             End If
         Next

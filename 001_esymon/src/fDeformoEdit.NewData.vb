@@ -122,12 +122,12 @@ Partial Public Class fDeformoEdit
                 ' Each depth row is matched against the readings already stored for this probe,
                 ' time and displacement parameter. A match marks the cell LightYellow, which
                 ' excludes it from saving.
-                Dim dummy As DataRow() = m_diOld.Select("Object = '" & cbObjectNewData.SelectedItem & "' AND " & _
+                Dim drStored As DataRow() = m_diOld.Select("Object = '" & cbObjectNewData.SelectedItem & "' AND " & _
                                         "myDate = '" & Format(Datum1, "yyyy-MM-dd HH:mm:ss") & "' AND " & _
                                         "Depth = '" & dgvNewData.Rows(j).Cells(0).Value.ToString & "' AND " & _
                                         "Parameter = '" & sParam & "'")
 
-                If dummy.Count > 0 Then
+                If drStored.Count > 0 Then
                     dgvNewData.Rows(j).Cells(1).Style.BackColor = Color.LightYellow
                 End If
             Next
@@ -304,7 +304,7 @@ Partial Public Class fDeformoEdit
         ProgressBar1.Increment(1)
         StatusStrip1.Refresh()
 
-        Dim bTemp As Boolean = False
+        Dim bToDo As Boolean = False
         ' The file is overwritten, not appended, on each save.
         Dim sw As System.IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter(sAppLocalTemp & "\SampleValueTab.sql", False)
 
@@ -346,7 +346,7 @@ Partial Public Class fDeformoEdit
                     'zapisem
                     sw.WriteLine(sSQL)
                     iRowsCount += 1
-                    bTemp = True
+                    bToDo = True
 
                     ' vytvorim hodnotu parametra
                     sSQL = "INSERT INTO ValueTab (SID, Parameter, Operator, ValPar, Edited) " &
@@ -385,7 +385,7 @@ Partial Public Class fDeformoEdit
         ' If no row was written, the worker is not started. The wait loop then ends at once and
         ' the function still returns True.
         exWorkerError = Nothing
-        If bTemp = True Then
+        If bToDo = True Then
             bWorker.WorkerReportsProgress = True
             bWorker.RunWorkerAsync(iRowsCount)
         End If
