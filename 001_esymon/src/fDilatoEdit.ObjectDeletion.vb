@@ -355,8 +355,7 @@ Partial Public Class fDilatoEdit
                 ' The parent folder is listed instead. For example, "docs\a\b.pdf" lists "/" &
                 ' sFTPSubDir & "docs/a" and looks for "b.pdf". The name match is case-sensitive.
                 If Not sftp.Exists("/" & sFTPSubDir & Path.GetDirectoryName(fileUri).Replace("\", "/")) Then Return False
-                Dim x = sftp.ListDirectory("/" & sFTPSubDir & Path.GetDirectoryName(fileUri).Replace("\", "/"))
-                Dim list = x.Cast(Of SftpFile).ToList()
+                Dim list = sftp.ListDirectory("/" & sFTPSubDir & Path.GetDirectoryName(fileUri).Replace("\", "/")).Cast(Of SftpFile).ToList()
                 Dim newList As List(Of String) = New List(Of String)
 
                 For Each ff In list

@@ -13,8 +13,7 @@ Partial Public Class fDilatoEdit
 
     ReadOnly Property AreasEdited As List(Of List(Of String))
         Get
-            Dim myList As List(Of List(Of String)) = sAreasEdited.GroupBy(Function(l) String.Join(vbTab, l)).Select(Function(g) g.First).ToList
-            Return myList
+            Return sAreasEdited.GroupBy(Function(l) String.Join(vbTab, l)).Select(Function(g) g.First).ToList
         End Get
     End Property
 
@@ -96,15 +95,13 @@ Partial Public Class fDilatoEdit
     Private Sub fDilatoEdit_SizeChanged(sender As Object, e As EventArgs) Handles Me.SizeChanged
         ' The progress bar fills the right panel less a 25 px margin: a 800 px container split at
         ' 300 gives 475.
-        Dim myWidth = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
-        ProgressBar1.Width = myWidth
+        ProgressBar1.Width = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
         StatusStrip1.Refresh()
     End Sub
 
     Private Sub SplitContainer1_SplitterMoved(sender As Object, e As SplitterEventArgs) Handles SplitContainer1.SplitterMoved
         ' Same width rule as on resize, so the bar follows the splitter too.
-        Dim myWidth = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
-        ProgressBar1.Width = myWidth
+        ProgressBar1.Width = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
         StatusStrip1.Refresh()
     End Sub
 
