@@ -116,14 +116,14 @@ Partial Public Class fDilatoEdit
             ' exist, so every area in the combo needs a row in dtAreaEPSG.
             myRows = dtAreaEPSG.Select("Area = '" & cbArea.SelectedItem.ToString.Replace("'", "''") & "'")
 
-            Dim mystring As String
+            Dim sCRS As String
             ' When no EPSG code is stored, the ESRI code and description are shown instead.
             If IsDBNull(myRows(0).Item("epsgE")) Then
-                mystring = "EPSG: " & myRows(0).Item("esriE") & ", Description: " & myRows(0).Item("esriD")
+                sCRS = "EPSG: " & myRows(0).Item("esriE") & ", Description: " & myRows(0).Item("esriD")
             Else
-                mystring = "EPSG: " & myRows(0).Item("epsgE") & ", Description: " & myRows(0).Item("epsgD")
+                sCRS = "EPSG: " & myRows(0).Item("epsgE") & ", Description: " & myRows(0).Item("epsgD")
             End If
-            Label1.Text = "CRS: " & mystring
+            Label1.Text = "CRS: " & sCRS
 
             ' Authors and value types depend on the area, so both lists are reloaded on each area
             ' change.
@@ -149,12 +149,12 @@ Partial Public Class fDilatoEdit
             fAdd_TypMon.ShowDialog()
             ' After the dialog the author list is reloaded first, so the returned name can be
             ' selected; an empty result clears the selection.
-            Dim mystring As String = fAdd_TypMon.sOutputType
+            Dim sAuthor As String = fAdd_TypMon.sOutputType
             ReadAuthor()
-            If mystring = "" Then
+            If sAuthor = "" Then
                 cbAuthor.SelectedItem = Nothing
             Else
-                cbAuthor.SelectedItem = mystring
+                cbAuthor.SelectedItem = sAuthor
             End If
         Else
             Dim fAdd_TypMon As New fAdd_TypMon("", "Authors")
