@@ -90,7 +90,7 @@ Partial Public Class fDilatoEdit
 
                     Dim datTime As Date
 
-                    If Date.TryParse(parts(0).Replace(Chr(34), ""), datTime) Then
+                    If Date.TryParse(parts(0).Replace(ControlChars.Quote, ""), datTime) Then
                         If parts.Count = 5 Then 'we want to work only with 5 columns
                             lDates.Add(datTime)
 
@@ -322,7 +322,7 @@ Partial Public Class fDilatoEdit
             ftpRequest.Credentials = New System.Net.NetworkCredential(sFTPUserName, sFTPPassword)
             ftpRequest.Method = System.Net.WebRequestMethods.Ftp.DownloadFile
             ftpRequest.UsePassive = True
-            ftpRequest.Timeout = -1 'bez casu
+            ftpRequest.Timeout = System.Threading.Timeout.Infinite 'bez casu
 
             'zkopirovani souboru ze serveru na disk
             Using stream = ftpRequest.GetResponse().GetResponseStream()
