@@ -10,8 +10,7 @@ Partial Public Class fDocuLorralinEdit
     Private sAreasEdited As New List(Of List(Of String))
     Public ReadOnly Property AreasEdited() As List(Of List(Of String))
         Get
-            Dim filteredList As List(Of List(Of String)) = sAreasEdited.GroupBy(Function(l) String.Join(vbTab, l)).Select(Function(g) g.First()).ToList()
-            Return filteredList
+            Return sAreasEdited.GroupBy(Function(l) String.Join(vbTab, l)).Select(Function(g) g.First()).ToList()
         End Get
     End Property
 

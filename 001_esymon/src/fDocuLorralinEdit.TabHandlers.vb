@@ -249,8 +249,7 @@ Partial Public Class fDocuLorralinEdit
             da.Fill(dtAreaEPSG)
 
 
-            Dim iRows As Integer = dtAreaEPSG.Rows.Count() - 1
-            For i As Integer = 0 To iRows
+            For i As Integer = 0 To dtAreaEPSG.Rows.Count() - 1
                 cbArea.Items.Add(dtAreaEPSG.Rows(i).Item("Area").ToString)
             Next
         End If
@@ -276,8 +275,7 @@ Partial Public Class fDocuLorralinEdit
             myStatusLabel.Text = LocRM.GetString("sMsg1_fDocuLorralinEdit")
             myStatusLabel.ForeColor = Color.Red
         Else
-            Dim iRows As Integer = dt.Rows.Count() - 1
-            For i As Integer = 0 To iRows
+            For i As Integer = 0 To dt.Rows.Count() - 1
                 cbMonit.Items.Add(dt.Rows(i).Item("myType"))
             Next
             myStatusLabel.Text = LocRM.GetString("Ready")
@@ -313,8 +311,7 @@ Partial Public Class fDocuLorralinEdit
         da.Fill(dt)
         cbTunnelTube.Items.Clear()
         cbTunnelTube.SelectedItem = Nothing
-        Dim iRows As Integer = dt.Rows.Count() - 1
-        For i As Integer = 0 To iRows
+        For i As Integer = 0 To dt.Rows.Count() - 1
             cbTunnelTube.Items.Add(dt.Rows(i).Item("myType"))
         Next
     End Sub
@@ -329,8 +326,7 @@ Partial Public Class fDocuLorralinEdit
         da.Fill(dt)
         cbTunnelMouth.Items.Clear()
         cbTunnelMouth.SelectedItem = Nothing
-        Dim iRows As Integer = dt.Rows.Count() - 1
-        For i As Integer = 0 To iRows
+        For i As Integer = 0 To dt.Rows.Count() - 1
             cbTunnelMouth.Items.Add(dt.Rows(i).Item("myType"))
         Next
     End Sub
@@ -345,8 +341,7 @@ Partial Public Class fDocuLorralinEdit
         da.Fill(dt)
         cbStope.Items.Clear()
         cbStope.SelectedItem = Nothing
-        Dim iRows As Integer = dt.Rows.Count() - 1
-        For i As Integer = 0 To iRows
+        For i As Integer = 0 To dt.Rows.Count() - 1
             cbStope.Items.Add(dt.Rows(i).Item("myType"))
         Next
     End Sub
@@ -365,8 +360,7 @@ Partial Public Class fDocuLorralinEdit
             cbAuthor.Items.Clear()
             cbAuthor.SelectedItem = Nothing
             If dt.Rows.Count > 0 Then
-                Dim iRows As Integer = dt.Rows.Count - 1
-                For i As Integer = 0 To iRows
+                For i As Integer = 0 To dt.Rows.Count - 1
                     cbAuthor.Items.Add(dt.Rows(i).Item("Author"))
                 Next
             End If
@@ -386,8 +380,7 @@ Partial Public Class fDocuLorralinEdit
         cbObject.SelectedItem = Nothing
         cbObject.Items.Clear()
         If dt.Rows.Count() > 0 Then
-            Dim iRows As Integer = dt.Rows.Count() - 1
-            For i As Integer = 0 To iRows
+            For i As Integer = 0 To dt.Rows.Count() - 1
                 cbObject.Items.Add(dt.Rows(i).Item("Short_name").ToString)
             Next
 
