@@ -123,8 +123,8 @@ Partial Public Class fDocuLorralinEdit
                 Catch ex As Exception
                     Dim vh As New VersionHelper
                     Dim details = "Class: fDocuLorralinEdit; Sub: DeleteObj, DELETE FROM SampleTab a ValueTab, Area: " & cbArea.SelectedItem & ", SQL: " & sSQL & ", User: " & PublicSubsFcsVars.UserName & PublicSubsFcsVars.getMacAddressHostName() & ", Version: " & vh.GetCurrentVersion()
-                    Using login As New fErrorMessage(ex.Message, ex.ToString(), details)
-                        login.ShowDialog()
+                    Using fError As New fErrorMessage(ex.Message, ex.ToString(), details)
+                        fError.ShowDialog()
                     End Using
                     If PublicSubsFcsVars.conn.State = ConnectionState.Open Then
                         PublicSubsFcsVars.conn.Close()
@@ -215,8 +215,8 @@ Partial Public Class fDocuLorralinEdit
             Catch ex As Exception
                 Dim vh As New VersionHelper
                 Dim details = "Class: fDocuLorralinEdit; Sub: DeleteObj, DELETE FROM Documents, Area: " & cbArea.SelectedItem & ", SQL: " & sSQL & ", User: " & PublicSubsFcsVars.UserName & PublicSubsFcsVars.getMacAddressHostName() & ", Version: " & vh.GetCurrentVersion()
-                Using login As New fErrorMessage(ex.Message, ex.ToString(), details)
-                    login.ShowDialog()
+                Using fError As New fErrorMessage(ex.Message, ex.ToString(), details)
+                    fError.ShowDialog()
                 End Using
                 If PublicSubsFcsVars.conn.State = ConnectionState.Open Then
                     PublicSubsFcsVars.conn.Close()
@@ -275,8 +275,8 @@ Partial Public Class fDocuLorralinEdit
             Catch ex As Exception
                 Dim vh As New VersionHelper
                 Dim details = "Class: fDocuLorralinEdit; Sub: DeleteFile, FileUri: " & fileuri & ", Area: " & cbArea.SelectedItem.ToString & ", User: " & PublicSubsFcsVars.UserName & PublicSubsFcsVars.getMacAddressHostName() & ", Version: " & vh.GetCurrentVersion()
-                Using login As New fErrorMessage(ex.Message, ex.ToString(), details)
-                    login.ShowDialog()
+                Using fError As New fErrorMessage(ex.Message, ex.ToString(), details)
+                    fError.ShowDialog()
                 End Using
                 request.Abort()
                 Return "error"
@@ -293,8 +293,8 @@ Partial Public Class fDocuLorralinEdit
             Catch ex As Exception
                 Dim vh As New VersionHelper
                 Dim details = "Class: fDocuLorralinEdit; Sub: DeleteFile, FileUri: " & fileuri & ", Area: " & cbArea.SelectedItem.ToString & ", User: " & PublicSubsFcsVars.UserName & PublicSubsFcsVars.getMacAddressHostName() & ", Version: " & vh.GetCurrentVersion()
-                Using login As New fErrorMessage(ex.Message, ex.ToString(), details)
-                    login.ShowDialog()
+                Using fError As New fErrorMessage(ex.Message, ex.ToString(), details)
+                    fError.ShowDialog()
                 End Using
                 Return "error"
             End Try
@@ -342,8 +342,8 @@ Partial Public Class fDocuLorralinEdit
                 Dim aFiles = client.ListDirectory("/" & PublicSubsFcsVars.sFTPSubDir & Path.GetDirectoryName(fileUri).Replace("\", "/"))
                 Dim dataList As List(Of SftpFile) = aFiles.Cast(Of SftpFile).ToList
                 Dim List As List(Of String) = New List(Of String)
-                For Each kvp In dataList
-                    List.Add(kvp.Name)
+                For Each oFile In dataList
+                    List.Add(oFile.Name)
                 Next
                 client.Disconnect()
                 List = List.Distinct.ToList
