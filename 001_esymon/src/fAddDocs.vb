@@ -246,18 +246,18 @@ Partial Public Class fAddDocs
             Dim fontItem As New Font("Microsoft Sans Serif", 11, FontStyle.Regular)
             ' Starts from the width of "1", so even a list of empty names gets a small nonzero
             ' column.
-            Dim myLargestFont As Size = TextRenderer.MeasureText("1", fontItem)
+            Dim myLargestSize As Size = TextRenderer.MeasureText("1", fontItem)
 
             For Each rw As DataRow In dtObjects.Rows
                 chlbObjects.Items.Add(rw("Object").ToString)
-                If myLargestFont.Width < TextRenderer.MeasureText(rw("Object").ToString, fontItem).Width Then
-                    myLargestFont = TextRenderer.MeasureText(rw("Object").ToString, fontItem)
+                If myLargestSize.Width < TextRenderer.MeasureText(rw("Object").ToString, fontItem).Width Then
+                    myLargestSize = TextRenderer.MeasureText(rw("Object").ToString, fontItem)
                 End If
             Next
             fontItem.Dispose()
             ' The width is the widest name in 11 pt plus 5 px of padding. For example, a widest
             ' name of 120 px gives a 125 px column.
-            chlbObjects.ColumnWidth = myLargestFont.Width + 5
+            chlbObjects.ColumnWidth = myLargestSize.Width + 5
         End If
 
     End Sub
@@ -308,18 +308,18 @@ Partial Public Class fAddDocs
             lbObjects.Items.Clear()
 
             Dim fontItem As New Font("Microsoft Sans Serif", 11, FontStyle.Regular)
-            Dim myLargestFont As Size = TextRenderer.MeasureText("1", fontItem)
+            Dim myLargestSize As Size = TextRenderer.MeasureText("1", fontItem)
 
             For Each rw As DataRow In dtObjectsDel.Rows
                 lbObjects.Items.Add(rw("Object").ToString)
-                If myLargestFont.Width < TextRenderer.MeasureText(rw("Object").ToString, fontItem).Width Then
-                    myLargestFont = TextRenderer.MeasureText(rw("Object").ToString, fontItem)
+                If myLargestSize.Width < TextRenderer.MeasureText(rw("Object").ToString, fontItem).Width Then
+                    myLargestSize = TextRenderer.MeasureText(rw("Object").ToString, fontItem)
                 End If
             Next
             fontItem.Dispose()
             ' Unlike the add tab, no padding is added here. The column is exactly as wide as the
             ' widest measured name.
-            lbObjects.ColumnWidth = myLargestFont.Width
+            lbObjects.ColumnWidth = myLargestSize.Width
 
         End If
     End Sub
