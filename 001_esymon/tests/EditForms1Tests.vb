@@ -1,6 +1,6 @@
 ''' <summary>
-''' Data menu forms (fMap.13.vb): seismic monitoring, dilatometry, documentation points and
-''' deformometry, with the deformometry results form that the map opens (fMap.6.vb).
+''' Data menu forms (fMap.MonitoringEditors.vb): seismic monitoring, dilatometry, documentation points and
+''' deformometry, with the deformometry results form that the map opens (fMap.MouseUp.vb).
 ''' </summary>
 <Collection("database")>
 Public Class EditForms1Tests

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The export and administration menu items (fMap.15.vb): blastings, precipitation
+''' The export and administration menu items (fMap.ExportAdmin.vb): blastings, precipitation
 ''' totals, values over their limits, users, documents missing on the file server, unsafe edits.
 ''' </summary>
 <Collection("database")>

@@ -84,7 +84,7 @@ Public Class GeolDokTests
         Assert.Equal({"69", "64", "72", "Class II: Good rock"}, {f.lblRMRbas.Text, f.lblRMRsys.Text, f.lblGSI.Text, f.lblClass.Text})
     End Sub
 
-    ''' <summary>Opens the form as Data → Geological documentation does (fMap.12.vb), enters F12 and saves it; returns its OID.</summary>
+    ''' <summary>Opens the form as Data → Geological documentation does (fMap.MonitoringForms.vb), enters F12 and saves it; returns its OID.</summary>
     Private Shared Function SaveFace(d As Dialogs) As Integer
         Using f As New fGTMGeolDok(-1, False)
             f.Show()
@@ -106,7 +106,7 @@ Public Class GeolDokTests
                           "J1 R1_Strength 100-250", "R1_Strength R1_Rating 12", "R2_RQD R2_Rating 13", "R4_Separation R4_Rating_sep 6", "R5_Groundwater R5_Rating 7", "R6_StrikeDip R6_Rating -5"},
                          Lines(Table("SELECT Entity, Param_name, Value FROM GeolDokTab WHERE OID = @O AND Param_name IN ('Azimuth', 'Order', 'Roughness', 'RMR_system', 'RMR_basic', 'GSI', " &
                                      "'R1_Rating', 'R1_Strength', 'R2_Rating', 'R4_Rating_sep', 'R5_Rating', 'R6_Rating') ORDER BY GDID;", "@O", iOID)))
-            ' A face on the map opens the form with its OID (fMap.14.vb), which loads it through NactiObjekt.
+            ' A face on the map opens the form with its OID (fMap.ExportMenu.vb), which loads it through NactiObjekt.
             Using f As New fGTMGeolDok(iOID, False)
                 f.Show()
                 Assert.Equal({"F12", "X1", "Tester", "95", "13", "-5"}, {f.tbFaceNum.Text, CStr(f.cbTunnelTube.SelectedItem), CStr(f.cbAuthor.SelectedItem), f.tbAzimuth.Text, f.tbR2_rating.Text, f.tbR6_rating.Text})
@@ -230,7 +230,7 @@ Public Class GeolDokTests
             Exec("INSERT INTO TypTube (Area, myType) VALUES (@A, 'X2');", "@A", g.A.Name)
             Dim sBase = IO.Path.Combine(IO.Path.GetTempPath, "T_geoldok", "export")
             IO.File.Delete(sBase & ".txt") : IO.File.Delete(sBase & ".xlsx")
-            ' As Export → Geological documentation (fMap.14.vb); the second export only of tube X1.
+            ' As Export → Geological documentation (fMap.ExportMenu.vb); the second export only of tube X1.
             Using f As New fExportGeolDok("")
                 f.Show()
                 f.cbArea.SelectedItem = g.A.Name
@@ -268,7 +268,7 @@ Public Class GeolDokTests
             End Using
             Dim shp As New MapWinGIS.Shapefile
             Assert.True(shp.Open(sBase & ".shp"))
-            ' The map labels a discontinuity layer by field 5 and colours an RMR layer by field 10 (fMap.14.vb).
+            ' The map labels a discontinuity layer by field 5 and colours an RMR layer by field 10 (fMap.ExportMenu.vb).
             Assert.Equal({"OID", "Object", "myDate", "MetricPoin", "Discont", "OrientDip"}, Enumerable.Range(0, 6).Select(Function(i) shp.Field(i).Name))
             Assert.Equal({"F1 J1 10/45 100 200", "F1 J2 20/45 100 200", "F2 K1 10/45 110 210"},
                          Enumerable.Range(0, shp.NumShapes).Select(Function(i) shp.CellValue(1, i) & " " & shp.CellValue(4, i) & " " & shp.CellValue(5, i) & " " & shp.Shape(i).Center.x & " " & shp.Shape(i).Center.y))

@@ -30,7 +30,7 @@ Public Class ReportViewerTests
             Dim iOID = a.AddObject("Face12")
             Dim iSID = a.Sample(iOID, "2024-05-01")
             Exec("INSERT INTO GeolDokTab (SID, OID, Entity, Param_name, Value) VALUES (@S, @O, 'general', 'MP_face', 'ZP'), (@S, @O, 'general', 'Tunnelmeter', '12.5');", "@S", iSID, "@O", iOID)
-            ' As fMap.6.vb: the table, the layout row of its name, then the viewer.
+            ' As fMap.MouseUp.vb: the table, the layout row of its name, then the viewer.
             Dim dt = FillTable4Report(iOID)
             Dim sForm = Table("SELECT Form FROM AreaForms WHERE Area = @A AND myCase = 'GeologDocTunnel' AND myType = @T;", "@A", a.Name, "@T", dt.TableName).Rows(0)(0)
             Using rv As New fReportViewer(iOID)
