@@ -263,7 +263,7 @@ Partial Public Class fDeformoEdit
 
     End Sub
 
-    Private Sub chObj2Del_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbObj2Del.SelectedIndexChanged
+    Private Sub cbObj2Del_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbObj2Del.SelectedIndexChanged
 
         'pokud je neco prazdne tak koncim
         If IsNothing(cbArea.SelectedItem) OrElse cbArea.SelectedItem = "" OrElse IsNothing(cbMonit.SelectedItem) OrElse cbMonit.SelectedItem = "" OrElse IsNothing(cbObj2Del.SelectedItem) OrElse cbObj2Del.SelectedItem = "" Then

@@ -149,7 +149,7 @@ Partial Public Class fDynamoEdit
 #End Region
 
 #Region "Delete"
-    Private Sub chObj2Del_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbObj2Del.SelectedIndexChanged
+    Private Sub cbObj2Del_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbObj2Del.SelectedIndexChanged
         ' The empty branches mean nothing happens until area, monitoring type and object are all
         ' chosen and non-empty. Each null test comes before the matching comparison with "", and
         ' the short-circuit OrElse keeps that order safe.

@@ -64,7 +64,7 @@ Partial Public Class fExtenzoEdit
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub chObj2Del_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbObj2Del.SelectedIndexChanged
+    Private Sub cbObj2Del_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbObj2Del.SelectedIndexChanged
 
         ' The date list depends on area, type and object together. An empty string counts as no
         ' selection.

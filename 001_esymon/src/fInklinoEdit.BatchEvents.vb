@@ -453,7 +453,7 @@ Partial Public Class fInklinoEdit
         End If
     End Sub
 
-    Private Sub chObj2Del_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbObj2Del.SelectedIndexChanged     'Při změně objektu se načtou datumy.
+    Private Sub cbObj2Del_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbObj2Del.SelectedIndexChanged     'Při změně objektu se načtou datumy.
         ' An empty selection counts as none. All three selections are needed before dates are
         ' read.
         If IsNothing(cbArea.SelectedItem) OrElse cbArea.SelectedItem = "" Then Exit Sub

@@ -280,7 +280,7 @@ Partial Public Class fSurveyEdit
     End Sub
 
 
-    Private Sub chObj2Del_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbObj2Del.SelectedIndexChanged
+    Private Sub cbObj2Del_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbObj2Del.SelectedIndexChanged
         ' An empty or missing area, monitoring type or object leaves the dates list as it is.
         If IsNothing(cbArea.SelectedItem) Or cbArea.SelectedItem = "" Then
         ElseIf IsNothing(cbMonit.SelectedItem) = True Or cbMonit.SelectedItem = "" Then
