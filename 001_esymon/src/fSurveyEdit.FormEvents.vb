@@ -16,7 +16,7 @@ Partial Public Class fSurveyEdit
     End Property
 
 
-    Private Sub fSurveying_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub fSurveyEdit_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.Text = LocRM.GetString("sLbl1_fSurveyEdit")
         tpEditBHs.Text = LocRM.GetString("sMsg21_fInklinoEdit") & ":"
         tpData.Text = LocRM.GetString("sLbl2_fSurveyEdit") & ":"
@@ -83,7 +83,7 @@ Partial Public Class fSurveyEdit
         TabControl2.TabPages.Remove(tpAddBatch)
     End Sub
 
-    Private Sub fSurveying_SizeChanged(sender As Object, e As EventArgs) Handles Me.SizeChanged
+    Private Sub fSurveyEdit_SizeChanged(sender As Object, e As EventArgs) Handles Me.SizeChanged
         ' The progress bar fills the space right of the splitter, less a 25 px margin. For
         ' example, 800 - 300 - 25 = 475.
         ProgressBar1.Width = SplitContainer1.Width - SplitContainer1.SplitterDistance - 25
