@@ -437,7 +437,7 @@ Partial Public Class fConvergence
         End If
     End Function
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles btHeurValPar.Click
+    Private Sub btHeurValPar_Click(sender As Object, e As EventArgs) Handles btHeurValPar.Click
         HeuristikaValPar()
     End Sub
 
