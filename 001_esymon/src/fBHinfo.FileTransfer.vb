@@ -448,7 +448,7 @@ Partial Public Class fBHinfo
         ' client.
         Return Task.Run(
             Sub()
-                Using fileStream = File.OpenWrite(destination)
+                Using fileStream = File.Create(destination)
                     client.DownloadFile(source, fileStream)
                 End Using
                 Return

@@ -277,9 +277,13 @@ Public Class BHinfoTests
                         Exec("INSERT INTO Documents (Doc_link, Doc_name, OID, Short_name, Area, Type) VALUES (@L, 'T_x4_bhsftp', @O, 'W1', @A, 'Plan');", "@L", srv.Link(s), "@O", iOIDs(0), "@A", a.Name)
                     Next
                     srv.WriteAllText("Documents/T_x4_bhsftp.txt", "plan")
+                    ' An older, longer local copy is replaced whole by the download.
+                    Dim sLocal = IO.Path.Combine(KnownFolders.GetPath(KnownFolder.Downloads), "T_x4_bhsftp.txt")
+                    IO.File.WriteAllText(sLocal, "an older plan")
                     Try
                         Using f = Open(a, {"W1"}, iOIDs.Take(1).ToList)
                             Assert.Equal({"T_x4_bhsftp.txt"}, f.dgvImages.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)))
+                            Assert.Equal("plan", IO.File.ReadAllText(sLocal))
                             Assert.Equal({LocRM.GetString("myFile") & " T_x4_bhsftp.pdf " & LocRM.GetString("sMsg43_fBHinfo")}, d.Texts)
                             ' Deleting the listed file deletes both rows of its name.
                             d.Yes = True
@@ -291,6 +295,7 @@ Public Class BHinfoTests
                         Assert.False(srv.Exists("Documents/T_x4_bhsftp.txt"))
                     Finally
                         If srv.Exists("Documents/T_x4_bhsftp.txt") Then srv.DeleteFile("Documents/T_x4_bhsftp.txt")
+                        IO.File.Delete(sLocal)
                     End Try
                 End Using
             Finally
