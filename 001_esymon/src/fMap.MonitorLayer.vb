@@ -133,6 +133,9 @@ Partial Public Class fMap
                                 For ion As Integer = 0 To n1
                                     'Monitoring_point, Type, Lat_dec, Lon_dec
                                     rowsDoc = dTable2.Select("OID = " & dTable1.Rows(ion).Item("OID"))
+                                    ' An object without coordinates, or an inactive one, is missing from
+                                    ' dTable2 and is left out of the layer.
+                                    If rowsDoc.Length = 0 Then dTable1.Rows(ion).Delete() : Continue For
                                     dTable1.Rows(ion).Item("Monitoring_point") = rowsDoc(0).Item("Monitoring_point")
                                     dTable1.Rows(ion).Item("Type") = rowsDoc(0).Item("Type")
                                     dTable1.Rows(ion).Item("Lat_dec") = rowsDoc(0).Item("Lat_dec")
@@ -151,6 +154,7 @@ Partial Public Class fMap
                                 ' LastDate is dropped once Days is filled, so it does not become a
                                 ' shapefile field.
                                 dTable1.Columns.Remove("LastDate")
+                                dTable1.AcceptChanges()
                             Else
                                 dTable1 = New DataTable
                                 sQuery = "Select Short_name As Object, OID, Monitoring_point, Type, Lat_dec, Lon_dec, Description, Operating AS Oper_bool FROM Objects_pnts " &

@@ -45,6 +45,24 @@ Public Class MapControlTests
         End Using
     End Sub
 
+    ''' <summary>A convergence type whose sampled objects include one without coordinates: the layer holds the other.</summary>
+    <Fact>
+    Public Sub ConvergenceLayerLeavesOutASampledObjectWithoutCoordinates()
+        Using a As New TestArea("T_h1_converg", "fConvergence"), m = StartTests.NewMap()
+            Exec("UPDATE Areas SET Proj = 4326 WHERE Area = @A;", "@A", a.Name)
+            Dim iOID = a.AddObject("C1")
+            Exec("UPDATE Objects_pnts SET Lon_dec = 14.5, Lat_dec = 50 WHERE OID = @O;", "@O", iOID)
+            a.Sample(iOID, "2024-05-01", "P", "=", 1)
+            a.Sample(a.AddObject("C2"), "2024-05-01", "P", "=", 1)
+            m.tsComboArea.Items.Add(a.Name)
+            m.tsComboArea.SelectedItem = a.Name
+            m.tsComboMonitor.SelectedItem = a.Type
+            Dim sf As New Shapefile
+            Assert.True(sf.Open(sAppLocalTemp & "\" & a.Name & "_" & a.Type & ".shp"))
+            Assert.Equal({"C1"}, Enumerable.Range(0, sf.NumShapes).Select(Function(r) CStr(sf.CellValue(1, r))))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub InterpolatedGridAndItsScaleAreSavedAndReadBack()
         UseStrings()
