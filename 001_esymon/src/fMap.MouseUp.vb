@@ -368,8 +368,9 @@ Partial Public Class fMap
                     End If
 
                     ' Holding Shift on release closes the polygon, but only once it has at least
-                    ' three vertices. Until then, each release only adds a vertex.
-                    If e.shift > 0 And Pnts4Poly2Select.Length > 2 Then
+                    ' three vertices and while a legend layer is selected. Until then, each release
+                    ' only adds a vertex.
+                    If e.shift > 0 AndAlso lvLegend.SelectedItems.Count > 0 AndAlso Not IsNothing(Pnts4Poly2Select) AndAlso Pnts4Poly2Select.Length > 2 Then
 
                         ' This builds the serialized shape text for CreateFromString. 5 is the
                         ' shapefile polygon type code, and every vertex follows as "x|y|". Three

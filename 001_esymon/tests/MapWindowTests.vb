@@ -47,6 +47,24 @@ Public Class MapWindowTests
         End Using
     End Sub
 
+    ''' <summary>Releases in Select by polygon mode with no layer selected in the legend: before any corner, and with Shift after three corners.</summary>
+    <Fact>
+    Public Sub PolygonReleaseWithNoLayerSelectedIsIgnored()
+        Using a As New TestArea("T_h1_polynone", "fBHinfo")
+            Using m = PolygonMap(a), d As New Dialogs
+                Dim up = CType(GetType(AxMapWinGIS.AxMap).GetField("MouseUpEvent", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(m.AxMap1), AxMapWinGIS._DMapEvents_MouseUpEventHandler)
+                m.lvLegend.Items(0).Selected = False
+                up(m.AxMap1, New AxMapWinGIS._DMapEvents_MouseUpEvent(1, 0, 10, 10))
+                m.lvLegend.Items(0).Selected = True
+                For i = 0 To 2 : up(m.AxMap1, New AxMapWinGIS._DMapEvents_MouseUpEvent(1, 0, 10 + 40 * i, 10 + 30 * (i Mod 2) + 5 * i)) : Next
+                m.lvLegend.Items(0).Selected = False
+                up(m.AxMap1, New AxMapWinGIS._DMapEvents_MouseUpEvent(1, 1, 20, 90))
+                Assert.Empty(Application.OpenForms.OfType(Of fBHinfo))
+                Assert.Empty(d.Texts)
+            End Using
+        End Using
+    End Sub
+
     ''' <summary>P1, P2 and P3 at 14.4, 14.5 and 14.9 E on the map of the area, in Select by polygon mode.</summary>
     Private Shared Function PolygonMap(a As TestArea) As fMap
         Exec("UPDATE Areas SET Proj = 4326 WHERE Area = @A;", "@A", a.Name)
