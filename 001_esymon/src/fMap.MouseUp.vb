@@ -1000,7 +1000,7 @@ Partial Public Class fMap
                                                 sLastArea = Nothing
                                                 sLastMonitoring = Nothing
 
-                                                tsComboArea.SelectedItem = tsComboArea.FindStringExact(ss(0))
+                                                tsComboArea.SelectedIndex = tsComboArea.FindStringExact(ss(0))
 
                                                 ' The handler is called directly so the monitoring
                                                 ' list for the area exists before the loop searches
@@ -1631,7 +1631,7 @@ Partial Public Class fMap
                                                         sLastArea = Nothing
                                                         sLastMonitoring = Nothing
 
-                                                        tsComboArea.SelectedItem = tsComboArea.FindStringExact(ss(0))
+                                                        tsComboArea.SelectedIndex = tsComboArea.FindStringExact(ss(0))
 
                                                         tsComboArea_SelectedIndexChanged(tsComboArea, System.EventArgs.Empty)
 

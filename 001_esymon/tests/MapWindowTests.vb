@@ -65,6 +65,53 @@ Public Class MapWindowTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' An object of a type read by GeolPDF picked by a click or by a polygon: the documentation editor
+    ''' reports the type edited, as its save does, and the layer is loaded again for the area.
+    ''' </summary>
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub LayerEditedInTheDocumentationEditorIsLoadedAgain(bPolygon As Boolean)
+        Using a As New TestArea("T_h1_geolpdf", "GeolPDF")
+            Exec("UPDATE Areas SET Proj = 4326 WHERE Area = @A;", "@A", a.Name)
+            Exec("UPDATE Objects_pnts SET Lon_dec = 14.4, Lat_dec = 50.1 WHERE OID = @O;", "@O", a.AddObject("G1"))
+            ' A second layer of the area on the map, so that the reloaded one is not selected as the only one.
+            Exec("INSERT INTO TypMon (Area, myType, FormWrite, FormRead) VALUES (@A, @T, 'fBHinfo', 'fBHinfo');", "@A", a.Name, "@T", a.Name & "_other")
+            Exec("INSERT INTO Objects_pnts (Short_name, Area, Type, Lon_dec, Lat_dec) VALUES ('B1', @A, @T, 14.9, 50.1);", "@A", a.Name, "@T", a.Name & "_other")
+            AreaName = ""
+            Using m = StartTests.OpenMap("esadmin", "Admin.123"), t As New Timer With {.Interval = 50}
+                ' Closes the editor (and what it shows) at once, with the area and type in its edited list.
+                AddHandler t.Tick, Sub()
+                                       For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList
+                                           If TypeOf f Is fGTMGeolDok Then CType(GetType(fGTMGeolDok).GetField("sAreasEdited", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), List(Of List(Of String))).Add({a.Name, a.Type}.ToList)
+                                           f.Close()
+                                       Next
+                                   End Sub
+                t.Start()
+                m.tsComboArea.SelectedItem = a.Name
+                m.tsComboMonitor.SelectedItem = a.Type
+                m.tsComboMonitor.SelectedItem = a.Name & "_other"
+                Dim itm = m.lvLegend.Items.Cast(Of ListViewItem).Single(Function(i) i.SubItems(1).Text = a.Name & " | " & a.Type)
+                itm.Selected = True
+                Dim p = m.AxMap1.Shapefile(CInt(itm.SubItems(2).Text)).Shape(0).Center
+                If bPolygon Then
+                    m.tsmiPolySelect.PerformClick()
+                    Dim up = CType(GetType(AxMapWinGIS.AxMap).GetField("MouseUpEvent", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(m.AxMap1), AxMapWinGIS._DMapEvents_MouseUpEventHandler)
+                    Dim e = m.AxMap1.Extents
+                    Dim c = {-3000, -2000, 3000, -1000, 2000, 3000, -2000, 2000}
+                    For i = 0 To 3
+                        up(m.AxMap1, New AxMapWinGIS._DMapEvents_MouseUpEvent(1, If(i = 3, 1, 0), CInt((p.x + c(2 * i) - e.xMin) / (e.xMax - e.xMin) * m.AxMap1.Width), CInt((e.yMax - p.y - c(2 * i + 1)) / (e.yMax - e.yMin) * m.AxMap1.Height)))
+                    Next
+                Else
+                    StartTests.ClickAt(m.AxMap1, p)
+                End If
+                Assert.Equal(a.Name, CStr(m.tsComboArea.SelectedItem))
+                Assert.Equal({a.Name & " | " & a.Name & "_other", a.Name & " | " & a.Type}, m.lvLegend.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text).OrderBy(Function(s) s))
+            End Using
+        End Using
+    End Sub
+
     ''' <summary>P1, P2 and P3 at 14.4, 14.5 and 14.9 E on the map of the area, in Select by polygon mode.</summary>
     Private Shared Function PolygonMap(a As TestArea) As fMap
         Exec("UPDATE Areas SET Proj = 4326 WHERE Area = @A;", "@A", a.Name)
