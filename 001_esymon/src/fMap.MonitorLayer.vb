@@ -388,7 +388,7 @@ Partial Public Class fMap
                                     sh_temp.InsertPoint(lorralin1, iPoint)
                                 Next
                             End If
-                            iProj_myType = iProj2Conv
+                            If sOptional <> "" Then iProj_myType = iProj2Conv
 
                             sh_temp.Key = dTable1.Rows(n).Item("Object")
                             FSPnto.EditInsertShape(sh_temp, n)

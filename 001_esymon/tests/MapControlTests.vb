@@ -63,6 +63,27 @@ Public Class MapControlTests
         End Using
     End Sub
 
+    ''' <summary>A polygon type of an area in WGS 84 with a conversion EPSG but no Proj4 string: the polygon stays at its coordinates.</summary>
+    <Fact>
+    Public Sub PolygonLayerWithoutProj4IsPlacedInTheAreaProjection()
+        Using a As New TestArea("T_h1_plgs", "fBHinfo"), m = StartTests.NewMap()
+            Try
+                Exec("UPDATE Areas SET Proj = 4326, Proj2Conv = 5514 WHERE Area = @A;", "@A", a.Name)
+                Exec("UPDATE TypMon SET ShapeType = 'plgs' WHERE Area = @A;", "@A", a.Name)
+                a.AddObject("G1")   ' the monitoring combo lists types with objects
+                Exec("INSERT INTO Objects_plgs (PlgName, Area, Type, CoordLst) VALUES ('G1', @A, @T, '14.4;50;14.6;50;14.6;50.2;14.4;50.2');", "@A", a.Name, "@T", a.Type)
+                m.tsComboArea.Items.Add(a.Name)
+                m.tsComboArea.SelectedItem = a.Name
+                m.tsComboMonitor.SelectedItem = a.Type
+                Dim sf As New Shapefile
+                Assert.True(sf.Open(sAppLocalTemp & "\" & a.Name & "_" & a.Type & ".shp"))
+                Assert.Equal(14.5 * 20037508.342789244 / 180, sf.Shape(0).Center.x, 3)
+            Finally
+                Exec("DELETE FROM Objects_plgs WHERE Area = @A;", "@A", a.Name)
+            End Try
+        End Using
+    End Sub
+
     <Fact>
     Public Sub InterpolatedGridAndItsScaleAreSavedAndReadBack()
         UseStrings()
