@@ -605,8 +605,12 @@ Partial Public Class fMap
                     SortLayers()
 
                     AxMap1.SendMouseMove = True
+                    ' Each handler is removed before it is added, so it stays attached once
+                    ' (fMap_Load adds it too).
+                    RemoveHandler AxMap1.ShapeHighlighted, AddressOf AxMap1ShapeHighlighted
                     AddHandler AxMap1.ShapeHighlighted, AddressOf AxMap1ShapeHighlighted
 
+                    RemoveHandler AxMap1.MouseDownEvent, AddressOf AxMap1_MouseDownEvent
                     AddHandler AxMap1.MouseDownEvent, AddressOf AxMap1_MouseDownEvent
                     ' One mouse-up handler only: a second run would start a new polygon at the point that closed one.
                     RemoveHandler AxMap1.MouseUpEvent, AddressOf AxMap1_MouseUpEvent

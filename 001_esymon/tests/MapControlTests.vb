@@ -84,6 +84,23 @@ Public Class MapControlTests
         End Using
     End Sub
 
+    ''' <summary>Two types of an area loaded one after the other: each map event still runs its handler once.</summary>
+    <Fact>
+    Public Sub LoadingTypesKeepsOneHandlerOnEachMapEvent()
+        Using a As New TestArea("T_h1_handlers", "fBHinfo")
+            Exec("INSERT INTO TypMon (Area, myType, FormWrite, FormRead) VALUES (@A, @T, 'fBHinfo', 'fBHinfo');", "@A", a.Name, "@T", a.Type & "2")
+            a.AddObject("H1")
+            Exec("INSERT INTO Objects_pnts (Short_name, Area, Type) VALUES ('H2', @A, @T);", "@A", a.Name, "@T", a.Type & "2")
+            AreaName = ""
+            Using m = StartTests.OpenMap("esadmin", "Admin.123"), d As New Dialogs
+                m.tsComboArea.SelectedItem = a.Name
+                m.tsComboMonitor.SelectedItem = a.Type
+                m.tsComboMonitor.SelectedItem = a.Type & "2"
+                Assert.Equal({1, 1, 1}, {"ShapeHighlighted", "MouseDownEvent", "MouseUpEvent"}.Select(Function(s) CType(GetType(AxMapWinGIS.AxMap).GetField(s, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(m.AxMap1), [Delegate]).GetInvocationList.Length))
+            End Using
+        End Using
+    End Sub
+
     <Fact>
     Public Sub InterpolatedGridAndItsScaleAreSavedAndReadBack()
         UseStrings()
