@@ -21,8 +21,9 @@ Partial Public Class fMap
         End If
 
         ' bFireMouseUp is cleared at the end of each handled branch, so one press is processed
-        ' once even if more mouse-up events arrive.
-        If AxMap1.CursorMode = MapWinGIS.tkCursorMode.cmAddShape And bFireMouseUp = True Then
+        ' once even if more mouse-up events arrive. With no legend layer selected, a release in
+        ' add-shape mode adds nothing.
+        If AxMap1.CursorMode = MapWinGIS.tkCursorMode.cmAddShape And bFireMouseUp = True And lvLegend.SelectedItems.Count > 0 Then
 
             ' Legend column 1 holds "area | type". The type is the text after the pipe and the
             ' following space. For "A1 | T2", IndexOf gives 3, so Substring(5, 7 - 3 - 2) yields

@@ -65,6 +65,28 @@ Public Class MapWindowTests
         End Using
     End Sub
 
+    ''' <summary>A click in Create mode after a second documentation-point type was loaded, which leaves no legend layer selected.</summary>
+    <Fact>
+    Public Sub CreateClickWithNoLayerSelectedIsIgnored()
+        Using a As New TestArea("T_h1_create", "fDocuLorralin")
+            Exec("UPDATE Areas SET Proj = 4326 WHERE Area = @A;", "@A", a.Name)
+            Exec("INSERT INTO TypMon (Area, myType, FormWrite, FormRead) VALUES (@A, @T, 'fDocuLorralin', 'fDocuLorralin');", "@A", a.Name, "@T", a.Name & "_other")
+            For Each s In {a.Type, a.Name & "_other"}
+                Exec("INSERT INTO Objects_pnts (Short_name, Area, Type, Lon_dec, Lat_dec) VALUES ('D1', @A, @T, 14.4, 50.1);", "@A", a.Name, "@T", s)
+            Next
+            AreaName = ""
+            Using m = StartTests.OpenMap("esadmin", "Admin.123"), d As New Dialogs
+                m.tsComboArea.SelectedItem = a.Name
+                m.tsComboMonitor.SelectedItem = a.Type
+                m.tsmiCreate.PerformClick()
+                m.tsComboMonitor.SelectedItem = a.Name & "_other"
+                StartTests.ClickAt(m.AxMap1, m.AxMap1.Shapefile(m.AxMap1.LayerHandle(0)).Shape(0).Center)
+                Assert.Equal({0, 0}, {m.lvLegend.SelectedItems.Count, Application.OpenForms.OfType(Of fDocuLorralinEdit).Count})
+                Assert.Empty(d.Texts)
+            End Using
+        End Using
+    End Sub
+
     ''' <summary>
     ''' An object of a type read by GeolPDF picked by a click or by a polygon: the documentation editor
     ''' reports the type edited, as its save does, and the layer is loaded again for the area.
