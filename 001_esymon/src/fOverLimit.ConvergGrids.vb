@@ -541,6 +541,7 @@ Partial Public Class fOverLimit
         If dtSurveyParameters.Rows.Count < 8 Then
             MsgBox(LocRM.GetString("sMsg2_fSurveyEdit") & ".", vbExclamation, LocRM.GetString("sLbl1_fOverLimit"))
             Me.Close()
+            Exit Sub
         End If
 
         Dim lFoundRows() As DataRow = dtSurveyParameters.Select("Uni_name = 'displacement'")
