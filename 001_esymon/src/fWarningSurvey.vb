@@ -337,6 +337,7 @@ Public Class fWarningSurvey
         If dtParameters.Rows.Count < 8 Then
             MsgBox(LocRM.GetString("sMsg2_fSurveyEdit") & ".", MsgBoxStyle.Exclamation, LocRM.GetString("sLbl1_fWarningSurvey"))
             Me.Close()
+            Exit Sub
         End If
         Dim drDispl() As DataRow = dtParameters.Select("Uni_name = 'displacement'")
         ' The label shows the displacement parameter and its unit, the parameter that btSurveySQL
