@@ -271,10 +271,11 @@ Partial Public Class fOverLimit
         sOID = Strings.Left(sOID, Len(sOID) - 2)
         sOID = sOID & ")"
 
-        ' Only the date part of both pickers is used in the filter.
+        ' Only the date part of both pickers is used in the filter. The range includes both whole
+        ' days, from 0:00:00 of From to 23:59:59 of To, as SestavWhere does.
         StringSelect = "SELECT OID, Object, myDate, Parameter, Depth, ValPar FROM vSampleValue_" & UserName &
         " WHERE OID " & sOID & " AND Parameter In (@CumA, @CumB) AND myDate >= '" & Format(dtpInclinoFrom.Value, "yyyy-MM-dd") &
-        "' AND myDate <= '" & Format(dtpInclinoTo.Value, "yyyy-MM-dd") & "' ORDER BY OID, myDate, Parameter, Depth;"
+        "' AND myDate <= '" & Format(dtpInclinoTo.Value, "yyyy-MM-dd") & " 23:59:59' ORDER BY OID, myDate, Parameter, Depth;"
 
         da = New MySqlDataAdapter(StringSelect, conn)
         da.SelectCommand.Parameters.AddWithValue("@CumA", ParName_CumA)

@@ -113,6 +113,27 @@ Public Class ExportAdminTests
     End Sub
 
     <Fact>
+    Public Sub InclinometryCheckTakesTheReadingsOfTheWholeToDay()
+        Using a As New TestArea("T_ex_incl_h2", "fInklinoEdit"), d As New Dialogs
+            Dim o = a.AddObject("I1")
+            Exec("INSERT INTO ParamObjectLimit (PID, Param_name, OID, Short_name, Area, Limit_type, Max) VALUES (31, 'CumA', @O, 'I1', @A, @T, 2);", "@O", o, "@A", a.Name, "@T", a.Type)
+            ' The second reading, 5 from the first, is taken at 10:00 of the To day.
+            For Each s In {({"2024-05-01 08:00", 0}), ({"2024-05-20 10:00", 5})}
+                Dim iSID = a.Sample(o, s(0), "CumA", "=", s(1))
+                Exec("UPDATE SampleTab SET Depth = 1 WHERE SID = @S; INSERT INTO ValueTab (SID, Parameter, Operator, ValPar) VALUES (@S, 'CumB', '=', 0);", "@S", iSID)
+            Next
+            Using f As New fOverLimit(a.Name)
+                f.Show()
+                Reveal(f.btInclinoView)
+                f.dtpInclinoFrom.Value = #2024-05-01# : f.dtpInclinoTo.Value = #2024-05-20#
+                f.btInclinoView.PerformClick()
+                Assert.Equal({"I1 05/20/2024 10:00:00 5"}, Grid(f.dgvInclinoLimits, {"myObject", "myDate", "Movement"}.Select(Function(k) LocRM.GetString(k)).ToArray))
+            End Using
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SurveyTabPaintsAMovementOverAFractionalLimitFromALatestMeasurementWithoutZAndListsAPointWithoutMax()
         Using a As New TestArea("T_ex_survey", "fSurveyEdit"), d As New Dialogs
             Dim o1 = a.AddObject("S1"), o2 = a.AddObject("S2")
