@@ -37,7 +37,7 @@ Partial Public Class fOverLimit
         Dim foundRows() As DataRow
         ' At least one 'warn' row must exist for the chosen area and type, because CopyToDataTable
         ' throws on an empty array.
-        foundRows = dtLimits.Select("myCode = 'warn'")
+        foundRows = dtLimits.Select("myCode = 'warn'", "myLimit ASC")
         Dim sortedWarnings As DataTable = foundRows.CopyToDataTable
         'sorting on Limit
         sortedWarnings.DefaultView.Sort = "myLimit ASC"
@@ -245,19 +245,19 @@ Partial Public Class fOverLimit
     End Function
 
     ''' <summary>
-    ''' FillOverviewTable must run first, because it sets dtLimits and cColors. The first limit row
-    ''' that matches wins and its index picks the colour. Cells that match no limit keep their
-    ''' existing colour.
+    ''' FillOverviewTable must run first, because it sets dtLimits and cColors. The highest limit
+    ''' that holds wins, the one whose text the Status column shows, and its index in the legend
+    ''' picks the colour. Cells that match no limit keep their existing colour.
     ''' </summary>
     Private Sub ColorAvalues(dgv As DataGridView)
         For i As Integer = 0 To dgv.Rows.Count - 1
             Dim foundRows() As DataRow
-            foundRows = dtLimits.Select("myCode = 'warn'")
+            foundRows = dtLimits.Select("myCode = 'warn'", "myLimit ASC")
             Dim sortedWarnings As DataTable = foundRows.CopyToDataTable
             'sorting on Limit
             sortedWarnings.DefaultView.Sort = "myLimit ASC"
 
-            For j As Integer = 0 To foundRows.Count - 1
+            For j As Integer = foundRows.Count - 1 To 0 Step -1
                 If checkSituation(dgv.Rows(i).Cells(12).Value, foundRows(j)("Operator"), foundRows(j)("myLimit")) Then
                     dgv.Rows(i).Cells(12).Style.BackColor = cColors(j)
                     Exit For

@@ -200,6 +200,36 @@ Public Class ExportAdminTests
         End Using
     End Sub
 
+    ''' <summary>Two points of profile K1 measured on 1 and 2 May: the chord K1.1 - K1.2 lengthens from 5 m by 100 mm, A = 2 %.</summary>
+    Private Shared Sub Chord(a As TestArea)
+        For Each p In {({"K1.1", "0 0 0", "0 0 0"}), ({"K1.2", "3 4 0", "3.06 4.08 0"})}
+            Dim iOID = Exec("INSERT INTO Objects_pnts (Short_name, Area, Type, Tube, Mouth, MetricPoint) VALUES (@N, @A, @T, 'T1', 'M1', 120);", "@N", p(0), "@A", a.Name, "@T", a.Type)
+            For k = 1 To 2
+                Dim v = p(k).Split(" "c), sName = p(0), dt = New Date(2024, 5, k, 8, 0, 0)
+                RunInTransaction(Sub(tr) InsertSample(tr, sName, iOID, dt, a.Type, a.Name, "Tester", "m", "Soil", DBNull.Value, DBNull.Value, DBNull.Value, DBNull.Value,
+                    New Dictionary(Of String, String) From {{"X_converg", v(0)}, {"Y_converg", v(1)}, {"H_converg", v(2)}}), "test")
+            Next
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ConvergenceTabListsTheLimitsLowestFirstAndColoursAChordByTheHighestLimitItReaches()
+        Using a As New TestArea("T_ex_converg_h2", "fConvergence"), d As New Dialogs
+            Chord(a)
+            ' The limits are stored highest first.
+            Exec("INSERT INTO Warning (Area, myType, myCode, myValue, myLimit, Operator) VALUES (@A, @T, 'warn', 'Alarm', 1.5, '>'), (@A, @T, 'warn', 'Warn', 1, '>'), (@A, @T, 'warn', 'Note', 0.5, '>');", "@A", a.Name, "@T", a.Type)
+            Using f As New fOverLimit(a.Name)
+                f.Show()
+                Reveal(f.btConvergView)
+                f.btConvergView.PerformClick()
+                Assert.True(WaitFor(Function() f.dgvTop10.DataSource IsNot Nothing))
+                Assert.Equal({"A > 0.5 % Note LightGreen", "A > 1 % Warn Yellow", "A > 1.5 % Alarm Red"}, f.dgvOveview.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & " " & r.Cells(2).Value & " " & r.Cells(1).Style.BackColor.Name))
+                Assert.Equal({"2 Alarm Red"}, f.dgvWarning.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(12).Value & " " & r.Cells(13).Value & " " & r.Cells(12).Style.BackColor.Name))
+            End Using
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
     ''' <summary>Removes the test account with its rows and views, as fEditUser's delete does.</summary>
     Private Shared Sub DropUser()
         For Each s In {"DROP USER IF EXISTS '" & User & "'@'localhost';", "DELETE FROM Users WHERE User_name = @U;", "DELETE FROM User_areas WHERE User_name = @U;", "CALL drop_user_views(@U);"}
