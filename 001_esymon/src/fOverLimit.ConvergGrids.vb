@@ -55,17 +55,17 @@ Partial Public Class fOverLimit
         ' Colour distance from yellow (255,255,0) to red (255,0,0) is 255. With five warn rows the
         ' step is 255 / 3 = 85, which gives colours at distances 0, 85, 170 and 255, and rows 2
         ' and 3 take entries 1 and 2. The step becomes an Integer, so 255 / 2 = 127.5 is rounded
-        ' to 128.
-        Dim colorSequence() As Color = GetColorSequence(Color.Yellow, Color.Red, GetDistance(Color.Yellow, Color.Red) / (sortedWarnings.Rows.Count - 2))
+        ' to 128. With fewer than three rows no entry is taken and the step is 255.
+        Dim colorSequence() As Color = GetColorSequence(Color.Yellow, Color.Red, GetDistance(Color.Yellow, Color.Red) / Math.Max(sortedWarnings.Rows.Count - 2, 1))
 
         ' cColors(i) must line up with legend row i, because ColorAvalues picks a colour by the
         ' position of the matching limit row.
         ReDim cColors(0 To sortedWarnings.Rows.Count - 1)
         For i As Integer = 0 To sortedWarnings.Rows.Count - 1
-            If i = 0 Then
+            If i = 0 AndAlso i < sortedWarnings.Rows.Count - 1 Then
                 dgv.Rows(i).Cells(1).Style.BackColor = Color.LightGreen
                 cColors(i) = Color.LightGreen
-            ElseIf i = 1 Then
+            ElseIf i = 1 AndAlso i < sortedWarnings.Rows.Count - 1 Then
                 dgv.Rows(i).Cells(1).Style.BackColor = Color.Yellow
                 cColors(i) = Color.Yellow
             ElseIf i = sortedWarnings.Rows.Count - 1 Then
