@@ -35,10 +35,10 @@ Partial Public Class fOverLimit
         dtOverview.Columns.Add(dCol)
 
         Dim foundRows() As DataRow
-        ' At least one 'warn' row must exist for the chosen area and type, because CopyToDataTable
-        ' throws on an empty array.
+        ' CopyToDataTable throws on an empty array, so without a 'warn' row for the chosen area and
+        ' type the empty clone stands in: no legend rows and no colours.
         foundRows = dtLimits.Select("myCode = 'warn'", "myLimit ASC")
-        Dim sortedWarnings As DataTable = foundRows.CopyToDataTable
+        Dim sortedWarnings As DataTable = If(foundRows.Length > 0, foundRows.CopyToDataTable, dtLimits.Clone)
         'sorting on Limit
         sortedWarnings.DefaultView.Sort = "myLimit ASC"
 
@@ -253,7 +253,7 @@ Partial Public Class fOverLimit
         For i As Integer = 0 To dgv.Rows.Count - 1
             Dim foundRows() As DataRow
             foundRows = dtLimits.Select("myCode = 'warn'", "myLimit ASC")
-            Dim sortedWarnings As DataTable = foundRows.CopyToDataTable
+            Dim sortedWarnings As DataTable = If(foundRows.Length > 0, foundRows.CopyToDataTable, dtLimits.Clone)
             'sorting on Limit
             sortedWarnings.DefaultView.Sort = "myLimit ASC"
 

@@ -225,14 +225,14 @@ Public Class ExportAdminTests
                 Assert.True(WaitFor(Function() f.dgvTop10.DataSource IsNot Nothing))
                 Assert.Equal({"A > 0.5 % Note LightGreen", "A > 1 % Warn Yellow", "A > 1.5 % Alarm Red"}, f.dgvOveview.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & " " & r.Cells(2).Value & " " & r.Cells(1).Style.BackColor.Name))
                 Assert.Equal({"2 Alarm Red"}, f.dgvWarning.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(12).Value & " " & r.Cells(13).Value & " " & r.Cells(12).Style.BackColor.Name))
-                ' Two limits, then one: the highest is the red one.
-                For Each m In {({"Warn", "A > 0.5 % Note LightGreen|A > 1.5 % Alarm Red"}), ({"Note", "A > 1.5 % Alarm Red"})}
+                ' Two limits, then one: the highest is the red one. Then none: the chord is listed without a colour.
+                For Each m In {({"Warn", "A > 0.5 % Note LightGreen|A > 1.5 % Alarm Red", "2 Alarm Red"}), ({"Note", "A > 1.5 % Alarm Red", "2 Alarm Red"}), ({"Alarm", "", "2  0"})}
                     Exec("DELETE FROM Warning WHERE Area = @A AND myValue = @V;", "@A", a.Name, "@V", m(0))
                     f.chbRecalculate.Checked = True
                     f.btConvergView.PerformClick()
                     Assert.True(WaitFor(Function() Not f.chbRecalculate.Checked))
-                    Assert.Equal(m(1).Split("|"c), f.dgvOveview.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & " " & r.Cells(2).Value & " " & r.Cells(1).Style.BackColor.Name))
-                    Assert.Equal({"2 Alarm Red"}, f.dgvWarning.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(12).Value & " " & r.Cells(13).Value & " " & r.Cells(12).Style.BackColor.Name))
+                    Assert.Equal(m(1), String.Join("|", f.dgvOveview.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & " " & r.Cells(2).Value & " " & r.Cells(1).Style.BackColor.Name)))
+                    Assert.Equal({m(2)}, f.dgvWarning.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(12).Value & " " & r.Cells(13).Value & " " & r.Cells(12).Style.BackColor.Name))
                 Next
             End Using
             Assert.Empty(d.Texts)
