@@ -408,6 +408,7 @@ Public Class fEditRL
 
         Dim strSQL As String = ""
         Dim bSave As Boolean
+        Dim trRL As MySqlTransaction = Nothing
         Try
             bSave = False
             conn.Open()
@@ -438,16 +439,17 @@ Public Class fEditRL
                         End If
 
                         If isEditNeeded Then
+                            trRL = conn.BeginTransaction()
                             strSQL = "SET SQL_SAFE_UPDATES = 0;"
-                            Dim cmd1 As New MySqlCommand(strSQL, conn)
+                            Dim cmd1 As New MySqlCommand(strSQL, conn, trRL)
                             cmd1.ExecuteNonQuery()
 
                             strSQL = "DELETE FROM ObjectsRL WHERE OID = " & dgv.Rows(0).Cells("OID").Value & ";"
-                            cmd1 = New MySqlCommand(strSQL, conn)
+                            cmd1 = New MySqlCommand(strSQL, conn, trRL)
                             cmd1.ExecuteNonQuery()
 
                             strSQL = "SET SQL_SAFE_UPDATES = 1;"
-                            cmd1 = New MySqlCommand(strSQL, conn)
+                            cmd1 = New MySqlCommand(strSQL, conn, trRL)
                             cmd1.ExecuteNonQuery()
 
                             For i As Integer = 0 To dgv.Rows.Count - 2
@@ -455,12 +457,14 @@ Public Class fEditRL
                                     " ) VALUES ( " & dgv.Rows(i).Cells(0).Value & ", @Short_name, " &
                                     "@myDate, " &
                                     "@RL );"
-                                cmd1 = New MySqlCommand(strSQL, conn)
+                                cmd1 = New MySqlCommand(strSQL, conn, trRL)
                                 cmd1.Parameters.AddWithValue("@Short_name", "" & dgv.Rows(i).Cells(1).Value)
                                 cmd1.Parameters.AddWithValue("@myDate", Format(CDate(dgv.Rows(i).Cells(2).Value), "yyyy-MM-dd HH:mm:ss"))
                                 cmd1.Parameters.AddWithValue("@RL", dgv.Rows(i).Cells(3).Value.ToString.Replace(",", "."))
                                 cmd1.ExecuteNonQuery()
                             Next
+                            trRL.Commit()
+                            trRL = Nothing
                             bSave = True
                         End If
                     End If
@@ -476,6 +480,7 @@ Public Class fEditRL
             Using frmErr As New fErrorMessage(ex.Message, ex.ToString, err_msg)
                 frmErr.ShowDialog()
             End Using
+            If trRL IsNot Nothing Then trRL.Rollback()
             If conn.State = ConnectionState.Open Then conn.Close()
         End Try
 

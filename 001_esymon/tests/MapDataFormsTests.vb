@@ -124,6 +124,25 @@ Public Class MapDataFormsTests
     End Sub
 
     <Fact>
+    Public Sub EditRLKeepsTheLevelsWhenARowCannotBeSaved()
+        Using a As New TestArea("T_h3editrl"), d As New Dialogs
+            Dim o = a.AddObject("R1")
+            Exec("INSERT INTO ObjectsRL (OID, Short_name, myDate, RL) VALUES (@O, 'R1', '2024-01-01', 250.5), (@O, 'R1', '2024-02-01', 250.75);", "@O", o)
+            Using f As New fEditRL(a.Name, "R1")
+                f.Show()
+                f.cbMonit.SelectedItem = a.Type : f.cbObject.SelectedItem = "R1"
+                ' A row with neither date nor level passes the check, but cannot be inserted; a third level is added.
+                Dim dt = CType(CType(f.tcRL.TabPages(0).Controls(0), DataGridView).DataSource, DataTable)
+                dt.Rows(0)("myDate") = DBNull.Value : dt.Rows(0)("RL") = DBNull.Value
+                dt.Rows.Add(o, "R1", #2024-03-01#, 251.25)
+                f.btSave.PerformClick()
+            End Using
+            Assert.DoesNotContain(LocRM.GetString("sMsg25_fConvergence"), d.Texts)   ' the check let it pass
+            Assert.Equal({"2024-01-01 250.5", "2024-02-01 250.75"}, Lines(Table("SELECT DATE_FORMAT(myDate, '%Y-%m-%d'), RL FROM ObjectsRL WHERE OID = @O ORDER BY myDate;", "@O", o)))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CrsSearchForAWholeNumberBeyondTheIntegerRangeFindsNoCode()
         LogIn()
         Using d As New Dialogs, f As New fDef_CRS
