@@ -166,9 +166,8 @@ Partial Public Class fAddDocs
         End If
 
         ' Every given site is checked in the multi-select list, but only the first is selected in
-        ' the single-select lists. A non-empty Objects list must therefore hold at least one
-        ' entry, or lObjects(0) throws.
-        If Not IsNothing(lObjects) Then
+        ' the single-select lists. An empty Objects list preselects nothing, as Nothing does.
+        If Not IsNothing(lObjects) AndAlso lObjects.Count > 0 Then
             For Each add As String In lObjects
                 For i As Integer = 0 To chlbObjects.Items.Count - 1
                     If chlbObjects.Items(i) = add Then
