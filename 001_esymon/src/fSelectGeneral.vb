@@ -112,8 +112,9 @@ Public Class fSelectGeneral
         Dim rowSl As DataRow = dtSelectedItems.NewRow
         For c As Integer = 0 To dtSelectedItems.Columns.Count - 1
             ' Sub-item c holds column c because Load puts column 0 in the item text. Values come
-            ' back as display text, so non-string columns depend on converting that text back.
-            rowSl(c) = li.SubItems(c).Text
+            ' back as display text, so non-string columns depend on converting that text back; an
+            ' empty cell of such a column was a null and goes back as DBNull.
+            rowSl(c) = If(li.SubItems(c).Text = "" AndAlso dtSelectedItems.Columns(c).DataType IsNot GetType(String), DBNull.Value, CObj(li.SubItems(c).Text))
         Next c
         dtSelectedItems.Rows.Add(rowSl)
     End Sub

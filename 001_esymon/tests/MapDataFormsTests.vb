@@ -281,7 +281,7 @@ Public Class MapDataFormsTests
         UseStrings()
         Dim dt As New DataTable
         dt.Columns.Add("MWShapeID", GetType(Integer)) : dt.Columns.Add("Name")
-        dt.Rows.Add(0, "Alpha well") : dt.Rows.Add(1, "beta spring")
+        dt.Rows.Add(0, "Alpha well") : dt.Rows.Add(1, "beta spring") : dt.Rows.Add(DBNull.Value, "gamma pit")
         Using d As New Dialogs
             Using f As New fSelectGeneral(dt, 1, "Select object", False, False)
                 f.Show()
@@ -293,6 +293,12 @@ Public Class MapDataFormsTests
                 f.chbInsensitive.Checked = True : f.tbNaseptavac.Text = "BETA"
                 f.btOK.PerformClick()
                 Assert.Equal({"1 beta spring"}, Lines(f.SelectedItems))
+            End Using
+            Using f As New fSelectGeneral(dt, 1, "Select object", False, False)
+                f.Show()
+                f.tbNaseptavac.Text = "gamma"
+                f.btOK.PerformClick()
+                Assert.Equal({" gamma pit"}, Lines(f.SelectedItems))
             End Using
             Assert.Equal({LocRM.GetString("sMsg2_fSelect")}, d.Texts)
         End Using
