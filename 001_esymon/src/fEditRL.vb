@@ -31,7 +31,15 @@ Public Class fEditRL
 
         If sInputArea <> "" Then
             cbArea.SelectedItem = sInputArea
-            If sInputObject <> "" Then cbObject.SelectedItem = sInputObject
+            If sInputObject <> "" Then
+                Dim dtType As New DataTable
+                Dim daType As New MySqlDataAdapter("SELECT Type FROM Objects_pnts WHERE Area = @Area AND Short_name = @Short_name;", conn)
+                daType.SelectCommand.Parameters.AddWithValue("@Area", sInputArea)
+                daType.SelectCommand.Parameters.AddWithValue("@Short_name", sInputObject)
+                daType.Fill(dtType)
+                If dtType.Rows.Count > 0 Then cbMonit.SelectedItem = dtType.Rows(0)("Type")
+                cbObject.SelectedItem = sInputObject
+            End If
         End If
     End Sub
 

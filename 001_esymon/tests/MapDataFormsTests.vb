@@ -124,6 +124,19 @@ Public Class MapDataFormsTests
     End Sub
 
     <Fact>
+    Public Sub EditRLOpensOnTheGivenObject()
+        Using a As New TestArea("T_h3editrlopen"), d As New Dialogs
+            Dim o = a.AddObject("R1")
+            Using f As New fEditRL(a.Name, "R1")
+                f.Show()
+                Assert.Equal("R1", f.cbObject.SelectedItem)
+                Assert.Equal(o.ToString, f.tcRL.TabPages(0).Text)
+            End Using
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub EditRLKeepsTheLevelsWhenARowCannotBeSaved()
         Using a As New TestArea("T_h3editrl"), d As New Dialogs
             Dim o = a.AddObject("R1")
