@@ -667,11 +667,13 @@ Public Class fLastChanges
             dDocTable.Columns.Add(Size)
 
             ' Sizes are matched on file name only, and the first listing entry wins. Documents
-            ' with no matching file keep an empty Size. Values are in KB, rounded to three places.
+            ' with no matching file keep an empty Size, all of them when the listing failed
+            ' (Nothing). Values are in KB, rounded to three places.
             Dim dDocFiles As DataTable = GetTableFtpFileDetails(GetActualFTPFolderName("Dokumenty"))
             Cursor.Current = Cursors.WaitCursor
 
             For Each myRow As DataRow In dDocTable.Rows
+                If dDocFiles Is Nothing Then Exit For
                 For i As Integer = 0 To dDocFiles.Rows.Count - 1
                     If Path.GetFileName(myRow("Doc_link")) = dDocFiles.Rows(i).Item("Name") Then
                         myRow.Item("Size") = Math.Round(dDocFiles.Rows(i).Item("Size"), 3)

@@ -105,6 +105,27 @@ Public Class MapDataFormsTests
     End Sub
 
     <Fact>
+    Public Sub LastEditedDocumentsAreListedWithAnEmptySizeWhenTheServerCannotBeListed()
+        Using a As New TestArea("T_h4_lastdocfail"), d As New Dialogs
+            Exec("INSERT INTO TypDoc (Area, myType) VALUES (@A, 'T_h4_lastdocfail_plan');", "@A", a.Name)
+            Exec("INSERT INTO Documents (Doc_link, Doc_name, Area, Type, Short_name, EditedDate) VALUES ('plan.txt', 'plan.txt', @A, 'T_h4_lastdocfail_plan', 'Sub', NOW());", "@A", a.Name)
+            Dim sPwd = sFTPPassword
+            sFTPPassword = "wrong"   ' the listing fails
+            Try
+                Using f As New fLastChanges(a.Name)
+                    f.Show()
+                    Reveal(f.btViewDoc)
+                    f.btViewDoc.PerformClick()
+                    Assert.Equal({"plan.txt "}, Col(f.dgvDoc.DataSource, LocRM.GetString("Document")).Zip(Col(f.dgvDoc.DataSource, LocRM.GetString("mySize")), Function(x, y) x & " " & y))
+                End Using
+            Finally
+                sFTPPassword = sPwd
+            End Try
+            Assert.NotEmpty(d.Texts)   ' the failed listing is reported
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub EditRLSavesTheNewLevelAndRefusesARowWithoutDate()
         Using a As New TestArea("T_editrl"), d As New Dialogs
             Dim o = a.AddObject("R1") : a.AddObject("R2")
