@@ -160,22 +160,13 @@ Public Class ExportAdminTests
     Public Sub SurveyTabOfAnAreaWhoseLanguageLacksTheSurveyParametersSaysSoAndCloses()
         Using a As New TestArea("T_ex_svlang_h2", "fSurveyEdit"), d As New Dialogs
             a.AddObject("S1")
-            ' A language of the area's own whose parameters lack the displacement.
-            Exec("DROP TABLE IF EXISTS Parameter_H2, OrderParam_H2; CREATE TABLE Parameter_H2 AS SELECT * FROM Parameter_EN WHERE Uni_name <> 'displacement'; " &
-                 "CREATE TABLE OrderParam_H2 AS SELECT * FROM OrderParam_EN; UPDATE Areas SET Lang = 'H2' WHERE Area = @A;", "@A", a.Name)
-            ' An error in Load goes to Application.ThreadException.
-            Dim lErrors As New List(Of Exception), h As Threading.ThreadExceptionEventHandler = Sub(x, e) lErrors.Add(e.Exception)
-            AddHandler Application.ThreadException, h
-            Try
+            Using l As New LanguageWithoutDisplacement(a.Name), e As New LoadErrors
                 Using f As New fOverLimit(a.Name)
                     f.Show()
                 End Using
                 Assert.Equal({LocRM.GetString("sMsg2_fSurveyEdit") & "."}, d.Texts)
-                Assert.Empty(lErrors)
-            Finally
-                RemoveHandler Application.ThreadException, h
-                Exec("DROP TABLE IF EXISTS Parameter_H2, OrderParam_H2;")
-            End Try
+                Assert.Empty(e.Errors)
+            End Using
         End Using
     End Sub
 

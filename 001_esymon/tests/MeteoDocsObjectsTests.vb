@@ -122,15 +122,13 @@ Public Class MeteoDocsObjectsTests
     Public Sub DocumentsOpenForAnEmptyListOfSites()
         Using a As New TestArea("T_h3adddocs"), d As New Dialogs
             Exec("UPDATE Objects_pnts SET Lat_dec = 1, Lon_dec = 2 WHERE OID = @O;", "@O", a.AddObject("E1"))
-            ' Mono hands an exception of Load to Application.ThreadException, not to Show.
-            Dim lErr As New List(Of String), h As New Threading.ThreadExceptionEventHandler(Sub(s, e) lErr.Add(e.Exception.Message))
-            AddHandler Application.ThreadException, h
-            Using f As New fAddDocs(a.Name, a.Type, New List(Of String))
-                f.Show()
-                Assert.Equal({"E1"}, f.lbObjects.Items.Cast(Of String))
+            Using e As New LoadErrors
+                Using f As New fAddDocs(a.Name, a.Type, New List(Of String))
+                    f.Show()
+                    Assert.Equal({"E1"}, f.lbObjects.Items.Cast(Of String))
+                End Using
+                Assert.Empty(e.Errors)
             End Using
-            RemoveHandler Application.ThreadException, h
-            Assert.Empty(lErr)
             Assert.Empty(d.Texts)
         End Using
     End Sub

@@ -197,3 +197,32 @@ Friend Class Dialogs
         GC.WaitForPendingFinalizers()
     End Sub
 End Class
+
+''' <summary>Keeps the exceptions handed to Application.ThreadException while this lives: Mono hands an exception of a form's Load there, not to Show.</summary>
+Friend Class LoadErrors
+    Implements IDisposable
+    Public ReadOnly Errors As New List(Of Exception)
+    Private ReadOnly Handler As Threading.ThreadExceptionEventHandler = Sub(s, e) Errors.Add(e.Exception)
+
+    Sub New()
+        AddHandler Application.ThreadException, Handler
+    End Sub
+
+    Sub Dispose() Implements IDisposable.Dispose
+        RemoveHandler Application.ThreadException, Handler
+    End Sub
+End Class
+
+''' <summary>Gives the area a language of its own (H2) whose parameters lack the displacement, while this lives.</summary>
+Friend Class LanguageWithoutDisplacement
+    Implements IDisposable
+
+    Sub New(sArea As String)
+        Exec("DROP TABLE IF EXISTS Parameter_H2, OrderParam_H2; CREATE TABLE Parameter_H2 AS SELECT * FROM Parameter_EN WHERE Uni_name <> 'displacement'; " &
+             "CREATE TABLE OrderParam_H2 AS SELECT * FROM OrderParam_EN; UPDATE Areas SET Lang = 'H2' WHERE Area = @A;", "@A", sArea)
+    End Sub
+
+    Sub Dispose() Implements IDisposable.Dispose
+        Exec("DROP TABLE IF EXISTS Parameter_H2, OrderParam_H2;")
+    End Sub
+End Class
