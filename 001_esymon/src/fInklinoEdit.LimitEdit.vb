@@ -166,7 +166,7 @@ Partial Public Class fInklinoEdit
         Next
 
         If bAnyMax = False Then
-            If MsgBox(LocRM.GetString(""), MsgBoxStyle.YesNo, LocRM.GetString("sLbl1_fInklinoEdit")) = vbNo Then
+            If MsgBox(LocRM.GetString("sMsg98_fHGEdit"), MsgBoxStyle.YesNo, LocRM.GetString("sLbl1_fInklinoEdit")) = vbNo Then
                 myStatusLabel.Text = LocRM.GetString("sMsg37_fInklinoEdit")
                 StatusStrip1.Refresh()
                 Exit Sub
@@ -180,11 +180,12 @@ Partial Public Class fInklinoEdit
 
         Dim sListOID As String = "In ("
         ' Row 0 is skipped as the template. Int64 with invariant culture keeps each OID as plain
-        ' digits. At least one object row below row 0 is assumed.
+        ' digits. The closing NULL matches no OID and keeps the list valid when no object row
+        ' follows row 0.
         For i As Integer = 1 To dgvLimits.Rows.Count - 1
             sListOID += Convert.ToInt64(dgvLimits.Rows(i).Cells(0).Value).ToString(CultureInfo.InvariantCulture) & ", "
         Next
-        sListOID = Strings.Left(sListOID, Len(sListOID) - 2) & ")"
+        sListOID += "NULL)"
 
         ' Limits are saved only for the parameter with Uni_name 'CumA'. If it is missing, the save
         ' stops before any change to the database.

@@ -107,4 +107,34 @@ Public Class InklinoEditTests
             Assert.Equal({"B1"}, Lines(Table("SELECT Short_name FROM Objects_pnts WHERE Area = @A;", "@A", a.Name)))
         End Using
     End Sub
+
+    ''' <summary>
+    ''' Saving the limits when no object has a maximum asks whether to delete the limits, and Yes
+    ''' deletes the stored one; with no object at all the save just ends.
+    ''' </summary>
+    <Fact>
+    Public Sub SavingLimitsWithoutAnyMaximumAsksAndDeletesTheLimit()
+        Using a As New TestArea("T_inklimit", "fInklinoEdit"), d As New Dialogs
+            d.Yes = True
+            ' Before the type has an object there is nothing to save.
+            Using f As New fInklinoEdit
+                f.Show()
+                Reveal(f.btSaveLimits)
+                f.btSaveLimits.PerformClick()
+                Assert.Equal(LocRM.GetString("sMsg2_fMeteo"), f.myStatusLabel.Text)
+            End Using
+            Dim iOID = a.AddObject("INK1", 1.0)
+            Exec("INSERT INTO ParamObjectLimit (PID, Param_name, OID, Short_name, Area, Limit_type, Max) VALUES (31, 'CumA', @O, 'INK1', @A, 'Limit', 5);", "@O", iOID, "@A", a.Name)
+            Using f As New fInklinoEdit
+                f.Show()
+                Reveal(f.btSaveLimits)
+                Assert.Equal(5.0, f.dgvLimits.Rows(1).Cells("Max").Value)
+                f.dgvLimits.Rows(1).Cells("Max").Value = DBNull.Value
+                f.btSaveLimits.PerformClick()
+                Assert.Equal(LocRM.GetString("sMsg2_fMeteo"), f.myStatusLabel.Text)
+            End Using
+            Assert.Equal({LocRM.GetString("sMsg98_fHGEdit"), LocRM.GetString("sMsg98_fHGEdit")}, d.Texts)
+            Assert.Empty(Table("SELECT LID FROM ParamObjectLimit WHERE Area = @A;", "@A", a.Name).Rows)
+        End Using
+    End Sub
 End Class
