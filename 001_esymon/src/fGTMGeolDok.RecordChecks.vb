@@ -346,7 +346,7 @@ Partial Public Class fGTMGeolDok
                         ' emptiness check above does.
                         myValue = myValue & RemoveSpecialCharacters(dgvDiskont.Rows(r).Cells(0).Value) & ","
                     Next
-                    myValue = Microsoft.VisualBasic.Left(myValue, Len(myValue) - 1)
+                    If myValue <> "" Then myValue = Microsoft.VisualBasic.Left(myValue, Len(myValue) - 1)
                     ' The cells are joined with commas and then split on both comma and semicolon,
                     ' so a cell that lists several names counts each one. Example: cells "J1;J2"
                     ' and "J2" give the parts J1, J2, J2, and J2 stops the check with sMsg55.

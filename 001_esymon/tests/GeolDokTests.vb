@@ -144,6 +144,21 @@ Public Class GeolDokTests
     End Sub
 
     <Fact>
+    Public Sub FaceWithoutDiscontinuitiesIsSaved()
+        Using g As New GeolArea, d As New Dialogs
+            Using f As New fGTMGeolDok(-1, False)
+                f.Show()
+                Fill(f, d)
+                f.dgvDiskont.Rows.RemoveAt(0) : f.dgvDiskont.Rows.RemoveAt(0)
+                f.btSave.PerformClick()
+                Assert.Equal(LocRM.GetString("sMsg2_fMeteo"), f.tsslKec.Text)
+            End Using
+            Assert.Empty(d.Texts)
+            Assert.Equal({"F12"}, Lines(Table("SELECT Short_name FROM Objects_pnts WHERE Area = 'T_geoldok';")))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ResavedDiscontinuityKeepsItsPreviousValueInTheHistory()
         Using g As New GeolArea, d As New Dialogs
             Dim iOID = SaveFace(d)
