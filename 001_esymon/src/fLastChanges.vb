@@ -333,8 +333,9 @@ Public Class fLastChanges
                 dgvMonitor.Columns("Stope").HeaderText = LocRM.GetString("Stope")
                 dgvMonitor.Columns("MetricPoint").HeaderText = LocRM.GetString("MetPoint")
 
-                ' Param_name, EditedGeolDok and Link come only from the Final_pdf query above.
-                If chbFinPDF_only.Checked Then
+                ' Param_name, EditedGeolDok and Link come only from the Final_pdf query above,
+                ' which runs only for a chosen type.
+                If cbTypMon.SelectedItem IsNot Nothing AndAlso chbFinPDF_only.Checked Then
                     dgvMonitor.Columns("Param_name").HeaderText = LocRM.GetString("Parameter")
                     dgvMonitor.Columns("EditedGeolDok").HeaderText = LocRM.GetString("User") + ", " + LocRM.GetString("myDate")
 

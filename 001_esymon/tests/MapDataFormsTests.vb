@@ -83,6 +83,27 @@ Public Class MapDataFormsTests
     End Sub
 
     <Fact>
+    Public Sub LastChangesListsAllTypesWhenTheTypeIsClearedAfterThePdfOnlyBoxWasTicked()
+        Using a As New TestArea("T_h2_lastpdf", "fGTMGeolDok"), d As New Dialogs
+            Exec("INSERT INTO TypMon (Area, myType, FormWrite, FormRead) VALUES (@A, 'T_h2_lastpdf_val', 'fASCIIDataImportFin', 'fASCIIDataImportFin');", "@A", a.Name)
+            Dim iSID = a.Sample(a.AddObject("PA"), "2024-01-01")
+            Exec("INSERT INTO GeolDokTab (SID, Param_name, Value) VALUES (@S, 'Final_pdf', '/Dokumenty/pa.pdf');", "@S", iSID)
+            Exec("UPDATE SampleTab SET EditedDate = NOW() WHERE SID = @S;", "@S", iSID)
+            Using f As New fLastChanges(a.Name)
+                f.Show()
+                f.cbTypMon.SelectedItem = a.Type : f.chbFinPDF_only.Checked = True
+                f.btViewMon.PerformClick()
+                Assert.Equal({"Final_pdf"}, Col(f.dgvMonitor.DataSource, "Param_name"))
+                f.cbTypMon.SelectedItem = ""   ' all types: the box is disabled but stays ticked
+                f.btViewMon.PerformClick()
+                Assert.Equal({"PA"}, Col(f.dgvMonitor.DataSource, "Object"))
+            End Using
+            Exec("DELETE FROM user_entries WHERE User_name = 'esadmin' AND Job = 'LastViewEdits';")
+            Assert.Empty(d.Texts)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub LastEditedDocumentsWithoutAFileOnTheServerAreListedWithAnEmptySize()
         Using a As New TestArea("T_lastdoc"), d As New Dialogs, srv As New FileServer
             Exec("INSERT INTO TypDoc (Area, myType) VALUES (@A, 'T_lastdoc_plan');", "@A", a.Name)
