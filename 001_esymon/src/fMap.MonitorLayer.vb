@@ -508,7 +508,7 @@ Partial Public Class fMap
                             ' gives 401.
                             Result4 = sfOut.Categories.AddRange(iField, tkClassificationType.ctUniqueValues, 5, 365, CInt(Math.Ceiling(dMaxDays)))
                             cScheme.SetColors2(tkMapColor.Indigo, tkMapColor.Indigo)
-                            sfOut.Categories.ApplyColorScheme3(tkColorSchemeType.ctSchemeGraduated, cScheme, tkShapeElements.shElementFill2, 20, 24)
+                            sfOut.Categories.ApplyColorScheme3(tkColorSchemeType.ctSchemeGraduated, cScheme, tkShapeElements.shElementFill, 20, 24)
                             sfOut.Categories.ApplyExpressions()
 
                         Else
