@@ -283,12 +283,13 @@ Partial Public Class fMeteo
             Next
 
             ' The import table is replaced only after every row has been copied. If any row
-            ' throws, the error is shown and the untransformed data stays in place.
+            ' throws, the error is shown and it gets the new columns without rows.
             dtImportTable = New DataTable
             dtImportTable.Clear()
             dtImportTable = dtTransformed
         Catch ex As Exception
             ShowError(ex, "OrganizeDataTracTable")
+            dtImportTable = dtTransformed.Clone
         End Try
 
     End Sub
@@ -488,12 +489,14 @@ Partial Public Class fMeteo
             Next
 
             ' As in the DataTrac conversion, the import table is swapped only after all rows
-            ' succeed. If an exception occurs, it is shown and the original table is kept.
+            ' succeed. If an exception occurs, it is shown and the table gets the new columns
+            ' without rows.
             dtImportTable = New DataTable
             dtImportTable.Clear()
             dtImportTable = dtTransformed
         Catch ex As Exception
             ShowError(ex, "OrganizeZentraZL6CSVTable")
+            dtImportTable = dtTransformed.Clone
         End Try
 
     End Sub

@@ -83,6 +83,30 @@ Public Class MeteoDocsObjectsTests
     End Sub
 
     <Fact>
+    Public Sub ZL6CsvWithARowCutShortShowsNoUnconvertedData()
+        Using a As New TestArea("T_meteocsv", "fMeteo"), d As New Dialogs
+            a.AddObject("MS3")
+            ' Two heading lines, a full reading of 16 fields and a reading cut short after 4.
+            Dim sFile = IO.Path.Combine(NewDir(), "T_meteocsv.csv")
+            IO.File.WriteAllLines(sFile, {"Timestamps," & String.Join(",", Enumerable.Range(1, 15).Select(Function(k) "Port" & k)),
+                                          "," & String.Join(",", Enumerable.Range(1, 15).Select(Function(k) "Unit" & k)),
+                                          "2024-06-02 10:00," & String.Join(",", Enumerable.Range(1, 15)), "2024-06-02 11:00,1,2,3"})
+            d.Files.Enqueue(sFile)
+            Using f As New fMeteo
+                f.Show()
+                f.ListView1.Items(0).Selected = True
+                f.OpenFileDialog1.InitialDirectory = IO.Path.GetDirectoryName(sFile)
+                f.cbDataSource.SelectedItem = "ZentraCloud - ZL6"
+                f.btImportData.PerformClick()
+                ' The failed conversion leaves no row of the file in the grid to be saved.
+                Assert.Empty(f.dgvImportData.Rows.Cast(Of DataGridViewRow).Skip(2).Where(Function(r) Not r.IsNewRow))
+            End Using
+            Assert.StartsWith("fErrorMessage", d.Texts.Single)
+            IO.Directory.Delete(IO.Path.GetDirectoryName(sFile), True)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TwoDocumentsAreUploadedAndLinkedAndDeleteLinkRemovesOnlyThatRow()
         Using a As New TestArea("T_adddocs"), d As New Dialogs With {.Yes = True}, srv As New FileServer
             Dim sPaths = {"plan", "photo"}.Select(Function(s) "Documents/T_adddocs_" & s & ".txt").ToArray
