@@ -139,12 +139,14 @@ Public Class fDocuLorralin
                         ' The size column holds kilobytes of 1000 bytes, rounded: 15360 bytes
                         ' shows 15. The download handlers multiply back by 1000 to estimate bytes.
                         .Cells(2).Value = Math.Round(response.ContentLength / 1000, 0)
+                        response.Close()
                         'Get file LastWriteTime
                         request = WebRequest.Create(Adr)
                         request.Credentials = New NetworkCredential(sFTPUserName, sFTPPassword)
                         request.Method = WebRequestMethods.Ftp.GetDateTimestamp
                         Dim response2 As FtpWebResponse = DirectCast(request.GetResponse(), FtpWebResponse)
                         .Cells(1).Value = response2.LastModified
+                        response2.Close()
                     End With
 
                 Next
@@ -278,11 +280,13 @@ Public Class fDocuLorralin
                             .Cells(4).Value = Adr
                             .Cells(5).Value = sDestination
                             .Cells(2).Value = Math.Round(response.ContentLength / 1000, 0)
+                            response.Close()
                             request = WebRequest.Create(Adr)
                             request.Credentials = New NetworkCredential(sFTPUserName, sFTPPassword)
                             request.Method = WebRequestMethods.Ftp.GetDateTimestamp
                             Dim response2 As FtpWebResponse = DirectCast(request.GetResponse(), FtpWebResponse)
                             .Cells(1).Value = response2.LastModified
+                            response2.Close()
                         End With
 
                     Next
